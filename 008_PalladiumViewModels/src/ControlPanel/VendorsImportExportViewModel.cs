@@ -131,9 +131,10 @@ namespace Palladium.ViewModels.ControlPanel
 
         public VendorsImportExportViewModel()
         {
-            // The home currency code is overwritten here for the whole application, and every
-            // import passes it to ImportVendors.
-            SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            // The home currency code is set here only when none is set yet, and every import
+            // passes it to ImportVendors.
+            if (string.IsNullOrWhiteSpace(SystemVariables.PL_HomeCurrencyCode))
+                SystemVariables.PL_HomeCurrencyCode = "ZAR";
             _currencydb = new CurrencyDB();
             _vendorsImportExportDB = new VendorsImportExportDB();
 
@@ -149,17 +150,18 @@ namespace Palladium.ViewModels.ControlPanel
 
         async void BindVendors()
         {
+            bool ownsLoad = false;
             try
             {
-                // A second call made while a load is running sets _isReturn and returns. The
-                // finally block then clears _isLoading even though the first load is still in
-                // progress.
+                // A second call made while a load is running sets _isReturn and returns. Its
+                // finally block leaves _isLoading to the load still in progress.
                 if (_isLoading)
                 {
                     _isReturn = true;
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleVendorEntities = true;
 
 
@@ -232,7 +234,7 @@ namespace Palladium.ViewModels.ControlPanel
                     if (EventUpdateProgressStatus != null)
                         EventUpdateProgressStatus.Invoke("");
                 }
-                else
+                else if (ownsLoad)
                 {
                     _isLoading = false;
                 }
@@ -302,9 +304,9 @@ namespace Palladium.ViewModels.ControlPanel
                             break;
                         }
                     }
-                    // The loaded sheet becomes the "old" data, which ImportFile compares its
-                    // account changes against.
-                    dtOldVendorData = dtExcelData;
+                    // The vendors' accounts as stored in the database when the sheet is loaded
+                    // become the "old" data, which ImportFile compares its account changes against.
+                    dtOldVendorData = CommonFunctions.ToDataTable(_vendorsImportExportDB.GetVendorssWithAccountNumbers(null));
 
                     _lstExcelData = dtExcelData.ConvertTo<VendorEntity>(false, false);
                     VendorEntities = new ObservableCollection<VendorEntity>(_lstExcelData);
@@ -321,10 +323,13 @@ namespace Palladium.ViewModels.ControlPanel
         {
             List<VendorEntity> allVendorEntities = new List<VendorEntity>();
             bool blnAllowControlAccAP = false;
+            bool ownsLoad = false;
+            bool blnJournalsPosted = false;
             try
             {
                 if (_isLoading) return;
                 _isLoading = true;
+                ownsLoad = true;
                 int itemIndex = 0;
                 int insertCount = 0, updateCount = 0;
                 string result = string.Empty;
@@ -337,9 +342,8 @@ namespace Palladium.ViewModels.ControlPanel
                         EvenOpenProgressStatus.Invoke();
                         string importResult = string.Empty;
                         // The old data comes from dtOldVendorData. After BindVendors this holds
-                        // the database rows; after LoadFile it holds the spreadsheet table itself.
-                        // So "old" means whatever was loaded last, not necessarily what is in the
-                        // database.
+                        // the database rows; after LoadFile it holds the vendors' accounts read
+                        // from the database when the sheet was loaded.
                         List<VendorEntity> _lstOldData = dtOldVendorData.ConvertTo<VendorEntity>(false, false);
 
                         //To get old data for Vendor Accounts
@@ -435,10 +439,10 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             // All rows run inside one TransactionScope with a fifteen-minute
                             // timeout, so the import saves every row or none of them. The
-                            // ImportVendors calls are awaited inside the scope with the default
-                            // TransactionScopeAsyncFlowOption, so whether they join the ambient
-                            // transaction depends on the thread each one resumes on.
-                            using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                            // ImportVendors calls are awaited inside the scope with async flow
+                            // enabled, so they join the ambient transaction on whatever thread each
+                            // one resumes on.
+                            using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 foreach (VendorEntity vendors in VendorEntities)
                                 {
@@ -500,8 +504,7 @@ namespace Palladium.ViewModels.ControlPanel
                             int i = Convert.ToInt16(importResult.Substring(importResult.ToLower().IndexOf(' ') + 1, importResult.IndexOf(':') - importResult.IndexOf(' ') - 1));
                             string message = importResult.Substring(importResult.IndexOf(':') + 1);
                             // Only 547 and 8152 get their own warning text. Any other error number
-                            // returns with no message shown, although the transaction has already
-                            // been left without Complete.
+                            // shows the returned error text.
                             if (i == 547)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportVendError547, message), SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
@@ -514,6 +517,7 @@ namespace Palladium.ViewModels.ControlPanel
                             }
                             else
                             {
+                                System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
                                 return;
                             }
 
@@ -601,6 +605,7 @@ namespace Palladium.ViewModels.ControlPanel
                                             // database before the import, so that it can balance
                                             // the ledger between the two.
                                             _vendorsImportExportDB.CreateJournalEntriesToBalanceAccounts(toVendorAccounts, fromVendorsAccounts);
+                                            blnJournalsPosted = true;
                                             _vendorsImportExportDB.UpdateAccountsFlags(vendorsWithUpdatedAccounts, vendorsWithTheirOldAccounts, vendorsWithTheirNewAccounts);
                                             _vendorsImportExportDB.CheckAPPrepayFlagUpdatedCorrectly(tupleDefaultAccounts.Item1, tupleDefaultAccounts.Item2);
 
@@ -648,9 +653,9 @@ namespace Palladium.ViewModels.ControlPanel
             {
                 // AllowControlAccAP is switched on only after the import has committed. A failure
                 // after that point writes back the vendor accounts that were read before the
-                // import, so a half-finished journal or flag update leaves the previous ledger
-                // accounts in place.
-                if (VendorEntities.Count > 0 && blnAllowControlAccAP == true)
+                // import, so a failed journal or flag update leaves the previous ledger accounts in
+                // place. Once a journal is posted, the imported accounts stay to match it.
+                if (VendorEntities.Count > 0 && blnAllowControlAccAP == true && !blnJournalsPosted)
                 {
                     _vendorsImportExportDB.UpdateVendorsAccounts(allVendorEntities);
                 }
@@ -662,7 +667,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
