@@ -218,8 +218,8 @@ namespace Palladium.ViewModels
                                                         _authorizationViewModel.IsEnableUser = _authorizationViewModel.IsEnablePassword = false;
                                                         if (_authorizationViewModel.AuthorizationReasonList != null && _authorizationViewModel.AuthorizationReasonList.Count > 0)
                                                         {
-                                                            _authorizationViewModel.AuthorizationReasonList.Clear();
-                                                            _authorizationViewModel.AuthorizationReasonList.Add(ue.UserName);
+                                                            _authorizationViewModel.UserList.Clear();
+                                                            _authorizationViewModel.UserList.Add(ue);
                                                         }
                                                         else
                                                         {
@@ -235,6 +235,10 @@ namespace Palladium.ViewModels
                                                         if (userCode.Length > 0)
                                                             break;
                                                         userCode = _authorizationViewModel.SelectedUser.UserName;
+                                                    }
+                                                    else
+                                                    {
+                                                        return;
                                                     }
                                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                                         break;
@@ -304,6 +308,10 @@ namespace Palladium.ViewModels
                                                     if (userCode.Length > 0)
                                                         break;
                                                     userCode = _authorizationViewModel.SelectedUser.UserName;
+                                                }
+                                                else
+                                                {
+                                                    return;
                                                 }
                                                 if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                                     break;
