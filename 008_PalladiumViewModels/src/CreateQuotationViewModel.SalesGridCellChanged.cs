@@ -34,9 +34,9 @@ namespace Palladium.ViewModels
                         {
                             SalesEntity salesEntity = this.ProcessDocDTEntities.ElementAt(row);
                             // The property named by FieldName is looked up by reflection on each
-                            // call. If FieldName matches no SalesEntity property, or the value is
-                            // null, this throws and the outer catch reports it.
-                            if (!(string.IsNullOrEmpty(typeof(SalesEntity).GetProperties().Where(p => p.Name == this.FieldName).FirstOrDefault().GetValue(salesEntity).ToString())) && this.IsGridInvExists)
+                            // call. If FieldName matches no SalesEntity property, this throws and
+                            // the outer catch reports it; a null value counts as empty.
+                            if (!(string.IsNullOrEmpty(typeof(SalesEntity).GetProperties().Where(p => p.Name == this.FieldName).FirstOrDefault().GetValue(salesEntity)?.ToString())) && this.IsGridInvExists)
                             {
                                 // The flag is consumed here, so the picker is skipped only once
                                 // for a row that already holds an item.
@@ -144,7 +144,7 @@ namespace Palladium.ViewModels
                                                 entity.OldSerialLotType = 0;
                                                 entity.OldLineNumber = 0;
 
-                                                newQty = newQty + entity.OldQuantity;
+                                                newQty = newQty + entity.Quantity;
                                             }
 
                                             // The quantity column this writes depends on the
