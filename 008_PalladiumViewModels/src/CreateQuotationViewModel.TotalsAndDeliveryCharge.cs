@@ -333,7 +333,7 @@ namespace Palladium.ViewModels
                                 NorreLio.Palladium.Common.Tax.clTaxExemptions itemExemptions =
                                   new NorreLio.Palladium.Common.Tax.clTaxExemptions();
                                 var invExempt = new List<string>(await _commonAccessDB.GetTaxInvName(item.PartNumber));
-                                itemExemptions.Add(invExempt.ToString());
+                                foreach (var name in invExempt) itemExemptions.Add(name);
                                 NorreLio.Palladium.Common.Tax.clTaxLine itemTaxLine = new NorreLio.Palladium.Common.Tax.clTaxLine(ref TaxCodes, ref CustomerExemptions, ref itemExemptions);
                                 itemTaxLine.InputTaxCode = item.TaxCode;
 
@@ -393,7 +393,7 @@ namespace Palladium.ViewModels
                                     
                                     itemExemptions = new NorreLio.Palladium.Common.Tax.clTaxExemptions();
                                     var invExempt = new System.Collections.Generic.List<string>(await _commonAccessDB.GetTaxInvName(partNumber));
-                                    itemExemptions.Add(invExempt.ToString());
+                                    foreach (var name in invExempt) itemExemptions.Add(name);
                                     NorreLio.Palladium.Common.Tax.clTaxLine itemTaxLine = new NorreLio.Palladium.Common.Tax.clTaxLine(ref TaxCodes, ref CustomerExemptions, ref itemExemptions);
                                     itemTaxLine.InputTaxCode = taxCode;
                                     itemTaxLine.InputLineAmount = deliveryCost;
@@ -538,7 +538,7 @@ namespace Palladium.ViewModels
                             
                             itemExemptions = new NorreLio.Palladium.Common.Tax.clTaxExemptions();
                             var invExempt = new System.Collections.Generic.List<string>(await _commonAccessDB.GetTaxInvName(partNumber));
-                            itemExemptions.Add(invExempt.ToString());
+                            foreach (var name in invExempt) itemExemptions.Add(name);
                             NorreLio.Palladium.Common.Tax.clTaxLine itemTaxLine = new NorreLio.Palladium.Common.Tax.clTaxLine(ref TaxCodes, ref CustomerExemptions, ref itemExemptions);
                             itemTaxLine.InputTaxCode = taxCode;
                             itemTaxLine.InputLineAmount = deliveryCost;
