@@ -696,7 +696,7 @@ namespace Palladium.ViewModels.FixedAssets
                                                                                                  || t.Description.ToLower().Contains(SearchText.ToLower())));
                 }
             }
-            else
+            else if (DepreciationMethodsData != null)
             {
                 IEnumerable<DepreciationMethodEntity> dataset;
                 if (!IsInActive)
@@ -716,6 +716,7 @@ namespace Palladium.ViewModels.FixedAssets
             // Setting SearchText already rebuilds the list through FilteredData. The assignment
             // below then rebuilds it again from the full data without any search filter.
             SearchText = string.Empty;
+            if (DepreciationMethodsData == null) return;
             if (IsInActive)
             {
                 DepreciationMethodEntities = new ObservableCollection<DepreciationMethodEntity>(DepreciationMethodsData);
