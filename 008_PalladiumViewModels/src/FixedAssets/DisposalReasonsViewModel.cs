@@ -387,9 +387,8 @@ namespace Palladium.ViewModels.FixedAssets
                                             || t.Description.ToLower().Contains(SearchText.ToLower())));
                 }
             }
-            else
+            else if (DisposalReasonsFilteredData != null)
             {
-                // No null check here, so this path needs the master list to be loaded.
                 var filteredactiveRecord = !IsInActive
                     ? DisposalReasonsFilteredData.Where(x => x.Inactive == false)
                     : DisposalReasonsFilteredData;
@@ -409,6 +408,7 @@ namespace Palladium.ViewModels.FixedAssets
             // Setting this re-runs FilterResult, which builds the grid once. The branch below then
             // builds it again the same way.
             SearchText = string.Empty;
+            if (DisposalReasonsFilteredData == null) return;
             if (IsInActive)
             {
                 DisposalReasonsEntities =
