@@ -396,9 +396,8 @@ namespace Palladium.ViewModels.FixedAssets
                                     || t.Description.ToLower().Contains(SearchText.ToLower())));
                 }
             }
-            else
+            else if (ExpenseTypeFilteredData != null)
             {
-                // The master list is used without a null check, so it must already be loaded.
                 var filteredactiveRecord = !IsInActive
                     ? ExpenseTypeFilteredData.Where(x => x.Isactive == false)
                     : ExpenseTypeFilteredData;
@@ -417,6 +416,7 @@ namespace Palladium.ViewModels.FixedAssets
             // Clearing the search re-runs FilteredResult with the new mode. The branch below then
             // rebuilds the grid the same way.
             SearchText = string.Empty;
+            if (ExpenseTypeFilteredData == null) return;
             if (IsInActive)
             {
                 ExpenseTypeEntities =
