@@ -534,7 +534,7 @@ namespace Palladium.ViewModels.Inventory
                                     entity.OldExpiryDate = DateTime.Now;
                                     entity.OldLastDoc = string.Empty;
 
-                                    qty += entity.OldQuantity;
+                                    qty += entity.Quantity;
                                 }
 
                                 // The row quantity is brought in line with the sum gathered in the
