@@ -256,7 +256,7 @@ namespace Palladium.ViewModels.PointOfSale
                                 foreach (string name in invTaxName)
                                 {
                                     taxEx.Add(name);
-                                    Palladium.Common.Helpers.InteropHelper.TaxName.Add(record.Number, name);
+                                    Palladium.Common.Helpers.InteropHelper.TaxName[record.Number] = name;
                                 }
                             }
 
@@ -842,7 +842,7 @@ namespace Palladium.ViewModels.PointOfSale
         {
             if (_isShowNotPickedWarning)
             {
-                if (CustomMessageBoxPOS.Show(String.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk) == DialogResult.No)
+                if (CustomMessageBoxPOS.Show(String.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) == DialogResult.No)
                 {
                     ClearForm(true);
                     return;
