@@ -81,9 +81,8 @@ namespace Palladium.ViewModels.PointOfSale
                     obj.Qty = item.Quantity;
                     obj.Cost = item.Cost;
                     
-                    // The row passed is the position in BuyoutCostList, not in SalesEntities, so
-                    // it lines up only when buyout lines are the same rows in the grid.
-                    GridAfterEdit(4, BuyoutCostList.IndexOf(item), 0,0, false, true, false, false, false, false, false, "", false, false);
+                    // The row passed is the edited line's position in SalesEntities.
+                    GridAfterEdit(4, SalesEntities.IndexOf(obj), 0,0, false, true, false, false, false, false, false, "", false, false);
                 }
             }
             catch (Exception oEx)
