@@ -65,10 +65,10 @@ namespace Palladium.ViewModels.PointOfSale
                             var userList = new ObservableCollection<UserEntity>(await _commonAccessDB.GetARUsers());
                             string strUser = string.Empty;
                             bool isCurrentUserAuthorized = false;
-                            // Only administrators or users holding the sales invoice credit block
-                            // right may approve, and the current user ends the scan early when
-                            // found.
-                            foreach (var user in userList.Where(u => u.IsAdmin || u.ARCreditBlockSI))
+                            // Only unlocked administrators or users holding the sales invoice
+                            // credit block right may approve, and the current user ends the scan
+                            // early when found.
+                            foreach (var user in userList.Where(u => (u.IsAdmin || u.ARCreditBlockSI) && !u.IsLockedOut))
                             {
                                 _authorizationViewModel.UserList.Add(user);
                                 if (string.Compare(CommonProperties.PL_oCurrentUser.UserName, user.UserName) == 0)
