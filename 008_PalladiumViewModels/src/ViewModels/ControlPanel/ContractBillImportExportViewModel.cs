@@ -199,6 +199,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
         /// </summary>
         private async void GetDataFromDatabase()
         {
+            bool ownsLoad = false;
             try
             {
                 // Guard against a second load while one is running. _isReturn stops that second
@@ -209,6 +210,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleContractBillEntities = true;
                 // The early return still runs finally, so _isLoading is released.
                 if (SelectedStartDate > SelectedEndDate)
@@ -260,7 +262,8 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
             }
             finally
             { 
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                 {
                     if (EventUpdateProgressStatus != null)
@@ -434,6 +437,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
             // Used to flip the sign of header amounts when they disagree with the quantity sign.
             // For example, a VAT of 15 becomes -15.
             int sign = -1;
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -441,6 +445,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 // An empty or unloaded list does nothing and shows no message.
                 if (ContractBillList != null && ContractBillList.Count > 0)
                 {
@@ -883,7 +888,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
                         // All rows are written inside one transaction. The scope is completed only
                         // after the last row, so a thrown error or an unfinished loop rolls back
                         // every row already written in this run.
-                        using (var scope = new TransactionScope())
+                        using (var scope = new TransactionScope(TransactionScopeAsyncFlowOption.Enabled))
                         {
                             foreach (ContractBillEntity contractBillEntity in ContractBillList)
                             {
@@ -965,8 +970,10 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
             }
             finally
             {
-                // Always released, including after an early return on No or on an empty list.
-                _isLoading = false;
+                // Released by the call that set it, including after an early return on No or on
+                // an empty list.
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
