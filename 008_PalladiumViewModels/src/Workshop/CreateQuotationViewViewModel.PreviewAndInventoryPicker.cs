@@ -260,9 +260,6 @@ public async void INVENTORYPICKER(string fieldName, int row)
 											saveData.OldSerialNumber = string.Empty;
 											saveData.OldLocation = string.Empty;
 
-											// OldQuantity is set to one before it is added, so qty
-											// ends as the number of serials. For example, three
-											// serials give qty 3, whatever quantities they held.
 											saveData.OldQuantity = decimal.One;
 											saveData.OldExpiryDate = DateTime.Now;
 											saveData.OldLastDoc = string.Empty;
@@ -270,7 +267,7 @@ public async void INVENTORYPICKER(string fieldName, int row)
 											saveData.OldSerialLotType = 0;
 											saveData.OldLineNumber = 0;
 
-											qty = qty + saveData.OldQuantity;
+											qty = qty + saveData.Quantity;
 										}
 										
 										// The restored quantity goes into the field that belongs
