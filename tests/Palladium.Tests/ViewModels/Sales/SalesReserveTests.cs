@@ -46,6 +46,8 @@ namespace Palladium.Tests.ViewModels.Sales
             Value("INSERT INTO tblLastIDs (lngInvNumber, lngCNNumber) VALUES (41, 5)");
             var reserve = new SalesReserveViewModel { NotesText = "Held for the show", IsCheckedInvoice = true };
 
+            // A second click while the first reservation is saving reserves nothing more.
+            reserve.ReserveClickCommand.Execute(null);
             reserve.ReserveClickCommand.Execute(null);
             await Until(() => !reserve.IsEnabledReserveButton);
 
