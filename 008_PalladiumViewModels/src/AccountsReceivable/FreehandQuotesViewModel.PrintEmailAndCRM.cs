@@ -108,9 +108,16 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             // Temporary documents are removed only while a record is open for editing and not
             // during an adjustment.
-            if (IsRecordEnabled && !IsAdjusting)
+            try
             {
-                await _commonAccessDB.DocumentSearchAndDelete(_tempGuid,"");
+                if (IsRecordEnabled && !IsAdjusting)
+                {
+                    await _commonAccessDB.DocumentSearchAndDelete(_tempGuid,"");
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
