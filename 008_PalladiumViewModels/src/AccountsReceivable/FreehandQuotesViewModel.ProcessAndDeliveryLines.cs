@@ -306,7 +306,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         FreehandEntites[rowcount].IsVisible = false;
                                         FreehandEntites[rowcount] = new Entities.FreehandQuotesEntity();
                                         SelectedFreehandItem = FreehandEntites[rowcount];
-                                        FreehandEntites.ElementAt(rowcount).PartNumber = setItems.PartNumber;
+                                        FreehandEntites.ElementAt(rowcount).PartNumber = partNumber;
                                         FreehandEntites.ElementAt(rowcount).Qty = 1;
                                         this.ValidateGridAddNewIfNeeded(false, false, false);
                                         this.GridAfterEdit(EnumHelper.GetDescriptionAttribute(FreehandFieldName.PartNumber), rowcount, false);
@@ -315,7 +315,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         // gives 50, and with a minimum charge of 60 the price
                                         // becomes 60.
                                         FreehandEntites.ElementAt(rowcount).Price = deliveryCost > minCharge ? deliveryCost : minCharge;
-                                        FreehandEntites.ElementAt(rowcount).TaxCode = setItems.TaxCode;
+                                        FreehandEntites.ElementAt(rowcount).TaxCode = taxCode;
                                         FreehandEntites.ElementAt(rowcount).IsDelCost = true;
                                         FreehandEntites.ElementAt(rowcount).BillingMethod = billingMethod;
                                         this.GridAfterEdit(EnumHelper.GetDescriptionAttribute(FreehandFieldName.Qty), rowcount, false);
