@@ -619,9 +619,16 @@ namespace Palladium.ViewModels.AccountsReceivable
         public async void DocumentSearchAndDelete()
         {
             // Temporary documents are cleared only while the receipt is still unrecorded.
-            if (IsRecordEnabled)
+            try
             {
-                await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, "");            
+                if (IsRecordEnabled)
+                {
+                    await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, "");
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
         #endregion
