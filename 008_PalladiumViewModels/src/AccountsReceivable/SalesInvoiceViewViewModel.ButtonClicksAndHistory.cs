@@ -219,10 +219,17 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {                                          
                     LastDocNumber_PickTickets_ShowResult(false, false);
                 }
-                SNLotCancelled_PaymentTerm(isFromMulSOSQsForConversion, isAssign);
+                else
+                {
+                    SNLotCancelled_PaymentTerm(isFromMulSOSQsForConversion, isAssign);
+                }
             }
             catch (Exception ex)
             {
+                // A failed document ends the walk, so the next conversion starts its list afresh.
+                _mulSOSQDocCount = -1;
+                _mulSOSQNumbers = new List<string>();
+                _mulSOSQTemporaryNumber = string.Empty;
                 ErrorDialog.ShowDialog(ex);
             }
         }
@@ -233,6 +240,9 @@ namespace Palladium.ViewModels.AccountsReceivable
         private async void SNLotCancelled_PaymentTerm(bool isFromMulSOSQsForConversion = false, bool isAssign = false)
         {
             _isSNLotCancelled = false;
+            _mulSOSQDocCount = -1;
+            _mulSOSQNumbers = new List<string>();
+            _mulSOSQTemporaryNumber = string.Empty;
             DocNumber = await GetNextDocNumber(0);
             GetNextDocNumberAndPaymentTerm(_delMethodForMulSOSQDoc, isFromMulSOSQsForConversion, isAssign);
         }
