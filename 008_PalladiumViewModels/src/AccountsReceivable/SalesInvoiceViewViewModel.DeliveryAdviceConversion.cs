@@ -228,14 +228,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                     }
 
-                    // The new row is appended and then read back by position, so index must equal
-                    // the row's position in SalesEntities. If a delivery-cost line comes earlier,
-                    // the rows and the indexes drift apart and SalesEntities[index] can go out of
-                    // range.
+                    // The new row is appended and then read back by position, so index is set to
+                    // the row's position in SalesEntities.
                     SalesEntity line = new SalesEntity();
                     SalesEntities.Add(line);
                     line = new SalesEntity();
                     // Set current line to match the currently added line.
+                    index = SalesEntities.Count - 1;
                     line = SalesEntities[index];
                     line.LineNumber = orderDocDADTEntities.LineNo;
                     line.Number = orderDocDADTEntities.PartNumber;
@@ -371,11 +370,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                 GetImageCount();
 
                 // orderDocDADTEntities is always non-null at this point because it is wrapped in a
-                // new collection above. GetDimensionsList is async void, so these loads run
-                // without being awaited and can finish in any order after this method continues.
+                // new collection above. GetDimensionsList is async void, so this load runs
+                // without being awaited and can finish after this method continues. One call
+                // loads all dimension rows of the DA.
                 for (int i = 0; i < orderDocDADTEntities.Count; i++)
                 {
                     GetDimensionsList(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo);
+                    break;
                 }
 
                 // GetOrderDocDADTSerialEntityData is async void and is not awaited, so serial
@@ -482,6 +483,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         private async void GetOrderDocDADTSerialEntityData()
         {
+            try
+            {
             ObservableCollection<OrderDocDADTSerialEntity> serialEntity = new ObservableCollection<OrderDocDADTSerialEntity>(await _salesDB.GetOrderDocDADTSerialData(_existingDANumber));
 
             if (serialEntity != null && serialEntity.Count > 0)
@@ -568,6 +571,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
             }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         /// <summary>
@@ -613,9 +621,9 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// Loads a delivery document as part of a multi-document conversion. SalesEntities and
-        /// DimensionsList are set to null first. If there are no lines, SalesEntities stays null
-        /// and the loop over SalesEntities.Count below throws.
+        /// Loads a delivery document as part of a multi-document conversion. SalesEntities is set
+        /// to null first. If there are no lines, SalesEntities stays null and the loop over
+        /// SalesEntities.Count below throws.
         /// </summary>
         public async void LoadMultipleDAsForConversion(string docNumber)
         {
@@ -640,9 +648,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 FillGetOrderDocDAData(orderDocDAEntity);
 
-                DimensionsList = null;
+                DimensionsList = new List<LineDimensionProfileEntity>();
 
-                bool isDelCostPresent = false;
+                string delCostDA = string.Empty;
 
                 if (orderDocDADTEntities != null && orderDocDADTEntities.Count > 0)
                 {
@@ -650,21 +658,23 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     for (int i = 0; i < orderDocDADTEntities.Count; i++)
                     {
-                        // isDelCostPresent is never set to true, so this condition is always true
-                        // and every line is filled.
-                        if (!orderDocDADTEntities[i].IsDelCost || (orderDocDADTEntities[i].IsDelCost && !isDelCostPresent))
+                        // Delivery costs are taken only from the first DA that has them.
+                        if (!orderDocDADTEntities[i].IsDelCost || delCostDA == string.Empty || delCostDA == orderDocDADTEntities[i].OrdDADocID)
                         {
-                            // Passing i as the index while delivery-cost lines add no rows puts
-                            // the later rows at different positions from their indexes.
                             FillGetOrderDocDADTEntities(orderDocDADTEntities[i], true, i);
+                            if (orderDocDADTEntities[i].IsDelCost)
+                            {
+                                delCostDA = orderDocDADTEntities[i].OrdDADocID;
+                            }
                         }
                     }
 
                     GetOrderDocDADTSerialEntityData();
 
-                    for (int i = 0; i < orderDocDADTEntities.Count; i++)
+                    // One call per DA: each call loads all dimension rows of that DA.
+                    foreach (string daDocID in orderDocDADTEntities.Select(x => x.OrdDADocID).Distinct())
                     {
-                        GetDimensionsList(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo);
+                        GetDimensionsList(daDocID, 0);
                     }
                 }
 
