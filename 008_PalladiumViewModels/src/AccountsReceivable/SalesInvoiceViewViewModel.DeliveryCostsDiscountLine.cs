@@ -199,7 +199,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
                                                 SalesEntities[rowCount].IsVisible = false;
                                                 SalesEntities[rowCount] = new SalesEntity();
                                                 SelectedSalesItem = SalesEntities[rowCount];
-                                                SalesEntities.ElementAt(rowCount).Number = item.PartNumber;
+                                                SalesEntities.ElementAt(rowCount).Number = partNumber;
                                                 SalesEntities.ElementAt(rowCount).Qty = 1;
                                                 ValidateGridAddNewIfNeeded();
                                                 GridAfterEdit(SalesFieldName.Number.GetDescriptionAttribute(), rowCount, false, false, false, false, false, false, false, false);
@@ -207,7 +207,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
                                                 // charge. Example: an accumulated 12.50 with a
                                                 // minimum of 20 gives a price of 20.
                                                 SalesEntities.ElementAt(rowCount).Price = deliveryCost > minCharge ? deliveryCost : minCharge;
-                                                SalesEntities.ElementAt(rowCount).TaxCode = item.TaxCode;
+                                                SalesEntities.ElementAt(rowCount).TaxCode = taxCode;
                                                 SalesEntities.ElementAt(rowCount).IsCostDel = true;
                                                 SalesEntities.ElementAt(rowCount).BillingMethod = billingMethod;
                                                 GridAfterEdit(SalesFieldName.Qty.GetDescriptionAttribute(), rowCount, false, false, false, false, false, false, false, false);
