@@ -516,6 +516,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (SalesEntities[lineIndex].Number == null)
                         {
                             SalesEntities.Remove(SalesEntities[lineIndex]);
+                            lineIndex--;
                         }
                     }
                     LockDownAfterRecord();
@@ -540,27 +541,34 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
+        private int _mulSOSQDocCount = -1;
+        private List<string> _mulSOSQNumbers = new List<string>();
+        private string _mulSOSQTemporaryNumber = string.Empty;
+
         /// <summary>
         /// This walks the comma-separated document numbers one index at a time. Numbers containing
         /// "QU" are passed over by calling the method again. When the index reaches the end of the
         /// list, the original number is restored and the method finishes through
-        /// SNLotCancelled_PaymentTerm.
+        /// SNLotCancelled_PaymentTerm. The list and index are kept between calls.
         /// </summary>
         private void LastDocNumber_PickTickets_ShowResult(bool isFromMulSOSQsForConversion = false, bool isAssign = false)
         {
-            string originalDocNumber = string.Empty;
-            int Index = (-1);
+            string originalDocNumber = _mulSOSQTemporaryNumber;
+            int Index = _mulSOSQDocCount;
             List<string> docNumbers = new List<string>();
-            List<string> docNumberList = new List<string>();
-            if (docNumberList != null && docNumberList.Count > 0)
+            List<string> docNumberList = _mulSOSQNumbers;
+            if (docNumberList == null || docNumberList.Count == 0)
             {
                 // Quotes are removed and the text is split on commas, so a value such as 'A','B'
                 // becomes two document numbers.
                 docNumbers.AddRange(_existingSOSQNumber.Replace("'", "").Split(new[] { ',' }));
                 docNumberList = new List<string>(docNumbers);
                 originalDocNumber = _existingSOSQNumber;
+                _mulSOSQNumbers = docNumberList;
+                _mulSOSQTemporaryNumber = originalDocNumber;
             }
             Index++;
+            _mulSOSQDocCount = Index;
             if (Index == docNumberList.Count)
             {
                 _existingSOSQNumber = originalDocNumber;
@@ -582,6 +590,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         this.LastDocNumber_PickTickets_ShowResult();
                     }
+                    return;
                 }
             }
             // This step gets the full list along with both flags.
