@@ -501,6 +501,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             if (SalesEntities[i].Number == null)
             {
               SalesEntities.Remove(SalesEntities[i]);
+              i--;
             }
           }
           LockDownAfterRecord();
