@@ -305,7 +305,8 @@ namespace Palladium.ViewModels
                 }
                 else
                 {
-                    throw new Exception("Please enter valid HS Code");
+                    ErrorDialog.ShowDialog(new Exception("Please enter valid HS Code"));
+                    return;
                 }
                 kenyaLinesEntity.Price = line.Price;
                 kenyaLinesEntity.Qty = line.InvoicedQty;
