@@ -126,9 +126,16 @@ namespace Palladium.ViewModels.Inventory
         /// <summary>Removes the files attached under the unrecorded document's temporary number.</summary>
         public async void DocumentSearchAndDelete()
         {
-            if (IsRecordEnabled)
+            try
             {
-                await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, "");
+                if (IsRecordEnabled)
+                {
+                    await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, "");
+                }
+            }
+            catch (Exception ex)
+            {
+                Palladium.CustomControls.ErrorDialog.ShowDialog(ex);
             }
         }
     }
