@@ -804,10 +804,10 @@ namespace Palladium.ViewModels.PointOfSale
                 }
                 else
                 {
-                    // A part without an HS code aborts the whole build. Because the method is
-                    // async void, this exception is not returned to the caller, and Lines is never
-                    // set.
-                    throw new Exception("Please enter valid HS Code");
+                    // A part without an HS code aborts the whole build with an error message, and
+                    // Lines is never set.
+                    ErrorDialog.ShowDialog(new Exception("Please enter valid HS Code"), true);
+                    return;
                 }
                 kenyaLinesEntity.Price = line.Price;
                 kenyaLinesEntity.Qty = line.Qty;
