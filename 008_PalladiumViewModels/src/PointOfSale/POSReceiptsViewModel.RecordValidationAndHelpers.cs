@@ -374,9 +374,16 @@ namespace Palladium.ViewModels.PointOfSale
         {
             // Temporary documents under this session's key are removed only while the record is
             // still editable.
-            if (IsRecordEnabled)
+            try
             {
-                await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, String.Empty);
+                if (IsRecordEnabled)
+                {
+                    await _commonAccessDB.DocumentSearchAndDelete(_tempGuid, String.Empty);
+                }
+            }
+            catch (Exception ex)
+            {
+                Palladium.CustomControls.ErrorDialog.ShowDialog(ex, true);
             }
         }
         /// <summary>
