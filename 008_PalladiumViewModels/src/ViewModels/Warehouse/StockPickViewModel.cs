@@ -2026,10 +2026,17 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         /// </summary>
         public async void DocumentSearchAndDelete()
         {
-            if (!IsPosted)
+            try
             {
-                //Do Searching and Deleting
-                await _commonAccessDB.DocumentSearchAndDelete(TempGuid, "");
+                if (!IsPosted)
+                {
+                    //Do Searching and Deleting
+                    await _commonAccessDB.DocumentSearchAndDelete(TempGuid, "");
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
