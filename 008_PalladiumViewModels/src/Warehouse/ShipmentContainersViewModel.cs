@@ -1501,8 +1501,15 @@ namespace Palladium.ViewModels.Warehouse
         /// </summary>
         public async void DocumentSearchAndDelete()
         {
-            if (IsAllEnable && !_isAdjusting)
-                await _commonDB.DocumentSearchAndDelete(TempGuid, "");
+            try
+            {
+                if (IsAllEnable && !_isAdjusting)
+                    await _commonDB.DocumentSearchAndDelete(TempGuid, "");
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         /// <summary>
