@@ -1945,9 +1945,16 @@ namespace Palladium.ViewModels.Warehouse
 
         public async void DocumentSearchAndDelete()
         {
-            if (IsAllEnable && !_isAdjusting)
+            try
             {
-            await _commonAccessDB.DocumentSearchAndDelete(TempGuid);
+                if (IsAllEnable && !_isAdjusting)
+                {
+                    await _commonAccessDB.DocumentSearchAndDelete(TempGuid);
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
