@@ -106,9 +106,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 Palladium.ViewModels.AcumaticaWebReference.Command purchaseOrderNo = CreateValue("OPTIONAL", schema.OrderSummary.CustomerOrder);
                                 // The date goes to the service as month/day/year text.
                                 Palladium.ViewModels.AcumaticaWebReference.Command orderDate = CreateValue(DocumentDate.ToString("MM/dd/yyyy"), schema.OrderSummary.Date);
-                                // The array is sized from the number of lines. For 3 lines it
-                                // holds 12 + 2*7 - 2 = 24 commands.
-                                Palladium.ViewModels.AcumaticaWebReference.Command[] commandList = new Palladium.ViewModels.AcumaticaWebReference.Command[12 + (SalesEntities.Count - 1) * 7 - 1 - 1];
+                                // The array holds 7 header commands, 5 closing commands and 7 per
+                                // line with an item number. For 3 such lines it holds 12 + 3*7 = 33.
+                                Palladium.ViewModels.AcumaticaWebReference.Command[] commandList = new Palladium.ViewModels.AcumaticaWebReference.Command[12 + SalesEntities.Count(x => x.Number != null) * 7];
                                 // The six header values fill slots 0 to 5, and the first
                                 // detail-row command follows in slot 6. Line values therefore
                                 // start at slot 7.
