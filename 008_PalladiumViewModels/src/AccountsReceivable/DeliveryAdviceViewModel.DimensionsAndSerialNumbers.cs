@@ -101,8 +101,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 _lineDimensionProfile.DocGUID = OrderDocDADTData.ElementAt(_rowLoadDimensions).Dimensionguid;
 
                 // One item is stored per grid cell, with LineNo and ColNo taken from the row and
-                // column index. Each cell must parse as a decimal, or the whole apply fails and
-                // the error is shown.
+                // column index. An empty cell counts as zero; any other cell must parse as a
+                // decimal, or the whole apply fails and the error is shown.
                 for (int rows = 0; rows < _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows.Count; rows++)
                 {
                     for (int cols = 0; cols < _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns.Count; cols++)
@@ -110,7 +110,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                         var _dimensions = new DimensionsEntity();
                         _dimensions.LineNo = rows;
                         _dimensions.ColNo = cols;
-                        _dimensions.Value = Convert.ToDecimal(_salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[rows][cols].ToString());
+                        string cellText = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[rows][cols].ToString();
+                        _dimensions.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                         _dimensions.ColHeading = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns[cols].Caption;
                         _lineDimensionProfile.ProfileItems.Add(_dimensions);
                     }
