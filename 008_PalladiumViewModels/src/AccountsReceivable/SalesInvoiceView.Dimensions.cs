@@ -90,10 +90,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                         DimensionsEntity dimensionsObject = new DimensionsEntity();
                         dimensionsObject.LineNo = i;
                         dimensionsObject.ColNo = j;
-                        // Each cell is read back as text and converted. A non-numeric cell throws,
-                        // and the catch below reports it, so the line keeps neither its old set
-                        // nor a new one.
-                        dimensionsObject.Value = Convert.ToDecimal(_salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString());
+                        // Each cell is read back as text and converted. An empty cell counts as
+                        // zero; other non-numeric text throws, and the catch below reports it, so
+                        // the line keeps neither its old set nor a new one.
+                        string cellText = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString();
+                        dimensionsObject.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                         dimensionsObject.ColHeading = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns[j].Caption;
                         lineDimensionProfileEntity.ProfileItems.Add(dimensionsObject);
                     };
