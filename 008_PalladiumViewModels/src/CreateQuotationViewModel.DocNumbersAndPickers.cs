@@ -569,9 +569,10 @@ namespace Palladium.ViewModels
                         DimensionsEntity dimensionsEntity = new DimensionsEntity();
                         dimensionsEntity.LineNo = i;
                         dimensionsEntity.ColNo = j;
-                        // Every cell must parse as a decimal; an empty or text cell throws and is
-                        // reported, and the old entry is already removed.
-                        dimensionsEntity.Value = Convert.ToDecimal(this._salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString());
+                        // An empty cell counts as zero; a text cell throws and is reported, and
+                        // the old entry is already removed.
+                        string cellText = this._salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString();
+                        dimensionsEntity.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                         dimensionsEntity.ColHeading = this._salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns[j].Caption;
                         salesDimensionsPickerEntity.ProfileItems.Add(dimensionsEntity);
                     }
