@@ -2930,8 +2930,8 @@ namespace Palladium.ViewModels
                 LineDimensionProfileEntity profileDetails = new LineDimensionProfileEntity();
                 profileDetails.DocGUID = SelectedSerialNumbersEntity.DimensionGuId;
 
-                // Every cell of the picker table is stored with its row, column and heading. A
-                // non-numeric cell throws.
+                // Every cell of the picker table is stored with its row, column and heading. An
+                // empty cell counts as zero; other non-numeric text throws.
                 for (int i = 0; i < SalesDimensionPickerObject.SalesDimensionsDataTableEntities.Rows.Count; i++)
                 {
                     for (int j = 0; j < SalesDimensionPickerObject.SalesDimensionsDataTableEntities.Columns.Count; j++)
@@ -2939,7 +2939,8 @@ namespace Palladium.ViewModels
                         DimensionsEntity dimensionsEntity = new DimensionsEntity();
                         dimensionsEntity.LineNo = i;
                         dimensionsEntity.ColNo = j;
-                        dimensionsEntity.Value = Convert.ToDecimal(SalesDimensionPickerObject.SalesDimensionsDataTableEntities.Rows[i][j].ToString());
+                        string cellText = SalesDimensionPickerObject.SalesDimensionsDataTableEntities.Rows[i][j].ToString();
+                        dimensionsEntity.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                         dimensionsEntity.ColHeading = SalesDimensionPickerObject.SalesDimensionsDataTableEntities.Columns[j].Caption;
                         profileDetails.ProfileItems.Add(dimensionsEntity);
                     }
