@@ -204,7 +204,8 @@ namespace Palladium.ViewModels.Workshop
                         DimensionsEntity dimensionLine = new DimensionsEntity();
                         dimensionLine.LineNo = i;
                         dimensionLine.ColNo = j;
-                        dimensionLine.Value = Convert.ToDecimal(_salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString());
+                        string cellText = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[i][j].ToString();
+                        dimensionLine.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                         dimensionLine.ColHeading = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns[j].Caption;
                         newDimensionLine.ProfileItems.Add(dimensionLine);
                     }
