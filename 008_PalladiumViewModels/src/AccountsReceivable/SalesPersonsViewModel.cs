@@ -1448,7 +1448,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     // The form data, including the country-code lookup, is filled in before the
                     // insert below runs.
-                    await FillSalesPersonData();
+                    await SetSalesPersonData();
 
                     if (IsTargetsChecked)
                     {
@@ -1486,7 +1486,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // the form, so rows keyed by name can follow a rename.
                     await _salesPersonsDB.UpdateTableInEditMode(SelectedSalesPerson != null ? SelectedSalesPerson.SalesName : string.Empty, SalesPersonName);
 
-                    await FillSalesPersonData();
+                    await SetSalesPersonData();
 
                     if (IsTargetsChecked)
                     {
@@ -1526,12 +1526,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// Copies every form field into a new SalesPersonEntity. ID comes from TargetID, which
         /// holds the loaded person's ID when editing and a new Guid when adding.
         /// </summary>
-        public async void SetSalesPersonData()
-        {
-            await FillSalesPersonData();
-        }
-
-        private async System.Threading.Tasks.Task FillSalesPersonData()
+        public async System.Threading.Tasks.Task SetSalesPersonData()
         {
             try
             {

@@ -550,7 +550,7 @@ namespace Palladium.ViewModels.ControlPanel
                 // Target types are saved straight from the grid rows for the selected index.
                 if (BudgetItemSelectedIndex == 0 || BudgetItemSelectedIndex == 1)
                 {
-                    await SaveBudgetAsync();
+                    await SaveBudget();
                 }
                 else
                 {
@@ -1525,19 +1525,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// <summary>
         /// Save Budget
         /// </summary>
-        public async void SaveBudget()
-        {
-            try
-            {
-                await SaveBudgetAsync();
-            }
-            catch (Exception ex)
-            {
-                ErrorDialog.ShowDialog(ex);
-            }
-        }
-
-        private async Task SaveBudgetAsync()
+        public async Task SaveBudget()
         {
             // Saves the unfiltered snapshot, not the grid, so that rows hidden by the
             // account-type filter or search are kept.

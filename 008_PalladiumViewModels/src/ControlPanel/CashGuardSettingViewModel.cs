@@ -335,7 +335,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// To Get User List for Cash Gaurd
         /// </summary>
         /// <param name="id">ID of Selected Cash Gaurd</param>
-        private async void getUserListForCashGuard(Int64 id)
+        private async System.Threading.Tasks.Task getUserListForCashGuard(Int64 id)
         {
             try
             {
@@ -366,7 +366,7 @@ namespace Palladium.ViewModels.ControlPanel
                     {
                         // Awaited so UserEntities holds this setting's list when the lookup below
                         // runs.
-                        UserEntities = new ObservableCollection<UserEntity>(await _cashGuardSettingDB.GetUserListForCashGuard(SelectedSettingEntity.ID));
+                        await getUserListForCashGuard(SelectedSettingEntity.ID);
                         // Configtype is set before the other fields because its setter overwrites
                         // COM port, IP and port; reversing the order would lose the stored values.
                         Configtype = SelectedSettingEntity.ConfigType;
@@ -381,7 +381,7 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     // ID 0 requests the user list for a new setting. Like the edit branch, it is
                     // awaited before FirstOrDefault below.
-                    UserEntities = new ObservableCollection<UserEntity>(await _cashGuardSettingDB.GetUserListForCashGuard(0));
+                    await getUserListForCashGuard(0);
                     // Add always starts in COM mode with empty port and address and port 8080,
                     // overriding the API default set in the constructor.
                     Configtype = (int)CashGuardConfigType.COM;
