@@ -105,7 +105,7 @@ namespace Palladium.ViewModels.ControlPanel
                             }
 
                             //need to cut off at tab
-                            if (customer.TaxCode.Contains("\t")) { customer.TaxCode = customer.TaxCode.Substring(0, customer.TaxCode.IndexOf("\t") - 1); }
+                            if (customer.TaxCode.Contains("\t")) { customer.TaxCode = customer.TaxCode.Substring(0, customer.TaxCode.IndexOf("\t")); }
                            
                             await _importPastelConvWizarddb.ImportCustomers(customer);
                             
@@ -303,7 +303,7 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             if (mapTaxCode.TaxCodeSales.Contains("\t"))
                             {
-                                TaxCode = mapTaxCode.TaxCodeSales.Substring(0, mapTaxCode.TaxCodeSales.IndexOf("\t") - 1);
+                                TaxCode = mapTaxCode.TaxCodeSales.Substring(0, mapTaxCode.TaxCodeSales.IndexOf("\t"));
                             }
                             else
                             {
@@ -471,7 +471,7 @@ namespace Palladium.ViewModels.ControlPanel
                             }
 
                             //need to cut off at tab
-                            if (vendor.TaxCode.Contains("\t")) { vendor.TaxCode = vendor.TaxCode.Substring(0, vendor.TaxCode.IndexOf("\t") - 1); }
+                            if (vendor.TaxCode.Contains("\t")) { vendor.TaxCode = vendor.TaxCode.Substring(0, vendor.TaxCode.IndexOf("\t")); }
 
                             await _importPastelConvWizarddb.ImportVendors(vendor);
 
