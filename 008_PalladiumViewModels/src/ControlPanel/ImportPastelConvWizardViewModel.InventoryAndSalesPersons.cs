@@ -464,13 +464,14 @@ namespace Palladium.ViewModels.ControlPanel
                                 try
                                 {
                                     // A failed item insert is shown but not rethrown. Its price
-                                    // list, location and discount rows are still attempted, and it
-                                    // is still counted as imported.
+                                    // list, location and discount rows are skipped, and it is not
+                                    // counted as imported.
                                     await _importPastelConvWizarddb.ImportInventory(utilityInv);
                                 }
                                 catch (Exception importEx)
                                 {
                                     ErrorDialog.ShowDialog(importEx, false);
+                                    continue;
                                 }
                                 foreach (PriceListEntity plEntity in PriceListList)
                                 {
@@ -510,14 +511,13 @@ namespace Palladium.ViewModels.ControlPanel
                             if (await _importPastelConvWizarddb.GetInventoryCountByPartNumber(utilityInv.PartNumber.Trim()) == 0)
                             {
                                 utilityInv.Type = 4;
-                                await _importPastelConvWizarddb.ImportInventory(utilityInv);
-                                // For services the tab is stripped after ImportInventory, so the
-                                // inserted row keeps the full "code<TAB>description" value. Only
-                                // the location rows get the shortened code.
+                                // Only the code before the tab is kept, for both the inserted row
+                                // and the location rows.
                                 if (utilityInv.AcctSet.Contains("\t"))
                                 {
                                     utilityInv.AcctSet = utilityInv.AcctSet.Substring(0, utilityInv.AcctSet.IndexOf("\t"));
                                 }
+                                await _importPastelConvWizarddb.ImportInventory(utilityInv);
                                 foreach (PriceListEntity plEntity in PriceListList)
                                 {
                                     await _importPastelConvWizarddb.ImportInventoryPriceList(utilityInv.PartNumber.Trim(), plEntity.PriceList.Trim(), plEntity.PriceBasedID);
