@@ -20,8 +20,8 @@ namespace Palladium.ViewModels.ControlPanel
         #region Methods
 
         /// <summary>
-        /// The result is set again by each enabled step's count check, so the last enabled step
-        /// decides it. With no step enabled it is false. A null count compares as not greater than
+        /// The result is true only when every enabled step's count check passes; the first failing
+        /// step returns false. With no step enabled it is false. A null count compares as not greater than
         /// zero, so it gives false.
         /// </summary>
         private async Task<bool> CheckMasterfilesImported()
@@ -38,7 +38,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 else
                 {
-                    result = false;
+                    return false;
                 }
             }
 
@@ -52,7 +52,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 else
                 {
-                    result = false;
+                    return false;
                 }
             }
 
@@ -66,7 +66,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 else
                 {
-                    result = false;
+                    return false;
                 }
             }
 
@@ -80,7 +80,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 else
                 {
-                    result = false;
+                    return false;
                 }
             }
 
@@ -208,6 +208,7 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     IsCancelButtonEnabled = true;
                     ErrorDialog.ShowDialog(ex, false);
+                    return;
                 }
             }
             else
@@ -222,11 +223,12 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     IsCancelButtonEnabled = true;
                     ErrorDialog.ShowDialog(ex, false);
+                    return;
                 }
             }
 
-            // The import still runs after a failure in the preparation step above, because that
-            // catch does not return.
+            // The import does not run after a failure in the preparation step above, because that
+            // catch returns.
             try
             {
 
