@@ -171,14 +171,12 @@ namespace Palladium.ViewModels.ControlPanel
                                 invoiceDoc.TotalF = 0;
                                 invoiceDoc.Exchange = 1;
 
-                                // string.Format is called with the pattern as the format string
-                                // and no placeholder, so the amount argument does not appear in
-                                // the result. Each of these fields receives the literal text
-                                // "#,##0.00".
-                                invoiceDoc.SubFormated = string.Format("#,##0.00", subTotal);
-                                invoiceDoc.DiscFormatted = string.Format("#,##0.00", 0);
-                                invoiceDoc.VATFormatted = string.Format("#,##0.00", vat);
-                                invoiceDoc.TotFormatted = string.Format("#,##0.00", total);
+                                // Each of these fields receives the amount formatted with the
+                                // pattern "#,##0.00".
+                                invoiceDoc.SubFormated = string.Format("{0:#,##0.00}", subTotal);
+                                invoiceDoc.DiscFormatted = string.Format("{0:#,##0.00}", 0);
+                                invoiceDoc.VATFormatted = string.Format("{0:#,##0.00}", vat);
+                                invoiceDoc.TotFormatted = string.Format("{0:#,##0.00}", total);
                             }
                             else
                             {
@@ -193,13 +191,12 @@ namespace Palladium.ViewModels.ControlPanel
                                     fTotal *= -1;
                                 }
 
-                                // First() throws when no currency maps to the source code, so the
-                                // null check below never sees null. That exception fails the whole
-                                // run, not just this document.
-                                var currencyentity = this.UtilityCurrencyEntities.Where(a => a.PPCurrency == historyHeader.CurrencyCode.ToString()).First();
+                                // The currency mapped to the source code, or null when none maps.
+                                var currencyentity = this.UtilityCurrencyEntities.Where(a => a.PPCurrency == historyHeader.CurrencyCode.ToString()).FirstOrDefault();
                                 if (currencyentity != null)
                                 {
                                     invoiceDoc.Currency = currencyentity.Currency;
+                                    custCurrencyCode = currencyentity.Currency;
                                 }
                                 invoiceDoc.IsForeign = true;
                                 invoiceDoc.SubTotalF = fSubTotal;
@@ -209,19 +206,18 @@ namespace Palladium.ViewModels.ControlPanel
                                 invoiceDoc.TotalF = fTotal;
                                 invoiceDoc.Exchange = historyHeader.ExchangeRate;
 
-                                // Same string.Format call as above: these fields also receive the
-                                // literal pattern text, not the foreign amounts.
-                                invoiceDoc.SubFormated = string.Format("#,##0.00", fSubTotal);
-                                invoiceDoc.DiscFormatted = string.Format("#,##0.00", 0);
-                                invoiceDoc.VATFormatted = string.Format("#,##0.00", fVat);
-                                invoiceDoc.TotFormatted = string.Format("#,##0.00", fTotal);
+                                // Same formatting as above, applied to the foreign amounts.
+                                invoiceDoc.SubFormated = string.Format("{0:#,##0.00}", fSubTotal);
+                                invoiceDoc.DiscFormatted = string.Format("{0:#,##0.00}", 0);
+                                invoiceDoc.VATFormatted = string.Format("{0:#,##0.00}", fVat);
+                                invoiceDoc.TotFormatted = string.Format("{0:#,##0.00}", fTotal);
                             }
 
-                            invoiceDoc.DeliveryCostFormatted = string.Format("#,##0.00", 0);
+                            invoiceDoc.DeliveryCostFormatted = string.Format("{0:#,##0.00}", 0);
 
-                            // First() also throws when no term maps to the source code, so the
-                            // fallback term below is not reached by a missing mapping.
-                            var termsentity = this.UtilityTermsEntities.Where(a => a.PPTerm == historyHeader.Terms.ToString()).First();
+                            // When no term maps to the source code, the fallback term below is
+                            // used.
+                            var termsentity = this.UtilityTermsEntities.Where(a => a.PPTerm == historyHeader.Terms.ToString()).FirstOrDefault();
                             if (termsentity != null)
                             {
                                 invoiceDoc.Term = termsentity.Term;
@@ -291,10 +287,9 @@ namespace Palladium.ViewModels.ControlPanel
                                 invoiceDocDT.LineNo = lineno;
                                 invoiceDocDT.PartNumber = historyline.ItemCode.Trim();
 
-                                // An empty store code falls back to the current user's default
-                                // location. Only an exact empty string triggers this; a store code
-                                // of spaces trims to empty and is stored as that.
-                                if (historyline.MultiStore == "")
+                                // An empty store code, or one of only spaces, falls back to the
+                                // current user's default location.
+                                if (historyline.MultiStore.Trim() == "")
                                 {
                                     invoiceDocDT.Location = CommonProperties.PL_oCurrentUser.DefaultInvLocation;
                                 }
@@ -406,8 +401,8 @@ namespace Palladium.ViewModels.ControlPanel
                                         invoiceDocDT.EaIncTaxF = tempFInclPrice;
 
                                         decimal fcTaxAmt = historyline.FCurrTaxAmount;
-                                        // The foreign tax is always negated, whatever the sign of
-                                        // the source value, on both credit and invoice lines.
+                                        // The foreign tax is always negated on credit lines,
+                                        // whatever the sign of the source value.
                                         fcTaxAmt *= -1;
 
                                         // This negates the foreign amount in the same case as the
@@ -418,9 +413,7 @@ namespace Palladium.ViewModels.ControlPanel
                                             tempFDiscountAmt *= -1;
                                         }
 
-                                        // custCurrencyCode is never assigned after being
-                                        // initialised to empty, so foreign lines store an empty
-                                        // currency code here.
+                                        // Foreign lines store the currency mapped for the header.
                                         invoiceDocDT.Currency = custCurrencyCode;
                                         invoiceDocDT.IsForeign = true;
                                         invoiceDocDT.LineTotExcF = tempFDiscountAmt;
@@ -492,7 +485,6 @@ namespace Palladium.ViewModels.ControlPanel
                                         invoiceDocDT.EaIncTaxF = tempFInclPrice;
 
                                         decimal fcTaxAmt = historyline.FCurrTaxAmount;
-                                        fcTaxAmt *= -1;
 
                                         // The foreign amount follows the same sign rule as the
                                         // home-currency amount above for the first two cases.
@@ -535,12 +527,10 @@ namespace Palladium.ViewModels.ControlPanel
                                 if (taxCodeEntity != null)
                                 {
                                     // When the mapped sales tax code contains a tab, only the text
-                                    // before it is kept, minus one more character. For example,
-                                    // "VAT1\tdesc" gives "VAT". A tab at position 0 makes the
-                                    // length -1, which throws.
+                                    // before it is kept. For example, "VAT1\tdesc" gives "VAT1".
                                     if (taxCodeEntity.TaxCodeSales.Contains("\t"))
                                     {
-                                        taxCode = taxCodeEntity.TaxCodeSales.Substring(0, taxCodeEntity.TaxCodeSales.IndexOf("\t") - 1);
+                                        taxCode = taxCodeEntity.TaxCodeSales.Substring(0, taxCodeEntity.TaxCodeSales.IndexOf("\t"));
                                     }
                                     else
                                     {
