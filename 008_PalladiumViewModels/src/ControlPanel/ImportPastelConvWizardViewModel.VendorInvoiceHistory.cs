@@ -141,10 +141,10 @@ namespace Palladium.ViewModels.ControlPanel
                                 invoiceDocPEntity.VATF = 0;
                                 invoiceDocPEntity.TotalF = 0;
                                 invoiceDocPEntity.Exchange = 1;
-                                invoiceDocPEntity.SubFormated = String.Format("#,##0.00", subtotal);
-                                invoiceDocPEntity.DiscFormatted = String.Format("#,##0.00", 0);
-                                invoiceDocPEntity.VATFormatted = String.Format("#,##0.00", totalTax);
-                                invoiceDocPEntity.TotFormatted = String.Format("#,##0.00", total);
+                                invoiceDocPEntity.SubFormated = String.Format("{0:#,##0.00}", subtotal);
+                                invoiceDocPEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
+                                invoiceDocPEntity.VATFormatted = String.Format("{0:#,##0.00}", totalTax);
+                                invoiceDocPEntity.TotFormatted = String.Format("{0:#,##0.00}", total);
                             } else
                             {
                                 decimal fSubTotal = historyHeader.FCurrTotal;
@@ -169,10 +169,10 @@ namespace Palladium.ViewModels.ControlPanel
                                 invoiceDocPEntity.VATF = fVAT;
                                 invoiceDocPEntity.TotalF = fTotal;
                                 invoiceDocPEntity.Exchange = historyHeader.ExchangeRate;
-                                invoiceDocPEntity.SubFormated = String.Format("#,##0.00", fSubTotal);
-                                invoiceDocPEntity.DiscFormatted = String.Format("#,##0.00", 0);
-                                invoiceDocPEntity.VATFormatted = String.Format("#,##0.00", fVAT);
-                                invoiceDocPEntity.TotFormatted = String.Format("#,##0.00", fTotal);
+                                invoiceDocPEntity.SubFormated = String.Format("{0:#,##0.00}", fSubTotal);
+                                invoiceDocPEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
+                                invoiceDocPEntity.VATFormatted = String.Format("{0:#,##0.00}", fVAT);
+                                invoiceDocPEntity.TotFormatted = String.Format("{0:#,##0.00}", fTotal);
                             }
 
                             /* Terms */
@@ -253,7 +253,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     decimal qty = historyline.Qty;
                                     // The unit is cut to its first 15 characters; if the result is
                                     // empty, "EA" is used further down.
-                                    string uom = historyline.UnitUsed.Substring(0, 15);
+                                    string uom = historyline.UnitUsed.Length > 15 ? historyline.UnitUsed.Substring(0, 15) : historyline.UnitUsed;
                                     decimal exPrice = historyline.UnitPrice;
                                     decimal incPrice = historyline.InclusivePrice;
                                     decimal tax = historyline.TaxAmt;
@@ -337,12 +337,11 @@ namespace Palladium.ViewModels.ControlPanel
                                                 lineXonSubTotal *= -1;
                                             }
 
-                                            // vendCurrencyCode is set earlier only when
-                                            // multicurrency is disabled, so otherwise the foreign
-                                            // line gets an empty currency.
-                                            invoiceDocPDTEntity.Currency = vendCurrencyCode;
+                                            // The foreign line takes the header currency, or
+                                            // vendCurrencyCode when no mapping was found.
+                                            invoiceDocPDTEntity.Currency = invoiceDocPEntity.Currency ?? vendCurrencyCode;
                                             invoiceDocPDTEntity.IsForeign = true;
-                                            invoiceDocPDTEntity.LineTotExc = lineXonSubTotal;
+                                            invoiceDocPDTEntity.LineTotExcF = lineXonSubTotal;
                                             invoiceDocPDTEntity.LineTaxAmtF = taxF;
                                             invoiceDocPDTEntity.TotIncTaxF = lineXonSubTotal + taxF;
                                         }
@@ -414,9 +413,9 @@ namespace Palladium.ViewModels.ControlPanel
                                                 }
                                             }
 
-                                            invoiceDocPDTEntity.Currency = vendCurrencyCode;
+                                            invoiceDocPDTEntity.Currency = invoiceDocPEntity.Currency ?? vendCurrencyCode;
                                             invoiceDocPDTEntity.IsForeign = true;
-                                            invoiceDocPDTEntity.LineTotExc = lineXonSubTotal;
+                                            invoiceDocPDTEntity.LineTotExcF = lineXonSubTotal;
                                             invoiceDocPDTEntity.LineTaxAmtF = taxF;
                                             invoiceDocPDTEntity.TotIncTaxF = lineXonSubTotal + taxF;
                                         }
@@ -445,7 +444,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     {
                                         if (mapTaxCodeEntity.TaxCodeSales.Contains("\t"))
                                         {
-                                            taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t") - 1);
+                                            taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t"));
                                         } else
                                         {
                                             taxCode = mapTaxCodeEntity.TaxCodeSales;
