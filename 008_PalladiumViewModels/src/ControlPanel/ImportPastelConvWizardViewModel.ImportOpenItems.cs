@@ -184,19 +184,19 @@ namespace Palladium.ViewModels.ControlPanel
                                 invEntity.Field12 = "";
                                 if (isForeign == false)
                                 {
-                                    invEntity.SubFormated = String.Format("#,##0.00", total);
-                                    invEntity.VATFormatted = String.Format("#,##0.00", total);
-                                    invEntity.TotFormatted = String.Format("#,##0.00", total);
-                                    invEntity.DiscFormatted = String.Format("#,##0.00", total);
+                                    invEntity.SubFormated = String.Format("{0:#,##0.00}", total);
+                                    invEntity.VATFormatted = String.Format("{0:#,##0.00}", 0);
+                                    invEntity.TotFormatted = String.Format("{0:#,##0.00}", total);
+                                    invEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
                                 }
                                 else
                                 {
-                                    invEntity.SubFormated = String.Format("#,##0.00", totalF);
-                                    invEntity.VATFormatted = String.Format("#,##0.00", totalF);
-                                    invEntity.TotFormatted = String.Format("#,##0.00", totalF);
-                                    invEntity.DiscFormatted = String.Format("#,##0.00", totalF);
+                                    invEntity.SubFormated = String.Format("{0:#,##0.00}", totalF);
+                                    invEntity.VATFormatted = String.Format("{0:#,##0.00}", 0);
+                                    invEntity.TotFormatted = String.Format("{0:#,##0.00}", totalF);
+                                    invEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
                                 }
-                                invEntity.DeliveryCostFormatted = String.Format("#,##0.00", custCurrencyCode);
+                                invEntity.DeliveryCostFormatted = String.Format("{0:#,##0.00}", 0);
                                 if (termCOD)
                                 {
                                     invEntity.PaidByText = "Cash";
@@ -496,15 +496,15 @@ namespace Palladium.ViewModels.ControlPanel
                                 invEntity.Field12 = "";
                                 if (isForeign == false)
                                 {
-                                    invEntity.SubFormated = String.Format("#,##0.00", totalF);
-                                    invEntity.VATFormatted = String.Format("#,##0.00", totalF);
-                                    invEntity.TotFormatted = String.Format("#,##0.00", totalF);
+                                    invEntity.SubFormated = String.Format("{0:#,##0.00}", totalF);
+                                    invEntity.VATFormatted = String.Format("{0:#,##0.00}", 0);
+                                    invEntity.TotFormatted = String.Format("{0:#,##0.00}", totalF);
                                 }
                                 else
                                 {
-                                    invEntity.SubFormated = String.Format("#,##0.00", total);
-                                    invEntity.VATFormatted = String.Format("#,##0.00", total);
-                                    invEntity.TotFormatted = String.Format("#,##0.00", total);
+                                    invEntity.SubFormated = String.Format("{0:#,##0.00}", total);
+                                    invEntity.VATFormatted = String.Format("{0:#,##0.00}", 0);
+                                    invEntity.TotFormatted = String.Format("{0:#,##0.00}", total);
                                 }
                                 if (termCOD)
                                 {
@@ -794,8 +794,8 @@ namespace Palladium.ViewModels.ControlPanel
                                 }
 
                                 // currencyCode is set to the home currency only when multicurrency
-                                // is off. Otherwise it stays empty, and foreign lines below store
-                                // that value as their currency.
+                                // is off. Otherwise it stays empty. Foreign lines below store the
+                                // header currency.
                                 if (SystemVariables.PL_MulticurrencyEnabled == false)
                                 {
                                     currencyCode = SystemVariables.PL_HomeCurrencyCode;
@@ -857,10 +857,10 @@ namespace Palladium.ViewModels.ControlPanel
                                     orderDocEntity.VATForeign = 0;
                                     orderDocEntity.TotalForeign = 0;
                                     orderDocEntity.ExchangeRate = 1;
-                                    orderDocEntity.SubFormatted = String.Format("#,##0.00", subTotal);
-                                    orderDocEntity.DiscountFormatted = String.Format("#,##0.00", 0);
-                                    orderDocEntity.VATFormatted = String.Format("#,##0.00", tax);
-                                    orderDocEntity.TotalFormatted = String.Format("#,##0.00", total);
+                                    orderDocEntity.SubFormatted = String.Format("{0:#,##0.00}", subTotal);
+                                    orderDocEntity.DiscountFormatted = String.Format("{0:#,##0.00}", 0);
+                                    orderDocEntity.VATFormatted = String.Format("{0:#,##0.00}", tax);
+                                    orderDocEntity.TotalFormatted = String.Format("{0:#,##0.00}", total);
                                 }
                                 else
                                 {
@@ -882,12 +882,12 @@ namespace Palladium.ViewModels.ControlPanel
                                     // The exchange rate is taken from the legacy header as it
                                     // stands and is not recomputed from the totals.
                                     orderDocEntity.ExchangeRate = openSOInvHist.ExchangeRate;
-                                    orderDocEntity.SubFormatted = String.Format("#,##0.00", subTotF);
-                                    orderDocEntity.DiscountFormatted = String.Format("#,##0.00", 0);
-                                    orderDocEntity.VATFormatted = String.Format("#,##0.00", taxF);
-                                    orderDocEntity.TotalFormatted = String.Format("#,##0.00", totalF);
+                                    orderDocEntity.SubFormatted = String.Format("{0:#,##0.00}", subTotF);
+                                    orderDocEntity.DiscountFormatted = String.Format("{0:#,##0.00}", 0);
+                                    orderDocEntity.VATFormatted = String.Format("{0:#,##0.00}", taxF);
+                                    orderDocEntity.TotalFormatted = String.Format("{0:#,##0.00}", totalF);
                                 }
-                                orderDocEntity.DeliveryCostFormatted = String.Format("#,##0.00", 0);
+                                orderDocEntity.DeliveryCostFormatted = String.Format("{0:#,##0.00}", 0);
                                 // An unmapped legacy term falls back to "30 Days From Invoice".
                                 UtilityTermsEntity utilTermEntity = UtilityTermsEntities.Where(a => a.PPTerm == openSOInvHist.Terms.ToString()).Count() > 0 ? UtilityTermsEntities.Where(a => a.PPTerm == openSOInvHist.Terms.ToString()).First() : null;
                                 if (utilTermEntity != null)
@@ -955,7 +955,7 @@ namespace Palladium.ViewModels.ControlPanel
                                         lineEntity.PartNumber = historyline.ItemCode;
                                         // Lines with no store take the current user's default
                                         // inventory location.
-                                        if (historyline.MultiStore == "")
+                                        if (historyline.MultiStore.Trim() == "")
                                         {
                                             lineEntity.Location = CommonProperties.PL_oCurrentUser.DefaultInvLocation;
                                         }
@@ -1057,9 +1057,6 @@ namespace Palladium.ViewModels.ControlPanel
                                             lineEntity.PriceEaExcF = unitPriceF;
                                             lineEntity.EaIncTaxF = inclUnitPriceF;
                                             decimal taxAmtF = historyline.FCurrTaxAmount;
-                                            // The foreign tax amount is always negated, whatever
-                                            // the sign of the quantity or price.
-                                            taxAmtF *= -1;
 
                                             if (historyline.UnitPrice < 0 && historyline.Qty > 0)
                                             {
@@ -1069,7 +1066,7 @@ namespace Palladium.ViewModels.ControlPanel
                                             {
                                                 discountAmtF *= -1;
                                             }
-                                            lineEntity.Currency = currencyCode;
+                                            lineEntity.Currency = orderDocEntity.CurrencyCode;
                                             lineEntity.IsForeign = true;
                                             lineEntity.LineTotExcF = discountAmtF;
                                             lineEntity.LineTaxAmtF = taxAmtF;
@@ -1103,7 +1100,7 @@ namespace Palladium.ViewModels.ControlPanel
                                             // the text before the tab is used.
                                             if (mapTaxCodeEntity.TaxCodeSales.Contains("\t"))
                                             {
-                                                taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t") - 1);
+                                                taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t"));
                                             }
                                             else
                                             {
@@ -1321,9 +1318,9 @@ namespace Palladium.ViewModels.ControlPanel
                                 orderPEntity.Required = openPOInvHist.DocumentDate;
                                 orderPEntity.UserName = CommonProperties.PL_oCurrentUser.UserName;
                                 orderPEntity.VendName = openPOInvHist.CustomerCode;
-                                // The vendor address is used both as ship-to and as bought-from,
-                                // cut to 500 characters.
-                                orderPEntity.ShipTo = soldTopWVendName.Length > 500 ? soldTopWVendName.Substring(0, 500) : soldTopWVendName;
+                                // The company address is used as ship-to and the vendor address as
+                                // bought-from, each cut to 500 characters.
+                                orderPEntity.ShipTo = vendNumber.Length > 500 ? vendNumber.Substring(0, 500) : vendNumber;
                                 orderPEntity.DiscPerc = openPOInvHist.DiscountPercent;
                                 decimal subTotal = openPOInvHist.Total;
                                 decimal tax = openPOInvHist.TotalTax;
@@ -1348,10 +1345,10 @@ namespace Palladium.ViewModels.ControlPanel
                                     orderPEntity.VATF = 0;
                                     orderPEntity.TotalF = 0;
                                     orderPEntity.Exchange = 1;
-                                    orderPEntity.SubFormated = String.Format("#,##0.00", subTotal);
-                                    orderPEntity.DiscFormatted = String.Format("#,##0.00", 0);
-                                    orderPEntity.VATFormatted = String.Format("#,##0.00", tax);
-                                    orderPEntity.TotFormatted = String.Format("#,##0.00", total);
+                                    orderPEntity.SubFormated = String.Format("{0:#,##0.00}", subTotal);
+                                    orderPEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
+                                    orderPEntity.VATFormatted = String.Format("{0:#,##0.00}", tax);
+                                    orderPEntity.TotFormatted = String.Format("{0:#,##0.00}", total);
                                 }
                                 else
                                 {
@@ -1371,10 +1368,10 @@ namespace Palladium.ViewModels.ControlPanel
                                     // The exchange rate comes from the legacy header and is not
                                     // recomputed.
                                     orderPEntity.Exchange = openPOInvHist.ExchangeRate;
-                                    orderPEntity.SubFormated = String.Format("#,##0.00", subTotF);
-                                    orderPEntity.DiscFormatted = String.Format("#,##0.00", 0);
-                                    orderPEntity.VATFormatted = String.Format("#,##0.00", taxF);
-                                    orderPEntity.TotFormatted = String.Format("#,##0.00", totalF);
+                                    orderPEntity.SubFormated = String.Format("{0:#,##0.00}", subTotF);
+                                    orderPEntity.DiscFormatted = String.Format("{0:#,##0.00}", 0);
+                                    orderPEntity.VATFormatted = String.Format("{0:#,##0.00}", taxF);
+                                    orderPEntity.TotFormatted = String.Format("{0:#,##0.00}", totalF);
                                 }
                                 // An unmapped legacy term falls back to "30 Days From Invoice",
                                 // the same as for sales orders.
@@ -1437,7 +1434,7 @@ namespace Palladium.ViewModels.ControlPanel
                                         lineEntity.OrdPDocID = documentNumber;
                                         lineEntity.LineNo = custOpenItemImportedCount;
                                         lineEntity.PartNumber = historyline.ItemCode;
-                                        if (historyline.MultiStore == "")
+                                        if (historyline.MultiStore.Trim() == "")
                                         {
                                             lineEntity.Location = CommonProperties.PL_oCurrentUser.DefaultInvLocation;
                                         }
@@ -1528,8 +1525,6 @@ namespace Palladium.ViewModels.ControlPanel
                                             lineEntity.PriceEaExcF = unitPriceF;
                                             lineEntity.EaIncTaxF = inclUnitPriceF;
                                             decimal taxAmtF = historyline.FCurrTaxAmount;
-                                            // The foreign tax amount is always negated here too.
-                                            taxAmtF *= -1;
 
                                             if (historyline.UnitPrice < 0 && historyline.Qty > 0)
                                             {
@@ -1539,7 +1534,7 @@ namespace Palladium.ViewModels.ControlPanel
                                             {
                                                 discountAmtF *= -1;
                                             }
-                                            lineEntity.Currency = currencyCode;
+                                            lineEntity.Currency = orderPEntity.Currency;
                                             lineEntity.IsForeign = true;
                                             lineEntity.LineTotExcF = discountAmtF;
                                             lineEntity.LineTaxAmtF = taxAmtF;
@@ -1565,7 +1560,7 @@ namespace Palladium.ViewModels.ControlPanel
                                         {
                                             if (mapTaxCodeEntity.TaxCodeSales.Contains("\t"))
                                             {
-                                                taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t") - 1);
+                                                taxCode = mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t"));
                                             }
                                             else
                                             {
