@@ -108,7 +108,7 @@ namespace Palladium.ViewModels.ControlPanel
                             // GetAccountNumber.
                             if (acct.GLAsset.Contains("\t"))
                             {
-                                acct.GLAsset = mSysFunctions.GetAccountNumber(acct.GLAsset.Substring(0, acct.GLAsset.IndexOf("\t") - 1));
+                                acct.GLAsset = mSysFunctions.GetAccountNumber(acct.GLAsset.Substring(0, acct.GLAsset.IndexOf("\t")));
                             }
                             else
                             {
@@ -117,7 +117,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                             if (acct.GLRevenue.Contains("\t"))
                             {
-                                acct.GLRevenue = mSysFunctions.GetAccountNumber(acct.GLRevenue.Substring(0, acct.GLRevenue.IndexOf("\t") - 1));
+                                acct.GLRevenue = mSysFunctions.GetAccountNumber(acct.GLRevenue.Substring(0, acct.GLRevenue.IndexOf("\t")));
                             }
                             else
                             {
@@ -126,7 +126,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                             if (acct.GLExpCOGS.Contains("\t"))
                             {
-                                acct.GLExpCOGS = mSysFunctions.GetAccountNumber(acct.GLExpCOGS.Substring(0, acct.GLExpCOGS.IndexOf("\t") - 1));
+                                acct.GLExpCOGS = mSysFunctions.GetAccountNumber(acct.GLExpCOGS.Substring(0, acct.GLExpCOGS.IndexOf("\t")));
                             }
                             else
                             {
@@ -135,7 +135,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                             if (acct.GLVariance.Contains("\t"))
                             {
-                                acct.GLVariance = mSysFunctions.GetAccountNumber(acct.GLVariance.Substring(0, acct.GLVariance.IndexOf("\t") - 1));
+                                acct.GLVariance = mSysFunctions.GetAccountNumber(acct.GLVariance.Substring(0, acct.GLVariance.IndexOf("\t")));
                             }
                             else
                             {
@@ -177,7 +177,7 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             if (acct.GLRevenue.Contains("\t"))
                             {
-                                acct.GLRevenue = mSysFunctions.GetAccountNumber(acct.GLRevenue.Substring(0, acct.GLRevenue.IndexOf("\t") - 1));
+                                acct.GLRevenue = mSysFunctions.GetAccountNumber(acct.GLRevenue.Substring(0, acct.GLRevenue.IndexOf("\t")));
                             }
                             else
                             {
@@ -186,7 +186,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                             if (acct.GLExpCOGS.Contains("\t"))
                             {
-                                acct.GLExpCOGS = mSysFunctions.GetAccountNumber(acct.GLExpCOGS.Substring(0, acct.GLExpCOGS.IndexOf("\t") - 1));
+                                acct.GLExpCOGS = mSysFunctions.GetAccountNumber(acct.GLExpCOGS.Substring(0, acct.GLExpCOGS.IndexOf("\t")));
                             }
                             else
                             {
@@ -694,9 +694,9 @@ namespace Palladium.ViewModels.ControlPanel
 
                             // An empty term takes the first term in the list.
                             customer.Term = string.IsNullOrWhiteSpace(customer.Term) ? CustomerTermsList.FirstOrDefault().Term : customer.Term;
-                            // This sets every source-package customer to the first customer tax
-                            // code, replacing the mapped value from above.
-                            customer.TaxCode = TaxCodesEntitiesCustomer.FirstOrDefault().TaxCode;
+                            // An empty tax code takes the first customer tax code; a mapped value
+                            // from above is kept.
+                            customer.TaxCode = string.IsNullOrWhiteSpace(customer.TaxCode) ? TaxCodesEntitiesCustomer.FirstOrDefault().TaxCode : customer.TaxCode;
 
                         }
                         catch (Exception ex)
