@@ -455,64 +455,99 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void GetCategoryList()
         {
-            var data = await _commonDB.GetInvCategory();
-            CategoryList = new ObservableCollection<InvCatEntity>(data);
+            try
+            {
+                var data = await _commonDB.GetInvCategory();
+                CategoryList = new ObservableCollection<InvCatEntity>(data);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
 
         }
 
         private async void GetAccountSets()
         {
-            var data = await _importSimplyDb.GetAccountSets();
+            try
+            {
+                var data = await _importSimplyDb.GetAccountSets();
 
-            _accountSetsEntities = new ObservableCollection<AccountSetsEntity>(data);
-            // Inventory account sets exclude both service and buyout sets. Service sets form a
-            // separate list, and buyout sets appear in neither list.
-            AccountSetsInvEntities = new ObservableCollection<AccountSetsEntity>(_accountSetsEntities.Where(a => (a.Service == false) && (a.Buyout == false)));
-            AccountSetsServEntities = new ObservableCollection<AccountSetsEntity>(_accountSetsEntities.Where(a => a.Service == true));
+                _accountSetsEntities = new ObservableCollection<AccountSetsEntity>(data);
+                // Inventory account sets exclude both service and buyout sets. Service sets form a
+                // separate list, and buyout sets appear in neither list.
+                AccountSetsInvEntities = new ObservableCollection<AccountSetsEntity>(_accountSetsEntities.Where(a => (a.Service == false) && (a.Buyout == false)));
+                AccountSetsServEntities = new ObservableCollection<AccountSetsEntity>(_accountSetsEntities.Where(a => a.Service == true));
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
         private async void GetTerms()
         {
-            _terms = (await _importSimplyDb.GetTermsInfo()).ToList();
+            try
+            {
+                _terms = (await _importSimplyDb.GetTermsInfo()).ToList();
 
-            // AllowedIn selects where a term can be used: 0 receivables only, 1 payables only, 2
-            // both. For example, terms with AllowedIn 0, 1 and 2 give receivables the 0 and 2
-            // terms, and payables the 1 and 2 terms.
-            TermsReceivables = new ObservableCollection<TermEntity>(_terms.Where(t => (t.AllowedIn == 0) || (t.AllowedIn == 2)));
-            TermsPayables = new ObservableCollection<TermEntity>(_terms.Where(t => (t.AllowedIn == 1) || (t.AllowedIn == 2)));
+                // AllowedIn selects where a term can be used: 0 receivables only, 1 payables only, 2
+                // both. For example, terms with AllowedIn 0, 1 and 2 give receivables the 0 and 2
+                // terms, and payables the 1 and 2 terms.
+                TermsReceivables = new ObservableCollection<TermEntity>(_terms.Where(t => (t.AllowedIn == 0) || (t.AllowedIn == 2)));
+                TermsPayables = new ObservableCollection<TermEntity>(_terms.Where(t => (t.AllowedIn == 1) || (t.AllowedIn == 2)));
 
-            // If no term is flagged as the default, the selection stays null and IsValid is false
-            // until the user picks a term.
-            SelectedCustomerTerm = TermsReceivables.Where(t => t.DefCustomers == true).FirstOrDefault();
-            SelectedVendorTerm = TermsPayables.Where(t => t.DefVendors == true).FirstOrDefault();
+                // If no term is flagged as the default, the selection stays null and IsValid is false
+                // until the user picks a term.
+                SelectedCustomerTerm = TermsReceivables.Where(t => t.DefCustomers == true).FirstOrDefault();
+                SelectedVendorTerm = TermsPayables.Where(t => t.DefVendors == true).FirstOrDefault();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         private async void CheckIsEnableImportAcct()
         {
             // Once any accounts exist, the chart of accounts import is disabled and unchecked, and
             // the account sets import is unchecked with it.
-            if (await _importSimplyDb.GetCountFromAccount() > 0)
+            try
             {
-                // The chained assignment sets IsGL first and then IsEnableGL, both to false.
-                IsEnableGL = IsGL = false;
-                IsAccountSet = false;
+                if (await _importSimplyDb.GetCountFromAccount() > 0)
+                {
+                    // The chained assignment sets IsGL first and then IsEnableGL, both to false.
+                    IsEnableGL = IsGL = false;
+                    IsAccountSet = false;
+                }
+                else
+                {
+                    IsEnableGL = true;
+                }
             }
-            else
+            catch (Exception ex)
             {
-                IsEnableGL = true;
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
         private async void CheckIsEnableImportPricelist()
         {
             // Once any inventory exists, the price list import is disabled and unchecked.
-            if (await _importSimplyDb.GetCountFromInv() > 0)
+            try
             {
-                IsEnablePricelists = false;
-                IsPricelists = false;
+                if (await _importSimplyDb.GetCountFromInv() > 0)
+                {
+                    IsEnablePricelists = false;
+                    IsPricelists = false;
+                }
+                else
+                {
+                    IsEnablePricelists = true;
+                }
             }
-            else
+            catch (Exception ex)
             {
-                IsEnablePricelists = true;
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -585,7 +620,7 @@ namespace Palladium.ViewModels.ControlPanel
                     ProgressBarHelper.SetProgressStatus(Common.Shared.SystemVariables.ImportSimplyInventory);
                     // Inventory receives the default category, the inventory and service account
                     // set codes, and the Link Sets flag.
-                    int updated = await _importSimplyDb.ImportSimplyInventory(Location, SelectedCategory.Category, SelectedAccountSetsInv.AcctSet, SelectedAccountSetsServ.AcctSet, IsLinkSets);
+                    int updated = await _importSimplyDb.ImportSimplyInventory(Location, SelectedCategory.Category, SelectedAccountSetsInv?.AcctSet, SelectedAccountSetsServ?.AcctSet, IsLinkSets);
 
                     System.Windows.Forms.MessageBox.Show(string.Format(Common.Shared.SystemVariables.ImportedSimplyInventory, updated));
                 }
