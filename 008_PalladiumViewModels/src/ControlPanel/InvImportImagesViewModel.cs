@@ -42,12 +42,12 @@ namespace Palladium.ViewModels.ControlPanel
         public event DlgtOpenInvImagesForm EventOpenInvImagesForm;
         #endregion Constructor
 
-        private void ViewAvailableImages()
+        private async void ViewAvailableImages()
         {
             // Nothing happens unless the view has attached a handler to open the picture form.
             if (EventOpenInvImagesForm != null)
             {
-                loadImageByPartNumber(SelectedInventory);
+                await loadImageByPartNumber(SelectedInventory);
                 EventOpenInvImagesForm();
             }
         }
@@ -154,7 +154,7 @@ namespace Palladium.ViewModels.ControlPanel
         {
             try
             {
-                loadImageByPartNumber(SelectedInventory);
+                await loadImageByPartNumber(SelectedInventory);
                 // The stored pictures must be loaded first so the count reflects the database. Any
                 // answer other than No deletes them.
                 if (SelectedInventory.ImageGroup.Count() > 0)
@@ -282,11 +282,12 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             // Stored pictures are loaded before the new ones are appended, so the
                             // existing ones are kept ahead of the new files.
-                            loadImageByPartNumber(SelectedInventory);
+                            await loadImageByPartNumber(SelectedInventory);
                             long fileCount = dlg.FileNames.Count();
                             foreach (var part in InventoryEntities.Where(a => a.PartNumber == SelectedInventory.PartNumber))
                             {
                                 part.IsImageLoaded = true;
+                                part.IsEdit = true;
                                 for (int i = 0; i < fileCount; i++)
                                 {
                                     // Building a Bitmap throws for a file that is not a readable
@@ -318,7 +319,7 @@ namespace Palladium.ViewModels.ControlPanel
             }
         }
 
-        private async void loadImageByPartNumber(InventoryImagesEntity inventoryImagesEntity)
+        private async Task loadImageByPartNumber(InventoryImagesEntity inventoryImagesEntity)
         {
             try
             {
