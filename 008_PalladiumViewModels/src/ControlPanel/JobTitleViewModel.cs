@@ -216,10 +216,17 @@ namespace Palladium.ViewModels.ControlPanel
 
         public async void GetJobTitles()
         {
-            var _jobtitles = await _jobTitledb.GetJobTitlesList();
-            // Replacing the whole collection raises the JobTitleEntities change, so bindings pick
-            // up the new list.
-            JobTitleEntities = new ObservableCollection<JobTitleEntity>(_jobtitles);
+            try
+            {
+                var _jobtitles = await _jobTitledb.GetJobTitlesList();
+                // Replacing the whole collection raises the JobTitleEntities change, so bindings pick
+                // up the new list.
+                JobTitleEntities = new ObservableCollection<JobTitleEntity>(_jobtitles);
+            }
+            catch (Exception _Ex)
+            {
+                ErrorDialog.ShowDialog(_Ex);
+            }
         }
 
         public delegate void dlgtCloseAddForm();
