@@ -401,12 +401,9 @@ namespace Palladium.ViewModels.ControlPanel
                 blnLastYearExists = false;
             }
 
-            // At this point, OK and last-year saving are turned off whatever the loads above
-            // returned. As a result, IsOkButtonEnable is always false after construction unless
-            // IsShowButton is set true later. The copy offer and the last-year save both stay off,
-            // because blnLastYearExists is never set back to true in this class.
-            IsShowButton = false;
-            blnLastYearExists = false;
+            // At this point, OK and last-year saving reflect what the loads above returned.
+            // IsShowButton is re-raised so bindings read the resulting IsOkButtonEnable.
+            IsShowButton = _isShowButton;
 
             SaveDataCommand = new RelayCommand(SaveData);
             CancelDataCommand = new RelayCommand(CloseForm);
