@@ -462,15 +462,19 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     // Reads the number between the first space and the first colon of the result,
                     // e.g. "Error 2627:INV001" gives 2627 and invoice "INV001". Any other error
-                    // number is dropped without a message.
+                    // number is shown with the text of the result.
                     short errorNo = Convert.ToInt16(strResult.Substring(strResult.ToLower().IndexOf(' ') + 1, (strResult.IndexOf(':') - strResult.IndexOf(' ') - 1)));
                     string invoiceNo = strResult.Substring(strResult.IndexOf(':') + 1);
 
-                    // Only error 2627 is turned into a duplicate-invoice message. Other errors let
-                    // the method close the progress bar as if it had succeeded.
+                    // Only error 2627 is turned into a duplicate-invoice message. Other errors are
+                    // reported with the text of the result.
                     if (errorNo == 2627)
                     {
                         throw new ImportArgumentException(string.Format(ExceptionMessage.NameDuplicateMessage, SystemVariables.PL_NameCustomer, invoiceNo));
+                    }
+                    else
+                    {
+                        throw new ImportArgumentException(strResult);
                     }
                 }
 
@@ -609,14 +613,18 @@ namespace Palladium.ViewModels.ControlPanel
 
                 string strResult = await _openingBalancesDB.OpeningBalanceVendors(lstOpeningBalance);
 
-                // Only the duplicate-invoice text is recognised. Any other result is treated as
-                // success.
+                // Only the duplicate-invoice text gets its own message. Any other error is
+                // reported with the text of the result.
                 if (strResult.ToLower().Contains("vendor invoice number already exists"))
                 {
                     // The invoice number is everything after the first colon of the result.
                     string invoiceNo = strResult.Substring(strResult.IndexOf(':') + 1);
 
                     throw new ImportArgumentException(string.Format(ExceptionMessage.NameDuplicateMessage, SystemVariables.PL_NameVendors, invoiceNo));
+                }
+                else if (strResult.ToLower().Contains("error"))
+                {
+                    throw new ImportArgumentException(strResult);
                 }
 
                 ProgressBarHelper.CloseProgressBar();
