@@ -533,8 +533,7 @@ namespace Palladium.ViewModels.ControlPanel
             
 
             // Not awaited: the rebinds started below may read DefaultOptions before the company
-            // options arrive, and then see the default flags and disable the New/Edit/Delete
-            // buttons.
+            // options arrive; GetCompanyOptions rebinds the current approver grid once they do.
             GetCompanyOptions();
 
             // Set UI setup state
@@ -563,6 +562,7 @@ namespace Palladium.ViewModels.ControlPanel
         private async void GetCompanyOptions()
         {
             DefaultOptions = await _commonAccessDB.GetDefaultNotes();   
+            this.rebindandcheckUsers();
         }
 
 
@@ -973,14 +973,15 @@ namespace Palladium.ViewModels.ControlPanel
 
                     DocLimit = DefaultOptions.PODefaultDocLimit;
                     
-                    // The list is rebuilt in place as None, SMS, EMAIL, EMAIL & SMS; OkPickerClick
-                    // compares against these exact strings.
+                    // The list is rebuilt as None, SMS, EMAIL, EMAIL & SMS and then reassigned so
+                    // the combo refreshes; OkPickerClick compares against these exact strings.
                     NotificationEntities.Clear();
                     IsNotificationMethodEnabled = true;
                     NotificationEntities.Add("None");
                     NotificationEntities.Add("SMS");
                     NotificationEntities.Add("EMAIL");
                     NotificationEntities.Add("EMAIL & SMS");
+                    NotificationEntities = new List<string>(NotificationEntities);
                     SelectedNotificationEntity = "None";
                     LabelDocumentLimit = "Document Limit(" + SystemVariables.PL_HomeCurrencySymbol + "):";
                     LabelApprovers = "Available Approvers:";
@@ -1008,6 +1009,7 @@ namespace Palladium.ViewModels.ControlPanel
                     NotificationEntities.Add("SMS");
                     NotificationEntities.Add("EMAIL");
                     NotificationEntities.Add("EMAIL & SMS");
+                    NotificationEntities = new List<string>(NotificationEntities);
                     SelectedNotificationEntity = "None";
                     LabelDocumentLimit = "Document Limit(" + SystemVariables.PL_HomeCurrencySymbol + "):";
                     LabelApprovers = "Available Approvers:";
@@ -1129,6 +1131,7 @@ namespace Palladium.ViewModels.ControlPanel
                     NotificationEntities.Add("SMS");
                     NotificationEntities.Add("EMAIL");
                     NotificationEntities.Add("EMAIL & SMS");
+                    NotificationEntities = new List<string>(NotificationEntities);
                     SelectedNotificationEntity = PL_NotificationMethod;
 
                     // The count of available contact methods is computed but not used when
@@ -1177,6 +1180,7 @@ namespace Palladium.ViewModels.ControlPanel
                     NotificationEntities.Add("SMS");
                     NotificationEntities.Add("EMAIL");
                     NotificationEntities.Add("EMAIL & SMS");
+                    NotificationEntities = new List<string>(NotificationEntities);
                     SelectedNotificationEntity = PL_NotificationMethod;
 
                     NotificationCountValid = 0;
