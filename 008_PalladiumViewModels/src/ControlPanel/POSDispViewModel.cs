@@ -160,7 +160,7 @@ namespace Palladium.ViewModels.ControlPanel
                 // The existing row for this machine is removed first. When the display is disabled
                 // nothing is added back, and the next load sees no row and shows the display as
                 // off.
-                DeletePOSDisp();
+                await _posDispdb.DeletePOSDisp(Environment.MachineName);
                 if (!IsPOSDispDisable)
                     await _posDispdb.AddPOSDisp(POSDispEntity);
 
