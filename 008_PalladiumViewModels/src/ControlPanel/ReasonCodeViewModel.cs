@@ -980,18 +980,25 @@ namespace Palladium.ViewModels.ControlPanel
 
         #region CreditNote
         /// <summary>
-        /// async void: callers cannot await it, and an exception from the repository is not caught
-        /// here. The list is assigned twice, first unfiltered and then filtered, so bindings see
+        /// async void: callers cannot await it; an exception from the repository is shown in the
+        /// error dialog. The list is assigned twice, first unfiltered and then filtered, so bindings see
         /// two change notifications. Example: 10 codes with 3 inactive leave 7 shown while
         /// IsInactiveShow is false.
         /// </summary>
         public async void GetCreditNoteReasonCodes()
         {
-            var entCN = await _creditNoteReasonCodesdb.GetCreditNoteReasonCodeList();
-            CreditNoteReasonCodeEntities = new ObservableCollection<CreditNoteReasonCodesEntity>(entCN);
-            if (!IsInactiveShow)
+            try
             {
-                CreditNoteReasonCodeEntities = new ObservableCollection<CreditNoteReasonCodesEntity>(CreditNoteReasonCodeEntities.Where(A => A.Inactive == false));
+                var entCN = await _creditNoteReasonCodesdb.GetCreditNoteReasonCodeList();
+                CreditNoteReasonCodeEntities = new ObservableCollection<CreditNoteReasonCodesEntity>(entCN);
+                if (!IsInactiveShow)
+                {
+                    CreditNoteReasonCodeEntities = new ObservableCollection<CreditNoteReasonCodesEntity>(CreditNoteReasonCodeEntities.Where(A => A.Inactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
             
         }
@@ -1055,11 +1062,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void GetAuthorizationReasonCodes()
         {
-            var entAUTH = await _authorizationReasonDB.GetAuthorizationReasonList();
-            AuthorizationReasonEntities = new ObservableCollection<AuthorizationReasonEntity>(entAUTH);
-            if (!IsInactiveShow)
+            try
             {
-                AuthorizationReasonEntities = new ObservableCollection<AuthorizationReasonEntity>(AuthorizationReasonEntities.Where(A => A.Inactive == false));
+                var entAUTH = await _authorizationReasonDB.GetAuthorizationReasonList();
+                AuthorizationReasonEntities = new ObservableCollection<AuthorizationReasonEntity>(entAUTH);
+                if (!IsInactiveShow)
+                {
+                    AuthorizationReasonEntities = new ObservableCollection<AuthorizationReasonEntity>(AuthorizationReasonEntities.Where(A => A.Inactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -1118,11 +1132,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void GetSalesOrderReasonCodes()
         {
-            var entSALESORDER = await _salesOrderReasonDB.GetSalesOrderReasonList();
-            SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(entSALESORDER);
-            if (!IsInactiveShow)
+            try
             {
-                SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(SalesOrderReasonEntities.Where(A => A.Inactive == false));
+                var entSALESORDER = await _salesOrderReasonDB.GetSalesOrderReasonList();
+                SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(entSALESORDER);
+                if (!IsInactiveShow)
+                {
+                    SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(SalesOrderReasonEntities.Where(A => A.Inactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -1180,11 +1201,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void GetRepackReasonCodes()
         {
-            var entREPACK = await _repackReasonDB.GetRepackReasonList();
-            RepackReasonEntities = new ObservableCollection<RepackReasonEntity>(entREPACK);
-            if (!IsInactiveShow)
+            try
             {
-                RepackReasonEntities = new ObservableCollection<RepackReasonEntity>(RepackReasonEntities.Where(A => A.Inactive == false));
+                var entREPACK = await _repackReasonDB.GetRepackReasonList();
+                RepackReasonEntities = new ObservableCollection<RepackReasonEntity>(entREPACK);
+                if (!IsInactiveShow)
+                {
+                    RepackReasonEntities = new ObservableCollection<RepackReasonEntity>(RepackReasonEntities.Where(A => A.Inactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -1241,11 +1269,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void GetRequisitionReasonCodes()
         {
-            var entREQUISITION = await _requisitionReasonDB.GetRequisitionReasonList();
-            RequisitionReasonEntities = new ObservableCollection<RequisitionReasonEntity>(entREQUISITION);
-            if (!IsInactiveShow)
+            try
             {
-                RequisitionReasonEntities = new ObservableCollection<RequisitionReasonEntity>(RequisitionReasonEntities.Where(A => A.Inactive == false));
+                var entREQUISITION = await _requisitionReasonDB.GetRequisitionReasonList();
+                RequisitionReasonEntities = new ObservableCollection<RequisitionReasonEntity>(entREQUISITION);
+                if (!IsInactiveShow)
+                {
+                    RequisitionReasonEntities = new ObservableCollection<RequisitionReasonEntity>(RequisitionReasonEntities.Where(A => A.Inactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
