@@ -117,7 +117,7 @@ namespace Palladium.ViewModels.ControlPanel
         {
             get
             {
-                if (string.IsNullOrEmpty(TaxCode) && TaxCode.Length != 2)
+                if (string.IsNullOrEmpty(TaxCode))
                     return false;
                 // A negative journal code counts as no selection from the dropdown.
                 if (string.IsNullOrEmpty(Description) || AllowedJournalsCode < 0)
