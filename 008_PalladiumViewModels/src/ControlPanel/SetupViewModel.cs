@@ -4,6 +4,7 @@ using System.Collections.ObjectModel;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
@@ -300,7 +301,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
         }
         /// <summary>
-        /// Any value not in ProvinceList is stored as an empty string. This covers null too, since
+        /// Once ProvinceList has loaded, any value not in it is stored as an empty string; before
+        /// that, the value is kept as given. This covers null too, since
         /// Contains(null) is false.
         /// </summary>
         public string Province
@@ -308,7 +310,7 @@ namespace Palladium.ViewModels.ControlPanel
             get { return _companyEntity.Province; }
             set
             {
-                if (!ProvinceList.Contains(value))
+                if (ProvinceList != null && !ProvinceList.Contains(value))
                 {
                     _companyEntity.Province = "";
                 }
@@ -581,9 +583,9 @@ namespace Palladium.ViewModels.ControlPanel
             get { return _companyEntity.Facebook; }
             set
             {
-                // Trim needs a non-null value. The Facebook button is enabled only when the
+                // A null value is kept as null. The Facebook button is enabled only when the
                 // trimmed text is non-empty.
-                _companyEntity.Facebook = value.Trim();
+                _companyEntity.Facebook = value == null ? null : value.Trim();
 
                 if (Facebook != null && !string.IsNullOrEmpty(Facebook))
                 {
@@ -602,9 +604,9 @@ namespace Palladium.ViewModels.ControlPanel
             get { return _companyEntity.LinkedIn; }
             set
             {
-                // Same rule as Facebook: the value must be non-null, and the button is enabled
+                // Same rule as Facebook: a null value is kept as null, and the button is enabled
                 // only when the trimmed text is non-empty.
-                _companyEntity.LinkedIn = value.Trim();
+                _companyEntity.LinkedIn = value == null ? null : value.Trim();
 
                 if (LinkedIn != null && !string.IsNullOrEmpty(LinkedIn))
                 {
@@ -1405,8 +1407,15 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
             }
-            await new CompanySetupDB().DeleteCompanyLoc(SelectedCompanyLoc.LocName);
-            BindCompanyLoc();
+            try
+            {
+                await new CompanySetupDB().DeleteCompanyLoc(SelectedCompanyLoc.LocName);
+                BindCompanyLoc();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         private async void EditCompanyLocation()
@@ -1502,8 +1511,8 @@ namespace Palladium.ViewModels.ControlPanel
                     CoSerial = companyEntities[0].CoSerial;
                     CloudUserName = companyEntities[0].CloudUserName;
                     CloudPassword = companyEntities[0].CloudPassword;
-                    // The Facebook and LinkedIn setters call Trim, so a null value from the
-                    // database throws here. The catch below then shows it as an error.
+                    // The Facebook and LinkedIn setters trim the value; a null value from the
+                    // database stays null.
                     Facebook = companyEntities[0].Facebook;
                     LinkedIn = companyEntities[0].LinkedIn;
                     // Order matters here. Setting the begin date runs CurrentYearBeginChanged,
@@ -1533,6 +1542,7 @@ namespace Palladium.ViewModels.ControlPanel
                         EarliestMinDate = PeriodClose;
                     }
                     EarliestMaxDate = CurrentYearEndsDate;
+                    _isBusyLoading = false;
                 }
                 else
                 {
@@ -1852,7 +1862,7 @@ namespace Palladium.ViewModels.ControlPanel
                 CompanySetupDB _companySetupDB = new CompanySetupDB();
 
                 // The three writes are separate calls. If a later one throws, the earlier writes
-                // stay, and the error is only shown.
+                // stay, the error is shown and the save stops.
                 await _companySetupDB.SaveCompany(CompanyEntity);
                 await _companySetupDB.SaveCompanyDisplayLogo(LogoOptions);
                 await _companySetupDB.UpdateTradeDiscMatrixTypes(CurrentYearBeganDate, CurrentYearEndsDate);
@@ -1860,6 +1870,7 @@ namespace Palladium.ViewModels.ControlPanel
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                return;
             }
 
 
@@ -1874,8 +1885,8 @@ namespace Palladium.ViewModels.ControlPanel
             /// Maximum transaction allowed is equal to current year end date
             Settings.mSysVariables.dteMaximumAllowed = CurrentYearEndsDate;
             // Keeps the session date inside the allowed range, from EarliestTran to
-            // CurrentYearEndsDate. The statements from here on run even when the database save
-            // above threw.
+            // CurrentYearEndsDate. The statements from here on run only when the database save
+            // above succeeded.
             if (Settings.mSysVariables.dteSessionDate > CurrentYearEndsDate)
             {
                 Settings.mSysVariables.dteSessionDate = CurrentYearEndsDate;
@@ -2056,6 +2067,11 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void KillSleepingConnection(SqlConnection conn)
         {
+            await KillSleepingConnectionAsync(conn);
+        }
+
+        private async Task KillSleepingConnectionAsync(SqlConnection conn)
+        {
 
             var DBName = await new CompanyUsersDB().GetDatabaseName();
             if (conn.State != ConnectionState.Open)
@@ -2165,7 +2181,7 @@ namespace Palladium.ViewModels.ControlPanel
                         using (SqlConnection conn = new SqlConnection(GetConnectionString()))
                         {
                             //Kill all sleeping user accounts
-                            KillSleepingConnection(conn);
+                            await KillSleepingConnectionAsync(conn);
                             //open the connection
                             conn.Open();
                             // A ']' inside the name is doubled so the bracketed identifier cannot
@@ -2182,6 +2198,7 @@ namespace Palladium.ViewModels.ControlPanel
                             conn.Close();
                         }
                         IsExclusiveMode = true;
+                        EnableCurrentYearBegin = EnableCurrentYearEnd = true;
                     }
                 }
                 else
@@ -2192,7 +2209,7 @@ namespace Palladium.ViewModels.ControlPanel
                         using (SqlConnection conn = new SqlConnection(GetConnectionString()))
                         {
                             //Kill all sleeping user accounts
-                            KillSleepingConnection(conn);
+                            await KillSleepingConnectionAsync(conn);
                             //Open the connection
                             conn.Open();
                             // Uses the same bracket escaping as the single-user branch. MULTI_USER
