@@ -6,6 +6,7 @@ using Palladium.Entities;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows;
 
 namespace Palladium.ViewModels.ControlPanel
@@ -244,21 +245,25 @@ namespace Palladium.ViewModels.ControlPanel
         {
             try
             {
-                var result = await _statusTypesdb.GetStatusTypesList();
-                // The list is replaced, not refilled, so bindings pick up a new collection each
-                // load.
-                this.StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(result);
-                // Inactive entries are left out unless the user has switched them on.
-                if (!IsInactiveShow)
-                {
-                    StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(StatusTypesEntities.Where(A => A.Inactive == false));
-                }
+                await LoadStatusTypesAsync();
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
             }
 
+        }
+        private async Task LoadStatusTypesAsync()
+        {
+            var result = await _statusTypesdb.GetStatusTypesList();
+            // The list is replaced, not refilled, so bindings pick up a new collection each
+            // load.
+            this.StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(result);
+            // Inactive entries are left out unless the user has switched them on.
+            if (!IsInactiveShow)
+            {
+                StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(StatusTypesEntities.Where(A => A.Inactive == false));
+            }
         }
         private async void SaveStatusTypes()
         {
@@ -270,7 +275,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                 CloseAddForm();
 
-                GetStatusTypes();
+                await LoadStatusTypesAsync();
 
                 if (this.StatusTypesEntities != null && this.StatusTypesEntities.Count > 0)
                 {
