@@ -499,9 +499,9 @@ namespace Palladium.ViewModels.ControlPanel.SystemAdministrator
             // Strength is the share of checks passed, as a percent. For example, 3 of 4 checks
             // gives 3 / 4 * 100 = 75.
             PasswordStrength = ((passwordStrength / totalPasswordValidations) * 100M);
-            // The password counts as valid only when all four checks pass, so PasswordStrength is
-            // 100 exactly when IsNewPasswordValid is true.
-            IsNewPasswordValid = passwordStrength == totalPasswordValidations;
+            // The password counts as valid only when all four checks pass and it has no space, so
+            // PasswordStrength is 100 whenever IsNewPasswordValid is true.
+            IsNewPasswordValid = !IsSpaceError && passwordStrength == totalPasswordValidations;
         }
     }
 }
