@@ -1305,6 +1305,8 @@ namespace Palladium.ViewModels.ControlPanel
 
                 // A type that is referenced elsewhere cannot be made inactive. This check is
                 // awaited, so the flags below are applied after the form may already be showing.
+                try
+                {
                 if (await _tenderTypesdb.GetTenderTypeReferences(Name) > 0)
                 {
                     IsTenderTypeUsed = true;
@@ -1358,6 +1360,11 @@ namespace Palladium.ViewModels.ControlPanel
                 else
                 {
                     IsEFTIntegrationSelected = false;
+                }
+                }
+                catch (Exception ex)
+                {
+                    ErrorDialog.ShowDialog(ex);
                 }
 
 
@@ -1417,6 +1424,13 @@ namespace Palladium.ViewModels.ControlPanel
             IsPrintMerchantCopy = false;
             FEFTTransaction = ServerUrl = FEFTMerchantId = String.Empty;
             IsFEFTIntegration = IsFEFTPrintMerchantCopy = IsFEFTMobileNumberRequired = false;
+            TenderType.FEFTTransaction = 0;
+            PEDIdList = string.Empty;
+            IsMGAIntegration = false;
+            MGAServerUrl = MGAUsername = MGAPassword = string.Empty;
+            IsCash = false;
+            IsOpenCashDrawer = false;
+            IsSalesInvoice = IsLayBy = IsPOS = false;
             GetFortifiedEFTTransactionType();
             SelectedEFTIntegrationType = EnumHelper.GetDescriptionAttribute(EFTIntegrationEnum.Innervation);
         }
