@@ -481,9 +481,16 @@ namespace Palladium.ViewModels.ControlPanel
         {
             // The user's late-fee answer is collected before the write starts. The form closes and
             // the list reloads only after the write completes.
-            await _termdb.AddTerm(TermEntity, await GetARReciptsOnSalesOrder());
-            CloseAddForm();
-            GetTerms();
+            try
+            {
+                await _termdb.AddTerm(TermEntity, await GetARReciptsOnSalesOrder());
+                CloseAddForm();
+                GetTerms();
+            }
+            catch (Exception error)
+            {
+                Palladium.CustomControls.ErrorDialog.ShowDialog(error, false);
+            }
         }
 
         /// <summary>
@@ -493,9 +500,16 @@ namespace Palladium.ViewModels.ControlPanel
         {
             // Follows the same order as SaveTerm: the question, then the update, then close and
             // reload.
-            await _termdb.EditTerm(TermEntity, await GetARReciptsOnSalesOrder());
-            CloseAddForm();
-            GetTerms();
+            try
+            {
+                await _termdb.EditTerm(TermEntity, await GetARReciptsOnSalesOrder());
+                CloseAddForm();
+                GetTerms();
+            }
+            catch (Exception error)
+            {
+                Palladium.CustomControls.ErrorDialog.ShowDialog(error, false);
+            }
         }
         /// <summary>
         /// Delete Term detail in DB.
@@ -590,6 +604,7 @@ namespace Palladium.ViewModels.ControlPanel
                     NetDue = SelectedTermEntities[0].NetDue;
                     NetCalcBy = SelectedTermEntities[0].NetCalcBy;
                     SettleDisc = SelectedTermEntities[0].SettleDisc;
+                    TermType = SelectedTermEntities[0].TermType;
                     SettleDays = SelectedTermEntities[0].SettleDays;
                     SettleCalcBy = SelectedTermEntities[0].SettleCalcBy;
                     StatCalculated = SelectedTermEntities[0].StatCalculated;
@@ -597,7 +612,6 @@ namespace Palladium.ViewModels.ControlPanel
                     // TermType resets AllowedIn and ISMonths. For that reason AllowedIn, the
                     // default flags and ISMonths are reloaded after it, in this order. AllowedIn
                     // comes before the flags because it can clear one of them.
-                    TermType = SelectedTermEntities[0].TermType;
                     AllowedIn = SelectedTermEntities[0].AllowedIn;
                     DefCustomers = SelectedTermEntities[0].DefCustomers;
                     DefVendors = SelectedTermEntities[0].DefVendors;
