@@ -49,6 +49,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private UserDB _userdb;
         private CommonAccessDB _commonAccessDB;
+        private bool _isCopyUser = false;
 
         #endregion
         public bool BPToolsMode = false;
@@ -830,8 +831,15 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void GetCompanyOptionSettings()
         {
-            var modules = await new Palladium.DataAccess.Repository.ControlPanel.CompanyOptionsDB().GetCompanyMobiSales();
-            CompanyOptionsFields = new ObservableCollection<CoOptEntity>(modules);
+            try
+            {
+                var modules = await new Palladium.DataAccess.Repository.ControlPanel.CompanyOptionsDB().GetCompanyMobiSales();
+                CompanyOptionsFields = new ObservableCollection<CoOptEntity>(modules);
+            }
+            catch (Exception error)
+            {
+                ErrorDialog.ShowDialog(error, false);
+            }
         }
         #region Load Data
 
@@ -1214,7 +1222,7 @@ namespace Palladium.ViewModels.ControlPanel
                         for (int i = 0; i <= 12; i++)
                         {
                             if (StatasticsDisplayEntities[i].AllUserCount > 0)
-                                StatasticsDisplayEntities[i].Percent = (StatasticsDisplayEntities[i].UserCount / StatasticsDisplayEntities[i].AllUserCount).ToString() + "%";
+                                StatasticsDisplayEntities[i].Percent = (Convert.ToDecimal(StatasticsDisplayEntities[i].UserCount) * 100.0M / Convert.ToDecimal(StatasticsDisplayEntities[i].AllUserCount)).ToString("0.00") + "%";
                         }
                     }
                 }
@@ -1347,7 +1355,7 @@ namespace Palladium.ViewModels.ControlPanel
                             SegmentAccountEntities.Remove(source);
                         }
                     }
-                    if (IsEdit)
+                    if (IsEdit || _isCopyUser)
                     {
                         var segmentAccountEntitiesGLNumbers = new ObservableCollection<string>(await _userdb.GetSecuredAccountsGLNumber(SelectedUserEntity.UserName));
                         if (segmentAccountEntitiesGLNumbers.Count > 0)
@@ -2097,6 +2105,7 @@ namespace Palladium.ViewModels.ControlPanel
             {
                 SearchText = string.Empty;
                 IsEdit = false;
+                _isCopyUser = true;
                 IsUserNameEnabled = true;
                 UserEntity = new UserEntity();
                 UserEntity.SelectedSegmentIndex = 0;
@@ -2149,6 +2158,7 @@ namespace Palladium.ViewModels.ControlPanel
             SearchText = string.Empty;
             DBHistEntities.Clear();
             IsEdit = isEditForm;
+            _isCopyUser = false;
             IsMustChangedEnabled = true;
             IsAccountLockedEnabled = true;
             IsAdminEnabled = true;
