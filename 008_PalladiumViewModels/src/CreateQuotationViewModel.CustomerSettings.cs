@@ -488,7 +488,15 @@ namespace Palladium.ViewModels
                 return;
             }
 
-            _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            try
+            {
+                _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+                return;
+            }
 
             // The rate is accepted only when the result is not null and not empty; otherwise it
             // falls back to 1.
