@@ -233,7 +233,10 @@ namespace Palladium.ViewModels
                         // 10.25 × 3 = 30.75 at 10% gives 3.075. Math.Round on a decimal rounds a
                         // midpoint to the even digit by default, so this becomes 3.08 and is
                         // stored as -3.08.
-                        discount = (Math.Round((((amount) * ProcessDocDTEntities.ElementAt(i).DiscountPercentage) / 100), 2)) * -1;
+                        else
+                        {
+                            discount = (Math.Round((((amount) * ProcessDocDTEntities.ElementAt(i).DiscountPercentage) / 100), 2)) * -1;
+                        }
                         ProcessDocDTCalcEntities.ElementAt(i).Discount = discount;
                         // The net is rebuilt from the unrounded price × qty plus the signed
                         // discount, then rounded once. In the example, 30.75 + (-3.08) = 27.67,
