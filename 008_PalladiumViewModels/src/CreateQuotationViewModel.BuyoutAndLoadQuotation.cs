@@ -481,7 +481,7 @@ namespace Palladium.ViewModels
                             }
                             else
                             {
-                                DiscountVAT = item.LineTaxAmt;
+                                DiscountVAT = item.LineTaxAmtF;
                             }
                         }
                         else if (item.IsDelCost)
@@ -601,7 +601,7 @@ namespace Palladium.ViewModels
                                 salesEntity.PreviousSalesperson = item.SalesName;
                             }
 
-                            salesEntity.TaxObject = taxLine;
+                            salesEntity.TaxObject = salesEntity.TaxObject ?? taxLine;
 
                             // A buyout line uses its own stored buyout cost. Other lines use the
                             // GP cost, or an auto-build cost chosen by the GP settings.
