@@ -525,6 +525,7 @@ namespace Palladium.ViewModels
                     SetAllFieldsEnableStat(true);
                     IsEnabledRecordButton = true;
                     _isDontCalcTotals = false;
+                    _isDontGetDataFromJobTemplate = false;
                 }
             }
             catch (Exception ex)
