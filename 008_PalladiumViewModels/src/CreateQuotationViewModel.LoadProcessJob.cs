@@ -330,7 +330,8 @@ namespace Palladium.ViewModels
                                             line.SalesPerson = item.SalesName;
                                             line.PreviousSalesperson = item.SalesName;
                                         }
-                                        line.TaxObject = taxObj;
+                                        if (line.TaxObject == null)
+                                            line.TaxObject = taxObj;
 
                                         // Misc items cost at buyout cost and service items at
                                         // standard cost; all other items use the GP calculation or
