@@ -78,8 +78,9 @@ namespace Palladium.ViewModels
                     return;
                 ProcessInvoice();
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                ErrorDialog.ShowDialog(ex);
             }
             finally
             {
@@ -226,6 +227,7 @@ namespace Palladium.ViewModels
                 // VAT rather than recalculated figures.
                 ProcessDocDTEntities.ElementAt(currentRowHandle).Price = ProcessDocDTEntities.ElementAt(currentRowHandle).Amount = Discount;
                 ProcessDocDTEntities.ElementAt(currentRowHandle).Tax = DiscountVAT;
+                SalesEntity discountLine = ProcessDocDTEntities.ElementAt(currentRowHandle);
                 // Drops rows without a part number, such as the blank row added after the discount
                 // line.
                 for (int i = 0; i < ProcessDocDTEntities.Count; i++)
@@ -238,7 +240,7 @@ namespace Palladium.ViewModels
                     }
                 }
                 _isDiscountLine = false;
-                ProcessDocDTEntities.ElementAt(currentRowHandle).IsVisible = false;
+                discountLine.IsVisible = false;
                 if (EventHideSalesGridRow != null)
                 {
                     EventHideSalesGridRow();
