@@ -227,9 +227,9 @@ namespace Palladium.ViewModels
                             var isAuthorized = false;
 
                             // Only administrators and users with the credit block right may
-                            // authorise. Unlike the credit limit check, locked-out users are not
+                            // authorise. As in the credit limit check, locked-out users are
                             // filtered out here.
-                            foreach (var user in userList.Where(u => u.IsAdmin || u.WSCreditBlockIJB))
+                            foreach (var user in userList.Where(u => (u.IsAdmin || u.WSCreditBlockIJB) && !u.IsLockedOut))
                             {
                                 _authorizationViewModel.UserList.Add(user);
                                 // When the current user can authorise, they are preselected and
