@@ -76,8 +76,8 @@ namespace Palladium.ViewModels
 
 	                    if (EventOpenPaymentPlanForm != null)
 	                    {
-	                        // This table of the current lines is filled but never passed to the
-	                        // plan view model, which receives a new empty table.
+	                        // This table of the current lines is filled and passed to the plan
+	                        // view model.
 	                        var dTentity = new DataTable();
 	                        dTentity.Columns.Add("Code", typeof(string));
 	                        dTentity.Columns.Add("Description", typeof(string));
@@ -107,7 +107,7 @@ namespace Palladium.ViewModels
 	                        }
 
 	                        _paymentPlanViewModel = new PaymentPlanViewModel();
-	                        _paymentPlanViewModel.LoadTheForm(new DataTable(), _paymentPlanDepositViewModel, Total, false,
+	                        _paymentPlanViewModel.LoadTheForm(dTentity, _paymentPlanDepositViewModel, Total, false,
 	                            "", decimal.Zero);
 	                        _paymentPlanViewModel.SetTermParameters(_termSingleEntity.ISMonths,
 	                            _termSingleEntity.StatCalculated);
