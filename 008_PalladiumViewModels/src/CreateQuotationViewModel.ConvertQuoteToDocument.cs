@@ -609,10 +609,9 @@ namespace Palladium.ViewModels
 
 
                         ProcessDocDTEntities.Add(sales);
-                        // This indexes by i, but i also counts skipped delivery-cost and
-                        // discount-tax rows. After such a row, i no longer matches this line's
-                        // grid position.
-                        ProcessDocDTEntities[i].MarginPercentage = GetLineMarginPercentage(i);
+                        // This indexes by rowCount - 1, the line's grid position, since skipped
+                        // delivery-cost and discount-tax rows are not counted.
+                        ProcessDocDTEntities[rowCount - 1].MarginPercentage = GetLineMarginPercentage(rowCount - 1);
 
 
 
@@ -627,16 +626,16 @@ namespace Palladium.ViewModels
                                  .Where(a => a.LineNo == processDocDTList[i].LineNo).FirstOrDefault();
                             if (iret != null)
                             {
-                                ProcessDocDTEntities[i].QtyFromReqvisition = iret.PostedQty;
-                                ProcessDocDTEntities[i].UsedQty = iret.PostedQty;
-                                ProcessDocDTEntities[i].OldQty = iret.PostedQty;
-                                ProcessDocDTEntities[i].InvoicedQty = iret.PostedQty;
+                                ProcessDocDTEntities[rowCount - 1].QtyFromReqvisition = iret.PostedQty;
+                                ProcessDocDTEntities[rowCount - 1].UsedQty = iret.PostedQty;
+                                ProcessDocDTEntities[rowCount - 1].OldQty = iret.PostedQty;
+                                ProcessDocDTEntities[rowCount - 1].InvoicedQty = iret.PostedQty;
 
                                 if (iret.PostedQty == 0 && processDocDTList[i].JobQty != 0)
                                 {
-                                    ProcessDocDTEntities[i].QtyFromReqvisition = 0;
-                                    ProcessDocDTEntities[i].UsedQty = iret.PostedQty;
-                                    ProcessDocDTEntities[i].InvoicedQty = Math.Round(processDocDTList[i].JobQty, _decPlaces);
+                                    ProcessDocDTEntities[rowCount - 1].QtyFromReqvisition = 0;
+                                    ProcessDocDTEntities[rowCount - 1].UsedQty = iret.PostedQty;
+                                    ProcessDocDTEntities[rowCount - 1].InvoicedQty = Math.Round(processDocDTList[i].JobQty, _decPlaces);
                                 }
                             }
                         }
@@ -794,6 +793,7 @@ namespace Palladium.ViewModels
             try
             {
                 _isDontCalcTotals = false;
+                _isDontGetDataFromJobTemplate = false;
                 IsPosted = false;
 
                 DocNumber = GetNextDocNumber(0);
