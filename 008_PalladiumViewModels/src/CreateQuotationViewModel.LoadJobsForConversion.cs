@@ -253,11 +253,11 @@ namespace Palladium.ViewModels
                         for (int i = 0; i < processDocDTList.Count; i++)
                         {
                             // A discount-tax line does not become a grid row. It only sets
-                            // DiscountVAT. On a foreign document, the line's foreign discount
+                            // DiscountVAT. On a foreign document, the line's foreign tax
                             // amount is used.
                             if (processDocDTList[i].IsDiscountTax)
                             {
-                                DiscountVAT = isForeign ? processDocDTList[i].LineDiscAmtF : processDocDTList[i].LineTaxAmt;
+                                DiscountVAT = isForeign ? processDocDTList[i].LineTaxAmtF : processDocDTList[i].LineTaxAmt;
                             }
                             else if (processDocDTList[i].IsDelCost)
                             {
@@ -515,8 +515,8 @@ namespace Palladium.ViewModels
                                     catch (Exception ex) { }
                                     // When stock is short, the setting decides what happens. With
                                     // a warning, "Yes" keeps the line and writes the available
-                                    // quantity (or 1 when none is available) to the source row,
-                                    // not to the grid row being built. "No" drops the line. With a
+                                    // quantity (or 1 when none is available) to the grid row
+                                    // being built. "No" drops the line. With a
                                     // plain message, the line is always dropped. A dropped line is
                                     // never added to the grid.
                                     if (decStockAvail - job.StockQty < 0)
@@ -526,9 +526,9 @@ namespace Palladium.ViewModels
                                             if (System.Windows.Forms.MessageBox.Show("There is No Stock Available for Item (" + processDocDTList.ElementAt(i).PartNumber + ")." + Environment.NewLine + "Available Stock: " + decStockAvail.ToString() + Environment.NewLine + Environment.NewLine + PL_MessageDisplay, System.Windows.Forms.Application.ProductName, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) == System.Windows.Forms.DialogResult.Yes)
                                             {
                                                 if (decStockAvail <= 0)
-                                                    processDocDTList.ElementAt(i).StockQty = 1;
+                                                    job.StockQty = 1;
                                                 else
-                                                    processDocDTList.ElementAt(i).StockQty = decStockAvail;
+                                                    job.StockQty = decStockAvail;
                                             }
                                             else
                                                 continue;
@@ -633,13 +633,13 @@ namespace Palladium.ViewModels
                                 }
                             }
                         }
-                        // Serial data is queried by grid position plus one. This assumes each grid
-                        // row's position matches its line number on the source document.
+                        // Serial data is queried by each grid row's line number on the source
+                        // document.
                         for (int i = 0; i < ProcessDocDTEntities.Count; i++)
                         {
                             if (ProcessDocDTEntities[i].IsInventorySerial)
                             {
-                                ObservableCollection<OrderDocDTSerialEntity> OrderDocDataEntity = new ObservableCollection<OrderDocDTSerialEntity>(await _createQuotationDB.GetWSWIPCompSerialDataForLoadDocConversion(DocNumber, i + 1));
+                                ObservableCollection<OrderDocDTSerialEntity> OrderDocDataEntity = new ObservableCollection<OrderDocDTSerialEntity>(await _createQuotationDB.GetWSWIPCompSerialDataForLoadDocConversion(DocNumber, ProcessDocDTEntities[i].LineNumber));
                                 _serialNumbers = new List<SerialNumberEntity>();
                                 for (int d = 0; d < OrderDocDataEntity.Count; d++)
                                 {
