@@ -107,6 +107,7 @@ namespace Palladium.ViewModels
 						case WSTransactionType.SalesOrderProcess:
 
 							decimal decStockAvail = 0;
+							decimal decJobQty = Math.Round(item.Qty, _decPlaces);
 							// If the stock lookup fails, availability stays 0 and the item is
 							// treated as out of stock.
 							try
@@ -132,11 +133,11 @@ namespace Palladium.ViewModels
 									{
 										if (decStockAvail <= 0)
 										{
-											sales.Qty = 1;
+											decJobQty = 1;
 										}
 										else
 										{
-											sales.Qty = decStockAvail;
+											decJobQty = decStockAvail;
 										}
 									}
 								}
@@ -150,7 +151,7 @@ namespace Palladium.ViewModels
 							}
 
 							sales.Qty = 0;
-							sales.JobQty = Math.Round(item.Qty, _decPlaces);
+							sales.JobQty = decJobQty;
 							sales.InvoicedQty = 0;
 
 							break;
