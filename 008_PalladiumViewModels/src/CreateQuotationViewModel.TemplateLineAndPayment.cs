@@ -152,10 +152,9 @@ namespace Palladium.ViewModels
 
                     if (_isSPLineLevel && SelectedSalesPerson == null)
                     {
-                        // Copies the salesperson from the row above only when row is 2 or more,
-                        // since row - 1 > 0 excludes row 1. Rows 0 and 1 take SelectedSalesPerson,
-                        // which is null on this path.
-                        if (ProcessDocDTEntities.Count > 0 && row - 1 > 0)
+                        // Copies the salesperson from the row above whenever there is one. Row 0
+                        // takes SelectedSalesPerson, which is null on this path.
+                        if (ProcessDocDTEntities.Count > 0 && row > 0)
                         {
                             ProcessDocDTEntities.ElementAt(row).SalesPerson = ProcessDocDTEntities.ElementAt(row - 1).SalesPerson;
                             ProcessDocDTEntities.ElementAt(row).PreviousSalesperson = ProcessDocDTEntities.ElementAt(row - 1).SalesPerson;
@@ -323,11 +322,10 @@ namespace Palladium.ViewModels
 
                     var accountSecurity = new AccountSecurity();
                     LinkedAccount linkedAccountBal = new LinkedAccount(mSysVariables.dteSessionDate);
-                    // The access check is made against AccountNumber, which was just set to the
-                    // placeholder, not against the payment's ledger number. Access grants the
-                    // payment's account; refusal falls back to the placeholder with no
+                    // The access check is made against the payment's ledger number. Access grants
+                    // the payment's account; refusal falls back to the placeholder with no
                     // description.
-                    if (await accountSecurity.GLAccountAccess(AccountNumber, CommonProperties.PL_oCurrentUser.UserName))
+                    if (await accountSecurity.GLAccountAccess(accountNumber, CommonProperties.PL_oCurrentUser.UserName))
                     {
                         AccountNumber = accountNumber;
                         AccountDescription = accountDesc;
@@ -345,7 +343,7 @@ namespace Palladium.ViewModels
                     CurrencyEntity currencyEntity = await new SplitPaymentsDB().GetAccountCurrency(accountNumber);
                     // When the payment has no ledger number, the currency code stays empty. An
                     // empty code differs from the home currency, so it is then treated as foreign.
-                    if (!string.IsNullOrEmpty(payment.GLNumber))
+                    if (!string.IsNullOrEmpty(payment?.GLNumber))
                     {
                         currencyCode = currencyEntity != null ? currencyEntity.CurrencyCode : SystemVariables.PL_HomeCurrencyCode;
                     }
@@ -354,8 +352,8 @@ namespace Palladium.ViewModels
                     SelectedPaymentCurrency = currencyCode;
                     if (isForeign)
                     {
-                        // Blocks on the async call through .Result instead of awaiting it.
-                        SelectedPaymentExchangeValue = GetExchangeRate(currencyCode).Result;
+                        // Awaits the exchange rate lookup for the payment's currency.
+                        SelectedPaymentExchangeValue = await GetExchangeRate(currencyCode);
                     }
                     else
                     {
