@@ -74,7 +74,7 @@ namespace Palladium.ViewModels
                     {
                         formLocation = formsSets.INDefaultWSIN;
                     }
-                    PreviewCommonData(formLocation, false);
+                    await PreviewCommonData(formLocation, false);
 
                     // The viewer sets IsPrinted and IsEmailed when the user prints or mails from
                     // it. Flag updates that fail are swallowed so the preview itself does not
@@ -121,7 +121,7 @@ namespace Palladium.ViewModels
                     {
                         formLocation = formsSets.INDefaultWSPJ;
                     }
-                    PreviewCommonData(formLocation, true);
+                    await PreviewCommonData(formLocation, true);
 
                     if (activeReportViewerViewModel != null)
                     {
@@ -166,7 +166,7 @@ namespace Palladium.ViewModels
                     {
                         formLocation = formsSets.INDefaultWSPJ;
                     }
-                    PreviewCommonData(formLocation, true);
+                    await PreviewCommonData(formLocation, true);
 
                     if (activeReportViewerViewModel != null)
                     {
@@ -200,7 +200,7 @@ namespace Palladium.ViewModels
         /// <summary>
         /// Common method of PreviewData().
         /// </summary>
-        private async void PreviewCommonData(string formLocation, bool isProcessJob)
+        private async System.Threading.Tasks.Task PreviewCommonData(string formLocation, bool isProcessJob)
         {
             try
             {
