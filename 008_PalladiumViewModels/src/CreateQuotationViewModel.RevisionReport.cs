@@ -134,8 +134,8 @@ namespace Palladium.ViewModels
                         foreach (var row in UniqueIDs)
                         {
                             iteratingrevision = 1;
-                            revmax = Convert.ToInt32(dsOrigInv.tblInvDocDT.AsEnumerable().Where(x => x.uidTransactionFieldID == row).Max(x => x.RevisionNumber));
-                            // A uid is compared revision by revision only when its highest
+                            revmax = dsOrigInv.tblInvDocDT.AsEnumerable().Max(x => Convert.ToInt32(x.RevisionNumber));
+                            // A uid is compared revision by revision only when the document's highest
                             // revision is above 1; each pass pairs revision n with revision n + 1,
                             // stopping before the highest.
                             while (revmax > revoldid && iteratingrevision < revmax)
@@ -174,9 +174,9 @@ namespace Palladium.ViewModels
                         }
                         for (int i = 0; i < uids.Count; i++)
                         {
-                            // Row 0 of this copy is the first row of the uid in table order, not
-                            // the row of the revision where it was dropped.
-                            DataTable dt1 = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == uids[i]).CopyToDataTable();
+                            // Row 0 of this copy is the uid's first row in the revision where it
+                            // was dropped.
+                            DataTable dt1 = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == uids[i] && a.RevisionNumber == Revid[i]).CopyToDataTable();
                             var lineno = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == uids[i]).Max(a => a.LineNo).ToString();
                             // The added row takes the next line number after the highest one used
                             // by that uid, so it sorts after that uid's existing lines.
