@@ -569,8 +569,10 @@ namespace Palladium.ViewModels
                                 EventHideSalesGridRow();
                         }
                     }
-                    catch (Exception)
-                    { }
+                    catch (Exception ex)
+                    {
+                        ErrorDialog.ShowDialog(ex, false);
+                    }
                 }
                 // _isDiscountLine stays true only while the delivery lines are being inserted.
                 _isDiscountLine = false;
