@@ -257,10 +257,10 @@ namespace Palladium.ViewModels
 
         /// <summary>
         /// Each line needs an HS code for its part. The first part without one throws, and the
-        /// entity is left with no Lines. The method is async void, so that exception does not reach
-        /// the caller. RetrieveCustomerSetting and ProcessDocDTEntities must not be null.
+        /// entity is left with no Lines. The method runs to completion before it returns, so that
+        /// exception reaches the caller. RetrieveCustomerSetting and ProcessDocDTEntities must not be null.
         /// </summary>
-        public async void FillDataInKenyaCountryTransactionHelperEntity()
+        public void FillDataInKenyaCountryTransactionHelperEntity()
         {
             KenyaCountryTransactionHelperEntity = new KenyaCountryTransactionHelperEntity();
             KenyaCountryTransactionHelperEntity.CustomerDescription = this.RetrieveCustomerSetting.CustomerDesc;
@@ -297,7 +297,7 @@ namespace Palladium.ViewModels
                 kenyaLinesEntity.TaxRate = taxObj.ReturnTotalRate();
                 kenyaLinesEntity.IsInclusive = taxObj.ReturnTaxIncluded();
                 kenyaLinesEntity.Unit = line.Unit;
-                var c = await commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber);
+                var c = Task.Run(() => commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber)).GetAwaiter().GetResult();
                 if (c != null)
                 {
                     kenyaLinesEntity.HSCode = c.HSCode;
