@@ -207,9 +207,9 @@ namespace Palladium.ViewModels
                 }
                 this._isAutoCompleteServiceableItemType = true;
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                CustomControls.ErrorDialog.ShowDialog(ex);
             }
         }
         #endregion
@@ -230,9 +230,9 @@ namespace Palladium.ViewModels
                 this.JobTemplateCodeList = new ObservableCollection<JobTemplateEntity>(jobTeplates);
                 this._isAutoCompleteServiceableItemType = true;
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                CustomControls.ErrorDialog.ShowDialog(ex);
             }
         }
         #endregion
