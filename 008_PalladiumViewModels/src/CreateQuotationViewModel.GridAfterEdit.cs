@@ -1421,7 +1421,7 @@ namespace Palladium.ViewModels
 
                         //If Min Margin Perc needs to be used and the Current value of Margin Perc is less than the minimum required then throw an error message and revert the value back
 
-                        if (isUseMarginPerc && !isBypassMarginAuth && ProcessDocDTEntities.ElementAt(row).MarginPercentage < minMargin && ProcessDocDTEntities.ElementAt(row).IsMarginOverride && invAlertOnMinMarginPerc == default(InvAlertOnMinMarginPercEnum))
+                        if (isUseMarginPerc && !isBypassMarginAuth && ProcessDocDTEntities.ElementAt(row).MarginPercentage < minMargin && !ProcessDocDTEntities.ElementAt(row).IsMarginOverride && invAlertOnMinMarginPerc == default(InvAlertOnMinMarginPercEnum))
                         {
                             // If the user answers Yes, the price is zeroed and the price branch
                             // runs again, with the failure flag set so that it does not prompt
@@ -1513,11 +1513,24 @@ namespace Palladium.ViewModels
 
                     decimal _qty;
 
-                    // Stock and buyout lines divide by InvoicedQty, whatever the document type.
+                    // Stock and buyout lines divide by the quantity column of the document type.
                     // Other types divide by StockQty.
                     if (ProcessDocDTEntities.ElementAt(row).Type == (int)mEntEnums.PL_PosTypeEnum.STOCK || ProcessDocDTEntities.ElementAt(row).Type == (int)mEntEnums.PL_PosTypeEnum.BUYOUT)
                     {
-                        _qty = ProcessDocDTEntities.ElementAt(row).InvoicedQty; //get InvoiceQty
+                        switch (_transactionType)
+                        {
+                            case WSTransactionType.SalesOrder:
+                                _qty = ProcessDocDTEntities.ElementAt(row).JobQty;
+                                break;
+
+                            case WSTransactionType.SalesInvoice:
+                                _qty = ProcessDocDTEntities.ElementAt(row).InvoicedQty; //get InvoiceQty
+                                break;
+
+                            default:
+                                _qty = ProcessDocDTEntities.ElementAt(row).Qty;
+                                break;
+                        }
                     }
                     else
                     {
