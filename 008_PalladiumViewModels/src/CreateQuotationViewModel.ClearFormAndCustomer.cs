@@ -87,13 +87,13 @@ namespace Palladium.ViewModels
                     ProcessDocDTEntities.ElementAt(row).OrigDiscountPercent = Convert.ToDecimal(discountPer);
 
                     // The discount is stored as a negative amount and rounded to two places on its
-                    // own. Example: price 12.50, quantity 3 and 15 percent give a subtotal of
-                    // 37.50 and a discount of -5.63.
+                    // own, a half cent going to the even cent. Example: price 12.50, quantity 3 and
+                    // 15 percent give a subtotal of 37.50 and a discount of -5.62.
                     ProcessDocDTEntities.ElementAt(row).Discount = Math.Round(subTot * ProcessDocDTEntities.ElementAt(row).DiscountPercentage / 100, 2) * -1;
                 }
 
                 // The amount uses the unrounded price times quantity plus the already rounded
-                // discount, then rounds once more. Example: 37.50 + (-5.63) gives 31.87.
+                // discount, then rounds once more. Example: 37.50 + (-5.62) gives 31.88.
                 ProcessDocDTEntities.ElementAt(row).Amount = Math.Round((price * quantity) + ProcessDocDTEntities.ElementAt(row).Discount, 2);
             }
             catch (Exception e)
