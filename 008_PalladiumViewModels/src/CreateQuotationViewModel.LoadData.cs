@@ -505,7 +505,7 @@ namespace Palladium.ViewModels
                                     returnEntity.PreviousSalesperson = item.SalesName;
                                 }
 
-                                returnEntity.TaxObject = taxObject;
+                                returnEntity.TaxObject = returnEntity.TaxObject ?? taxObject;
 
                                 //GetSalesPersonDetails from quote.
                                 if (_defaultOptions.ARSalesPersonLevel && !string.IsNullOrEmpty(item.SalesName))
