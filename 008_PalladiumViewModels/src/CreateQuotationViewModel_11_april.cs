@@ -503,7 +503,8 @@ namespace Palladium.ViewModels
                 PageReport pageReport = new PageReport(new FileInfo(formLocation));
 
                 //create a PageDocument based on your PageReport
-                report = new GrapeCity.ActiveReports.Document.PageDocument(pageReport);
+                var report = new GrapeCity.ActiveReports.Document.PageDocument(pageReport);
+                this.report = report;
 
                 //connection string
 
