@@ -513,7 +513,7 @@ namespace Palladium.ViewModels
             string src = imageURL.Trim();
             try
             {
-                if (!src.ToLower().StartsWith("http://"))
+                if (!src.ToLower().StartsWith("http://") && !src.ToLower().StartsWith("https://"))
                 {
                     src = "http://" + src;
                 }
