@@ -206,8 +206,7 @@ namespace Palladium.ViewModels
                 RaisePropertyChanged(() => SearchText);
                 // Each assignment starts a new background STA thread that reruns the search, so
                 // typing several characters quickly can leave several list loads running at once.
-                // The lock in GetCustomerList only serializes the database reads, not the order in
-                // which the results land.
+                // GetCustomerList applies only the results of the most recently started load.
                 Thread t = new Thread(() => CustomerSearchClick());
                 t.SetApartmentState(ApartmentState.STA);
                 t.Start();
@@ -680,6 +679,7 @@ namespace Palladium.ViewModels
         {
             try
             {
+                int loadVersion = Interlocked.Increment(ref _customerLoadVersion);
                 getCustomerPickerFormDataSetEntity = new GetCustomerPickerFormDataSetEntity();
                 getCustomerPickerFormDataSetEntity.IsActive = IsActive;
                 getCustomerPickerFormDataSetEntity.IsInvoice = IsInvoice;
@@ -714,15 +714,21 @@ namespace Palladium.ViewModels
                 // entity. Both block on Result while holding the lock.
                 lock (objLockCustomer)
                 {
-                    CustomerPickerData = new ObservableCollection<CustomerPickEntity>(_customerdb.GetCustomerList(getCustomerPickerFormDataSetEntity).Result);
+                    var customerList = _customerdb.GetCustomerList(getCustomerPickerFormDataSetEntity).Result;
                     int customerCount = _customerdb.GetCustomersDataCount(getCustomerPickerFormDataSetEntity).Result;
-                    // The page count is the total count divided by CustomerPageSize and rounded
-                    // up, while the query above pages by VendorPageSize. For example, 45 customers
+                    if (loadVersion != Volatile.Read(ref _customerLoadVersion))
+                        return;
+                    CustomerPickerData = new ObservableCollection<CustomerPickEntity>(customerList);
+                    // The page count is the total count divided by VendorPageSize, the size the
+                    // query above pages by, rounded up. For example, 45 customers
                     // at a size of 20 gives 3 pages. _customerPickerData cannot be null here,
                     // because it was just assigned a new collection. Convert.ToInt16 throws once
                     // the page count exceeds 32767.
-                    maxPageCount = _customerPickerData == null ? 1 : Convert.ToInt16(Math.Ceiling((decimal)customerCount / (decimal)SystemVariables.CustomerPageSize));
+                    maxPageCount = _customerPickerData == null ? 1 : Convert.ToInt16(Math.Ceiling((decimal)customerCount / (decimal)SystemVariables.VendorPageSize));
                 }
+
+                if (loadVersion != Volatile.Read(ref _customerLoadVersion))
+                    return;
 
                 // Zero customers still gives one page, so MaxPage is never below 1.
                 MaxPage = maxPageCount <= 0 ? 1 : maxPageCount;
@@ -1183,6 +1189,7 @@ namespace Palladium.ViewModels
         public string SelectedCurrency = string.Empty;
         public string SearchString = string.Empty;
         private readonly object objLockCustomer = new object();
+        private int _customerLoadVersion;
 
 
     }
