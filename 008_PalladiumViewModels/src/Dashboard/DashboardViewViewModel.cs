@@ -573,7 +573,7 @@ namespace Palladium.ViewModels.Dashboard
                         }
                 }
                 // Load Current Dashboard View
-                if (!string.IsNullOrWhiteSpace(_currentDashboardName) && !string.IsNullOrWhiteSpace(StandardViewList.Where(x => x.ViewName == _currentDashboardName).LastOrDefault().ViewDefinition))
+                if (!string.IsNullOrWhiteSpace(_currentDashboardName) && !string.IsNullOrWhiteSpace(StandardViewList.Where(x => x.ViewName == _currentDashboardName).LastOrDefault()?.ViewDefinition))
                 {
                     dashboardDoc.LoadXml(StandardViewList.Where(x => x.ViewName == dashboardName).LastOrDefault().ViewDefinition);
                     dashboardDoc.Save(dashboardStream);
