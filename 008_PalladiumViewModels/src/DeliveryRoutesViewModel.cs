@@ -674,13 +674,8 @@ namespace Palladium.ViewModels
                 _isServiceTypeChanged = value;
                 RaisePropertyChanged(() => IsServiceTypeChanged);
 
+                // GetServiceTypeList clears a selected type that is missing once the reload finishes.
                 GetServiceTypeList();
-                // GetServiceTypeList is async void and is not awaited, so this check may run
-                // against the list as it was before the reload finished.
-                if (!ServiceTypeList.Contains(SelectedServiceType))
-                {
-                    SelectedServiceType = null;
-                }
             }
         }
         public bool IsCancel
@@ -812,6 +807,11 @@ namespace Palladium.ViewModels
                 foreach (ServiceTypesEntity serviceType in ServiceTypeEntites)
                 {
                     ServiceTypeList.Add(serviceType.ServiceTypeCode);
+                }
+
+                if (!ServiceTypeList.Contains(SelectedServiceType))
+                {
+                    SelectedServiceType = null;
                 }
             }
             catch (Exception ex)
@@ -1148,7 +1148,7 @@ namespace Palladium.ViewModels
             drfEntity1.DateModified = new FileInfo(openFileLocations).LastWriteTime;
             // The type is the extension without its dot, in upper case, for example "report.pdf"
             // gives "PDF".
-            drfEntity1.Type = Path.GetExtension(openFileLocations).Substring(1).ToUpper();
+            drfEntity1.Type = Path.GetExtension(openFileLocations).TrimStart('.').ToUpper();
             // Size is the length of the file on disk, not of the stored bytes, which may be
             // encrypted.
             drfEntity1.Size = new FileInfo(openFileLocations).Length;
@@ -1238,7 +1238,7 @@ namespace Palladium.ViewModels
         }
 
         /// <summary>
-        /// Writes one file's bytes to disk, decrypting them first with the trimmed password when
+        /// Writes one file's bytes to disk, decrypting them first with the password when
         /// the password box is shown; an existing file at the path is overwritten.
         /// </summary>
         private void ExtractFiles(string originalFileName, string newFileLocation, byte[] imageFile, bool withEject = false)
@@ -1246,12 +1246,11 @@ namespace Palladium.ViewModels
             try
             {
                 byte[] _imgFile = imageFile;
-                // The password is trimmed when decrypting but not when encrypting in AddFiles, so
-                // a password with spaces at either end will not give back the original bytes.
+                // The password is used as typed, the same as when encrypting in AddFiles.
                 if (IsVisiblePassword && PasswordValue.Trim() != string.Empty)
                 {
                     EncryptionSHA512 sLibrary = new EncryptionSHA512();
-                    _imgFile = sLibrary.EncryptOrDecrypt(_imgFile, PasswordValue.Trim(), EncryptionSHA512.CryptoAction.ActionDecrypt);
+                    _imgFile = sLibrary.EncryptOrDecrypt(_imgFile, PasswordValue, EncryptionSHA512.CryptoAction.ActionDecrypt);
                 }
 
                 int ArraySize = _imgFile.Length;
