@@ -1276,9 +1276,8 @@ namespace Palladium.ViewModels
             DeliveryVehiclesFEntity vehicleFileEntity = new DeliveryVehiclesFEntity();
             vehicleFileEntity.FileName = file.Name;
             vehicleFileEntity.DateModified = new FileInfo(fileLocation).LastWriteTime;
-            // A file with no extension gives an empty string here, and Substring(1) then throws.
-            // The exception is reported by the caller's catch.
-            vehicleFileEntity.Type = Path.GetExtension(fileLocation).Substring(1).ToUpper();
+            // A file with no extension gives an empty string here, which is kept as an empty type.
+            vehicleFileEntity.Type = Path.GetExtension(fileLocation).TrimStart('.').ToUpper();
             // Size records the length on disk before encryption, not the length of the stored byte
             // array.
             vehicleFileEntity.Size = new FileInfo(fileLocation).Length;
@@ -1332,9 +1331,8 @@ namespace Palladium.ViewModels
 
                             if (isWithEject)
                             {
-                                // Eject removes the whole selection after the first file is
-                                // written. The later iterations still run from the snapshot taken
-                                // above, so every selected file is still extracted.
+                                // Eject removes each file from the list only after that file has
+                                // been written.
                                 ExtractFiles(selectedFile.FileName, newFileLocation, selectedFile.ImgFile, true);
                             }
                             else
@@ -1370,8 +1368,7 @@ namespace Palladium.ViewModels
         }
 
         /// <summary>
-        /// Decrypts with the trimmed password, while AddFiles encrypts with the untrimmed one. A
-        /// password with leading or trailing spaces will not round-trip.
+        /// Decrypts with the password as typed, the same value AddFiles encrypts with.
         /// </summary>
         private void ExtractFiles(string originalFileName, string newFileLocation, byte[] imageFile, bool withEject = false)
         {
@@ -1382,7 +1379,7 @@ namespace Palladium.ViewModels
                 if (IsVisiblePassword && PasswordValue.Trim() != string.Empty)
                 {
                     EncryptionSHA512 encryptionHelper = new EncryptionSHA512();
-                    imageReady = encryptionHelper.EncryptOrDecrypt(imageReady, PasswordValue.Trim(), EncryptionSHA512.CryptoAction.ActionDecrypt);
+                    imageReady = encryptionHelper.EncryptOrDecrypt(imageReady, PasswordValue, EncryptionSHA512.CryptoAction.ActionDecrypt);
                 }
 
                 int imageSize = imageReady.Length;
@@ -1394,7 +1391,7 @@ namespace Palladium.ViewModels
 
                 if (withEject)
                 {
-                    DeleteDeliveryVehicleFiles();
+                    DeliveryVehiclesFEntity.Remove(DeliveryVehiclesFEntity.FirstOrDefault(f => f.FileName == originalFileName));
                 }
             }
             catch (Exception ex)
