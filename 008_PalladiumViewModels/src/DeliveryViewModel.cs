@@ -70,6 +70,7 @@ namespace Palladium.ViewModels
         private bool _isEnabledAutoCreateShipment;
         private bool _isCheckedSalesInvoice;
         private bool _isServiceTypeChanged;
+        private bool _recheckServiceTypeSelection;
         private ObservableCollection<ServiceTypesEntity> _serviceTypeEntites { get; set; }
         private ObservableCollection<string> _courierList { get; set; }
         private DeliveryDriversFEntity _selectedDeliveryDriversFile;
@@ -663,12 +664,9 @@ namespace Palladium.ViewModels
                 _isServiceTypeChanged = value;
                 RaisePropertyChanged(() => IsServiceTypeChanged);
                 // The active service type list is reloaded first. A selected type that is not
-                // among the codes present at this point is then cleared.
+                // among the reloaded codes is then cleared once the reload completes.
+                _recheckServiceTypeSelection = true;
                 GetServiceTypeList();
-                if (!ServiceTypeList.Contains(SelectedServiceType))
-                {
-                    SelectedServiceType = null;
-                }
             }
         }
 
@@ -840,6 +838,15 @@ namespace Palladium.ViewModels
                 foreach (var item in ServiceTypeEntites)
                 {
                     ServiceTypeList.Add(item.ServiceTypeCode);
+                }
+
+                if (_recheckServiceTypeSelection)
+                {
+                    _recheckServiceTypeSelection = false;
+                    if (!ServiceTypeList.Contains(SelectedServiceType))
+                    {
+                        SelectedServiceType = null;
+                    }
                 }
             }
             catch (Exception ex)
@@ -1212,7 +1219,7 @@ namespace Palladium.ViewModels
             driverFiles.DateModified = new FileInfo(fileToCopy).LastWriteTime;
             // The type is the extension without its dot, in upper case. For example, "report.pdf"
             // gives "PDF".
-            driverFiles.Type = (Path.GetExtension(fileToCopy).Substring(1)).ToUpper();
+            driverFiles.Type = (Path.GetExtension(fileToCopy).TrimStart('.')).ToUpper();
             // Size is the original file length in bytes, read from disk, not the length of the
             // stored bytes.
             driverFiles.Size = new FileInfo(fileToCopy).Length;
@@ -1325,7 +1332,7 @@ namespace Palladium.ViewModels
                 if (IsVisiblePassword && PasswordValue.Trim() != string.Empty)
                 {
                     EncryptionSHA512 encryptionSHA512 = new EncryptionSHA512();
-                    imgFile = encryptionSHA512.EncryptOrDecrypt(imgFile, PasswordValue.Trim(), EncryptionSHA512.CryptoAction.ActionDecrypt);
+                    imgFile = encryptionSHA512.EncryptOrDecrypt(imgFile, PasswordValue, EncryptionSHA512.CryptoAction.ActionDecrypt);
                 }
                 int ArraySize = imgFile.Length;
                 // FileMode.Create overwrites an existing file of the same name in the chosen
