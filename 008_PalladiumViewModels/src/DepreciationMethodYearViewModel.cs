@@ -108,10 +108,10 @@ namespace Palladium.ViewModels
                 // Year of 0 is skipped so the division below never divides by zero.
                 if (DepreciationMethodYearData.Count == 0 && Year != 0)
                 {
-                    // Decimal division does not round to a whole share, so 100 / 3 gives 33.333...
-                    // per year and the three rows add up to 99.999..., just short of 100, leaving
-                    // OK disabled until a share is edited.
-                    decimal percentage = 100 / Year;
+                    // Shares are rounded to the 4 decimals the rows are stored with, and the last
+                    // row takes the remainder, so 3 years gives 33.3333, 33.3333 and 33.3334,
+                    // which add up to exactly 100.
+                    decimal percentage = Math.Round(100 / Year, 4);
                     // The loop compares an int with a decimal, so a fractional Year such as 2.5
                     // still gives rows 1 and 2, each holding a 40 share.
                     for (int i = 1; i <= Year; i++)
@@ -119,7 +119,7 @@ namespace Palladium.ViewModels
                         DepreciationMethodYearEntity detailObj = new DepreciationMethodYearEntity();
                         detailObj.Code = Code;
                         detailObj.YearNumber = i;
-                        detailObj.Percentage = percentage;
+                        detailObj.Percentage = (i == Year) ? 100 - percentage * (Year - 1) : percentage;
 
                         DepreciationMethodYearData.Add(detailObj);
                     }
