@@ -437,6 +437,7 @@ namespace Palladium.ViewModels
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
+                SelectedSalesPerson = SalesPersonTag;
             }
         }
 
