@@ -74,8 +74,8 @@ namespace Palladium.ViewModels
         System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
 
         /// <summary>
-        /// Errors during a refresh are swallowed so the periodic reload keeps running; because
-        /// GetDocuments is async void, exceptions after its first await bypass this catch.
+        /// Errors during a refresh are swallowed so the periodic reload keeps running; GetDocuments
+        /// also swallows exceptions raised after its first await.
         /// </summary>
         private void Timer_Tick(object sender, EventArgs e)
         {
@@ -104,6 +104,8 @@ namespace Palladium.ViewModels
 
         private async void loadDocuments()
         {
+            try
+            {
             var docs = await commonAccessDB.GetPaymentDocuments(docNumber);
                 // A new collection replaces the old one on each load, so SelectedDocument can
                 // point to an item that is no longer in the list.
@@ -114,6 +116,11 @@ namespace Palladium.ViewModels
                     // displayed text depends on the item raising its own change notification.
                     doc.AmountFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(doc.Amount,doc.Currency);
                 }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
             
 
 
@@ -121,13 +128,18 @@ namespace Palladium.ViewModels
 
         private async void GetDocuments()
         {
-
+            try
+            {
             var docs = await commonAccessDB.GetPaymentDocuments(docNumber);
 
             Documents = new ObservableCollection<DocumentViewEntity>(docs);
             foreach(var doc in Documents)
             {
                 doc.AmountFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(doc.Amount, doc.Currency);
+            }
+            }
+            catch (Exception)
+            {
             }
 
         }
