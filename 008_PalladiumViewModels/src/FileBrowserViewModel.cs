@@ -365,21 +365,28 @@ namespace Palladium.ViewModels
             FileList = new ObservableCollection<string>();
             string fileName;
             string fileNameWithPath;
-            IEnumerable<DocumentsEntity> documents = await _fileBrowserDB.GetDocuments(_transactionID, Type);
-            if (documents != null)
+            try
             {
-                foreach (var item in documents)
+                IEnumerable<DocumentsEntity> documents = await _fileBrowserDB.GetDocuments(_transactionID, Type);
+                if (documents != null)
                 {
-                    // Only the file name is kept, so stored documents from any folder land in one
-                    // shared local folder. Two documents with the same name end up as one file on
-                    // disk.
-                    fileName = Path.GetFileName(item.FileName);
-                    fileNameWithPath = FileBasePath + fileName;
-                    // This overwrites any local file of the same name. The bytes on disk are the
-                    // ones that Open, Email and Save read later.
-                    File.WriteAllBytes(fileNameWithPath, item.File);
-                    FileList.Add(fileNameWithPath);
+                    foreach (var item in documents)
+                    {
+                        // Only the file name is kept, so stored documents from any folder land in one
+                        // shared local folder. Two documents with the same name end up as one file on
+                        // disk.
+                        fileName = Path.GetFileName(item.FileName);
+                        fileNameWithPath = FileBasePath + fileName;
+                        // This overwrites any local file of the same name. The bytes on disk are the
+                        // ones that Open, Email and Save read later.
+                        File.WriteAllBytes(fileNameWithPath, item.File);
+                        FileList.Add(fileNameWithPath);
+                    }
                 }
+            }
+            catch (Exception exception)
+            {
+                ErrorDialog.ShowDialog(exception,false);
             }
 
             FilesCount = FileList.Count;
@@ -443,8 +450,8 @@ namespace Palladium.ViewModels
                 Email email = new Email();
                 await email.GetCompanyOptions();
                 // The current list is saved before the mail is sent, so the emailed files are also
-                // kept on the transaction. This save passes an empty type, unlike SaveDocuments.
-                await _fileBrowserDB.SaveDocuments(_transactionID, FileList, IsItemLine, LineNo, Posted, "");
+                // kept on the transaction. This save passes the loaded type, like SaveDocuments.
+                await _fileBrowserDB.SaveDocuments(_transactionID, FileList, IsItemLine, LineNo, Posted, Type);
                 _attachmentCount = _fileList.Count;
                 // Only the selected files are attached, not the whole list.
                 email.SendMail(string.Format(SystemVariables.EmailDocuments, mSysVariables.PL_CurrentCompanyName), "", SelectedFiles, emailAddress);
