@@ -359,7 +359,7 @@ namespace Palladium.ViewModels.FixedAssets
                 // +=, so without a reset to zero the sums of earlier assets would carry over.
                 ClearFormData();
                 await FillFormData();
-                if (EventOpenAssetDisposalEditForm != null)
+                if (EventOpenAssetDisposalEditForm != null && !string.IsNullOrEmpty(Code))
                 {
                     // Recomputes profit or loss from the values just filled. For an asset already
                     // disposed, this replaces the stored profit shown by FillFormData with
@@ -410,9 +410,8 @@ namespace Palladium.ViewModels.FixedAssets
                         }
                     }
                     // A disposal may not be dated before LastDate, the later of the purchase date
-                    // and the last depreciation date. If DisposalDate is null the comparison is
-                    // false and this check passes.
-                    if (DisposalDate < LastDate.Value)
+                    // and the last depreciation date. A null DisposalDate is refused as well.
+                    if (DisposalDate == null || DisposalDate < LastDate.Value)
                     {
                         throw new Palladium.Common.Helpers.InvalidUserOperationException(Palladium.Common.Shared.ExceptionMessage.DespDateGTLastDate);
                     }
@@ -770,6 +769,7 @@ namespace Palladium.ViewModels.FixedAssets
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                ClearFormData();
             }
         }
         /// <summary>
