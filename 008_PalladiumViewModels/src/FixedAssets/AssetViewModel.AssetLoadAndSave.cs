@@ -220,8 +220,9 @@ namespace Palladium.ViewModels.FixedAssets
             {
                 try
                 {
-                    DepreciationHistory.dteDepreciationDate = DateTime.Parse(SelectedDepreciationDate);
-                    var items = await _assetDB.GetHistorySearchItemsToInsert(DepreciationHistory);
+                    DepreciationHistoryEntity historyFilter = new DepreciationHistoryEntity();
+                    historyFilter.dteDepreciationDate = DateTime.Parse(SelectedDepreciationDate);
+                    var items = await _assetDB.GetHistorySearchItemsToInsert(historyFilter);
                     DepreciationHistoryItemsToInsert = new ObservableCollection<DepreciationHistoryEntity>(items);
                     if (DepreciationHistoryItemsToInsert.Count > 0)
                     {
