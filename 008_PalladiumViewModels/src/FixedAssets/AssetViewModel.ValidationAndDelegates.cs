@@ -328,7 +328,7 @@ namespace Palladium.ViewModels.FixedAssets
                         // missing list is built.
                         if (string.IsNullOrEmpty(Field1))
                         {
-                            isShowException = AssetOptEntity.IsFA1;
+                            isShowException |= AssetOptEntity.IsFA1;
                         }
                     }
 
@@ -336,7 +336,7 @@ namespace Palladium.ViewModels.FixedAssets
                     {
                         if (string.IsNullOrEmpty(Field2))
                         {
-                            isShowException = AssetOptEntity.IsFA2;
+                            isShowException |= AssetOptEntity.IsFA2;
                         }
                     }
 
@@ -344,79 +344,79 @@ namespace Palladium.ViewModels.FixedAssets
                     {
                         if (string.IsNullOrEmpty(Field3))
                         {
-                            isShowException = AssetOptEntity.IsFA3;
+                            isShowException |= AssetOptEntity.IsFA3;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field4")
+                    if (propertyName == string.Empty || propertyName == "Field4")
                     {
                         if (string.IsNullOrEmpty(Field4))
                         {
-                            isShowException = AssetOptEntity.IsFA4;
+                            isShowException |= AssetOptEntity.IsFA4;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field5")
+                    if (propertyName == string.Empty || propertyName == "Field5")
                     {
                         if (string.IsNullOrEmpty(Field5))
                         {
-                            isShowException = AssetOptEntity.IsFA5;
+                            isShowException |= AssetOptEntity.IsFA5;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field6")
+                    if (propertyName == string.Empty || propertyName == "Field6")
                     {
                         if (string.IsNullOrEmpty(Field6))
                         {
-                            isShowException = AssetOptEntity.IsFA6;
+                            isShowException |= AssetOptEntity.IsFA6;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field7")
+                    if (propertyName == string.Empty || propertyName == "Field7")
                     {
                         if (string.IsNullOrEmpty(Field7))
                         {
-                            isShowException = AssetOptEntity.IsFA7;
+                            isShowException |= AssetOptEntity.IsFA7;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field8")
+                    if (propertyName == string.Empty || propertyName == "Field8")
                     {
                         if (string.IsNullOrEmpty(Field8))
                         {
-                            isShowException = AssetOptEntity.IsFA8;
+                            isShowException |= AssetOptEntity.IsFA8;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field9")
+                    if (propertyName == string.Empty || propertyName == "Field9")
                     {
                         if (string.IsNullOrEmpty(Field9))
                         {
-                            isShowException = AssetOptEntity.IsFA9;
+                            isShowException |= AssetOptEntity.IsFA9;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field10")
+                    if (propertyName == string.Empty || propertyName == "Field10")
                     {
                         if (string.IsNullOrEmpty(Field10))
                         {
-                            isShowException = AssetOptEntity.IsFA10;
+                            isShowException |= AssetOptEntity.IsFA10;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field11")
+                    if (propertyName == string.Empty || propertyName == "Field11")
                     {
                         if (string.IsNullOrEmpty(Field11))
                         {
-                            isShowException = AssetOptEntity.IsFA11;
+                            isShowException |= AssetOptEntity.IsFA11;
                         }
                     }
 
-                    else if (propertyName == string.Empty || propertyName == "Field12")
+                    if (propertyName == string.Empty || propertyName == "Field12")
                     {
                         if (string.IsNullOrEmpty(Field12))
                         {
-                            isShowException = AssetOptEntity.IsFA12;
+                            isShowException |= AssetOptEntity.IsFA12;
                         }
                     }
                 }
