@@ -441,6 +441,7 @@ namespace Palladium.ViewModels.FixedAssets
                 Isactive = false;
                 Years = decimal.Zero;
                 InitialPercentage = decimal.Zero;
+                DepreciationMethodYearData = new ObservableCollection<DepreciationMethodYearEntity>();
                 // In a chained assignment every setter runs, so each one clears the edit values
                 // and re-evaluates the edit boxes and the OK state.
                 StraightLine = EqualAllowance = ReducingBalance = ImmediateWriteOff = Variable = Depreciation = false;
@@ -527,9 +528,16 @@ namespace Palladium.ViewModels.FixedAssets
 
             // The method and its year rows are saved together. The form is then closed and the
             // list reloaded.
-            await _depreciationMethodDB.SaveDepreciationMethod(_depreciationMethodEntity, DepreciationMethodYearData);
-            CloseAddForm();
-            GetDepreciationMethod();
+            try
+            {
+                await _depreciationMethodDB.SaveDepreciationMethod(_depreciationMethodEntity, DepreciationMethodYearData);
+                CloseAddForm();
+                GetDepreciationMethod();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         public async void DeleteDepreciationMethod()
@@ -544,8 +552,8 @@ namespace Palladium.ViewModels.FixedAssets
                         return;
 
                     await _depreciationMethodDB.DeleteDepreciationMethod(SelectedItem.Code);
-                    // The entry is removed from the displayed list here. DepreciationMethodsData
-                    // is only rebuilt by GetDepreciationMethod.
+                    // The entry is removed from both the full list and the displayed list here.
+                    DepreciationMethodsData?.Remove(SelectedItem);
                     DepreciationMethodEntities.Remove(SelectedItem);
                 }
             }
