@@ -380,10 +380,10 @@ namespace Palladium.ViewModels.FixedAssets
         /// </summary>
         private void RunDepreciationClick()
         {
-            // Run is disabled so the same date cannot be calculated twice. Record is enabled at
-            // once.
+            // Run is disabled so the same date cannot be calculated twice. Record is enabled once
+            // the calculation has finished.
             IsRunButtonEnable = false;
-            IsRecordButtonEnable = true;
+            IsRecordButtonEnable = false;
             Calculate();
         }
 
@@ -767,9 +767,14 @@ namespace Palladium.ViewModels.FixedAssets
                 DepreciationDateLabelToolTip = "Depreciation Run Date can only be the end of the month using the Monthly Depreciation Calculation Method";
                 DepreciationDateToolTip = "Depreciation Run Date can only be the end of the month using the Monthly Depreciation Calculation Method";
             }
-            // Refreshing the blocked dates also sets LastDepreciationDate, which the date choice
-            // below depends on.
+            // Refreshing the blocked dates also sets LastDepreciationDate. The date choice below
+            // depends on it, so it is read here before the choice is made.
             BlockoutDatesInDepreciationDate();
+            var lastHistoriesData = await _assetDB.GetHistorySearchItems();
+            if (lastHistoriesData.Any())
+            {
+                LastDepreciationDate = lastHistoriesData.Max(x => x.MaxDate);
+            }
 
             IsRecordButtonEnable = IsReverseButtonEnable = IsPrintEnable = IsPreviewEnable = false;
 
@@ -896,7 +901,7 @@ namespace Palladium.ViewModels.FixedAssets
                     if ((assetEntity.DepreciableValue.Value - alreadyDepreciated) != 0)
                     {
                         // Passed as days. The straight-line daily path overwrites its own copy.
-                        // The plant-and-machinery daily path uses it as its loop count.
+                        // The plant-and-machinery daily path counts the elapsed days itself.
                         int days = 1;
                         DepreciationMethodEntity depreciationMethodEntity = new DepreciationMethodEntity();
                         DepreciationMethodEntity depreciationMethodEntity2 = new DepreciationMethodEntity();
@@ -1277,6 +1282,7 @@ namespace Palladium.ViewModels.FixedAssets
                 CalculationMethodGL = new ObservableCollection<DepreciationEntity>(GetMasterDetailsDepreciationData(calculationsMethodGL));
 
                 IsMethod1ShowSummery = IsMethod2ShowSummery = IsMethod3ShowSummery = IsMethod4ShowSummery = IsMethod5ShowSummery = true;
+                IsRecordButtonEnable = true;
 
             }
             catch (Exception ex)
@@ -2086,8 +2092,11 @@ namespace Palladium.ViewModels.FixedAssets
             // yearsFinished - monthsFinished + 1.
             for (int i = 0; i <= yearsFinished - monthsFinished; i++)
             {
-                startDay = startDay.AddYears(i);
-                CurrentYEardDate_Ends = CurrentYEardDate_Ends.AddYears(i);
+                if (i > 0)
+                {
+                    startDay = CurrentYEardDate_Ends.AddDays(1);
+                    CurrentYEardDate_Ends = new DateTime(CurrentYEardDate_Ends.Year + 1, CurrentYEardDate_Ends.Month, DateTime.DaysInMonth(CurrentYEardDate_Ends.Year + 1, CurrentYEardDate_Ends.Month));
+                }
 
                 if (depreMethod == NorreLio.Palladium.Common.Settings.mEnums.PL_DepreciationCalculationMethod.Monthly)
                 {
@@ -2290,9 +2299,8 @@ namespace Palladium.ViewModels.FixedAssets
                         {
                             DateTime assetDepreciateFrom = depreciatableAssetEntity.DepreciateFrom;
                             // When there is no history, the daily path divides by the month gap. A
-                            // run in the same month as depreciate-from gives a zero divisor, which
-                            // throws; the catch below shows that error.
-                            long totalMonthsTemp = Math.Abs((((assetDepreciateFrom.Year - depreciateTo.Year) * 12) + assetDepreciateFrom.Month - depreciateTo.Month));
+                            // run in the same month as depreciate-from counts as one month.
+                            long totalMonthsTemp = Math.Max(1, Math.Abs((((assetDepreciateFrom.Year - depreciateTo.Year) * 12) + assetDepreciateFrom.Month - depreciateTo.Month)));
                             if (isRevaluationCheck)
                             {
                                 initialDepreciation = Convert.ToDecimal((assetEntity.DepreciableValue.Value / totalMonthsTemp) * totalMonthsTemp);
@@ -2408,11 +2416,11 @@ namespace Palladium.ViewModels.FixedAssets
                         {
                             DateTime startOfTheDay = assetDepreciateFrom;
                             DateTime endOfTheDay = new DateTime(DateTime.Now.Year, 12, 31);
-                            int totalDays = days;
+                            int totalDays = (int)totalDaysTemp + 1;
                             for (int i = 1; i <= totalDays; i++)
                             {
                                 decimal percentage = 0;
-                                int yearNumber = (int)(Math.Ceiling((decimal)(i / 12)));
+                                int yearNumber = (int)(Math.Ceiling((decimal)i / endOfTheDay.DayOfYear));
                                 foreach (DepreciationMethodYearEntity yearData in depreciationMethodYearEntities)
                                 {
                                     if (yearData.YearNumber == yearNumber)
@@ -2489,11 +2497,11 @@ namespace Palladium.ViewModels.FixedAssets
                         {
                             DateTime startOfTheDay = assetDepreciateFrom;
                             DateTime endOfTheDay = new DateTime(DateTime.Now.Year, 12, 31);
-                            int totalDays = days;
+                            int totalDays = (int)totalDaysTemp + 1;
                             for (int i = 1; i <= totalDays; i++)
                             {
                                 decimal percentage = 0;
-                                int yearNumber = (int)(Math.Ceiling((decimal)(i / 12)));
+                                int yearNumber = (int)(Math.Ceiling((decimal)i / endOfTheDay.DayOfYear));
                                 foreach (DepreciationMethodYearEntity yearData in depreciationMethodYearEntities)
                                 {
                                     if (yearData.YearNumber == yearNumber)
@@ -2697,8 +2705,8 @@ namespace Palladium.ViewModels.FixedAssets
                     if (historyData.Count > 0)
                     {
                         assetEntity = await _assetDB.AssetSelect(historyData[0].strAssetCode);
-                        // The else-if chain means only the first method code set on the asset is
-                        // shown, and only the first history row for the date is used.
+                        // Every method code set on the asset is shown, and only the first history
+                        // row for the date is used.
                         if (!string.IsNullOrEmpty(assetEntity.DepreciationCode1))
                         {
                             calc = new DepreciationEntity();
@@ -2709,11 +2717,11 @@ namespace Palladium.ViewModels.FixedAssets
                             calc = new DepreciationEntity(depreciateTo, assetEntity.AssetDesc, depreciatableAssetEntity.Code, depreciatableAssetEntity.ExpAccNo,
                                 depreciatableAssetEntity.DepreciationDesc, false, historyData[0].decOtherValue1, depreciatableAssetEntity);
                             calculationsMethod1.Add(calc);
-                            UpdateGLCode = depreciatableAssetEntity.UpdateGLCode1;
-                            TotalAmount = historyData[0].decOtherValue1;
+                            UpdateGLCode = UpdateGLCode || depreciatableAssetEntity.UpdateGLCode1;
+                            TotalAmount = TotalAmount + (depreciatableAssetEntity.UpdateGLCode1 ? historyData[0].decOtherValue1 : 0);
                             methodNo = 1;
                         }
-                        else if (!string.IsNullOrEmpty(assetEntity.DepreciationCode2))
+                        if (!string.IsNullOrEmpty(assetEntity.DepreciationCode2))
                         {
                             calc = new DepreciationEntity();
                             calc.Credit = historyData[0].decOtherValue2;
@@ -2723,11 +2731,11 @@ namespace Palladium.ViewModels.FixedAssets
                             calc = new DepreciationEntity(depreciateTo, assetEntity.AssetDesc, depreciatableAssetEntity.Code, depreciatableAssetEntity.ExpAccNo,
                                 depreciatableAssetEntity.DepreciationDesc, false, historyData[0].decOtherValue2, depreciatableAssetEntity);
                             calculationsMethod2.Add(calc);
-                            UpdateGLCode = depreciatableAssetEntity.UpdateGLCode2;
-                            TotalAmount = historyData[0].decOtherValue2;
+                            UpdateGLCode = UpdateGLCode || depreciatableAssetEntity.UpdateGLCode2;
+                            TotalAmount = TotalAmount + (depreciatableAssetEntity.UpdateGLCode2 ? historyData[0].decOtherValue2 : 0);
                             methodNo = 2;
                         }
-                        else if (!string.IsNullOrEmpty(assetEntity.DepreciationCode3))
+                        if (!string.IsNullOrEmpty(assetEntity.DepreciationCode3))
                         {
                             calc = new DepreciationEntity();
                             calc.Credit = historyData[0].decOtherValue3;
@@ -2737,11 +2745,11 @@ namespace Palladium.ViewModels.FixedAssets
                             calc = new DepreciationEntity(depreciateTo, assetEntity.AssetDesc, depreciatableAssetEntity.Code, depreciatableAssetEntity.ExpAccNo,
                                 depreciatableAssetEntity.DepreciationDesc, false, historyData[0].decOtherValue3, depreciatableAssetEntity);
                             calculationsMethod3.Add(calc);
-                            UpdateGLCode = depreciatableAssetEntity.UpdateGLCode3;
-                            TotalAmount = historyData[0].decOtherValue3;
+                            UpdateGLCode = UpdateGLCode || depreciatableAssetEntity.UpdateGLCode3;
+                            TotalAmount = TotalAmount + (depreciatableAssetEntity.UpdateGLCode3 ? historyData[0].decOtherValue3 : 0);
                             methodNo = 3;
                         }
-                        else if (!string.IsNullOrEmpty(assetEntity.DepreciationCode4))
+                        if (!string.IsNullOrEmpty(assetEntity.DepreciationCode4))
                         {
                             calc = new DepreciationEntity();
                             calc.Credit = historyData[0].decOtherValue4;
@@ -2751,11 +2759,11 @@ namespace Palladium.ViewModels.FixedAssets
                             calc = new DepreciationEntity(depreciateTo, assetEntity.AssetDesc, depreciatableAssetEntity.Code, depreciatableAssetEntity.ExpAccNo,
                                 depreciatableAssetEntity.DepreciationDesc, false, historyData[0].decOtherValue4, depreciatableAssetEntity);
                             calculationsMethod4.Add(calc);
-                            UpdateGLCode = depreciatableAssetEntity.UpdateGLCode4;
-                            TotalAmount = historyData[0].decOtherValue4;
+                            UpdateGLCode = UpdateGLCode || depreciatableAssetEntity.UpdateGLCode4;
+                            TotalAmount = TotalAmount + (depreciatableAssetEntity.UpdateGLCode4 ? historyData[0].decOtherValue4 : 0);
                             methodNo = 4;
                         }
-                        else if (!string.IsNullOrEmpty(assetEntity.DepreciationCode5))
+                        if (!string.IsNullOrEmpty(assetEntity.DepreciationCode5))
                         {
                             calc = new DepreciationEntity();
                             calc.Credit = historyData[0].decOtherValue5;
@@ -2765,8 +2773,8 @@ namespace Palladium.ViewModels.FixedAssets
                             calc = new DepreciationEntity(depreciateTo, assetEntity.AssetDesc, depreciatableAssetEntity.Code, depreciatableAssetEntity.ExpAccNo,
                                 depreciatableAssetEntity.DepreciationDesc, false, historyData[0].decOtherValue5, depreciatableAssetEntity);
                             calculationsMethod5.Add(calc);
-                            UpdateGLCode = depreciatableAssetEntity.UpdateGLCode5;
-                            TotalAmount = historyData[0].decOtherValue5;
+                            UpdateGLCode = UpdateGLCode || depreciatableAssetEntity.UpdateGLCode5;
+                            TotalAmount = TotalAmount + (depreciatableAssetEntity.UpdateGLCode5 ? historyData[0].decOtherValue5 : 0);
                             methodNo = 5;
                         }
                         // The rebuilt history dictionary mirrors the stored amounts, so the run
@@ -3016,7 +3024,7 @@ namespace Palladium.ViewModels.FixedAssets
             }
             catch (Exception)
             {
-
+                throw;
             }
         }
         #endregion
