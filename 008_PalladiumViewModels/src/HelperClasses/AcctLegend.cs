@@ -6,6 +6,7 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Linq;
+using System.Threading.Tasks;
 
 namespace Palladium.ViewModels.HelperClasses
 {
@@ -23,9 +24,8 @@ namespace Palladium.ViewModels.HelperClasses
             try
             {
                 _GLEntryDB = new GLEntryDB();
-                // Not awaited: acctLegends may still be null when the loop below runs, which
-                // throws.
-                GetAccountsLegend();
+                // Waited on so acctLegends is loaded before the loop below runs.
+                acctLegends = Task.Run(() => _GLEntryDB.GetAllAccountsLegend()).GetAwaiter().GetResult().ToList();
 
                 foreach (var acctLegend in acctLegends)
                 {
