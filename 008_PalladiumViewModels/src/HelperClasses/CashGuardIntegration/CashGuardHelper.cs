@@ -98,12 +98,19 @@ namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
         /// </summary>
         public async void GetUserCashGuardSettings()
         {
-            var userName = CommonProperties.PL_oCurrentUser.UserName;
+            try
+            {
+                var userName = CommonProperties.PL_oCurrentUser.UserName;
 
-            SelectedSettings = await new CashGuardSettingDB().GetCashGuardSettingsListByUserName(CommonProperties.PL_oCurrentUser.UserName);
+                SelectedSettings = await new CashGuardSettingDB().GetCashGuardSettingsListByUserName(CommonProperties.PL_oCurrentUser.UserName);
 
-            if (SelectedSettings == null)
-                isCashGuardActive = false;
+                if (SelectedSettings == null)
+                    isCashGuardActive = false;
+            }
+            catch (Exception ex)
+            {
+                logErrorAndShowMessage(ex, false);
+            }
         }
 
         public void InitializeAPI()
@@ -115,9 +122,8 @@ namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
 
             try
             {
-                RegisterEventListeners();
-                InitiateAPI();
-                Login();
+                if (!RegisterEventListeners() || !InitiateAPI() || !Login())
+                    throw new Exception("CashGuard API could not be opened.");
             }
             catch (Exception ex)
             {
@@ -808,7 +814,7 @@ namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
             {
                 // The error code, text and extra information are joined with no separator between
                 // errorText and extInfo.
-                _cashGuardErrorLog = string.Concat(errorCode, " - ", errorText, extInfo);
+                CashGuardErrorLog = string.Concat(errorCode, " - ", errorText, extInfo);
 
                 if (EventIntegrationErrorCall != null)
                     EventIntegrationErrorCall(errorCode, errorText, extInfo);
@@ -825,7 +831,7 @@ namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
             {
                 // Level warnings share the error log field, so the latest warning replaces the
                 // latest error text.
-                _cashGuardErrorLog = warningMessage;
+                CashGuardErrorLog = warningMessage;
                 if (EventIntegrationLevelWarningCall != null)
                     EventIntegrationLevelWarningCall(warningType, denomination, numberOf, typeString, denominationString, warningMessage, extInfo);
             }
