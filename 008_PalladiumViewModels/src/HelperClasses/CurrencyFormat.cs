@@ -31,9 +31,9 @@ namespace Palladium.ViewModels.HelperClasses
                 var entities = await _currencyDB.CurrencyList();
                 currencies = entities.ToList();
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                throw ex;
+                // A failed load leaves the list unset; formatting then uses its default output.
             }
         }
 
@@ -178,9 +178,9 @@ namespace Palladium.ViewModels.HelperClasses
                     _isNegative = true;
                 }
                 val = val.Replace(selectedCurrency.ThousandSymbol, "");
-                // The currency's decimal symbol is mapped to the UI culture separator, but
-                // Convert.ToDecimal parses with the current culture, so the two must agree.
-                val = val.Replace(selectedCurrency.DecimalSymbol, Thread.CurrentThread.CurrentUICulture.NumberFormat.NumberDecimalSeparator);
+                // The currency's decimal symbol is mapped to the current culture separator,
+                // which is the culture Convert.ToDecimal parses with.
+                val = val.Replace(selectedCurrency.DecimalSymbol, Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator);
 
                 if (!selectedCurrency.IsTrailing)
                 {
