@@ -187,11 +187,15 @@ namespace Palladium.ViewModels.HelperClasses
             _subject = subject;
             _body = body;
             _filePath = pathToFileToAttach;
-            // The list is only replaced when one is given. A null argument keeps whatever list the
-            // object already holds.
+            // The list is replaced when one is given. A null argument clears the list the object
+            // held before.
             if (pathsToFilesToAttach != null)
             {
                 _filePathList = pathsToFilesToAttach;
+            }
+            else
+            {
+                _filePathList = new List<string>();
             }
             try
             {
@@ -225,9 +229,8 @@ namespace Palladium.ViewModels.HelperClasses
                 {
                     if (Microsoft.VisualBasic.Strings.Len(pathToFileToAttach) > 0 && File.Exists(pathToFileToAttach))
                         File.Delete(pathToFileToAttach);
-                    // _filePathList may still hold the list from an earlier call when none was
-                    // passed this time. Files that are already gone are skipped by the Exists
-                    // check.
+                    // _filePathList is empty when none was passed this time. Files that are
+                    // already gone are skipped by the Exists check.
                     foreach (var path in _filePathList)
                     {
                         if (Microsoft.VisualBasic.Strings.Len(path) > 0 && File.Exists(path))
@@ -253,6 +256,10 @@ namespace Palladium.ViewModels.HelperClasses
             if (pathsToFilesToAttach != null)
             {
                 _filePathList = pathsToFilesToAttach;
+            }
+            else
+            {
+                _filePathList = new List<string>();
             }
             try
             {
@@ -502,7 +509,8 @@ namespace Palladium.ViewModels.HelperClasses
                 }
                 else
                 {
-                    var mailMessage = new System.Net.Mail.MailMessage();
+                    using (var mailMessage = new System.Net.Mail.MailMessage())
+                    {
                     // The display name is the current company name, and the address comes from the
                     // saved settings.
                     mailMessage.From = new MailAddress(_emailFrom, SystemVariables.PL_CurrentCompanyName);
@@ -581,7 +589,8 @@ namespace Palladium.ViewModels.HelperClasses
                             UseDefaultCredentials = false,
                             Credentials = new System.Net.NetworkCredential(_emailFrom, _OAuthAppPassword)
                         };
-                        smtpClient.Send(mailMessage);
+                        using (smtpClient)
+                            smtpClient.Send(mailMessage);
 
 
                     }
@@ -596,8 +605,10 @@ namespace Palladium.ViewModels.HelperClasses
                         {
                             smtpClient.Credentials = new System.Net.NetworkCredential(_SMTPUser, _SMTPPwd);
                         }
-                        smtpClient.Send(mailMessage);
+                        using (smtpClient)
+                            smtpClient.Send(mailMessage);
 
+                    }
                     }
                 }
             }
@@ -626,6 +637,10 @@ namespace Palladium.ViewModels.HelperClasses
             if (pathsToFilesToAttach != null)
             {
                 _filePathList = pathsToFilesToAttach;
+            }
+            else
+            {
+                _filePathList = new List<string>();
             }
             try
             {
