@@ -128,8 +128,8 @@ namespace Palladium.ViewModels.HelperClasses
             {
                 ProgressBarHelper.CloseProgressBar();
 
-                ms.Close();
-                out_file.Close();
+                if (ms != null) ms.Close();
+                if (out_file != null) out_file.Close();
 
                 if (Direction == CryptoAction.ActionDecrypt)
                 {
