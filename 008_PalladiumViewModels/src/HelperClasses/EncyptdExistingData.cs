@@ -356,15 +356,6 @@ namespace Palladium.ViewModels.HelperClasses
                                     selectSQl = string.Format("select {0},{1} from {2} where LEN([{0}]) > 0", item.FieldName, item.PrimaryField, item.TableName);
                                 }
 
-                                using (SqlCommand updatebCommand = new SqlCommand(string.Format("Update {2} SET {0} = {1} ", item.FieldName, item.PrimaryField, item.TableName), connection))
-                                {
-                                    // The large timeouts let very big customer or vendor tables
-                                    // finish without the client giving up. Each command and the
-                                    // bulk copy sets its own timeout.
-                                    updatebCommand.CommandTimeout = 999999;
-                                    updatebCommand.CommandType = CommandType.Text;
-                                    updatebCommand.ExecuteNonQuery();
-                                }
                                 // The whole result is read into memory first. This frees the
                                 // connection for the truncate, bulk copy and procedure calls
                                 // below.
