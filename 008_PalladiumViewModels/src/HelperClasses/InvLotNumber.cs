@@ -107,11 +107,11 @@ namespace Palladium.ViewModels.HelperClasses
                     {
                         number++;
                     }
-                    // The list check runs after the database check, so a number bumped here is not
+                    // The list check runs after the database check, and a number bumped here is
                     // checked against the database again.
                     if (listCreatedLotNumbers != null && listCreatedLotNumbers.Count > 0)
                     {
-                        while (!IsUniqueLotNumberInList(number.ToString(), listCreatedLotNumbers))
+                        while (!IsUniqueLotNumberInList(number.ToString(), listCreatedLotNumbers) || !IsUniqueLotNumberInDB(number))
                         {
                             number++;
                         }
@@ -227,17 +227,16 @@ namespace Palladium.ViewModels.HelperClasses
         /// <returns>Returns Observable Collection of InvLotExtEntity.</returns>
         private ObservableCollection<InvLotExtEntity> GetLotNumbersForPartNumber(string partNumber)
         {
-            // GetLotNumbers is async void and is not awaited, so the filter may run on the list
-            // from the previous load or on the empty list from the constructor.
+            // GetLotNumbers completes the load before the filter runs on the list.
             GetLotNumbers();
             return new ObservableCollection<InvLotExtEntity>(listLotNumbersEntity.Where(x => x.PartNumber == partNumber));
         }
 
-        private async void GetLotNumbers()
+        private void GetLotNumbers()
         {
             try
             {
-                IEnumerable<InvLotExtEntity> lotNumberCollection = await _commonAccessDB.GetLotNumbers();
+                IEnumerable<InvLotExtEntity> lotNumberCollection = Task.Run(() => _commonAccessDB.GetLotNumbers()).GetAwaiter().GetResult();
                 listLotNumbersEntity = new ObservableCollection<InvLotExtEntity>(lotNumberCollection);
             }
             catch (Exception ex)
