@@ -58,10 +58,9 @@ namespace Palladium.ViewModels.HelperClasses
                     return;
                 }
 
-                // AdjVal is now a delta, so adding OpenValue back recovers the entered value. The
-                // earlier negative check on the raw value means this line only re-tests that same
-                // total.
-                if (obj.AdjVal + inventory.OpenValue < 0)
+                // AdjVal is now a delta, so adding the current Value gives the resulting inventory
+                // value, which must not go negative.
+                if (obj.AdjVal + inventory.Value < 0)
                 {
                     throw new InvalidUserOperationException(string.Format(ExceptionMessage.OpeningBalNegInvMessage,
                                                                           obj.PartNumber));
