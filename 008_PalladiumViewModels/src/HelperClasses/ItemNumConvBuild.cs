@@ -58,9 +58,8 @@ namespace Palladium.ViewModels.HelperClasses
                 var invNumConvEntity = await _itemNumConvBuildDB.GetInvNumConvEntity(strInvNumConv);
                 if (invNumConvEntity != null)
                 {
-                    // Reading starts at index 1, so the first character of strData is never part
-                    // of Segment1.
-                    int valpos = 1;
+                    // Reading starts at index 0, the first character of strData.
+                    int valpos = 0;
 
                     if (invNumConvEntity.IsSeg1Checked)
                     {
