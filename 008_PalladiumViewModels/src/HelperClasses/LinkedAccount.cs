@@ -970,6 +970,8 @@ namespace Palladium.ViewModels.HelperClasses
 
             }
 
+            decARBalance = decDepositBalance = decAPBalance = decPrepayBalance = 0;
+            blnIsChangeARAccount = blnIsChangeDepositAccount = blnIsChangeAPAccount = blnIsChangePrepayAccount = false;
             //Check if the AR AP Prepay Deposit has changed. If changed ask the user to put journal entry
             if (!string.IsNullOrWhiteSpace(oldARAccount) && string.Compare(oldARAccount, this._AR, StringComparison.OrdinalIgnoreCase) != 0)
             {
