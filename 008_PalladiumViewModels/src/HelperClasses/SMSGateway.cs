@@ -95,6 +95,9 @@ namespace Palladium.ViewModels.HelperClasses
           }
           catch (Exception)
           {
+            List<SMSMessagesEntity> _sentSoFar = _waitingMessages.Where(m => m.IsSent == true).ToList();
+            if (_sentSoFar.Count > 0)
+              await _smsMessagesdb.UpdateSentMessages(_sentSoFar);
             throw;
           }
         }
