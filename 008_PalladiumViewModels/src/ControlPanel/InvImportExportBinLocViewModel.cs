@@ -394,15 +394,22 @@ namespace Palladium.ViewModels.ControlPanel
 
         /// <summary>
         /// Runs from the constructor and is not awaited. SelectedLocation is set to the first
-        /// entry, and ElementAt(0) throws if the list comes back empty.
+        /// entry. A failed query, or ElementAt(0) on an empty list, is shown in the error dialog.
         /// </summary>
         private async void GetLocationsList()
         {
-            var locationsLists = new ObservableCollection<InvLocEntity>(await _invLocImportDB.GetInvLocationList());
+            try
+            {
+                var locationsLists = new ObservableCollection<InvLocEntity>(await _invLocImportDB.GetInvLocationList());
 
-            LocationsList = new ObservableCollection<string>(locationsLists.AsEnumerable().Select(dr => dr.LocName).ToList());
+                LocationsList = new ObservableCollection<string>(locationsLists.AsEnumerable().Select(dr => dr.LocName).ToList());
 
-            SelectedLocation = LocationsList.ElementAt(0);
+                SelectedLocation = LocationsList.ElementAt(0);
+            }
+            catch (Exception e)
+            {
+                ErrorDialog.ShowDialog(e);
+            }
         }
 
         #endregion Methods
