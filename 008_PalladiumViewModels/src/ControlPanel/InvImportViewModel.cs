@@ -593,9 +593,8 @@ namespace Palladium.ViewModels.ControlPanel
                                     throw new ImportArgumentException(string.Format(ExceptionMessage.MissingExcelColMessage, item));
                             }
                         }
-                        // The loop stops after the 57th header, "HS Code", so "HS Desc" and "URA
-                        // Code" are neither renamed nor checked here.
-                        if (++index == 57)
+                        // The loop stops after the last header.
+                        if (++index == _arrayFields.Length)
                         {
                             break;
                         }
