@@ -248,7 +248,12 @@ namespace Palladium.ViewModels.ControlPanel
                         System.Threading.Thread.Sleep(1);
                         if (EventUpdateProgressStatus != null)
                         {
-                            EventUpdateProgressStatus(string.Format(Common.Shared.SystemVariables.GetStatusStatic, i, result.Count()));
+                            // Raised on the UI thread because its handlers update the screen.
+                            System.Windows.Application.Current.Dispatcher.Invoke(
+                            System.Windows.Threading.DispatcherPriority.Background, (Action)(() =>
+                            {
+                                EventUpdateProgressStatus(string.Format(Common.Shared.SystemVariables.GetStatusStatic, i, result.Count()));
+                            }));
                         }
                     }
                     // Assigned from the worker thread. The property raises its change notification
@@ -349,6 +354,11 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             break;
                         }
+                    }
+                    // A sheet with fewer than ten columns is missing the field at position cnt.
+                    if (cnt < _arrayFields.Length)
+                    {
+                        throw new ImportArgumentException(string.Format(Common.Shared.ExceptionMessage.MissingExcelColMessage, _arrayFields[cnt]));
                     }
                     //Step 2: Convert Datatable to List
                     _lstExcelData = CommonFunctions.ConvertTo<Palladium.Entities.InvVendorEntity>(dt, false, false);
@@ -588,11 +598,18 @@ namespace Palladium.ViewModels.ControlPanel
         {
             // isMappingExists, set by InitializeMappingPage, tells the data layer whether to add a
             // new mapping or update the existing one.
-            await _invVendorImportExportDB.AddUpdateMapping(this.VendName, this.VendorMappingList, isMappingExists);
-            CloseFieldMappingForm();
-            // Set after the close, which has just cleared it, so the flag means a save has
-            // finished.
-            _isOK = true;
+            try
+            {
+                await _invVendorImportExportDB.AddUpdateMapping(this.VendName, this.VendorMappingList, isMappingExists);
+                CloseFieldMappingForm();
+                // Set after the close, which has just cleared it, so the flag means a save has
+                // finished.
+                _isOK = true;
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
         public async void CheckIsMappingExists()
         {
