@@ -256,6 +256,11 @@ namespace Palladium.ViewModels.ControlPanel
                         }
                     }
 
+                    if (index < _arrayFields.Length)
+                    {
+                        throw new ImportArgumentException(String.Format(ExceptionMessage.MissingExcelColMessage, _arrayFields[index]));
+                    }
+
                     // The rows replace the grid even when it already held database rows; nothing
                     // is merged.
                     _lstExcelData = CommonFunctions.ConvertTo<Palladium.Entities.ManufactureBOMEntity>(excelFileDataTable, false, false);
@@ -296,6 +301,11 @@ namespace Palladium.ViewModels.ControlPanel
                         // component number with stray spaces will not match here.
                         foreach (var itm in ManufactureBOMEntities)
                         {
+                            // Rows with no part number are skipped here as in the import loop.
+                            if (itm.BOMPartNumber == null)
+                            {
+                                continue;
+                            }
                             itm.BOMPartNumber = itm.BOMPartNumber.Trim();
                             if (itm.BOMPartNumber == itm.ByProdCompInvPartNumber)
                             {
