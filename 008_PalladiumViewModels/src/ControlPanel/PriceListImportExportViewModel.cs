@@ -314,8 +314,12 @@ namespace Palladium.ViewModels.ControlPanel
             if (PriceListsByDateFilterList != null && PriceListsByDateFilterList.Count > 0)
             {
                 // The first dated entry becomes the default effective date. When no entries match,
-                // the previous selection stays as it was.
+                // the selection is cleared.
                 SelectedPriceListByDateEntity = PriceListsByDateFilterList.FirstOrDefault();
+            }
+            else
+            {
+                SelectedPriceListByDateEntity = null;
             }
         }
 
