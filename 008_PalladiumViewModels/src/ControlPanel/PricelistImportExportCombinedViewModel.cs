@@ -339,6 +339,13 @@ namespace Palladium.ViewModels.ControlPanel
                         // Add Pricelist sections
                         foreach (var item in newName)
                         {
+                            // An item with no price in this list keeps an empty cell, which the
+                            // import skips.
+                            var price = priceLists.Where(x => x.Pricelist == item.PriceList && x.PartNumber == items.PartNumber && x.PriceBasedID == item.PriceBasedID).FirstOrDefault();
+                            if (price == null)
+                            {
+                                continue;
+                            }
                             // Stocking units show the stored Selling value as it is. Selling units
                             // divide it by the item's SellFromStock. Example: Selling 12 and
                             // SellFromStock 4 give 3.
@@ -347,12 +354,12 @@ namespace Palladium.ViewModels.ControlPanel
                                 // Looks up the price by price list name, part number and
                                 // PriceBasedID, so the value comes from the selected date range's
                                 // entry.
-                                row[item.PriceList] = priceLists.Where(x => x.Pricelist == item.PriceList && x.PartNumber == items.PartNumber && x.PriceBasedID == item.PriceBasedID).FirstOrDefault().Selling;
+                                row[item.PriceList] = price.Selling;
                             }
                             else
                             {
                                 row[item.PriceList] =
-                                    Convert.ToDecimal(priceLists.Where(x => x.Pricelist == item.PriceList && x.PartNumber == items.PartNumber && x.PriceBasedID == item.PriceBasedID).FirstOrDefault().Selling) /
+                                    Convert.ToDecimal(price.Selling) /
                                     items.SellFromStock;
                             }
 
