@@ -213,7 +213,7 @@ namespace Palladium.ViewModels.ControlPanel
                         // n ms for n rows.
                         Thread.Sleep(1);
 
-                        EventUpdateProgressStatus?.Invoke(string.Format(SystemVariables.GetStatusStatic, i, entities.Count()));
+                        Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, new Action(() => EventUpdateProgressStatus?.Invoke(string.Format(SystemVariables.GetStatusStatic, i, entities.Count()))));
                     }
                     VendorContactEntities = entities;
                 });
@@ -341,7 +341,7 @@ namespace Palladium.ViewModels.ControlPanel
                                 importRslt++;
                                 importResult = await _vendorContactsImportDB.ImportVendorContacts(vendorContactEntity);
 
-                                EventUpdateProgressStatus?.Invoke(string.Format(SystemVariables.ImportStatus, importRslt, VendorContactEntities.Count));
+                                Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, new Action(() => EventUpdateProgressStatus?.Invoke(string.Format(SystemVariables.ImportStatus, importRslt, VendorContactEntities.Count))));
 
                                 // Any result containing "error" stops the loop and rolls back all
                                 // rows written in this scope.
