@@ -204,7 +204,7 @@ namespace Palladium.ViewModels.ControlPanel
                         System.Threading.Thread.Sleep(1);
                         if (EventUpdateProgressStatus != null)
                         {
-                            EventUpdateProgressStatus.Invoke(string.Format(SystemVariables.GetStatusStatic, intRow, result.Count()));
+                            Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, new Action(() => EventUpdateProgressStatus.Invoke(string.Format(SystemVariables.GetStatusStatic, intRow, result.Count()))));
                         }
                     }
 
@@ -368,10 +368,9 @@ namespace Palladium.ViewModels.ControlPanel
                                              select vend).ToList();
 
                         // The grid vendors with non-default accounts and the grid vendors that had
-                        // non-default accounts before are concatenated. A vendor in both lists
-                        // appears twice, so its balances are filled twice and counted twice in the
-                        // sums below.
-                        toVendorAccounts = toVendorAccounts.Concat(oldVendorAccounts).ToList();
+                        // non-default accounts before are combined. A vendor in both lists appears
+                        // once, so its balances are counted once in the sums below.
+                        toVendorAccounts = toVendorAccounts.Concat(oldVendorAccounts).Distinct().ToList();
                         fromVendorsAccounts = _vendorsImportExportDB.GetVendorssWithAccountNumbers(toVendorAccounts.Select(x => x.VendorName).ToArray());
 
 
@@ -452,7 +451,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     importResult = await _vendorsImportExportDB.ImportVendors(vendors, SystemVariables.PL_HomeCurrencyCode, itemIndex);
                                     if (EventUpdateProgressStatus != null)
                                     {
-                                        EventUpdateProgressStatus.Invoke(string.Format(SystemVariables.ImportStatus, itemIndex, VendorEntities.Count()));
+                                        Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, new Action(() => EventUpdateProgressStatus.Invoke(string.Format(SystemVariables.ImportStatus, itemIndex, VendorEntities.Count()))));
                                     }
                                     if (importResult.ToLower().Contains("error"))
                                     {
