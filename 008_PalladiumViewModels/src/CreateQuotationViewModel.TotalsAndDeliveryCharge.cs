@@ -242,7 +242,7 @@ namespace Palladium.ViewModels
                 // CalcDeliveryCost accumulates into these fields with +=, so they must be cleared
                 // before every recalculation.
                 delCostVAT = delCostValue = 0.0M;
-                CalcDeliveryCost(delCostValue, delCostVAT);
+                await CalcDeliveryCost(delCostValue, delCostVAT);
                 DeliveryCost = delCostValue;
 
                 // Delivery VAT is added on top of the line VAT, which has already had the discount
@@ -268,7 +268,7 @@ namespace Palladium.ViewModels
         /// unless a delivery method is visible and selected. Errors on a single fixed-cost entry
         /// are ignored, so the remaining entries are still summed.
         /// </summary>
-        public async void CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
+        public async Task CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
         {
             deliveryVATTotal = deliveryCostTotal = 0;
             
@@ -291,31 +291,31 @@ namespace Palladium.ViewModels
                         // totalOrdersUnits sums every part found in the pallet data. Which
                         // quantity field is summed depends on the document type, the same as for
                         // weight.
-                        palletItems = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
+                        palletItems = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
                         .Sum(s => s.Qty);
 
-                        totalOrdersUnits = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number))
+                        totalOrdersUnits = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number))
                         .Sum(s => s.Qty);
                         break;
                     case WSTransactionType.WorksOrder:
-                        palletItems = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
+                        palletItems = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
                         .Sum(s => s.JobQty);
 
-                        totalOrdersUnits = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number))
+                        totalOrdersUnits = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number))
                         .Sum(s => s.JobQty);
                         break;
                     case WSTransactionType.SalesOrder:
-                        palletItems = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
+                        palletItems = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
                         .Sum(s => s.InvoicedQty);
 
-                        totalOrdersUnits = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number))
+                        totalOrdersUnits = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number))
                         .Sum(s => s.InvoicedQty);
                         break;
                     default:
-                        palletItems = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
+                        palletItems = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet))
                         .Sum(s => s.Qty);
 
-                        totalOrdersUnits = ProcessDocDTEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number))
+                        totalOrdersUnits = ProcessDocDTEntities.Where(s => !s.IsDeletedRow && invPalletData.Any(i => i.PartNumber == s.Number))
                         .Sum(s => s.Qty);
                         break;
                 }
