@@ -207,7 +207,7 @@ namespace Palladium.ViewModels
                                                 _authorizationViewModel.WindowTitle = string.Format(SystemVariables.AuthorizationBlockOverdueInvoiveTitle, _authorizationViewModel.WindowTitle);
                                                 _authorizationViewModel.UserList = new ObservableCollection<UserEntity>(
                                                     new List<UserEntity>(await _commonAccessDB.GetARUsers())
-                                                    .Where(a => (a.IsAdmin || a.WSCreditBlockPJB)));
+                                                    .Where(a => (a.IsAdmin || a.WSCreditBlockPJB) && !a.IsLockedOut));
                                                 string userCode = string.Empty;
                                                 bool isCurrentUserAuthorized = false;
                                                 foreach (UserEntity ue in _authorizationViewModel.UserList)
@@ -281,7 +281,7 @@ namespace Palladium.ViewModels
                                             bool isCurrentUserAuthorized = false;
                                             _authorizationViewModel.UserList = new ObservableCollection<UserEntity>(
                                                 new List<UserEntity>(await _commonAccessDB.GetARUsers())
-                                                .Where(a => (a.IsAdmin || a.WSCreditBlockPJB)));
+                                                .Where(a => (a.IsAdmin || a.WSCreditBlockPJB) && !a.IsLockedOut));
 
                                             foreach (UserEntity ue in _authorizationViewModel.UserList)
                                             {
@@ -513,7 +513,6 @@ namespace Palladium.ViewModels
                                                             if (!string.IsNullOrEmpty(userCode))
                                                                 break;
 
-                                                            _authorizationViewModel.SelectedUser = _authorizationViewModel.UserList.ElementAt(0);
                                                             userCode = _authorizationViewModel.SelectedUser.UserName;
                                                             if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                                                 break;
@@ -635,8 +634,8 @@ namespace Palladium.ViewModels
 
                     procDocEntity.InventoryTotalF = _summaryAmount[0];
                     procDocEntity.LabourTotalF = _summaryAmount[1];
-                    procDocEntity.BuyOutsTotalF = _summaryAmount[3];
-                    procDocEntity.RecoveryTotalF = _summaryAmount[4];
+                    procDocEntity.BuyOutsTotalF = _summaryAmount[2];
+                    procDocEntity.RecoveryTotalF = _summaryAmount[3];
                 }
                 procDocEntity.Notes = !string.IsNullOrEmpty(Notes) ? Notes : string.Empty;
                 procDocEntity.Printed = false;
@@ -930,7 +929,7 @@ namespace Palladium.ViewModels
                     {
                         if (!SOClear.LineExists(salesDocDetail.LineNumber))
                         {
-                            break;
+                            continue;
                         }
                         SOClear.SOLinesByLineNo(salesDocDetail.LineNumber).QtyONINVOICE = salesDocDetail.UsedQty;
                         SOClear.SOLinesByLineNo(salesDocDetail.LineNumber).QtyONINVOICESTOCK = salesDocDetail.StockQty;
