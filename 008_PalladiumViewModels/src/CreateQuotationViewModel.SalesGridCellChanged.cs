@@ -111,10 +111,11 @@ namespace Palladium.ViewModels
                                     List<SerialNumberEntity> serialEntities = this.ProcessDocDTEntities.ElementAt(row).UserData;
 
                                     // Serials are restored only when the line returns to the
-                                    // location recorded in OldLocation. Any other location moves
-                                    // the current values into the Old* fields and clears them, so
-                                    // a later return to that location can bring them back.
-                                    if (serialEntities != null && serialEntities.Count > 0 && serialEntities[0].OldLocation.Length > 0)
+                                    // location recorded in OldLocation. While nothing is set aside
+                                    // (OldLocation empty), a new location moves the current values
+                                    // into the Old* fields and clears them, so a later return to
+                                    // that location can bring them back.
+                                    if (serialEntities != null && serialEntities.Count > 0)
                                     {
                                         // Only the first serial's OldLocation is compared, so
                                         // every serial on the line is treated as coming from one
@@ -179,7 +180,7 @@ namespace Palladium.ViewModels
                                                     break;
                                             }
                                         }
-                                        else
+                                        else if (string.IsNullOrEmpty(serialEntities[0].OldLocation))
                                         {
                                             // This value stays 1 when the serial type lookup
                                             // fails. The error is shown and the serials are still
