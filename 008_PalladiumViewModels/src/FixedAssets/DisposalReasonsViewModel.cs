@@ -128,8 +128,8 @@ namespace Palladium.ViewModels.FixedAssets
             get { return disposalReasonsEntity.Inactive; }
             set
             {
-                // Unlike the other fields, this setter raises no change notification.
                 disposalReasonsEntity.Inactive = value;
+                RaisePropertyChanged("Inactive");
             }
         }
 
