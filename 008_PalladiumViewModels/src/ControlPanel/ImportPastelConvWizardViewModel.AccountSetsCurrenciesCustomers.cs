@@ -601,7 +601,7 @@ namespace Palladium.ViewModels.ControlPanel
                             {
                                 if (maptaxcode.TaxCodeSales.Contains("\t"))
                                 {
-                                    TaxCode = maptaxcode.TaxCodeSales.Substring(0, maptaxcode.TaxCodeSales.IndexOf("\t") - 1);
+                                    TaxCode = maptaxcode.TaxCodeSales.Substring(0, maptaxcode.TaxCodeSales.IndexOf("\t"));
                                 }
                                 else
                                 {

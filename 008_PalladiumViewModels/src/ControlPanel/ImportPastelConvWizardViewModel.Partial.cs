@@ -175,12 +175,12 @@ namespace Palladium.ViewModels.ControlPanel
                     // Only the text ahead of the tab is used as the account number. The same
                     // handling applies to the account-set GL fields below.
                     if (mapTaxCodeEntity.TaxCodeSales.Contains("\t"))
-                        mapTaxCodeEntity.TaxCodeSales = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t") - 1));
+                        mapTaxCodeEntity.TaxCodeSales = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodeSales.Substring(0, mapTaxCodeEntity.TaxCodeSales.IndexOf("\t")));
                     else
                         mapTaxCodeEntity.TaxCodeSales = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodeSales);
 
                     if (mapTaxCodeEntity.TaxCodePurchases.Contains("\t"))
-                        mapTaxCodeEntity.TaxCodePurchases = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodePurchases.Substring(0, mapTaxCodeEntity.TaxCodePurchases.IndexOf("\t") - 1));
+                        mapTaxCodeEntity.TaxCodePurchases = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodePurchases.Substring(0, mapTaxCodeEntity.TaxCodePurchases.IndexOf("\t")));
                     else
                         mapTaxCodeEntity.TaxCodePurchases = mSysFunctions.GetAccountNumber(mapTaxCodeEntity.TaxCodePurchases);
 
@@ -224,25 +224,25 @@ namespace Palladium.ViewModels.ControlPanel
                 foreach (UtilityAccountSetEntity utilityAccountSetEntity in UtilityAccountSetInvEntites)
                 {
                     if (utilityAccountSetEntity.GLAsset.Contains("\t"))
-                        utilityAccountSetEntity.GLAsset = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLAsset.Substring(0, utilityAccountSetEntity.GLAsset.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLAsset = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLAsset.Substring(0, utilityAccountSetEntity.GLAsset.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLAsset != "")
                             utilityAccountSetEntity.GLAsset = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLAsset);
 
                     if (utilityAccountSetEntity.GLRevenue.Contains("\t"))
-                        utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue.Substring(0, utilityAccountSetEntity.GLRevenue.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue.Substring(0, utilityAccountSetEntity.GLRevenue.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLRevenue != "")
                             utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue);
 
                     if (utilityAccountSetEntity.GLExpCOGS.Contains("\t"))
-                        utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS.Substring(0, utilityAccountSetEntity.GLExpCOGS.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS.Substring(0, utilityAccountSetEntity.GLExpCOGS.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLExpCOGS != "")
                             utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS);
 
                     if (utilityAccountSetEntity.GLVariance.Contains("\t"))
-                        utilityAccountSetEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLVariance.Substring(0, utilityAccountSetEntity.GLVariance.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLVariance.Substring(0, utilityAccountSetEntity.GLVariance.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLVariance != "")
                             utilityAccountSetEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLVariance);
@@ -257,13 +257,13 @@ namespace Palladium.ViewModels.ControlPanel
                 foreach (UtilityAccountSetEntity utilityAccountSetEntity in UtilityAccountSetServiceEntites)
                 {
                     if (utilityAccountSetEntity.GLExpCOGS.Contains("\t"))
-                        utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS.Substring(0, utilityAccountSetEntity.GLExpCOGS.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS.Substring(0, utilityAccountSetEntity.GLExpCOGS.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLExpCOGS != "")
                             utilityAccountSetEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLExpCOGS);
 
                     if (utilityAccountSetEntity.GLRevenue.Contains("\t"))
-                        utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue.Substring(0, utilityAccountSetEntity.GLRevenue.IndexOf("\t") - 1));
+                        utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue.Substring(0, utilityAccountSetEntity.GLRevenue.IndexOf("\t")));
                     else
                         if (utilityAccountSetEntity.GLRevenue != "")
                             utilityAccountSetEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetEntity.GLRevenue);
@@ -276,19 +276,19 @@ namespace Palladium.ViewModels.ControlPanel
                 foreach (UtilityAccountSetsUnassignedEntity utilityAccountSetsUnassignedEntity in UtilityAccountSetsUnassignedEntites)
                 {
                     if (utilityAccountSetsUnassignedEntity.GLRevenue.Contains("\t"))
-                        utilityAccountSetsUnassignedEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLRevenue.Substring(0, utilityAccountSetsUnassignedEntity.GLRevenue.IndexOf("\t") - 1));
+                        utilityAccountSetsUnassignedEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLRevenue.Substring(0, utilityAccountSetsUnassignedEntity.GLRevenue.IndexOf("\t")));
                     else
                         if (utilityAccountSetsUnassignedEntity.GLRevenue != "")
                         utilityAccountSetsUnassignedEntity.GLRevenue = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLRevenue);
 
                     if (utilityAccountSetsUnassignedEntity.GLExpCOGS.Contains("\t"))
-                        utilityAccountSetsUnassignedEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLExpCOGS.Substring(0, utilityAccountSetsUnassignedEntity.GLExpCOGS.IndexOf("\t") - 1));
+                        utilityAccountSetsUnassignedEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLExpCOGS.Substring(0, utilityAccountSetsUnassignedEntity.GLExpCOGS.IndexOf("\t")));
                     else
                         if (utilityAccountSetsUnassignedEntity.GLExpCOGS != "")
                         utilityAccountSetsUnassignedEntity.GLExpCOGS = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLExpCOGS);
 
                     if (utilityAccountSetsUnassignedEntity.GLVariance.Contains("\t"))
-                        utilityAccountSetsUnassignedEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLVariance.Substring(0, utilityAccountSetsUnassignedEntity.GLVariance.IndexOf("\t") - 1));
+                        utilityAccountSetsUnassignedEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLVariance.Substring(0, utilityAccountSetsUnassignedEntity.GLVariance.IndexOf("\t")));
                     else
                         if (utilityAccountSetsUnassignedEntity.GLVariance != "")
                         utilityAccountSetsUnassignedEntity.GLVariance = mSysFunctions.GetAccountNumber(utilityAccountSetsUnassignedEntity.GLVariance);
