@@ -240,7 +240,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     invoiceDocPDTEntity.InvPDocID = docnumber;
                                     invoiceDocPDTEntity.LineNo = lineNo;
                                     invoiceDocPDTEntity.PartNumber = historyline.ItemCode;
-                                    if (historyline.MultiStore == "")
+                                    if (historyline.MultiStore.Trim() == "")
                                     {
                                         invoiceDocPDTEntity.Location = HelperClasses.CommonProperties.PL_oCurrentUser.DefaultInvLocation;
                                     }
@@ -394,7 +394,6 @@ namespace Palladium.ViewModels.ControlPanel
                                             invoiceDocPDTEntity.EaIncTaxF = incPriceF;
 
                                             decimal taxF = historyline.FCurrTaxAmount;
-                                            taxF *= -1;
 
                                             // Foreign invoice line: the foreign amount is negated
                                             // for a negative price with positive qty, or for a
