@@ -207,13 +207,20 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void GetLocationList()
         {
-            var locationList = await _invLocImportDB.GetInvLocationList();
-            LocationList = new ObservableCollection<InvLocEntity>(locationList);
+            try
+            {
+                var locationList = await _invLocImportDB.GetInvLocationList();
+                LocationList = new ObservableCollection<InvLocEntity>(locationList);
 
-            // The "All Locations" entry is added at position 0 and selected by default, so the
-            // location query receives that text when no location is picked.
-            LocationList.Insert(0, new InvLocEntity { LocName = "<<All Locations>>" });
-            SelectedLocation = LocationList.ElementAt(0).LocName;
+                // The "All Locations" entry is added at position 0 and selected by default, so the
+                // location query receives that text when no location is picked.
+                LocationList.Insert(0, new InvLocEntity { LocName = "<<All Locations>>" });
+                SelectedLocation = LocationList.ElementAt(0).LocName;
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         private void GetStatusList()
