@@ -287,7 +287,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                         // The first four columns must match _arrayFields by name and in order.
                         // Extra columns after the fourth are not checked, and a file with fewer
-                        // than four columns passes this loop.
+                        // than four columns is rejected after this loop.
                         if (String.Compare(_arrayFields[index], dc.ToString()) != 0)
                         {
                             throw new ImportArgumentException(String.Format(ExceptionMessage.MissingExcelColMessage, _arrayFields[index]));
@@ -299,6 +299,11 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             break;
                         }
+                    }
+
+                    if (index < _arrayFields.Length)
+                    {
+                        throw new ImportArgumentException(String.Format(ExceptionMessage.MissingExcelColMessage, _arrayFields[index]));
                     }
 
                     // Renamed after validation so the ConvertTo mapping finds a column named
