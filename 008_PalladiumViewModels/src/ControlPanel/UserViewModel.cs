@@ -1793,7 +1793,7 @@ namespace Palladium.ViewModels.ControlPanel
             }
             PasswordStrength = (ValidationScore / totalPasswordValidations) * 100.0M;
 
-            IsNewPasswordValid = ValidationScore == totalPasswordValidations;
+            IsNewPasswordValid = !IsSpaceError && ValidationScore == totalPasswordValidations;
         }
         public bool BIIntelligenceEnable(bool isEdit = false)
         {
