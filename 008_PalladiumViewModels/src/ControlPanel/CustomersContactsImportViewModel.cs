@@ -168,7 +168,7 @@ namespace Palladium.ViewModels.ControlPanel
                         if (EventUpdateProgressStatus != null)
                         {
                             // update status and display temporarily
-                            EventUpdateProgressStatus(string.Format(SystemVariables.GetStatusStatic, i, list.Count));
+                            System.Windows.Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, (Action)(() => EventUpdateProgressStatus(string.Format(SystemVariables.GetStatusStatic, i, list.Count))));
                         }
                     }
 
@@ -295,7 +295,7 @@ namespace Palladium.ViewModels.ControlPanel
                                 if (EventUpdateProgressStatus != null)
                                 {
                                     // update status and display temporarily
-                                    EventUpdateProgressStatus(string.Format(SystemVariables.ImportStatus, ++counter, CustomerContactEntities.Count));
+                                    System.Windows.Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, (Action)(() => EventUpdateProgressStatus(string.Format(SystemVariables.ImportStatus, ++counter, CustomerContactEntities.Count))));
                                 }
 
                                 // The check is case-insensitive here. The failing row number is
