@@ -438,14 +438,14 @@ namespace Palladium.ViewModels.ControlPanel
 
                         // Adds the grid row for every baseline customer that had non-default
                         // accounts. This catches customers being moved back to the defaults.
-                        // Concat does not remove duplicates, so a customer can appear twice in
+                        // Distinct keeps a customer that is in both lists only once in
                         // toCustomerAccounts.
                         changedOldData = CustomerEntities.Join(changedOldData,
                             cust => cust.CustomerNumber,
                             old => old.CustomerNumber,
                             (cust, old) => cust).ToList();
 
-                        toCustomerAccounts = toCustomerAccounts.Concat(changedOldData).ToList();
+                        toCustomerAccounts = toCustomerAccounts.Concat(changedOldData).Distinct().ToList();
 
                         // Current database accounts for those customers. They are compared with
                         // the grid values below and passed as the "from" side of the balancing
