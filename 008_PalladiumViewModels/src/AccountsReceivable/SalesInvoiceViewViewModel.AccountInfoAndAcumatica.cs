@@ -610,7 +610,15 @@ namespace Palladium.ViewModels.AccountsReceivable
                 return;
             }
 
-            _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            try
+            {
+                _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            }
+            catch (Exception Ex)
+            {
+                ErrorDialog.ShowDialog(Ex, false);
+                return;
+            }
 
             decimal rate;
             // An empty or unparsable rate leaves ExchangeValue at its previous value. The parse

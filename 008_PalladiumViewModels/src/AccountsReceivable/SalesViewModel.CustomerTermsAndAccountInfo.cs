@@ -779,7 +779,15 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             else
             {
-                _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+                try
+                {
+                    _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+                }
+                catch (Exception ex)
+                {
+                    ErrorDialog.ShowDialog(ex);
+                    return;
+                }
             }
 
             // If no rate is found for the document date, ExchangeValue keeps its previous value.

@@ -708,7 +708,15 @@ namespace Palladium.ViewModels.Workshop
           
             // The rate is looked up for the document date, so it must be set before this runs; the
             // count check treats an empty result like a missing one and falls back to a rate of 1.
-            _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            try
+            {
+                _documentRate = await _commonAccessDB.GetExchangeRate(CustomerCurrencyCode, _documentDate);
+            }
+            catch (Exception exception)
+            {
+                ErrorDialog.ShowDialog(exception, false);
+                return;
+            }
 
             if (_documentRate != null && _documentRate.Count() > 0)
             {
