@@ -298,7 +298,7 @@ namespace Palladium.ViewModels
                                     item.PreviousSalesperson = itemsData.SalesName;
                                 }
                                 // Output parameters
-                                item.TaxObject = TaxLine;
+                                item.TaxObject = item.TaxObject ?? TaxLine;
 
                                 // Type 11 lines take their cost from the buyout cost. Every other
                                 // type falls through to the warehouse-cost calculation below.

@@ -326,10 +326,10 @@ namespace Palladium.ViewModels.Workshop
                                         }
                                     }
 
-                                    // This replaces any deserialized tax object with the freshly
-                                    // built tax line. It sits before Cost because the margin
-                                    // calculation below reads both.
-                                    salesEntity.TaxObject = taxLine;
+                                    // The freshly built tax line is used only when no stored tax
+                                    // object was deserialized. It sits before Cost because the
+                                    // margin calculation below reads both.
+                                    salesEntity.TaxObject = salesEntity.TaxObject ?? taxLine;
                                     salesEntity.Cost = salesEntity.Type == (int)ItemTypes.DealerExchangeItem ? list.BuyoutCost : list.GPCalc;
                                     ProcessDocDTEntities.Add(salesEntity);
                                     // The margin is worked out by index, so the line must already
@@ -677,7 +677,7 @@ namespace Palladium.ViewModels.Workshop
                                                 salesEntity.PreviousSalesperson = list.SalesName;
                                             }
                                         }
-                                        salesEntity.TaxObject = taxLine;
+                                        salesEntity.TaxObject = salesEntity.TaxObject ?? taxLine;
                                         salesEntity.Cost = salesEntity.Type == (int)ItemTypes.DealerExchangeItem ? list.BuyoutCost : list.GPCalc;
                                         ProcessDocDTEntities.Add(salesEntity);
                                         salesEntity.MarginPercentage = this.GetLineMarginPercentage(ProcessDocDTEntities.Count - 1);
