@@ -420,7 +420,7 @@ namespace Palladium.ViewModels.Workshop
                             _paymentPlanViewModel = new PaymentPlanViewModel();
                             // The deposit view model is shared with the plan. Its tender amounts
                             // are read back below once the form closes.
-                            _paymentPlanViewModel.LoadTheForm(new DataTable(), _paymentPlanDepositViewModel, Total, false);
+                            _paymentPlanViewModel.LoadTheForm(salesDTActualRecords, _paymentPlanDepositViewModel, Total, false);
                             _paymentPlanViewModel.SetTermParameters(_termSingleEntity.ISMonths, _termSingleEntity.StatCalculated);
                             _paymentPlanViewModel.SetCategoryParameters(_defDep, _defIns, _defFinCharge, _installSaleTaxCode);
                             _paymentPlanViewModel.SetReportParameters(CustomerDetails, CustomerDetails, DocNumber, DocumentDate, Reference,
