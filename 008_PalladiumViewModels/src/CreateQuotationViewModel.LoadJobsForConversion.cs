@@ -57,7 +57,7 @@ namespace Palladium.ViewModels
             // These flags stop totals from being recalculated and job-template data from being
             // pulled in while the fields below are set one by one. IsPosted is held true until the
             // load finishes. The first try-catch clears all of these on failure, and the second
-            // block releases IsPosted and the totals flag afterwards.
+            // block releases IsPosted and both flags afterwards.
             _isDontCalcTotals = true;
             _isDontGetDataFromJobTemplate = true;
             IsPosted = true;
@@ -767,6 +767,7 @@ namespace Palladium.ViewModels
             try
             {
                 _isDontCalcTotals = false;
+                _isDontGetDataFromJobTemplate = false;
                 IsPosted = false;
                 // The converted document always gets a new number, even after a failure. Customer
                 // settings are retrieved first, and then the terms from the source are applied

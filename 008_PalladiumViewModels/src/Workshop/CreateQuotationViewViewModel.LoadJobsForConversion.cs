@@ -565,6 +565,7 @@ namespace Palladium.ViewModels.Workshop
             try
             {
                 _isDontCalcTotals = false;
+                _isDontGetDataFromJobTemplate = false;
                 IsPosted = false;
                 // The loaded document keeps its contents but receives its own new number, so
                 // saving creates a new document rather than overwriting the source.
