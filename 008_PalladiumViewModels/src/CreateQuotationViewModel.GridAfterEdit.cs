@@ -373,7 +373,7 @@ namespace Palladium.ViewModels
                             // it takes the header selection.
                             if (_isSPLineLevel == true && SelectedSalesPerson == null)
                             {
-                                if (ProcessDocDTEntities.Count > 0 && row - 1 > 0)
+                                if (ProcessDocDTEntities.Count > 0 && row > 0)
                                 {
                                     ProcessDocDTEntities.ElementAt(row).SalesPerson = ProcessDocDTEntities.ElementAt(row - 1).SalesPerson;
                                     ProcessDocDTEntities.ElementAt(row).PreviousSalesperson = ProcessDocDTEntities.ElementAt(row - 1).SalesPerson;

@@ -224,7 +224,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
                             // same empty value.
                             if (_isSPLineLevel && String.IsNullOrEmpty(SelectedSalesPerson)) {
                                 // SID 241461 - Add new line from line should take prev entered/selected sales person
-                                if (FreehandEntites.Count > 0 && row - 1 > 0) {
+                                if (FreehandEntites.Count > 0 && row > 0) {
                                     FreehandEntites.ElementAt(row).SalesName = FreehandEntites.ElementAt(row - 1).SalesName;
                                     FreehandEntites.ElementAt(row).PreviousSalesPerson = FreehandEntites.ElementAt(row - 1).SalesName;
                                 }

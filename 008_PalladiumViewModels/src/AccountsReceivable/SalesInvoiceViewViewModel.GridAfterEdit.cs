@@ -360,7 +360,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                             if (_isSPLineLevel && SelectedSalesPerson == null)
                             {
-                                if (this.SalesEntities.Count > 0 && row - 1 > 0)
+                                if (this.SalesEntities.Count > 0 && row > 0)
                                 {
                                     SalesEntities.ElementAt(row).SalesPerson = SalesEntities.ElementAt(row - 1).SalesPerson;
                                     SalesEntities.ElementAt(row).PreviousSalesperson = SalesEntities.ElementAt(row - 1).SalesPerson;

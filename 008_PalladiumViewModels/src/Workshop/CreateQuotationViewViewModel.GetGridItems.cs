@@ -254,12 +254,12 @@ namespace Palladium.ViewModels.Workshop
                                 else
                                     ProcessDocDTEntities.ElementAt(row).Cost = _invList.GPCalc;
 
-                                // A line-level salesperson is copied from the previous row only
-                                // when row - 1 > 0. So row 1 never inherits from row 0, and falls
-                                // through to SelectedSalesPerson, which is null in this branch.
+                                // A line-level salesperson is copied from the previous row
+                                // whenever there is one. Row 0 falls through to
+                                // SelectedSalesPerson, which is null in this branch.
                                 if (_isSPLineLevel && SelectedSalesPerson == null)
                                 {
-                                    if (ProcessDocDTEntities.Count > 0 && row - 1 > 0)
+                                    if (ProcessDocDTEntities.Count > 0 && row > 0)
                                     {
                                         ProcessDocDTEntities.ElementAt(row).SalesPerson =
                                             ProcessDocDTEntities.ElementAt(row - 1).SalesPerson;

@@ -480,10 +480,9 @@ namespace Palladium.ViewModels.Workshop
                     AccountSecurity accsec = new AccountSecurity();
                     LinkedAccount linkAcc = new LinkedAccount(mSysVariables.dteSessionDate);
 
-                    // Access is checked against the AccountNumber currently on screen, which was
-                    // just set to "0000 - 0000", not against the tender's GL number. Without
-                    // access, the account display falls back to "0000-0000".
-                    if (await accsec.GLAccountAccess(this.AccountNumber, CommonProperties.PL_oCurrentUser.UserName))
+                    // Access is checked against the tender's GL number. Without access, the
+                    // account display falls back to "0000-0000".
+                    if (await accsec.GLAccountAccess(accountNumber, CommonProperties.PL_oCurrentUser.UserName))
                     {
                         this.AccountNumber = accountNumber;
                         this.AccountDescription = accountDesc;
