@@ -532,9 +532,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
                     }
-                    catch (Exception)
+                    catch (Exception ex)
                     {
-
+                        ErrorDialog.ShowDialog(ex);
                     }
                 }
                 _isDiscountLine = false;

@@ -411,9 +411,9 @@ namespace Palladium.ViewModels.AccountsReceivable {
                                 }
                             }
                         }
-                        catch (Exception)
+                        catch (Exception ex)
                         {
-
+                            ErrorDialog.ShowDialog(ex, false);
                         }
                     }
                     // Cleared only at the end of this path. An exception thrown before this point

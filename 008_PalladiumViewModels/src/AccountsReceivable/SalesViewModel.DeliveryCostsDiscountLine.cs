@@ -375,8 +375,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                             catch (Exception)
                             {
-                                // The rethrow ends the loop. The outer catch then swallows it, so
-                                // the lines already added stay and no more are added.
+                                // The rethrow ends the loop. The outer catch then shows it; the
+                                // lines already added stay and no more are added.
                                 throw;
                             }
                         }
@@ -418,8 +418,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
                     }
-                    catch (Exception)
+                    catch (Exception ex)
                     {
+                        ErrorDialog.ShowDialog(ex);
                     }
                 }
                 // Cleared only when a delivery method is shown and selected, because the flag is
