@@ -218,11 +218,10 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// This is async void, so callers cannot await it. Lines is assigned only after every line
-        /// has been processed. A caller that reads the entity early, or after a failure, may find
-        /// Lines unset.
+        /// It runs to completion before it returns. Lines is assigned only after every line has
+        /// been processed, so a caller that reads the entity after a failure may find Lines unset.
         /// </summary>
-        public async void FillDataInKenyaCountryTransactionHelperEntity()
+        public void FillDataInKenyaCountryTransactionHelperEntity()
         {
             KenyaCountryTransactionHelperEntity = new Palladium.Entities.KenyaCountryTransactionHelperEntity();
             KenyaCountryTransactionHelperEntity.CustomerDescription = RetrieveCustomerSetting.CustomerDesc;
@@ -264,7 +263,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 // Each line needs an HS code for its part number. The first part without one stops
                 // the whole build with an error message, and no Lines list is assigned.
-                InvEntity invEntity = await commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber);
+                InvEntity invEntity = Task.Run(() => commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber)).GetAwaiter().GetResult();
                 if (invEntity != null)
                 {
                     kenyaLinesEntity.HSCode = invEntity.HSCode;

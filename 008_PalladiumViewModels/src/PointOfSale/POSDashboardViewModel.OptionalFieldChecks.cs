@@ -752,7 +752,7 @@ namespace Palladium.ViewModels.PointOfSale
         /// <summary>
         /// Fill data in kenya country transaction helper entity.
         /// </summary>
-        public async void FillDataInKenyaCountryTransactionHelperEntity()
+        public void FillDataInKenyaCountryTransactionHelperEntity()
         {
             KenyaCountryTransactionHelperEntity = new KenyaCountryTransactionHelperEntity();
 
@@ -796,7 +796,7 @@ namespace Palladium.ViewModels.PointOfSale
                 kenyaLinesEntity.Unit = line.Unit;
 
                 ////HS Code Changes
-                var data = await commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber);
+                var data = System.Threading.Tasks.Task.Run(() => commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber)).GetAwaiter().GetResult();
                 if (data != null)
                 {
                     kenyaLinesEntity.HSCode = data.HSCode;
@@ -816,8 +816,7 @@ namespace Palladium.ViewModels.PointOfSale
                 kenyaLinesEntity.LineDiscAmount = line.Discount;
                 kenyaLinesEntities.Add(kenyaLinesEntity);
             }
-            // Lines is assigned only after every line is awaited, so a caller that reads it
-            // straight after calling this method may still see it unset.
+            // Lines is assigned before the method returns, once every line has its HS code.
             KenyaCountryTransactionHelperEntity.Lines = kenyaLinesEntities;
         }
 
