@@ -836,9 +836,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     if (serialUserData.Count > 0)
                     {
-                        // An empty OldLocation means no assignment snapshot exists, so nothing is
-                        // reset or restored.
-                        if (serialUserData[0].OldLocation.Length > 0)
+                        // An empty OldLocation means no assignment snapshot exists, so the
+                        // assignment is saved and cleared. While a snapshot exists, only a return
+                        // to its location does anything: it restores the snapshot.
+                        if (string.IsNullOrEmpty(serialUserData[0].OldLocation) || string.Compare(serialUserData[0].OldLocation, SalesEntities.ElementAt(row).Location) == 0)
                         {
                             // When the row is back at the location the snapshot was taken from,
                             // the saved assignment is put back instead of being cleared.

@@ -166,11 +166,12 @@ namespace Palladium.ViewModels.AccountsReceivable
 				List<SerialNumberEntity> _serialUserData = SalesEntities.ElementAt(row).UserData;
 				if (_serialUserData != null && _serialUserData.Count > 0)
 				{
-					if (_serialUserData[0].OldLocation != null && _serialUserData[0].OldLocation.Length > 0)
+					if (string.IsNullOrEmpty(_serialUserData[0].OldLocation) || string.Compare(_serialUserData[0].OldLocation, SalesEntities.ElementAt(row).Location) == 0)
 					{
 						// Moving back to the location the numbers were first picked from restores
-						// the saved "Old" values. Any other location parks the current picks in
-						// the "Old" fields and blanks them.
+						// the saved "Old" values. With nothing parked, a new location parks the
+						// current picks in the "Old" fields and blanks them; while they are parked,
+						// any other location leaves them parked.
 						if (string.Compare(_serialUserData[0].OldLocation, SalesEntities.ElementAt(row).Location) == 0)
 						{
 							SalesEntities.ElementAt(row).SerialOrLot = "Assigned";
@@ -191,8 +192,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 								// Clears Ol Values
 								ser.OldSerialNumber = string.Empty;
 								// The empty OldLocation is what marks the row as holding no parked
-								// values. The check above skips restoring on a later location
-								// change when it is empty.
+								// values, so a later location change parks the picks again.
 								ser.OldLocation = string.Empty;
 								ser.OldQuantity = 1;
 								ser.OldExpiryDate = DateTime.Now;

@@ -232,14 +232,13 @@ public async void INVENTORYPICKER(string fieldName, int row)
 							{
 								processDocDTEntities = ProcessDocDTEntities.ElementAt(row).UserData;
 								// An empty OldLocation marks saved serials as current, not
-								// stashed; this only runs when the row has serials and the first
-								// one holds a stashed location.
-								if (processDocDTEntities != null && processDocDTEntities.Count > 0 && processDocDTEntities[0].OldLocation.Length > 0)
+								// stashed; this only runs when the row has serials.
+								if (processDocDTEntities != null && processDocDTEntities.Count > 0)
 								{
 									// Choosing the stashed location again restores each serial
-									// from its Old* copy and resets the copy. Choosing any other
-									// location stashes the current values and clears the serials,
-									// marking the row Unassigned.
+									// from its Old* copy and resets the copy. With nothing stashed,
+									// a new location stashes the current values and clears the
+									// serials, marking the row Unassigned.
 									if (string.Compare(processDocDTEntities[0].OldLocation, ProcessDocDTEntities.ElementAt(row).Location) == 0)
 									{
 										ProcessDocDTEntities.ElementAt(row).SerialOrLot = "Assigned";
@@ -301,7 +300,7 @@ public async void INVENTORYPICKER(string fieldName, int row)
 												break;
 										}
 									}
-									else
+									else if (string.IsNullOrEmpty(processDocDTEntities[0].OldLocation))
 									{
 										// Defaults to 1 when the lookup fails, so cleared serials
 										// get quantity zero. Any other serial type gets quantity
