@@ -434,9 +434,9 @@ namespace Palladium.ViewModels.Workshop
                 ServiceableItemCodeList = new ObservableCollection<string>(_serviceableItemsEntity.Select(x => x.ServiceableItemName).ToList());
                 _isAutoCompleteServiceableItemType = true;
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -455,9 +455,9 @@ namespace Palladium.ViewModels.Workshop
                     _isAutoCompleteServiceableItemType = true;
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                ErrorDialog.ShowDialog(ex);
             }
         }
         #endregion
