@@ -1395,7 +1395,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         #region Calculate Qty Pop Up
                         if (isPopUp && isBypassMarginAuth == false && SalesEntities.ElementAt(row).MarginPercentage < qty &&
-                            SalesEntities.ElementAt(row).IsMarginOverride)
+                            !SalesEntities.ElementAt(row).IsMarginOverride)
                         {
                             if (alertOnMinMarginPerc == InvAlertOnMinMarginPercEnum.PromptUser)
                             {

@@ -1059,10 +1059,10 @@ namespace Palladium.ViewModels.Workshop
                                 }
                                 // The prompt appears only when all of these hold: the minimum
                                 // margin is in use, the margin is not bypassed, the margin is
-                                // below the minimum, the line is already overridden, and the alert
+                                // below the minimum, the line is not yet overridden, and the alert
                                 // mode is Warning.
                                 if (isUseMinMarginPerc && !isBypassMarginAuth && ProcessDocDTEntities.ElementAt(row).MarginPercentage < minMarginPerc
-                                    && ProcessDocDTEntities.ElementAt(row).IsMarginOverride
+                                    && !ProcessDocDTEntities.ElementAt(row).IsMarginOverride
                                     && invAlertOnMinMarginPerc == InvAlertOnMinMarginPercEnum.Warning)
                                 {
                                     if (MessageBox.Show(string.Format(SystemVariables.ItemBelowMargin,
