@@ -299,8 +299,8 @@ namespace Palladium.ViewModels.Workshop
                                     {
                                         try
                                         {
-                                            // Any TaxObject deserialized here is replaced by _Tax
-                                            // further down, before the line is added.
+                                            // _Tax further down is used only when nothing is
+                                            // deserialized here.
                                             salesEntity.TaxObject = modTxFunctions.TaxObjectDeserialize(item.TaxObj);
                                         }
                                         catch (SerializationException)
@@ -358,7 +358,7 @@ namespace Palladium.ViewModels.Workshop
                                     }
                                 }
 
-                                salesEntity.TaxObject = _Tax;
+                                salesEntity.TaxObject = salesEntity.TaxObject ?? _Tax;
                                 salesEntity.Cost = (salesEntity.Type == 11) ? item.StandardCost : item.GPCalc;
                                 ProcessDocDTEntities.Add(salesEntity);
                                 // The margin is worked out after the Add because
