@@ -430,7 +430,8 @@ namespace Palladium.ViewModels.Workshop
             {
                 string formPrinter = string.Empty;
                 PageReport pgReport = new PageReport(new FileInfo(formLocation));
-                report = new PageDocument(pgReport);
+                var report = new PageDocument(pgReport);
+                this.report = report;
                 report.PageReport.Report.DataSources[0].ConnectionProperties.ConnectString = mSysVariables.PL_CurrentConnectionString;
                 CompanyEntity companyEntity = await _contractBillingDB.GetCompanyData();
 
