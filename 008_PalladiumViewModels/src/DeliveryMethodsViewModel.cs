@@ -778,13 +778,9 @@ namespace Palladium.ViewModels
             {
                 _isServiceTypeChanged = value;
                 RaisePropertyChanged(()=> IsServiceTypeChanged);
-                // The service type list is reloaded. A selected type that is not in the list when
-                // the check runs is cleared.
+                // The service type list is reloaded. Once the reload finishes, a selected type that
+                // is not in the list is cleared.
                 GetServiceTypeList();
-                if (!ServiceTypeList.Contains(SelectedServiceType))
-                {
-                    SelectedServiceType = null;
-                }
             }
         }
         private bool _isCancel;
@@ -1272,6 +1268,11 @@ namespace Palladium.ViewModels
                 foreach(var item in ServiceTypeEntites)
                 {
                     ServiceTypeList.Add(item.ServiceTypeCode);
+                }
+
+                if (_isServiceTypeChanged && !ServiceTypeList.Contains(SelectedServiceType))
+                {
+                    SelectedServiceType = null;
                 }
             }
             catch (Exception ex)
@@ -1816,8 +1817,8 @@ namespace Palladium.ViewModels
                 _deliveryMethodsFEntity.FileName = _oInfo.Name;
                 _deliveryMethodsFEntity.DateModified = new System.IO.FileInfo(_oSource).LastWriteTime;
                 // The extension without its dot, in upper case, becomes the type. A file with no
-                // extension gives an empty string, and Substring(1) on it throws.
-                _deliveryMethodsFEntity.Type = System.IO.Path.GetExtension(_oSource).Substring(1).ToUpper();
+                // extension gives an empty type.
+                _deliveryMethodsFEntity.Type = System.IO.Path.GetExtension(_oSource).TrimStart('.').ToUpper();
                 _deliveryMethodsFEntity.Size = new System.IO.FileInfo(_oSource).Length;
                 // Each added file records the current user and the method code typed at the time
                 // it was added. TextDeliveryMethodCode keeps the code current afterwards.
@@ -1919,7 +1920,7 @@ namespace Palladium.ViewModels
                 if (IsVisiblePassword == true && PasswordValue.Trim() != string.Empty)
                 {
                     EncryptionSHA512 encryptSHA512 = new EncryptionSHA512();
-                    bImage = encryptSHA512.EncryptOrDecrypt(bImage, PasswordValue.Trim(), EncryptionSHA512.CryptoAction.ActionDecrypt);
+                    bImage = encryptSHA512.EncryptOrDecrypt(bImage, PasswordValue, EncryptionSHA512.CryptoAction.ActionDecrypt);
                 }
 
                 int iArrSize = bImage.Length;

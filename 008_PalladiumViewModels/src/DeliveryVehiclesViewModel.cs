@@ -726,15 +726,8 @@ namespace Palladium.ViewModels
             {
                 _isServiceTypeChanged = value;
                 RaisePropertyChanged(() => IsServiceTypeChanged);
-                // GetServiceTypeList is async and not awaited, so this Contains check runs against
-                // the list as it was before the reload. A selection that became invalid may
-                // survive until this property is set again.
+                // GetServiceTypeList clears a selected type that is missing once the reload finishes.
                 GetServiceTypeList();
-
-                if (!ServiceTypeList.Contains(SelectedServiceType))
-                {
-                    SelectedServiceType = null;
-                }
             }
         }
 
@@ -930,6 +923,11 @@ namespace Palladium.ViewModels
                 foreach (var serviceTypeCode in ServiceTypeEntites)
                 {
                     ServiceTypeList.Add(serviceTypeCode.ServiceTypeCode);
+                }
+
+                if (!ServiceTypeList.Contains(SelectedServiceType))
+                {
+                    SelectedServiceType = null;
                 }
             }
             catch (Exception ex)
