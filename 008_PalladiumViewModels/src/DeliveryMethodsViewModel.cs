@@ -1931,9 +1931,8 @@ namespace Palladium.ViewModels
                 oFileStream.Close();
                 if (withEject)
                 {
-                    // Ejecting removes every selected file from the list, not only the one just
-                    // written.
-                    DeleteDeliveryMethodFiles();
+                    // Ejecting removes only the file just written from the list.
+                    DeliveryMethodsFEntity.Remove(DeliveryMethodsFEntity.FirstOrDefault(f => f.FileName == originalFileName));
                 }
               
             }

@@ -1260,9 +1260,8 @@ namespace Palladium.ViewModels
 
                 if (withEject)
                 {
-                    // Ejecting calls DeleteDeliveryRouteFiles, which removes every selected file,
-                    // not just the one written here.
-                    DeleteDeliveryRouteFiles();
+                    // Ejecting removes only the file written here from the list.
+                    DeliveryRoutesFEntity.Remove(DeliveryRoutesFEntity.FirstOrDefault(f => f.FileName == originalFileName));
                 }
             }
             catch (Exception ex)

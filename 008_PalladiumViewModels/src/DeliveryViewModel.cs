@@ -1343,9 +1343,8 @@ namespace Palladium.ViewModels
 
                 if (withEject)
                 {
-                    // This removes every selected file from the list, not only the one just
-                    // written.
-                    DeleteDeliveryDriverFiles();
+                    // Only the file just written is removed from the list.
+                    DeliveryDriversFEntity.Remove(DeliveryDriversFEntity.FirstOrDefault(f => f.FileName == originalFileName));
                 }
             }
             catch (Exception ex)
