@@ -514,14 +514,15 @@ namespace Palladium.ViewModels.FixedAssets
             {
                 if (DepreciationMethodYearData.Count == 0 && Years > decimal.Zero)
                 {
-                    // With no per-year rows, Variable gets an even split. For example, 4 years
-                    // gives 25 per year and 3 years gives 33.333… per year.
-                    decimal perct = new decimal(100) / Years;
+                    // With no per-year rows, Variable gets an even split rounded to the 4 decimals
+                    // the rows are stored with, and the last year takes the remainder. For example,
+                    // 4 years gives 25 per year and 3 years gives 33.3333, 33.3333 and 33.3334.
+                    decimal perct = Math.Round(new decimal(100) / Years, 4);
                     // The loop compares an int with a decimal, so a fractional Years of 2.5
                     // produces rows for years 1 and 2 only.
                     for (int i = 1; i <= Years; i++)
                     {
-                        DepreciationMethodYearData.Add(new DepreciationMethodYearEntity { Code = Code, YearNumber = i, Percentage = perct });
+                        DepreciationMethodYearData.Add(new DepreciationMethodYearEntity { Code = Code, YearNumber = i, Percentage = (i == Years) ? 100 - perct * (Years - 1) : perct });
                     }
                 }
             }
