@@ -443,9 +443,8 @@ namespace Palladium.ViewModels
                     IPAddress = "127.0.0.1",
                     PortNumber = 3838
                 };
-                cashGuardHelper.RegisterEventListeners();
-                cashGuardHelper.InitiateAPI();
-                cashGuardHelper.Login();
+                if (cashGuardHelper.RegisterEventListeners() && cashGuardHelper.InitiateAPI())
+                    cashGuardHelper.Login();
             }
             catch (Exception ex)
             {
