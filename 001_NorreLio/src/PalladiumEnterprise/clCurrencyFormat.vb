@@ -156,9 +156,9 @@ Public Class clCurrencyFormat
 				bLessThanZero = True
 			End If
 			strNumber = strNumber.Replace(oCurr.ThousandsSep, "")
-			' The stored decimal symbol is replaced with the current UI culture's separator before
-			' conversion.
-			Dim sDecimalSymbol As String = Threading.Thread.CurrentThread.CurrentUICulture.NumberFormat.NumberDecimalSeparator
+			' The stored decimal symbol is replaced with the current culture's separator, the culture
+			' CDec converts with.
+			Dim sDecimalSymbol As String = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator
 			strNumber = strNumber.Replace(oCurr.DecimalSymbol, sDecimalSymbol)
 			If oCurr.TrailingSymbol = False Then
 				strNumber = strNumber.Trim.Replace(oCurr.CurrencySymbol.Trim, "")
