@@ -88,8 +88,8 @@ Class clEncryption2
             OutputBytes = ms.ToArray
         Catch
             frmTmpSpread.Close()
-            inMemoryStream.Close()
-            ms.Close()
+            If inMemoryStream IsNot Nothing Then inMemoryStream.Close()
+            If ms IsNot Nothing Then ms.Close()
             If Direction = CryptoAction.ActionDecrypt Then
                 Throw New InvalidUserOperationException("Password Failed...")
             Else
