@@ -325,7 +325,7 @@ Friend NotInheritable Class clInvLotNumber
                     intNewLotNumber = intNewLotNumber + 1
                 End While
                 If IsNothing(lstCreatedLotNumbers) = False AndAlso lstCreatedLotNumbers.Count > 0 Then
-                    While IsUniqueLotNumberInList(intNewLotNumber.ToString, lstCreatedLotNumbers) = False
+                    While IsUniqueLotNumberInList(intNewLotNumber.ToString, lstCreatedLotNumbers) = False OrElse IsUniqueLotNumberInDB(intNewLotNumber, intFormat, intStartsFrom) = False
                         intNewLotNumber = intNewLotNumber + 1
                     End While
                 End If
