@@ -1,6 +1,7 @@
 // 008's control-panel list screens without their windows: the view models load and save through the
 // 012 repositories (local path) on the SQL Server stand-in, as the screens' commands do.
 using System;
+using System.Collections.ObjectModel;
 using System.Linq;
 using System.Threading.Tasks;
 using Palladium.Entities;
@@ -50,6 +51,15 @@ namespace Palladium.Tests.ViewModels
             Assert.Equal(30, vm.SettleDays);
             vm.NetDue = 20;
             Assert.Equal(20, vm.SettleDays);
+        }
+
+        [Fact]
+        public void EditedTermOfAnotherTypeKeepsASettlementPeriodLongerThanTheNetDuePeriod()
+        {
+            var vm = new TermViewModel();
+            vm.SelectedTermEntities = new ObservableCollection<TermEntity> { new TermEntity { Term = "INSTAL", TermType = 1, NetDue = 30, SettleDays = 60 } };
+            vm.OpenAddForm(true);
+            Assert.Equal(60, vm.SettleDays);
         }
 
         static async Task Until(Func<bool> condition)

@@ -41,6 +41,13 @@ namespace Palladium.Tests.ViewModels
             Assert.Equal("2200", vm.TaxDefEntities.Single().SalesAccountNo);
         }
 
+        [Fact]
+        public void NewTaxCodeWithNoCodeYetIsNotValid()
+        {
+            var vm = new SalesTaxesVATViewModel();
+            Assert.False(vm.IsValidTaxCode);
+        }
+
         static async Task Until(Func<bool> condition)
         {
             for (int i = 0; i < 100 && !condition(); i++)

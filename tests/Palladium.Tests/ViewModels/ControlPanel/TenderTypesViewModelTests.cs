@@ -46,5 +46,28 @@ namespace Palladium.Tests.ViewModels.ControlPanel
 
             Assert.Equal(3, (await db.GetTenderTypesList()).Single(t => t.Name == "CARD").DisplayOrder);
         }
+
+        [Fact]
+        public async Task TenderTypeAddedAfterAnEditStartsWithoutTheEditedTypesSettings()
+        {
+            var db = new TenderTypesDB();
+            await db.AddTenderType(new TenderTypesEntity { Name = "CARD", Description = "Card", DisplayOrder = 1, PEDIdList = "PED1,", IsMGAIntegration = true, IsLayBy = true });
+            var vm = new TenderTypesViewModel();
+            bool closed = false;
+            vm.eventCloseAddForm += () => closed = true;
+            await Until(() => vm.TenderTypes.Count == 2);
+
+            vm.SelectedTenderType = vm.SelectedTenderTypes.Single(t => t.Name == "CARD");
+            vm.OpenAddFormCommand.Execute(true);
+            await Until(() => vm.IsMGAIntegration);
+            vm.OpenAddFormCommand.Execute(false);
+            vm.Name = "VOUCHER";
+            vm.Description = "Voucher";
+            vm.SaveCommand.Execute(false);
+            await Until(() => closed);
+
+            var saved = (await db.GetTenderTypesList()).Single(t => t.Name == "VOUCHER");
+            Assert.Equal(("", false, false), (saved.PEDIdList, saved.IsMGAIntegration, saved.IsLayBy));
+        }
     }
 }

@@ -50,5 +50,28 @@ namespace Palladium.Tests.ViewModels.FixedAssets
             Assert.Equal((new DateTime(2026, 6, 30), "SOLD", 800m, -200m), (asset.DisposalDate, asset.DisposalCode, asset.DisposalAmount, asset.ProfitOrLossOnSale));
             Assert.Equal("Forklift", asset.AssetDesc);
         }
+
+        [Fact]
+        public async Task DisposalWithoutADateIsNotSaved()
+        {
+            var db = new AssetDB();
+            await db.AssetSave(new AssetEntity { AssetCode = "A1", AssetDesc = "Forklift", PurchasePrice = 1000m, RevaluationValue = 0m, PurchaseDate = new DateTime(2026, 1, 1), DepreciateFrom = new DateTime(2026, 1, 1) });
+            var vm = new AssetDisposalViewModel();
+            bool opened = false, closed = false;
+            vm.EventOpenAssetDisposalEditForm += () => opened = true;
+            vm.EventDisposeAssetDisposalEditForm += ok => closed = ok;
+            await Until(() => vm.AllAssets != null && vm.AllAssets.Count == 1);
+
+            vm.SelectedAssetItem = vm.AllAssets.Single();
+            vm.EditAssetDisposalCommand.Execute(null);
+            await Until(() => opened);
+            vm.DisposalReason = "SOLD";
+            vm.DisposalDate = null;
+            vm.Proceeds = 800m;
+            vm.SaveAssetDisposalEditCommand.Execute(true);
+
+            Assert.False(closed);
+            Assert.Null((await db.AssetSelect("A1")).DisposalCode);
+        }
     }
 }
