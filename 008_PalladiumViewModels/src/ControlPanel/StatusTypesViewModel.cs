@@ -182,7 +182,7 @@ namespace Palladium.ViewModels.ControlPanel
             // Created here so the form properties never read through a null entity.
             this.statusTypeEntity = new StatusTypesEntity();
 
-            ReadAllCommand = new RelayCommand(GetStatusTypes);
+            ReadAllCommand = new RelayCommand(() => GetStatusTypes());
             SaveCommand = new RelayCommand(SaveStatusTypes);
             DeleteCommand = new RelayCommand(DeleteStatusTypes);
             EditCommand = new RelayCommand(EditStatusTypes);
@@ -241,29 +241,25 @@ namespace Palladium.ViewModels.ControlPanel
             if (eventCloseAddForm != null)
                 eventCloseAddForm();
         }
-        public async void GetStatusTypes()
+        public async Task GetStatusTypes()
         {
             try
             {
-                await LoadStatusTypesAsync();
+                var result = await _statusTypesdb.GetStatusTypesList();
+                // The list is replaced, not refilled, so bindings pick up a new collection each
+                // load.
+                this.StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(result);
+                // Inactive entries are left out unless the user has switched them on.
+                if (!IsInactiveShow)
+                {
+                    StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(StatusTypesEntities.Where(A => A.Inactive == false));
+                }
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
             }
 
-        }
-        private async Task LoadStatusTypesAsync()
-        {
-            var result = await _statusTypesdb.GetStatusTypesList();
-            // The list is replaced, not refilled, so bindings pick up a new collection each
-            // load.
-            this.StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(result);
-            // Inactive entries are left out unless the user has switched them on.
-            if (!IsInactiveShow)
-            {
-                StatusTypesEntities = new ObservableCollection<StatusTypesEntity>(StatusTypesEntities.Where(A => A.Inactive == false));
-            }
         }
         private async void SaveStatusTypes()
         {
@@ -275,7 +271,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                 CloseAddForm();
 
-                await LoadStatusTypesAsync();
+                await GetStatusTypes();
 
                 if (this.StatusTypesEntities != null && this.StatusTypesEntities.Count > 0)
                 {
