@@ -53,6 +53,7 @@ namespace Palladium.ViewModels.HelperClasses
         public Timer _getServerDataTimer;
         public bool IsValidTerminalDatabaseVersion;
         public int ServerDataDownloadPeriod;
+        private bool isVersionCheckPending;
         /// <summary>
         /// Tables downloaded on startup, before the first timed run.
         /// </summary>
@@ -124,7 +125,7 @@ namespace Palladium.ViewModels.HelperClasses
         {
             // Each tick checks connectivity and the version match again, so a terminal that goes
             // offline simply skips ticks.
-            if (IsServiceAvailable && IsValidTerminalDatabaseVersion)
+            if (IsServiceAvailable && CheckTerminalDatabaseVersion())
             {
                 syncTask = SyncTaskProcess();
             }
@@ -133,7 +134,7 @@ namespace Palladium.ViewModels.HelperClasses
         {
             try
             {
-                if (IsServiceAvailable && IsValidTerminalDatabaseVersion)
+                if (IsServiceAvailable && CheckTerminalDatabaseVersion())
                 {
                     // Drawer actions are pushed first, because invoices, orders, quotes and
                     // lay-bys are rejected when their drawer session is not on the server. User
@@ -437,9 +438,9 @@ namespace Palladium.ViewModels.HelperClasses
                                                                                                 errorMessage);
 
                                     // After a failed attempt, the row is still marked synced when
-                                    // the original number is found on the server. It is then not
-                                    // retried.
-                                    if (objPOSDashboardDB.CheckDocumentIsAvailable(xRefDocNumber, true).Result)
+                                    // it kept its number and that number is found on the server.
+                                    // It is then not retried.
+                                    if (!isNormalDocument && objPOSDashboardDB.CheckDocumentIsAvailable(xRefDocNumber, true).Result)
                                     {
                                         _posDashboardDB.UpdateOfflineInvoiceDTSyncStatus((int)SyncStatusTypeEnum.Synced, item.Id);
                                     }
@@ -1144,7 +1145,7 @@ namespace Palladium.ViewModels.HelperClasses
         #region Get Server Data
         private void GetServerData()
         {
-            if (IsServiceAvailable && IsValidTerminalDatabaseVersion)
+            if (IsServiceAvailable && CheckTerminalDatabaseVersion())
             {
                 getServerDataTask = GetServerDataTaskProcess();
                 // Reference data and open lay-bys are downloaded as two separate tasks on each
@@ -1370,11 +1371,13 @@ namespace Palladium.ViewModels.HelperClasses
                             try
                             {
                                 var docId = orderDocDataTable.Rows[i]["strOrdDocID"].ToString();
+                                var serverDocId = docId;
                                 if (orderDocDataTable.Rows[i]["uidSessionID"] != DBNull.Value)
                                 {
                                     // A lay-by that came from this terminal is matched by its
                                     // session uid. The locally saved document number is used
-                                    // instead of the server's strOrdDocID.
+                                    // instead of the server's strOrdDocID for the local checks
+                                    // and delete; the server's rows are read by its own number.
                                     Guid id = Guid.Parse(orderDocDataTable.Rows[i]["uidSessionID"].ToString());
                                     string savedDocNumber = _posDashboardDB.GetOrderDocIdByUid(id).Result;
                                     if (!string.IsNullOrEmpty(savedDocNumber))
@@ -1402,11 +1405,11 @@ namespace Palladium.ViewModels.HelperClasses
                                 dtOrderDoc = orderDocDataTable.Clone();
                                 // Only the row for this document is copied into a table with the
                                 // same schema, to be written locally.
-                                dtOrderDoc.ImportRow(orderDocDataTable.Select("strOrdDocID ='" + docId + "'")[0]);
+                                dtOrderDoc.ImportRow(orderDocDataTable.Rows[i]);
 
-                                DataTable dtOrderDocDT = objPOSDashboardDB.DownloadOrderDocDtData(docId).Result;
+                                DataTable dtOrderDocDT = objPOSDashboardDB.DownloadOrderDocDtData(serverDocId).Result;
                                 dtOrderDocDT.TableName = "tblOrderDocDT";
-                                DataTable dtCustTransHeader = objPOSDashboardDB.DownloadCustTransData(docId).Result;
+                                DataTable dtCustTransHeader = objPOSDashboardDB.DownloadCustTransData(serverDocId).Result;
                                 dtCustTransHeader.TableName = "tblCustTrans";
                                 DataTable dtCustTransLine = new DataTable();
                                 DataTable dtCustPayment = new DataTable();
@@ -1600,6 +1603,7 @@ namespace Palladium.ViewModels.HelperClasses
             {
                 if (IsServiceAvailable)
                 {
+                    isVersionCheckPending = false;
                     string XMLPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\TerminalSetup.xml";
                     if (File.Exists(XMLPath) && objTerminalServerConfiguration != null)
                     {
@@ -1626,12 +1630,21 @@ namespace Palladium.ViewModels.HelperClasses
                         return false;
                     }
                 }
-                // With no connection the version check returns true. Sync itself is still gated by
-                // IsServiceAvailable on every tick.
+                // With no connection the version check returns true and is repeated once the
+                // connection returns. Sync itself is still gated by IsServiceAvailable on every tick.
+                isVersionCheckPending = true;
                 return true;
             }
             catch (Exception ex) { LogSync("Error in validdate database version method", ex); }
             return false;
+        }
+        private bool CheckTerminalDatabaseVersion()
+        {
+            if (isVersionCheckPending)
+            {
+                IsValidTerminalDatabaseVersion = IsValidDatabaseVersion();
+            }
+            return IsValidTerminalDatabaseVersion;
         }
         public void GetOfflinePOSServerDataDownloadPeriod()
         {
