@@ -13,6 +13,7 @@ namespace Palladium.ViewModels.HelperClasses
         public ObservableCollection<TradeDiscountsEntity> _tradeDiscountEntityData;
 
         private CommonAccessDB _commonAccessDB;
+        private int _loadVersion;
 
         public TradeDiscounts()
         {
@@ -31,9 +32,13 @@ namespace Palladium.ViewModels.HelperClasses
             {
                 // The collection is emptied before the query, so readers see no rules until the
                 // results arrive rather than rules from an earlier load.
+                var version = System.Threading.Interlocked.Increment(ref _loadVersion);
                 _tradeDiscountEntityData = new ObservableCollection<TradeDiscountsEntity>();
                 var x = await _commonAccessDB.GetTradeDiscounts(matrixType, transactionDate);
-                _tradeDiscountEntityData = new ObservableCollection<TradeDiscountsEntity>(x);
+                if (version == System.Threading.Volatile.Read(ref _loadVersion))
+                {
+                    _tradeDiscountEntityData = new ObservableCollection<TradeDiscountsEntity>(x);
+                }
             }
             catch (System.Exception)
             {
