@@ -669,6 +669,8 @@ namespace Palladium.ViewModels.Home
         /// </summary>
         public async void SaveView()
         {
+            try
+            {
             if (_isEdit == false)
             {
                 Op bisAvailableToAllUsers;
@@ -757,6 +759,11 @@ namespace Palladium.ViewModels.Home
                 LoadSQLViews();
                 this.SelectedBI = BIListCopy.Where(x => x.ViewName == bIEdit.ViewName).FirstOrDefault();
             }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         public delegate bool dlgtOpenAddForm(BusinessIntelligenceEntity businessIntelligenceEntity);
@@ -770,8 +777,8 @@ namespace Palladium.ViewModels.Home
         public delegate void dlqtOpenBusinessIntellingence(BusinessIntelligenceEntity businessIntelligenceEntity);
 
         /// <summary>
-        /// This resets the form for a new cube and opens it. The list is reloaded afterwards in
-        /// every case, and twice when the form returns false.
+        /// This resets the form for a new cube and opens it. The list is reloaded once afterwards
+        /// in every case.
         /// </summary>
         private void NewView()
         {
@@ -785,10 +792,7 @@ namespace Palladium.ViewModels.Home
                 IsStandardCubeVisible = _isBPToolsMode;
                 IsCustomCubeVisible = _isBPToolsMode;
                 ClearForm();
-                if (!EventOpenAddEditForm())
-                {
-                    LoadSQLViews();
-                }
+                EventOpenAddEditForm();
                 LoadSQLViews();
             }
             catch (Exception ex)
