@@ -574,21 +574,22 @@ namespace Palladium.ViewModels.Home
 
                         if (CRMGroupEntities.Where(x => x.ActivityGroupName == SelectedBulletinsEntity.CRMGroup).ToList().Count() > 0)
                         {
-                            SelectedCRMGroupEntity = CRMGroupEntities.Where(x => x.ActivityGroupName == SelectedBulletinsEntity.CRMGroup).ToList().First();
+                            _selectedCRMGroupEntity = CRMGroupEntities.Where(x => x.ActivityGroupName == SelectedBulletinsEntity.CRMGroup).ToList().First();
+                            RaisePropertyChanged(() => SelectedCRMGroupEntity);
 
                         }
                         else
                         {
-                            // Assigning a group with a name makes the setter load that group's
-                            // members. The stored recipients loaded by GetUserData below may
-                            // arrive before or after that, and whichever comes last decides the
+                            // The group is assigned through the field, so no member lookup runs
+                            // and the stored recipients loaded by GetUserData below decide the
                             // selection.
-                            SelectedCRMGroupEntity = new ActivityGroupEntity
+                            _selectedCRMGroupEntity = new ActivityGroupEntity
                             {
 
                                 ActivityGroupName = SelectedBulletinsEntity.CRMGroup,
                                 ActivityGroupDescription = SelectedBulletinsEntity.CRMGroup
                             };
+                            RaisePropertyChanged(() => SelectedCRMGroupEntity);
                         }
                         // Not awaited, so the form opens before the selected recipients and the
                         // read and unread lists arrive.
