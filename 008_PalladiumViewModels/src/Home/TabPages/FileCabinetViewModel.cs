@@ -10,6 +10,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data.SqlClient;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows;
 using static Palladium.ViewModels.HelperClasses.EncryptionSHA512;
 
@@ -131,7 +132,7 @@ namespace Palladium.ViewModels.Home.TabPages
         /// Clears the grid first, then rebuilds it from the store with fresh FileEntity copies.
         /// Edits to grid rows never touch the objects GetFiles returned.
         /// </summary>
-        public async void LoadForm()
+        public async Task LoadForm()
         {
             FileList.Clear();            
             var getFiles = await _fileCabinetDB.GetFiles();
@@ -221,8 +222,8 @@ namespace Palladium.ViewModels.Home.TabPages
                         // The stored copy is deleted by name and the grid reloaded before the
                         // replacement is added. This keeps two rows with the same name from being
                         // saved.
-                        DeleteFileCabinetClick(fileName);
-                        LoadForm();
+                        await DeleteFileCabinetClick(fileName);
+                        await LoadForm();
                         // The size limit is checked in whole KB. 10,240,000 bytes is exactly
                         // 10,000 KB and is accepted. 10,241,024 bytes is 10,001 KB and is
                         // rejected.
@@ -261,7 +262,7 @@ namespace Palladium.ViewModels.Home.TabPages
                         fileEntity.Enc = IsFilesEncryption;
                         fileEntity.File = data;
                         FileList.Add(fileEntity);
-                        SaveFile();
+                        await _fileCabinetDB.SaveFiles(FileList);
                     }
                 }
                 else
@@ -297,7 +298,7 @@ namespace Palladium.ViewModels.Home.TabPages
                     fileEntity.Enc = IsFilesEncryption;
                     fileEntity.File = data;
                     FileList.Add(fileEntity);
-                    SaveFile();
+                    await _fileCabinetDB.SaveFiles(FileList);
                 }
             }
             catch (SqlException sqlEx)
@@ -314,7 +315,7 @@ namespace Palladium.ViewModels.Home.TabPages
                         DeleteFileCabinetClick(fileName);
                     }
                 }
-                else { throw sqlEx;}
+                else { ErrorDialog.ShowDialog(sqlEx, false); }
             }
             catch (Exception ex)
             {
@@ -333,7 +334,7 @@ namespace Palladium.ViewModels.Home.TabPages
             }
             catch (SqlException ex)
             {
-                throw ex;
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -381,7 +382,7 @@ namespace Palladium.ViewModels.Home.TabPages
         /// The target path is built from selectedPath and the stored file name. Any existing file
         /// with that name in the folder is replaced, because FileMode.Create overwrites it.
         /// </summary>
-        public void ExtractFile(string selectedPath, FileEntity file, string modifiedFileName, bool withEject = false)
+        public async Task ExtractFile(string selectedPath, FileEntity file, string modifiedFileName, bool withEject = false)
         {
             try
             {
@@ -408,7 +409,7 @@ namespace Palladium.ViewModels.Home.TabPages
                 // control goes to the catch and the stored file is kept.
                 if (withEject)
                 {
-                    DeleteFileCabinetClick(file.FileName);
+                    await DeleteFileCabinetClick(file.FileName);
                 }
             }
             catch (Exception ex)
@@ -417,7 +418,7 @@ namespace Palladium.ViewModels.Home.TabPages
             }
         }
 
-        public void EjectFileCabinetFileClick()
+        public async void EjectFileCabinetFileClick()
         {
             try
             {
@@ -440,7 +441,7 @@ namespace Palladium.ViewModels.Home.TabPages
                             modifiedFileName = filePath.SelectedPath + "\\" + file.FileName;
                             // The true flag makes this an eject: each file is saved to the folder
                             // and then removed from the store.
-                            ExtractFile(filePath.SelectedPath, file, modifiedFileName, true);
+                            await ExtractFile(filePath.SelectedPath, file, modifiedFileName, true);
                         }
                     }
                 }
@@ -467,11 +468,11 @@ namespace Palladium.ViewModels.Home.TabPages
             }
         }
 
-        public void DeleteFileClick()
+        public async void DeleteFileClick()
         {
             try
             {
-                DeleteFileCabinetClick();
+                await DeleteFileCabinetClick();
             }
             finally
             {
@@ -479,7 +480,7 @@ namespace Palladium.ViewModels.Home.TabPages
             }
         }
        
-        public async void DeleteFileCabinetClick(string fileName = "")
+        public async Task DeleteFileCabinetClick(string fileName = "")
         {
             try
             {
