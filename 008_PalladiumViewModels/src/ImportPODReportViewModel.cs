@@ -13,6 +13,7 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Reports;
 using System.Text;
+using System.Threading.Tasks;
 
 namespace Palladium.ViewModels
 {
@@ -402,7 +403,7 @@ namespace Palladium.ViewModels
             if (EventClosePODReportForm != null)
                 EventClosePODReportForm();
         }
-        public void ReportOkButtonClick()
+        public async void ReportOkButtonClick()
         {
             try
             {
@@ -414,10 +415,8 @@ namespace Palladium.ViewModels
                         MessageBoxImage.Exclamation);
                     return;
                 }
-                // LoadQuery is async void and is not awaited, so the row count below is read as
-                // soon as LoadQuery yields at its first await. Rows added after that point are not
-                // counted here.
-                LoadQuery();
+                // LoadQuery is awaited, so the row count below includes every row it added.
+                await LoadQuery();
                 ReportName = "PODManagement";
                 if (myDataSet.tblPODManagement.Rows.Count == 0)
                 {
@@ -470,7 +469,7 @@ namespace Palladium.ViewModels
         /// Builds a new report and dataset, then copies the rows returned for the chosen customers,
         /// type and dates into tblPODManagement.
         /// </summary>
-        private async void LoadQuery()
+        private async Task LoadQuery()
         {
             try
             {
