@@ -643,17 +643,13 @@ namespace Palladium.ViewModels
 
         #region MethodForChart
         /// <summary>
-        /// Fills the bar chart with monthly sales for the selected category between the two dates
-        /// set here; errors are shown, not rethrown.
+        /// Fills the bar chart with monthly sales for the selected category between the shared
+        /// fiscal dates; errors are shown, not rethrown.
         /// </summary>
         public async void ForChart()
         {
             try
             {
-                // These assignments overwrite shared system variables, so other code reading them
-                // afterwards sees these dates.
-                mSysVariables.dteLYStarted = new DateTime(2015, 3, 1);
-                mSysVariables.dteCurrentYearEnds = new DateTime(2017, 3, 1);
                 List<DisplayTrendsEntity> lstStatisticsData = new List<DisplayTrendsEntity>(await _invCategoryDB.SelectJournalDateForInvCategories
                     (SelectedInvCategories.Category,mSysVariables.dteLYStarted,mSysVariables.dteCurrentYearEnds));
                 ChartPointsBinding(lstStatisticsData);
