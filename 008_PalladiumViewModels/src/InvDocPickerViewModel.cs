@@ -340,15 +340,18 @@ namespace Palladium.ViewModels
                 IsJournalVisible = false;
                 IsItemVisible = true;
                 IsReqQtyVisible = true;
-                // Setting SelectedSortField starts RefreshForm, so each assignment here causes a
-                // database load before this method reaches the later steps.
-                SelectedSortField = SortSelectionList.ElementAt(0);
+                // The sort field is set through its backing field here, so no load starts before
+                // the dates are copied in below.
+                _selectedSortField = SortSelectionList.ElementAt(0);
+                RaisePropertyChanged(() => SelectedSortField);
                 IsSortEnabled = false;
                 ShowSort = false;
                 ShowInvSelection = true;
                 // Issue documents start on "Open Jobs Only", so this overrides the showAll value
-                // passed to the constructor. The assignment also triggers a load.
-                SelectedInvSelectionField = InvSelectionList.ElementAt(0);
+                // passed to the constructor. The load runs once, after the dates are copied in.
+                _selectedInvSelectionField = InvSelectionList.ElementAt(0);
+                _showAll = false;
+                RaisePropertyChanged(() => SelectedInvSelectionField);
             }
             else if(_invToFind == DocTypeToFind.JobCosting)
             {
@@ -448,6 +451,10 @@ namespace Palladium.ViewModels
 
            
             findTxt = SearchText;
+            if (_invDocDataCopy == null)
+            {
+                return;
+            }
             ObservableCollection<InvDocPickerEntity> resultData = new ObservableCollection<InvDocPickerEntity>();
 
             try
