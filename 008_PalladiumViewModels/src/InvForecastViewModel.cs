@@ -86,8 +86,8 @@ namespace Palladium.ViewModels
             {
                 _stockDayToForecast = value;
                 RaisePropertyChanged(() => StockDayToForecast);
-                // Changing the stock days rewrites DaysSalesinStock on the rows, but
-                // DisplayNewMaxQty is not recomputed until the grid is reloaded.
+                // Changing the stock days rewrites DaysSalesinStock on the rows and
+                // recomputes DisplayNewMaxQty from it.
                 UpdateDaySales();
             }
 
@@ -310,10 +310,8 @@ namespace Palladium.ViewModels
                 MessageBox.Show(SystemVariables.FromDateBigger, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
                 return;
             }
+            // Details for the first row are shown by PopulateGrid once the new rows arrive.
             PopulateGrid();
-            // Details are shown for the first row after loading. PopulateGrid is async void and is
-            // not awaited, so this call may read the grid before the new rows arrive.
-            GetWarehouseDetails(0);
         }
 
         private void SelectAllClick()
@@ -380,10 +378,8 @@ namespace Palladium.ViewModels
                             {
                                 if (updatedForecastingData.Count > 0)
                                 {
-                                    // The whole grid collection is passed here, not just the
-                                    // changed rows. The changed-row list only decides whether a
-                                    // save happens at all.
-                                    await _invItemDB.UpdateForecastingInformation(LoadForecastingGridData);
+                                    // Only the selected, changed rows are passed here.
+                                    await _invItemDB.UpdateForecastingInformation(updatedForecastingData);
                                     isSaveProcessed = true;
                                 }
                             }
@@ -570,6 +566,8 @@ namespace Palladium.ViewModels
                         // The grid is replaced by a new collection holding only the visible rows,
                         // so hidden rows no longer exist in the bound data.
                         LoadForecastingGridData = new ObservableCollection<LoadInvForeCastingCustomEntity>(loadForecastingGridData.Where(x => x.IsVisible));
+                        // Details are shown for the first row after loading.
+                        GetWarehouseDetails(0);
                     }
                 }
                 catch (Exception exception)
@@ -644,15 +642,12 @@ namespace Palladium.ViewModels
         {
             if (LoadForecastingGridData != null)
             {
-                // A grid of exactly 50 rows is left unchanged. Any other count gets the new
-                // stock-days value written to every row.
-                if (LoadForecastingGridData.Count == 50)
-                {
-                    return;
-                }
+                // The new stock-days value is written to every row.
                 foreach (var loadForecastingGridData in LoadForecastingGridData)
                 {
                     loadForecastingGridData.DaysSalesinStock = StockDayToForecast;
+                    loadForecastingGridData.DisplayNewMaxQty = (loadForecastingGridData.DisplayDaily * loadForecastingGridData.OrderLeadTime * (1 + (loadForecastingGridData.SafetyFactorPer / 100))) +
+                                                                (loadForecastingGridData.DaysSalesinStock * loadForecastingGridData.DisplayDaily);
                 }
             }
         }
