@@ -84,10 +84,14 @@ namespace Palladium.ViewModels
 
                 var result = await _invJournalCodesDB.GetInvJournalCodeBuilderData();
                 JournalCodeBuilderList = new ObservableCollection<AccountEntity>(result);
-                // OK is disabled only when the list is empty. It is never switched back on here.
+                // OK is disabled when the list is empty and enabled otherwise.
                 if (JournalCodeBuilderList.Count == 0)
                 {
                     IsOkEnable = false;
+                }
+                else
+                {
+                    IsOkEnable = true;
                 }
             }
             catch (Exception exception)
