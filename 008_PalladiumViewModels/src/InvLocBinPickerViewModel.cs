@@ -310,25 +310,13 @@ namespace Palladium.ViewModels
         {
             try
             {
-                // Filtering works on the rows already shown. Each narrower search reduces them
-                // further, and clearing the text reloads from the database.
+                // The query filters by the search text, so each change reloads from the database
+                // rather than narrowing the rows already shown.
                 if (LocationBinEntities != null && LocationBinEntities.Count > 0)
                 {
                     if (!string.IsNullOrEmpty(SearchText))
                     {
-                        var locationBin = LocationBinEntities
-                            .Where(x => x.BinCode.ToLower().Contains(SearchText.ToLower())).ToList();
-                        // The filtered list is built twice. The same result could be reused, since
-                        // either branch produces the same collection.
-                        if (locationBin.Count > 0)
-                        {
-                            LocationBinEntities = new ObservableCollection<InvExtBinEntity>(
-                            LocationBinEntities.Where(x => x.BinCode.ToLower().Contains(SearchText.ToLower())));
-                        }
-                        else
-                        {
-                            LocationBinEntities = new ObservableCollection<InvExtBinEntity>();
-                        }
+                        FillGridData();
                     }
                     else
                     {
@@ -518,12 +506,13 @@ namespace Palladium.ViewModels
                             LocationBinEntities[i].OldQty = LocationBinEntities[i].IssueQty;
                         }
 
-                        // Reading index 0 throws when AvailableInvBinQty is empty. The catch then
-                        // shows the error, and the warehouse header is not filled.
-                        int rowId = AvailableInvBinQty[0].RowId;
+                        // Index 0 is read only when AvailableInvBinQty has an entry. Otherwise the
+                        // warehouse header is not filled.
+                        int rowId = AvailableInvBinQty.Count > 0 ? AvailableInvBinQty[0].RowId : 0;
                     }
 
-                    GetWarehouseDetails();
+                    if (AvailableInvBinQty.Count > 0)
+                        GetWarehouseDetails();
                 }
             }
             catch (Exception exception)
@@ -584,7 +573,7 @@ namespace Palladium.ViewModels
                 // The picked bin is copied into public fields, which the caller reads after
                 // EventPickLocBin(true) is raised.
                 binName = SelectedLocationBinEntity.BinCode;
-                availQty = SelectedLocationBinEntity.Avail;
+                this.availQty = SelectedLocationBinEntity.Avail;
                 maxQty = SelectedLocationBinEntity.MaximumQty;
                 binID = Convert.ToInt64(SelectedLocationBinEntity.BinId);
                 return true;
@@ -626,7 +615,7 @@ namespace Palladium.ViewModels
                     else
                     {
                         binName = SelectedLocationBinEntity.BinCode;
-                        availQty = SelectedLocationBinEntity.Avail;
+                        this.availQty = SelectedLocationBinEntity.Avail;
                         maxQty = SelectedLocationBinEntity.MaximumQty;
                         binID = Convert.ToInt64(SelectedLocationBinEntity.BinId);
                         return true;
@@ -635,7 +624,7 @@ namespace Palladium.ViewModels
                 else
                 {
                     binName = SelectedLocationBinEntity.BinCode;
-                    availQty = SelectedLocationBinEntity.Avail;
+                    this.availQty = SelectedLocationBinEntity.Avail;
                     maxQty = SelectedLocationBinEntity.MaximumQty;
                     binID = Convert.ToInt64(SelectedLocationBinEntity.BinId);
                     return true;
