@@ -210,6 +210,7 @@ namespace Palladium.ViewModels {
         /// <param name="binExtList">Bin ext list.</param>
         public InvLocBinViewModel(string itemName, string location, List<InvExtBinEntity> binExtList = null) {
             this._commonAccessDB = new CommonAccessDB();
+            this._businessIntelligenceDB = new BusinessIntelligenceDB();
             this.InaciveCommand = new RelayCommand(this.InactiveClick);
             this.CellValueChangingCommand = new RelayCommand(this.CellValueChanging);
             this.OKCommand = new RelayCommand(this.OKCLick);
@@ -259,8 +260,8 @@ namespace Palladium.ViewModels {
                 invExtBinEntity.PartNumber = this._partNumber;
                 invExtBinEntity.LocName = this._locationName;
                 invExtBinEntity.IsAllowed = this._isAllowed;
-                // _businessIntelligenceDB is never assigned in the code shown, so this call
-                // depends on it being set elsewhere; any exception lands in the catch below.
+                // _businessIntelligenceDB is created in the constructor; any exception lands in
+                // the catch below.
                 var list = new List<string>(await this._businessIntelligenceDB.GetAllUsername());
                 if (list != null && list.Count() > 0) {
                     // The current user's name is only attached to the search filter when at least
@@ -382,8 +383,8 @@ namespace Palladium.ViewModels {
                                         } else {
                                             index = this.InvBinExtAllEntities.FindIndex(x => x.PartNumber == this.InvLocBinData.ElementAt(row).PartNumber && x.LocName == this._locationName && x.BinId != binId && x.IsAllowed);
                                             if (index > -1) {
-                                                this.InvLocBinData.ElementAt(row).IsAllowed = false;
-                                                this.InvLocBinData.ElementAt(row).IsDefault = false;
+                                                this.InvBinExtAllEntities.ElementAt(index).IsAllowed = false;
+                                                this.InvBinExtAllEntities.ElementAt(index).IsDefault = false;
                                             }
 
                                             // A BinId of 0 skips the step that marks this row
@@ -407,12 +408,12 @@ namespace Palladium.ViewModels {
 
                     // This uses row as a position in InvBinExtAllEntities, not in the grid list,
                     // so the two lists have to stay in the same order.
-                    this.InvBinExtAllEntities.ElementAt(row).IsDefault = true;
+                    this.InvBinExtAllEntities.ElementAt(row).IsDefault = this.InvBinExtAllEntities.ElementAt(row).IsAllowed;
                 }
 
                 // Keeps exactly one default only in the case where there is none: this row becomes
-                // the default, and if several are set this adds one more.
-                if (this.InvBinExtAllEntities.Where(x => x.IsDefault).Count() != 1) {
+                // the default when it is allowed, and if several are set this adds one more.
+                if (this.InvBinExtAllEntities.Where(x => x.IsDefault).Count() != 1 && this.InvBinExtAllEntities.ElementAt(row).IsAllowed) {
                     this.InvBinExtAllEntities.ElementAt(row).IsDefault = true;
                 }
             } catch (Exception ex) {
