@@ -748,6 +748,7 @@ namespace Palladium.ViewModels
                 catch (Exception exc)
                 {
                     ErrorDialog.ShowDialog(exc, false);
+                    return;
                 }
             }
 
