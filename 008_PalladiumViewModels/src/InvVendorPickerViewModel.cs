@@ -380,11 +380,14 @@ namespace Palladium.ViewModels
                     return;
                 }
 
-                // The row is deleted in the database only; the grid reloads only in VPN mode,
-                // otherwise it keeps showing the deleted row.
-                await _invVendorPickerDB.DeleteInvVendorItem(SelectedVendorEntity.lngID);
+                // The row is deleted in the database; the grid reloads in VPN mode, otherwise
+                // the row is removed from the list.
+                InvVendorPickerEntity deletedVendor = SelectedVendorEntity;
+                await _invVendorPickerDB.DeleteInvVendorItem(deletedVendor.lngID);
                 if (NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn)
                     LoadTheForm();
+                else
+                    InvVendorEntities.Remove(deletedVendor);
             }
             catch (Exception ex)
             {
@@ -401,7 +404,7 @@ namespace Palladium.ViewModels
             // is shown.
             if (SelectedVendorEntity == null)
             {
-                if (InvVendorEntities.Where(x => x.Preferred == true).Count() <= 0)
+                if (InvVendorEntities == null || InvVendorEntities.Where(x => x.Preferred == true).Count() <= 0)
                 {
                     return;
                 }
