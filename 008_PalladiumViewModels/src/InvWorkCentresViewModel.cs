@@ -10,6 +10,7 @@ using Palladium.CustomControls;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
+using System.Threading.Tasks;
 using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels
@@ -258,6 +259,11 @@ namespace Palladium.ViewModels
         /// </summary>
         private async void RefreshForm()
         {
+            await LoadInvWorkCentresAsync();
+        }
+
+        private async Task LoadInvWorkCentresAsync()
+        {
             try
             {
                 var results = await _invWorkCentresDB.GetInvWorkCentres();
@@ -291,11 +297,10 @@ namespace Palladium.ViewModels
                 await _invWorkCentresDB.AddUpdateInvWorkCentre(_invWorkCentreEntity, string.Empty, _isEdit);
                 if (mSysVariables.PL_VPNModeOn)
                 {
-                    RefreshForm();
+                    await LoadInvWorkCentresAsync();
                 }
 
-                // RefreshForm is not awaited, so this search may run against the list as it was
-                // before the reload.
+                // The reload is awaited, so this search runs against the reloaded list.
                 DoSearch(TextInvWorkCentresCode);
                 PickedCodeAdded = TextInvWorkCentresCode;
                 CloseAddForm();
@@ -322,7 +327,7 @@ namespace Palladium.ViewModels
                 CloseAddForm();
                 if (mSysVariables.PL_VPNModeOn)
                 {
-                    RefreshForm();
+                    await LoadInvWorkCentresAsync();
                 }
 
                 DoSearch(TextInvWorkCentresCode);
