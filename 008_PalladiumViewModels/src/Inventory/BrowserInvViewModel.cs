@@ -1166,6 +1166,7 @@ namespace Palladium.ViewModels.Inventory
                 // The collection is built straight from the awaited result, so the null check
                 // below only guards the count.
                 var locationtResult = new ObservableCollection<InvLocationTabCustomEntity>(await _browserInvDB.GetLocationDataForBrowserInv(CustomerNumber, CommonProperties.PL_oCurrentUser.UserName));
+                LocationTabData = new ObservableCollection<InvLocationTabCustomEntity>();
                 if ((locationtResult != null && locationtResult.Count > 0))
                 {
                     // A location is kept when it has no access restriction (Access 0), or when it
@@ -1257,10 +1258,10 @@ namespace Palladium.ViewModels.Inventory
             {
                 var salesQuoteResult = new ObservableCollection<InvSalesQuoteTabCustomEntity>(await _browserInvDB.GetSalesQuoteInfoForBrowserInv(CustomerNumber, CustNumber));
                 // Quotes are kept only when their date is strictly after midnight of FromDate and
-                // strictly before midnight of ToDate. A quote stamped exactly at one of those
-                // instants is dropped. The date-only round trip through ToShortDateString uses the
-                // current culture to parse back.
-                QuotesTabData = new ObservableCollection<InvSalesQuoteTabCustomEntity>(salesQuoteResult.Where(x => x.Date > Convert.ToDateTime(FromDate.ToShortDateString()) && x.Date < Convert.ToDateTime(ToDate.ToShortDateString())));
+                // strictly before the midnight that ends ToDate. A quote stamped exactly at
+                // midnight of FromDate is dropped. The date-only round trip through
+                // ToShortDateString uses the current culture to parse back.
+                QuotesTabData = new ObservableCollection<InvSalesQuoteTabCustomEntity>(salesQuoteResult.Where(x => x.Date > Convert.ToDateTime(FromDate.ToShortDateString()) && x.Date < Convert.ToDateTime(ToDate.ToShortDateString()).AddDays(1)));
 
                 if (QuotesTabData != null && QuotesTabData.Count > 0)
                 {
@@ -1295,12 +1296,15 @@ namespace Palladium.ViewModels.Inventory
             try
             {
                 var salesOrderResult = new ObservableCollection<InvSalesQuoteTabCustomEntity>(await _browserInvDB.GetSalesOrderInfoForBrowserInv(CustomerNumber, CustNumber));
-                // When the query returns nothing, SOTabData is left as it was, so rows from an
-                // earlier refresh stay on screen.
+                // When the query returns nothing, SOTabData is replaced with an empty collection.
                 if (salesOrderResult != null && salesOrderResult.Count > 0)
                 {
                     // Only orders not yet cleared are shown.
                     SOTabData = new ObservableCollection<InvSalesQuoteTabCustomEntity>(salesOrderResult.Where(x => !x.Cleared));
+                }
+                else
+                {
+                    SOTabData = new ObservableCollection<InvSalesQuoteTabCustomEntity>();
                 }
 
                 if (SOTabData != null && SOTabData.Count > 0)
