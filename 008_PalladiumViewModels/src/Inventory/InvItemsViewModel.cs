@@ -207,9 +207,8 @@ namespace Palladium.ViewModels.Inventory
                 _selectedItemForeCast = value;
 
                 RaisePropertyChanged(() => SelectedItemForeCast);
-                // Each forecast selection change reruns the filter with empty search text, so any
-                // typed search is not applied until the next search.
-                FilteredData("");
+                // Each forecast selection change reruns the filter with the current search text.
+                FilteredData(SearchText);
             }
         }
 
@@ -278,7 +277,7 @@ namespace Palladium.ViewModels.Inventory
                 //If the user is beyond the final page of grid then move the user backwards to last page of grid 
                 if (_pageNumber > value)
                 {
-                    PageNumber = value;
+                    PageNumber = Math.Max(value, 1);
                 }
             }
         }
@@ -380,6 +379,7 @@ namespace Palladium.ViewModels.Inventory
             // rows whose IsInactive equals this flag.
             IsInventoryActive = false;
             SelectedItemForeCast = InventoryForeCast.None;
+            SelectedItemForeCastText = EnumHelper.GetDescriptionAttribute(InventoryForeCast.None, true);
             SearchText = String.Empty;
         }
 
@@ -475,19 +475,26 @@ namespace Palladium.ViewModels.Inventory
 
         /// <summary>
         /// This is async void, so the constructor does not wait for it. The grid fills once the
-        /// query completes, and exceptions are not caught here.
+        /// query completes, and exceptions are shown in the error dialog.
         /// </summary>
         public async void GetAllInventoryData()
         {
-            IEnumerable<InventoryEntity> entityData = await _invItemDB.GetGridInventoryMaster(SystemVariables.IsBPToolsModes, CommonProperties.PL_oCurrentUser.UserName);
-            this.InventoryMasterData = new ObservableCollection<InventoryEntity>(entityData);
+            try
+            {
+                IEnumerable<InventoryEntity> entityData = await _invItemDB.GetGridInventoryMaster(SystemVariables.IsBPToolsModes, CommonProperties.PL_oCurrentUser.UserName);
+                this.InventoryMasterData = new ObservableCollection<InventoryEntity>(entityData);
 
-            // The filters always read from this copy, so the loaded list stays as it came from the
-            // database.
-            this.InventoryMasterDataCopy = new ObservableCollection<InventoryEntity>(InventoryMasterData);
+                // The filters always read from this copy, so the loaded list stays as it came from the
+                // database.
+                this.InventoryMasterDataCopy = new ObservableCollection<InventoryEntity>(InventoryMasterData);
 
-            // The first fill uses no search text, whatever SearchText holds.
-            FilteredData("");
+                // The first fill uses no search text, whatever SearchText holds.
+                FilteredData("");
+            }
+            catch (Exception exp)
+            {
+                ErrorDialog.ShowDialog(exp, false);
+            }
         }
 
         /// <summary>
@@ -606,7 +613,7 @@ namespace Palladium.ViewModels.Inventory
                 }
                 // MaxPage is ceil(filtered count / InventoryPageSize); with a page size of 15, 31
                 // rows give 3 pages. An empty result gives 0, and the MaxPage setter then pulls
-                // PageNumber down to 0 when it was higher.
+                // PageNumber down to 1 when it was higher.
                 MaxPage = _inventoryMasterFilteredData == null ? 1 : Convert.ToInt16(Math.Ceiling((Decimal)_inventoryMasterFilteredData.Count() / SystemVariables.InventoryPageSize));
                 EnablePaging();
             }
@@ -656,11 +663,11 @@ namespace Palladium.ViewModels.Inventory
 
         private void GoToSpecificPage()
         {
-            if (!String.IsNullOrEmpty(this.UserPageChange) || !String.IsNullOrWhiteSpace(this.UserPageChange))
+            int userPage;
+            if (!String.IsNullOrEmpty(this.UserPageChange) && !String.IsNullOrWhiteSpace(this.UserPageChange) && int.TryParse(this.UserPageChange, out userPage))
             {
-                // The typed value is capped at MaxPage. Convert.ToInt32 throws on text that is not
-                // a number.
-                PageNumber = (Convert.ToInt32(this.UserPageChange) > MaxPage) ? this.MaxPage : (Convert.ToInt32(this.UserPageChange));
+                // The typed value is capped at MaxPage. Text that is not a number is ignored.
+                PageNumber = (userPage > MaxPage) ? this.MaxPage : userPage;
             }
         }
 
