@@ -29,6 +29,13 @@ namespace Palladium.ViewModels.Inventory
             }
         }
 
+        private void ResetRecordState()
+        {
+            EventSetCursor?.Invoke(false);
+            _isRecordInProgress = false;
+            _recordTag = string.Empty;
+        }
+
         private void FileCloseClick()
         {
             if (EventCloseForm != null)
@@ -38,8 +45,8 @@ namespace Palladium.ViewModels.Inventory
         private void FilePrintClick()
         {
             // _isRecordInProgress together with the "Record" tag stops a second click from
-            // recording again while a save is already running. Because FileRecordContinue is not
-            // awaited, both flags are cleared before the asynchronous save ends.
+            // recording again while a save is already running. Both flags are cleared when the
+            // asynchronous save ends or when recording stops before the save starts.
             if (_isRecordInProgress || _recordTag == "Record")
                 return;
 
@@ -65,13 +72,9 @@ namespace Palladium.ViewModels.Inventory
                 }
                 catch (Exception)
                 {
+                    // This reset runs after an exception; otherwise the record path resets it.
+                    ResetRecordState();
                 }
-
-                // This reset runs both after a normal record and after an exception that the empty
-                // catch has swallowed.
-                EventSetCursor?.Invoke(false);
-                _isRecordInProgress = false;
-                _recordTag = string.Empty;
             }
 
 
@@ -103,11 +106,8 @@ namespace Palladium.ViewModels.Inventory
                 }
                 catch (Exception)
                 {
+                    ResetRecordState();
                 }
-
-                EventSetCursor?.Invoke(false);
-                _isRecordInProgress = false;
-                _recordTag = string.Empty;
             }
 
 
@@ -191,7 +191,7 @@ namespace Palladium.ViewModels.Inventory
 
         /// <summary>
         /// This sets the wait cursor at the start but clears it only on failure. On success the
-        /// caller's FilePrintClick or FilePreviewClick resets the cursor. It returns false after
+        /// cursor is reset when the record finishes. It returns false after
         /// showing the error, so callers only need to test the result.
         /// </summary>
         private bool DataValid()
@@ -292,7 +292,10 @@ namespace Palladium.ViewModels.Inventory
         private void FileRecord()
         {
             if (!DataValid())
+            {
+                ResetRecordState();
                 return;
+            }
 
             try
             {
@@ -398,14 +401,12 @@ namespace Palladium.ViewModels.Inventory
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                ResetRecordState();
                 return;
             }
-            // FileRecordContinue is async void and is not awaited. Project allocation can
-            // therefore open before the save has finished, or even when it has failed.
+            // FileRecordContinue is async void and is not awaited. Project allocation opens
+            // from it only after the save has succeeded.
             FileRecordContinue();
-
-            if (_autoProjects)
-                OpenProjectAllocation();
         }
         private async void FileRecordContinue()
         {
@@ -467,11 +468,18 @@ namespace Palladium.ViewModels.Inventory
                 _nextDocNumber++;
                 LockDownAfterRecord();
 
+                if (_autoProjects)
+                    OpenProjectAllocation();
+
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
                 ValidateGridAddNewIfNeeded();
+            }
+            finally
+            {
+                ResetRecordState();
             }
 
         }
