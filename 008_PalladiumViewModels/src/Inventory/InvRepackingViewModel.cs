@@ -821,9 +821,10 @@ namespace Palladium.ViewModels.Inventory
         /// </summary>
         private void OpenClick()
         {
-            // ClearForm is called before the picker is shown. Its return value is ignored, so the
-            // picker still opens even if the user declines to discard the current lines.
-            ClearForm(false);
+            // ClearForm is called before the picker is shown. If the user declines to discard the
+            // current lines, the picker is not opened.
+            if (!ClearForm(false))
+                return;
             var invDocPickerViewModel = new InvDocPickerViewModel(DocTypeToFind.InvRepackingDoc, _pickerStartDate,
                 _pickerEndDate, true, false);
             // When no view has subscribed to the picker event, no dialog is shown and LoadDocument
@@ -867,8 +868,8 @@ namespace Palladium.ViewModels.Inventory
                             MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
                         {
                             // Answering No returns false and leaves both grids and all header
-                            // fields untouched. Callers such as NewClick and OpenClick still go on
-                            // with their own work after this.
+                            // fields untouched. Callers such as NewClick still go on with their
+                            // own work after this.
                             return false;
                         }
                         // Once the user agrees to discard an original line, the repackaged grid is
