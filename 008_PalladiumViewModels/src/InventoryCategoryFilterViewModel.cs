@@ -134,9 +134,9 @@ namespace Palladium.ViewModels
                 // starts unrestricted.
                 CategoryList.Insert(0, SystemVariables.AllCategories);
                 SelectedCategory = CategoryList.ElementAt(0);
-                // Both calls are async void and are started one after the other, so the group
-                // lookup may run before SelectedSubCategory is set by the first.
-                PopulateSubCategory();
+                // The sub-category load is awaited so the group lookup sees the chosen
+                // SelectedSubCategory.
+                await LoadSubCategoryList();
                 PopulateSubCategoryGroup();
             }
             catch (Exception ex)
@@ -153,15 +153,19 @@ namespace Palladium.ViewModels
         {
             try
             {
-                var subCategoryList = await _inventoryPickerDB.GetInventorySubCategoryList(SelectedCategory);
-                SubCategoryList = new ObservableCollection<string>(subCategoryList);
-                SubCategoryList.Insert(0, SystemVariables.AllSubCategories);
-                SelectedSubCategory = SubCategoryList.ElementAt(0);
+                await LoadSubCategoryList();
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
             }
+        }
+        private async Task LoadSubCategoryList()
+        {
+            var subCategoryList = await _inventoryPickerDB.GetInventorySubCategoryList(SelectedCategory);
+            SubCategoryList = new ObservableCollection<string>(subCategoryList);
+            SubCategoryList.Insert(0, SystemVariables.AllSubCategories);
+            SelectedSubCategory = SubCategoryList.ElementAt(0);
         }
         #endregion
 
