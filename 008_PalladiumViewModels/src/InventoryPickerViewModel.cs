@@ -894,7 +894,7 @@ namespace Palladium.ViewModels
         }
 
         /// <summary>
-        /// Each page change fetches from the database. POS mode also drops the cached list so the
+        /// Each page change fetches from the database. Both modes drop the cached list so the
         /// fetch cannot be skipped.
         /// </summary>
         public int PageNumber
@@ -918,6 +918,7 @@ namespace Palladium.ViewModels
 
                 if (!_isPOS)
                 {
+                    InteropHelper.InvLists = null;
                     RefreshFormTask();
                     EnablePaging();
                 }
@@ -1166,27 +1167,28 @@ namespace Palladium.ViewModels
         /// </summary>
         private void ClickCategoryFilter()
         {
-            SelectedInventorySubCategory = InventorySubCategoryList.ElementAt(0);
-            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.ElementAt(0);
+            SelectedInventorySubCategory = InventorySubCategoryList.FirstOrDefault();
+            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.FirstOrDefault();
             InteropHelper.IsCache = true;
             RefreshForm();
         }
 
         private void ClickSubCategoryFilter()
         {
-            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.ElementAt(0);
+            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.FirstOrDefault();
             InteropHelper.IsCache = true;
             RefreshForm();
         }
         /// <summary>
-        /// Resets all three levels to their "all" entries at index 0. This assumes the lists are
-        /// loaded and non-empty.
+        /// Resets all three levels to their "all" entries at index 0. This assumes the category list
+        /// is loaded; a sub-category or group list that is still reloading is left to select its
+        /// own "all" entry.
         /// </summary>
         public void ClearCategoryFilter()
         {
             SelectedInventoryCategory = InventoryCategoryList.ElementAt(0);
-            SelectedInventorySubCategory = InventorySubCategoryList.ElementAt(0);
-            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.ElementAt(0);
+            SelectedInventorySubCategory = InventorySubCategoryList.FirstOrDefault();
+            SelectedInventorySubCategoryGroup = InventorySubCategoryGroupList.FirstOrDefault();
             InteropHelper.IsCache = true;
             RefreshForm();
         }
@@ -1209,10 +1211,11 @@ namespace Palladium.ViewModels
 
                 try
                 {
-                    // Categories and customers/vendors are awaited first because
-                    // SetupFormBasedOnFilter selects their first entries.
+                    // Categories, customers/vendors and locations are awaited first because
+                    // SetupFormBasedOnFilter and the settings below select from them.
                     await FillInventoryCategory();
                     await FillInventoryCustomerVendor();
+                    await FillInventoryLocation();
                 }
                 catch (Exception ex)
                 {
@@ -1220,8 +1223,7 @@ namespace Palladium.ViewModels
                 }
 
                 SetupFormBasedOnFilter();
-                // GetInvSettings does not await FillInventoryLocation, so InventoryLocationList
-                // may still be null when the default location is checked below.
+                // InventoryLocationList is still null below only if loading the locations failed.
                 GetInvSettings();
 
                 if (!string.IsNullOrEmpty(DefLocName))
@@ -1493,10 +1495,8 @@ namespace Palladium.ViewModels
         {
             try
             {
-                // FillInventoryLocation is async and not awaited. The location list can still be
-                // loading when the saved location is applied below.
+                // The location list is loaded by InitializeData before this runs.
                 FillSalesDecimalQuantity();
-                FillInventoryLocation();
 
                 try
                 {
@@ -1711,16 +1711,16 @@ namespace Palladium.ViewModels
                     var customerVendors = await _inventoryPickerDB.GetInvVendorList();
                     CustomerVendorList = new ObservableCollection<string>(customerVendors);
                     CustomerVendorList.Insert(0, SystemVariables.AllVendors);
-                    // This restores the last used position. It throws if the saved index is past
-                    // the end of a shorter list, and the catch then shows an error.
-                    SelectedCustomerVendor = CustomerVendorList.ElementAt(InteropHelper.LastCustVendIndex);
+                    // This restores the last used position. If the saved index is not in the
+                    // list, the first entry is used.
+                    SelectedCustomerVendor = CustomerVendorList.ElementAtOrDefault(InteropHelper.LastCustVendIndex) ?? CustomerVendorList.First();
                 }
                 else if (_isFilterCustomer)
                 {
                     var customerVendors = await _inventoryPickerDB.GetInvCustomerList();
                     CustomerVendorList = new ObservableCollection<string>(customerVendors);
                     CustomerVendorList.Insert(0, SystemVariables.AllCustomers);
-                    SelectedCustomerVendor = CustomerVendorList.ElementAt(InteropHelper.LastCustVendIndex);
+                    SelectedCustomerVendor = CustomerVendorList.ElementAtOrDefault(InteropHelper.LastCustVendIndex) ?? CustomerVendorList.First();
                 }
             }
             catch (Exception ex)
@@ -1999,9 +1999,9 @@ namespace Palladium.ViewModels
 
                 if (_isPOS && !_getPartNumberOnly)
                 {
-                    // In POS mode the row count is fetched on a pool thread without awaiting.
+                    // In POS mode the row count is fetched without awaiting.
                     // MaxPage and paging are updated later, when TotalRowCount finishes.
-                    Task.Run(() => this.TotalRowCount(_invTypeCode, HelperClasses.CommonProperties.PL_oCurrentUser.UserName, _pricelist, locName, CurrentPricelistDate, filterType, SystemVariables.InvPageSize, PageNumber, SearchText, category, subCategory, subCategoryGroup, _getPartNumberOnly));
+                    this.TotalRowCount(_invTypeCode, HelperClasses.CommonProperties.PL_oCurrentUser.UserName, _pricelist, locName, CurrentPricelistDate, filterType, SystemVariables.InvPageSize, PageNumber, SearchText, category, subCategory, subCategoryGroup, _getPartNumberOnly);
                     EnablePaging();
                 }
 
@@ -2045,6 +2045,11 @@ namespace Palladium.ViewModels
         /// </summary>
         private async void AddItemToSelected()
         {
+            await AddItemToSelectedAsync();
+        }
+
+        private async Task AddItemToSelectedAsync()
+        {
             try
             {
                 var item = new InventoryEntity
@@ -2070,16 +2075,16 @@ namespace Palladium.ViewModels
 
         /// <summary>
         /// With OK in single mode, the highlighted item is added before the picks are copied.
-        /// AddItemToSelected awaits a query, so the copy can be taken before the item is added.
+        /// The copy waits until the item's default quantity query has finished and it is added.
         /// </summary>
-        public void PickInventory(bool isOk)
+        public async void PickInventory(bool isOk)
         {
             if (isOk)
             {
                 if (!IsMultiSelect)
                 {
                     CheckValidation();
-                    AddItemToSelected();
+                    await AddItemToSelectedAsync();
                 }
 
                 PickedInventoryList = new List<InventoryEntity>(MultiInventoryItemList);
