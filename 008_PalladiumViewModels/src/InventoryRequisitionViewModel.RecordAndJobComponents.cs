@@ -58,7 +58,7 @@ namespace Palladium.ViewModels
                                     workshopWIPCompDTEntity.LineNo));
                             }
 
-                            if (SystemVariables.PL_BinAllow && workshopWIPCompDTEntity.BinLocation == null || string.IsNullOrEmpty(workshopWIPCompDTEntity.BinLocation))
+                            if (SystemVariables.PL_BinAllow && (workshopWIPCompDTEntity.BinLocation == null || string.IsNullOrEmpty(workshopWIPCompDTEntity.BinLocation)))
                             {
                                 throw new InvalidUserOperationException(string.Format(ExceptionMessage.NoBinAssign,
                                     workshopWIPCompDTEntity.LineNo));
@@ -542,7 +542,7 @@ namespace Palladium.ViewModels
                         {
                             InventoryRequisitionEntities.Add(new WorkshopWIPCompDTEntity
                             {
-                                RowId = _rowId,
+                                RowId = _rowId++,
                                 LineNo = workshopWIPCompDTEntity.LineNo,
                                 PartNumber = workshopWIPCompDTEntity.PartNumber,
                                 PartDesc = workshopWIPCompDTEntity.PartDesc,
