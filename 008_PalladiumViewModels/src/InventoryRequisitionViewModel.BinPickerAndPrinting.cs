@@ -484,8 +484,7 @@ namespace Palladium.ViewModels
         }
         /// <summary>
         /// Prints the work-in-progress layout straight to the printer without a dialog, then marks
-        /// the document as printed. Errors in the outer block are swallowed, so a failed print
-        /// shows no message.
+        /// the document as printed. Errors in the outer block are shown in an error dialog.
         /// </summary>
         public async void PrintGoto()
         {
@@ -591,13 +590,14 @@ namespace Palladium.ViewModels
             }
             catch (Exception ex)
             {
+                Palladium.CustomControls.ErrorDialog.ShowDialog(ex, false);
             }
 
         }
 
         /// <summary>
-        /// Same report setup as PrintGoto, but with no outer catch. An exception here, such as
-        /// missing company data, escapes an async void method.
+        /// Same report setup as PrintGoto, but with no outer catch. Missing company data is shown
+        /// in an error dialog; other exceptions here escape an async void method.
         /// </summary>
         public async void PreviewData()
         {
@@ -630,7 +630,9 @@ namespace Palladium.ViewModels
             // If null is returned the Report table has not been populated for company data
             if (dt == null)
             {
-                throw new NoDataFoundException(ExceptionMessage.CompanyInfoMissing);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(new NoDataFoundException(ExceptionMessage.CompanyInfoMissing), false);
+                report = null;
+                return;
             }
 
             GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue parameter = new GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue();
