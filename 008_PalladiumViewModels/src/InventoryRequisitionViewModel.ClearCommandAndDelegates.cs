@@ -251,9 +251,9 @@ namespace Palladium.ViewModels
             }
             catch (Exception ex)
             {
-                // Rethrowing from an async void method does not reach the caller. The exception
-                // surfaces on the synchronization context.
-                throw ex;
+                // An exception from an async void method does not reach the caller, so it is
+                // reported here.
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
