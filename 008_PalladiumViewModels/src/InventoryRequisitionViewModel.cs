@@ -113,7 +113,8 @@ namespace Palladium.ViewModels
 
                 // The flag is set only after LoadJobNumbers has filled the list, so a job number
                 // assigned before that is stored and shown but loads no technician, owner or
-                // parts.
+                // parts. A window opened from a job gets those from its caller and from the
+                // view's LoadJobComponents call instead.
                 if (_isAutoCompleteJobNumber)
                 {
                     var selectedRec = ProcessJobNumbersList.Where(x => x == value).FirstOrDefault();
@@ -424,17 +425,24 @@ namespace Palladium.ViewModels
         /// <param name="jobNumber"></param>
         private async void GetIRDocNumberByProcessJobNumber(string jobNumber)
         {
-            // Job numbers with no issue document return null, which leaves DocNumber and the form
-            // state unchanged.
-            var data = await _inventoryRequisitionDB.GetLatestIRnumberByProcessJob(jobNumber);
-
-            if (data != null)
+            try
             {
-                DocNumber = data.WIPDocID;
-                // An existing issue document was found for this job, so the form is locked as it
-                // is after a record has been saved.
-                LockDownAfterRecord();
+                // Job numbers with no issue document return null, which leaves DocNumber and the form
+                // state unchanged.
+                var data = await _inventoryRequisitionDB.GetLatestIRnumberByProcessJob(jobNumber);
 
+                if (data != null)
+                {
+                    DocNumber = data.WIPDocID;
+                    // An existing issue document was found for this job, so the form is locked as it
+                    // is after a record has been saved.
+                    LockDownAfterRecord();
+
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
         #endregion
@@ -469,12 +477,12 @@ namespace Palladium.ViewModels
                 // Until this await completes, _isAllowNegInv keeps its default of false.
                 this._isAllowNegInv = await _salesDB.GetNegInvFromCompanyOption();
             }
-            catch (Exception)
+            catch (Exception ex)
             {
 
-                // This method is async void, so a rethrown exception is not seen by the
-                // constructor's try block. It is raised on the synchronization context instead.
-                throw;
+                // This method is async void, so the constructor's try block does not see this
+                // exception. It is reported here instead.
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
