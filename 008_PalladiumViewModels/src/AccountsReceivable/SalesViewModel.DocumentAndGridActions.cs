@@ -122,16 +122,16 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 else
                 {
-                    // Builds a quoted, comma-separated list from each checked entry's JournalDate,
-                    // e.g. two entries A and B give 'A','B'. An empty checked list leaves the
+                    // Builds a comma-separated list from each checked entry's DocumentNumber,
+                    // e.g. two entries A and B give A,B. An empty checked list leaves the
                     // string empty.
                     string docNumber = string.Empty;
                     foreach (SalesDocPartialEntity sde in SalesDocumentChkList)
                     {
                         if (docNumber.Length == 0)
-                            docNumber = "'" + sde.JournalDate + "'";
+                            docNumber = sde.DocumentNumber;
                         else
-                            docNumber = docNumber + ",'" + sde.JournalDate + "'";
+                            docNumber = docNumber + "," + sde.DocumentNumber;
                     }
 
                     // Set before loading so the multiple-advice load and later logic know the
