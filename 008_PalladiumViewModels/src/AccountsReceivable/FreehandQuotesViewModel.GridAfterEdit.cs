@@ -142,9 +142,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 else if (string.Compare(fieldName, FreehandFieldName.MarkUp.GetDescriptionAttribute(true)) == 0)
                 {
-                    // In margin mode a markup of 100 would divide by zero, so it is capped at
-                    // 99.99, which makes the price 10000 times the cost.
-                    if (!_isUseMarkup && FreehandEntites.ElementAt(row).MarkUp == 100)
+                    // In margin mode a markup of 100 or more would divide by zero or give a
+                    // negative price, so it is capped at 99.99, which makes the price 10000 times
+                    // the cost.
+                    if (!_isUseMarkup && FreehandEntites.ElementAt(row).MarkUp >= 100)
                     {
                         FreehandEntites.ElementAt(row).MarkUp = 99.99M;
                     }
