@@ -422,7 +422,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // number. For example, three entries of the same part number give a count of
                     // 3.
                     element.ImageCount = list.Where(p => p == element.PartNumber).Count();
-                    this.IsViewImagesEnabled = (element.ImageCount > 0) ? true : false;
+                    this.IsViewImagesEnabled = FreehandEntites.Any(e => e.ImageCount > 0);
                 }
                 #endregion
 
@@ -477,10 +477,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // Retreive Customer Location from Linked Database
                 try
                 {
-                    // This call is not awaited, so the lookup below runs once it reaches its first
-                    // await. At that point DeliveryLocationList holds at least the " << Default >>
+                    // This call is awaited, so the lookup below runs on the filled list. At that
+                    // point DeliveryLocationList holds at least the " << Default >>
                     // " entry at index 0.
-                    RetrieveCustomerLocation();
+                    await RetrieveCustomerLocation();
 
                     // Get Location Name from ShipDescription
                     string deliveryInfo = this.ShipDescription.Substring(0, this.ShipDescription.IndexOf(System.Environment.NewLine));
@@ -534,7 +534,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Method retrieves the customer location list for the allocated customer
         /// </summary>
-        public async void RetrieveCustomerLocation()
+        public async Task RetrieveCustomerLocation()
         {
             // Define and/or initialized our local variables
             DeliveryLocationList = new ObservableCollection<CustomerLocEntity>();
@@ -879,7 +879,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
 
             // Delivery Location
-            RetrieveCustomerLocation();
+            await RetrieveCustomerLocation();
             // The first real customer location is preferred. The placeholder is chosen only when
             // the customer has no locations in the list yet.
             this.DeliveryLocationSelected = (DeliveryLocationList.Count > 1) ? DeliveryLocationList.ElementAt(1) : DeliveryLocationList.ElementAt(0);
