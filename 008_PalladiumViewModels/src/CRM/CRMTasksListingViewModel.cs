@@ -1010,6 +1010,8 @@ namespace Palladium.ViewModels.CRM
 
 
                 ActivityEntities = new ObservableCollection<ActivityEntity>(activityEntityList);
+                if (ActivityEntity.IsAll)
+                    SelectAllActivityClick();
                 // Re-checked after the reload because the list contents feed the OK-button rules.
                 GoodToGo();
             }
@@ -1141,6 +1143,8 @@ namespace Palladium.ViewModels.CRM
 
 
                 ActivityGroupEntities = new ObservableCollection<ActivityGroupEntity>(activityGroupEntityList);
+                if (ActivityGroupEntity.IsAll)
+                    SelectAllActivityGroupClick();
                 GoodToGo();
             }
             catch (Exception loEx)
@@ -1280,6 +1284,8 @@ namespace Palladium.ViewModels.CRM
                     }
                     
                 }
+                if (AgentEntity.IsAll)
+                    SelectAllAgentClick();
                 GoodToGo();
             }
             catch (Exception loEx)
