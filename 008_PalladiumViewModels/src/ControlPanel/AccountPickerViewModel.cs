@@ -522,7 +522,8 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             // A non-empty result from the add form is used as the search text. The
                             // reload is async and does not complete before Search runs, so Search
-                            // filters the old DuplicateAccountPickerDisplayEntities.
+                            // filters the old list first; LoadAccounts applies the search text
+                            // again to the reloaded list.
                             if (pResult.ToString() != string.Empty)
                             {
                                 SearchText = pResult.ToString();
@@ -553,10 +554,10 @@ namespace Palladium.ViewModels.ControlPanel
             if (ShowDepartments)
             {
                 // This tests the " - " placeholder department, so SelectedDepartmentEntity must
-                // not be null and must have a Department. When the user answers anything but Yes,
-                // the close event fires and the method returns before any accounts are collected.
-                // A Yes falls through and raises close again in the branch below.
-                if (DepartmentRequired == mEnums.PL_DepartmentReq.Yes && SelectedDepartmentEntity.Department.Contains(" - "))
+                // not be null. A null Department is not the placeholder. When the user answers
+                // anything but Yes, the close event fires and the method returns before any
+                // accounts are collected. A Yes falls through and raises close in the branch below.
+                if (DepartmentRequired == mEnums.PL_DepartmentReq.Yes && SelectedDepartmentEntity.Department != null && SelectedDepartmentEntity.Department.Contains(" - "))
                 {
                     if
                         (System.Windows.Forms.MessageBox.Show(Palladium.Common.Shared.SystemVariables.DepartmentNotSelected,
@@ -574,6 +575,7 @@ namespace Palladium.ViewModels.ControlPanel
                 else if (eventCloseListForm != null)
                 {
                     eventCloseListForm(pDialogResult);
+                    return;
                 }
             }
             // for manual matching
@@ -1178,6 +1180,12 @@ namespace Palladium.ViewModels.ControlPanel
                 // restores this one when the text is cleared, so this full list must stay
                 // untouched by filtering.
                 DuplicateAccountPickerDisplayEntities = AccountPickerDisplayEntities;
+
+                // A pending search text is applied again to the freshly loaded list.
+                if (!string.IsNullOrEmpty(SearchText))
+                {
+                    Search();
+                }
 
                 if (AccountPickerDisplayEntities.Count > 0)
                 {
