@@ -48,6 +48,7 @@ namespace Palladium.ViewModels.HelperClasses
                 var query = await _commonAccessDB.GetContractPrice(contractPricing, transactionDate);
 
                 ContractPriceData = new ObservableCollection<ContractPriceEntity>(query);
+                contractPriceList = query.ToList();
             }
             catch (Exception)
             {
@@ -90,8 +91,8 @@ namespace Palladium.ViewModels.HelperClasses
         {
             try
             {
-                // This reads contractPriceList, not ContractPriceData. Within this class that list
-                // is only ever empty, so the method returns false.
+                // This reads contractPriceList, not ContractPriceData. That list is filled when the
+                // contract prices are loaded, and is empty until then.
                 var item = contractPriceList.FirstOrDefault();
 
                 if (item != null)
