@@ -37,7 +37,7 @@ namespace Palladium.ViewModels.HelperClasses
 
                 // Strip any null characters
                 vstrTextToBeEncrypted = StripNullCharacters(vstrTextToBeEncrypted);
-                bytValue = Encoding.ASCII.GetBytes(vstrTextToBeEncrypted);
+                bytValue = Encoding.UTF8.GetBytes(vstrTextToBeEncrypted);
 
                 if (vstrEncryptionKey.Length >= 32) { vstrEncryptionKey = vstrEncryptionKey.Substring(0, 32); }
                 else
@@ -76,7 +76,7 @@ namespace Palladium.ViewModels.HelperClasses
         {
             try
             {
-                bool blnUseCipher = false;
+                bool blnUseCipher = true;
                 Byte[] bytDataToBeDecrypted = null;
                 Byte[] bytTemp = null;
                 Byte[] bytIV = { 121, 241, 10, 1, 132, 74, 11, 39, 255, 91, 45, 78, 14, 211, 22, 62 };
@@ -92,10 +92,10 @@ namespace Palladium.ViewModels.HelperClasses
                 }
                 catch (CryptographicException)
                 {
-                    if (!blnUseCipher)
+                    if (blnUseCipher)
                     {
                         //UHOH wrong algorithm!  Try the other.
-                        blnUseCipher = true;
+                        blnUseCipher = false;
                         return funDecrypt(vstrStringToBeDecrypted, vstrDecryptionKey, blnUseCipher, bytDataToBeDecrypted, bytTemp, bytIV, objRijndaelManaged, objMemoryStream, objCryptoStream, bytDecryptionKey, intLength);
                     }
                 }
@@ -123,12 +123,12 @@ namespace Palladium.ViewModels.HelperClasses
             bytDecryptionKey = Encoding.ASCII.GetBytes(vstrDecryptionKey);
             bytTemp = new byte[(bytDataToBeDecrypted.Length + 1)];
             objMemoryStream = new MemoryStream(bytDataToBeDecrypted);
-            if (blnUseCipher) { objRijndaelManaged.Mode = CipherMode.CFB; }
+            objRijndaelManaged.Mode = blnUseCipher ? CipherMode.CFB : CipherMode.CBC;
             objCryptoStream = new CryptoStream(objMemoryStream, objRijndaelManaged.CreateDecryptor(bytDecryptionKey, bytIV), CryptoStreamMode.Read);
             objCryptoStream.Read(bytTemp, 0, bytTemp.Length);
             objMemoryStream.Close();
             objCryptoStream.Close();
-            return StripNullCharacters(Encoding.ASCII.GetString(bytTemp));
+            return StripNullCharacters(Encoding.UTF8.GetString(bytTemp));
         }
         /// <summary>
         /// This private function is used for removing NullCharacters from the String
