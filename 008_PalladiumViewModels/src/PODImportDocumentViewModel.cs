@@ -463,11 +463,11 @@ namespace Palladium.ViewModels
 
                 }
             }
-            catch(Exception)
+            catch(Exception ex)
             {
-                // Unlike the other handlers, this one rethrows. Because it is async void, a save
-                // failure reaches the dispatcher rather than an error dialog.
-                throw;
+                // Because this method is async void, a save failure is shown in an error dialog
+                // instead of being rethrown.
+                ErrorDialog.ShowDialog(ex);
             }
 
 
@@ -614,7 +614,7 @@ namespace Palladium.ViewModels
                                                     // before its last '('.
                                                     if (myString.LastIndexOf("-") > 5 ? documentEntity.DeliveryAdvice.Contains(myString.Substring(0, myString.LastIndexOf("-"))) : true)
                                                     {
-                                                        listDocumentEntity.DocumentNumber = myString.Substring(0, myString.LastIndexOf("-"));
+                                                        listDocumentEntity.DocumentNumber = myString.LastIndexOf("-") > 5 ? myString.Substring(0, myString.LastIndexOf("-")) : myString;
                                                     }
                                                     else
                                                     {
@@ -683,7 +683,7 @@ namespace Palladium.ViewModels
                                                     {
                                                         if (myString.LastIndexOf("-") > 5 ? documentEntity.DeliveryAdvice.Contains(myString.Substring(0, myString.LastIndexOf("-"))) : true)
                                                         {
-                                                            listDocumentEntity.DocumentNumber = myString.Substring(0, myString.LastIndexOf("-"));
+                                                            listDocumentEntity.DocumentNumber = myString.LastIndexOf("-") > 5 ? myString.Substring(0, myString.LastIndexOf("-")) : myString;
                                                         }
                                                         else
                                                         {
@@ -734,12 +734,11 @@ namespace Palladium.ViewModels
                             else
                             {
                                 // This branch runs when no folder file is already attached.
-                                // Matching goes only one way here: the row's DocumentNumber must
-                                // contain the file's base name. Delivery-advice-only rows, which
-                                // have a blank number, never match unless the base name is empty.
+                                // Matching here is the same as in the branch above: by document
+                                // number, and by delivery advice.
                                 foreach (var file in fileList)
                                 {
-                                    foreach (DocumentEntity documentEntity in _invoiceDocumentsList.Where(x => (x.DocumentNumber.ToLower().Contains(file.Name.Split('.').FirstOrDefault().ToLower()))))
+                                    foreach (DocumentEntity documentEntity in _invoiceDocumentsList.Where(x => ((file.Name.Split('.').FirstOrDefault().ToLower().Contains(x.DocumentNumber.ToLower()) && x.DocumentNumber != "") || ((file.Name.LastIndexOf("-") > 2 && file.Name.LastIndexOf("-") > 5 ? x.DeliveryAdvice.ToLower().Contains(file.Name.Split('.').FirstOrDefault().Substring(0, file.Name.LastIndexOf("-")).ToLower()) : (x.DeliveryAdvice.ToLower().Contains(file.Name.Split('.').FirstOrDefault().ToLower()))) && x.DeliveryAdvice != ""))))
                                     {
 
                                         if (documentEntity.listDocument == null)
@@ -917,7 +916,7 @@ namespace Palladium.ViewModels
                                 if (!existingDocs.Any(x => Path.GetFileName(x.FileName).ToLower() == Path.GetFileName(openDialog.FileNames.ElementAt(i).ToLower())))
                                 {
                                     DocumentEntity listDocumentEntity = new DocumentEntity();
-                                    if (documentEntity.DeliveryAdvice.ToString().Trim() != "" && !documentEntity.DeliveryAdvice.Trim().Contains(Environment.NewLine))
+                                    if (documentEntity.DeliveryAdvice.ToString().Trim() != "" && !documentEntity.DeliveryAdvice.Trim().Contains(Environment.NewLine) && documentEntity.DeliveryAdvice.Trim().Contains("("))
                                     {
                                         // A single-line delivery advice gives the number before
                                         // its last '('. For example, "DA-00123(2)" gives
@@ -964,9 +963,9 @@ namespace Palladium.ViewModels
                     else
                     {
                         // This branch runs when no picked file is already attached, and every
-                        // picked file is added. This filter, unlike the one above, does not
-                        // exclude a blank DocumentNumber.
-                        foreach (DocumentEntity documentEntity in _invoiceDocumentsList.Where(x => x.DocumentNumber == this.SelectedPODsEntity.DocumentNumber))
+                        // picked file is added. This filter, unlike the one above, also accepts a
+                        // row with a blank DocumentNumber, matched by its delivery advice.
+                        foreach (DocumentEntity documentEntity in _invoiceDocumentsList.Where(x => (x.DocumentNumber != "" && x.DocumentNumber == this.SelectedPODsEntity.DocumentNumber) || (x.DocumentNumber == "" && x.DeliveryAdvice == this.SelectedPODsEntity.DeliveryAdvice)))
                         {
                             for (int i = 0; i < iTotalFiles; i++)
                             {
@@ -1139,8 +1138,9 @@ namespace Palladium.ViewModels
         public static Image byteArrayToImage(byte[] byteArrayIn)
         {
             using (MemoryStream ms = new MemoryStream(byteArrayIn))
+            using (Image streamImage = Image.FromStream(ms))
             {
-                Image returnImage = Image.FromStream(ms);
+                Image returnImage = new Bitmap(streamImage);
                 return returnImage;
             }
         }
