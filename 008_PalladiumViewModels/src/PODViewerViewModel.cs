@@ -314,9 +314,8 @@ namespace Palladium.ViewModels
             {
                 if (SelectedFiles == null || (SelectedFiles != null && SelectedFiles.Count == 0))
                     throw new Exception(ExceptionMessage.SelectFileForMailMessage);
-                // Blocks on the task with .Result while the UI thread is waiting, which differs
-                // from the await used on the next call.
-                string emailAddress = GetEmailAddress().Result;
+                // Awaits the lookup so the UI thread stays free while it runs.
+                string emailAddress = await GetEmailAddress();
                 Email email = new Email();
                 await email.GetCompanyOptions();
                 // The subject is SystemVariables.EmailDocuments filled with the current company
@@ -370,41 +369,55 @@ namespace Palladium.ViewModels
             // caller passed in.
             List<DocumentEntity> OldFilesDocumentList = new List<DocumentEntity>(FilesDocumentList);
 
-            FilesDocumentList.Clear();
-            if (FileList.Count > 0)
+            List<DocumentEntity> newDocumentList = new List<DocumentEntity>();
+            try
             {
-                foreach (var item in FileList)
+                if (FileList.Count > 0)
                 {
-                    DocumentEntity document = new DocumentEntity();
+                    foreach (var item in FileList)
+                    {
+                        DocumentEntity document = new DocumentEntity();
 
-                    // With a delivery-note list showing, every file is filed under the selected
-                    // note; otherwise it uses the transaction's DocumentNumber.
-                    document.DocumentNumber = IsDeliveryAdviceVisible ? SelectedDeliveryAdvice : DocumentNumber;
+                        // With a delivery-note list showing, every file is filed under the selected
+                        // note; otherwise it uses the transaction's DocumentNumber.
+                        document.DocumentNumber = IsDeliveryAdviceVisible ? SelectedDeliveryAdvice : DocumentNumber;
 
-                    if (OldFilesDocumentList.Where(x => x.FileName == item).Count() > 0)
-                        document.DocumentID = OldFilesDocumentList.Where(x => x.FileName == item).Select(x => x.DocumentID).FirstOrDefault();
-                    else
-                        document.DocumentID = 0;
+                        if (OldFilesDocumentList.Where(x => x.FileName == item).Count() > 0)
+                            document.DocumentID = OldFilesDocumentList.Where(x => x.FileName == item).Select(x => x.DocumentID).FirstOrDefault();
+                        else
+                            document.DocumentID = 0;
 
-                    document.Description = null;
-                    document.FileName = item;
-                    document.Extension = Path.GetExtension(item);
-                    // The bytes must be read before the working copy is deleted a few lines below.
-                    document.File = File.ReadAllBytes(item);
-                    document.Size = File.ReadAllBytes(item).Length;
-                    document.IsEnc = false;
-                    document.Modified = File.GetLastWriteTime(Path.GetFullPath(item));
-                    document.AttachOn = 0;
-                    document.Type = "POD";
+                        document.Description = null;
+                        document.FileName = item;
+                        document.Extension = Path.GetExtension(item);
+                        // The bytes must be read before the working copy is deleted below.
+                        document.File = File.ReadAllBytes(item);
+                        document.Size = File.ReadAllBytes(item).Length;
+                        document.IsEnc = false;
+                        document.Modified = File.GetLastWriteTime(Path.GetFullPath(item));
+                        document.AttachOn = 0;
+                        document.Type = "POD";
 
-                    // This is the same path as FileBasePath plus the file name, so the working
-                    // copy is deleted once its bytes are captured.
-                    string appdataFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\" + Path.GetFileName(item);
-                    if (File.Exists(appdataFolder))
-                        File.Delete(appdataFolder);
-
-                    FilesDocumentList.Add(document);
+                        newDocumentList.Add(document);
+                    }
                 }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+                return;
+            }
+
+            FilesDocumentList.Clear();
+            FilesDocumentList.AddRange(newDocumentList);
+
+            foreach (var item in FileList)
+            {
+                // This is the same path as FileBasePath plus the file name, so the working
+                // copy is deleted once all bytes are captured.
+                string appdataFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\" + Path.GetFileName(item);
+                if (File.Exists(appdataFolder))
+                    File.Delete(appdataFolder);
             }
 
             // Passing true tells the view the documents were saved; CloseFileBrowser passes false.
