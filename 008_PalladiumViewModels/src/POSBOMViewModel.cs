@@ -146,6 +146,8 @@ namespace Palladium.ViewModels
         /// </summary>
         private async void LoadBOM()
         {
+            try
+            {
 
             // With no lines passed in, the item's components are loaded and each per-unit quantity
             // is scaled by the sales line quantity. For example, 2 per unit on a line quantity of
@@ -212,8 +214,8 @@ namespace Palladium.ViewModels
                     bom.BOMQty = row.BOMQty;
                     bom.UOM = row.UOM;
                     bom.OldQty = row.OldQty;
-                    // _decPlaces here still holds the value from any earlier load, zero on first
-                    // load, because it is set per part only in the loop below.
+                    // _decPlaces is taken from this part's own setting before rounding.
+                    _decPlaces = await _commonAccessDB.GetDecimalQuantity(row.PartItemNumber);
                     bom.Selling = Math.Round(Convert.ToDecimal(row.Selling), _decPlaces);
                     bom.GLCalc = Math.Round(Convert.ToDecimal(row.GLCalc), _decPlaces);
                     bom.IsAutoBuildSameLoc = row.IsAutoBuildSameLoc;
@@ -243,6 +245,11 @@ namespace Palladium.ViewModels
             }
 
             CalculateBomQtyAndTotalQty();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, true);
+            }
         }
 
         /// <summary>
@@ -428,8 +435,10 @@ namespace Palladium.ViewModels
                     ListBOM.ElementAt(ListBOM.Count - 1).Amount = Math.Round(Convert.ToDecimal(ListBOM.ElementAt(ListBOM.Count - 1).Qty * ListBOM.ElementAt(ListBOM.Count - 1).Selling), _decPlaces);
                     isLoading = false;
                 }
-                catch (Exception)
+                catch (Exception ex)
                 {
+                    isLoading = false;
+                    ErrorDialog.ShowDialog(ex, true);
                 }
             }
             else if (string.Compare(fieldName, "LocName") == 0)
@@ -807,10 +816,10 @@ namespace Palladium.ViewModels
             List<PriceListByStartEndDateEntity> lstPrice = new List<PriceListByStartEndDateEntity>(await _posDashboardDB.GetPriceListByDocDate(partnumber, priceList));
             DateTime selectDate = Convert.ToDateTime(mSysVariables.dteSessionDate);
 
-            // Picks the first price row whose start and end dates strictly enclose the session
-            // date, so a session date exactly equal to either boundary matches no row. The session
+            // Picks the first price row whose start and end dates enclose the session date,
+            // boundaries included. The session
             // date is used here, not the document date passed to the constructor.
-            PriceListByStartEndDateEntity entity = lstPrice.Where(a => (selectDate > a.StartDate) && (selectDate < a.EndDate)).FirstOrDefault();
+            PriceListByStartEndDateEntity entity = lstPrice.Where(a => (selectDate >= a.StartDate) && (selectDate <= a.EndDate)).FirstOrDefault();
             // When no row matches, entity is null and this line throws. CellValueChanged catches
             // that and falls back to a selling price of zero.
             if (entity.IsPromotionalPricing)
