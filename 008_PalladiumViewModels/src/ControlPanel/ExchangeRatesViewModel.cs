@@ -374,7 +374,6 @@ namespace Palladium.ViewModels.ControlPanel
             // CurrencyChanged handles the rate list not being loaded yet.
             GetCurrencies();
             GetAllCurrencyExchangeRate();
-            RefreshAutoUpdate();
         }
 
         #endregion
@@ -635,6 +634,7 @@ namespace Palladium.ViewModels.ControlPanel
                 if (CurrencyEntities.Count > 0)
                 {
                     Currency = CurrencyEntities.FirstOrDefault().CurrencyCode;
+                    RefreshAutoUpdate();
                 }
             }
             catch (Exception ex)
@@ -651,11 +651,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void RefreshAutoUpdate()
         {
-            var versionEntity = await _commonAccessDB.GetVersionData();
-            bool value = versionEntity.FirstOrDefault().IsServerRunning;
-            if (!string.IsNullOrEmpty(Currency))
+            try
             {
-                EnableAutoUpdate = value;
+                var versionEntity = await _commonAccessDB.GetVersionData();
+                bool value = versionEntity.FirstOrDefault().IsServerRunning;
+                if (!string.IsNullOrEmpty(Currency))
+                {
+                    EnableAutoUpdate = value;
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
         Exception _exConvertToTimespan;
