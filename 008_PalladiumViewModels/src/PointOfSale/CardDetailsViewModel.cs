@@ -232,7 +232,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // so a "Retry" choice re-sends the transaction.
                 if (ButtonClick == "Retry")
                 {
-                    ProcessTransaction(Amount, true);
+                    OkClick();
                 }
             }
         }
