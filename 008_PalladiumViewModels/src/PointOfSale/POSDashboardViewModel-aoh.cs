@@ -257,11 +257,14 @@ namespace Palladium.ViewModels.PointOfSale
                     SelectedSalesItem = SalesEntities[SalesEntitiesIndex];
                     FocusAutoSerch();
 
-                    // A grid step may mark the line as discarded; it is removed only after the
-                    // totals have been calculated.
+                    // A grid step may mark the line as discarded; it is then removed and the
+                    // totals are brought up to date again.
                     if (_isDiscountLineDiscard)
                     {
                         SalesEntities.Remove(SalesEntities.ElementAt(SalesEntitiesIndex));
+                        Discount = decimal.Zero;
+                        DiscountPerc = decimal.Zero;
+                        GridAfterDeleteRow();
                     }
                 }
             }
