@@ -267,16 +267,17 @@ namespace Palladium.ViewModels.PointOfSale
                 salesHelper.EFDInvoiceEntity = null;
 
                 salesHelper.LPO = IsOrderNumberRequired ? LPO : string.Empty;
-                // _splitPaymentsViewModel is dereferenced here without the null check used above.
-                salesHelper.FEFTPaymentList = _splitPaymentsViewModel.PrepairFEFTServiceRequest(_splitPaymentsViewModel.TenderTypesEntities, DocNumber, false, _splitPaymentsViewModel.posDrawer);
+                // _splitPaymentsViewModel is dereferenced here with the same null check used above.
+                if (_splitPaymentsViewModel != null)
+                    salesHelper.FEFTPaymentList = _splitPaymentsViewModel.PrepairFEFTServiceRequest(_splitPaymentsViewModel.TenderTypesEntities, DocNumber, false, _splitPaymentsViewModel.posDrawer);
                 if (_defaultOptions.IsESDEnabled)
                 {
                     if (_defaultOptions.ESDCountry == CountryTeleCodesEnum.Zambia.ToString())
                     {
                         FillDataInZambiaCountryTransactionHelperEntity();
                         ZambiaCountryTransactionHelperEntity.SalesEntities = salesHelper.SalesEntities;
-                        ZambiaCountryTransactionHelperEntity.SelectedTenderType = _splitPaymentsViewModel.SelectedTenderType;
-                        ZambiaCountryTransactionHelperEntity.posDrawer = _splitPaymentsViewModel.posDrawer;
+                        ZambiaCountryTransactionHelperEntity.SelectedTenderType = _splitPaymentsViewModel?.SelectedTenderType;
+                        ZambiaCountryTransactionHelperEntity.posDrawer = _splitPaymentsViewModel?.posDrawer;
                         salesHelper.ZambiaCountryTransactionHelperEntity = ZambiaCountryTransactionHelperEntity;
                     }
                     else
