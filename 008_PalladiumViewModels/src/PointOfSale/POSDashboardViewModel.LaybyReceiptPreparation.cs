@@ -442,12 +442,11 @@ namespace Palladium.ViewModels.PointOfSale
                 {
                     decimal decCashValue = await _posDashboardDB.GetPOSDrsCashBalanceByuidSessionID(PL_POSDrawerSessionID);
                     // A required drop blocks until the cashier cancels. Retry re-checks the
-                    // balance recursively, but the result of that call is ignored, so after a
-                    // retry this call goes on to the warning check and returns true.
+                    // balance recursively and this call returns the result of that check.
                     if (PL_POSDropRequired && decCashValue >= PL_POSDropReqValue)
                     {
                         if (CustomMessageBoxPOS.Show("A drop is now required. Please contact your manager to perform this function. If the drop was performed, press retry to continue, else press cancel to exit.", "Drop Required",
-                         MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning) == System.Windows.Forms.DialogResult.Retry) { await CheckCashBalance(); }
+                         MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning) == System.Windows.Forms.DialogResult.Retry) { return await CheckCashBalance(); }
                         else { return false; }
                     }
                     // The warning is advisory only; it shows after a required-drop retry too, if
