@@ -310,7 +310,7 @@ namespace Palladium.ViewModels.PointOfSale
                 }
                 ParameterValue docnm = new ParameterValue()
                 {
-                    Value = DocNumber
+                    Value = entity.DocNumber
                 };
                 if (report.Parameters["DocNumber"] != null)
                 {
@@ -348,9 +348,9 @@ namespace Palladium.ViewModels.PointOfSale
                     report.Parameters["Account"].Values.Add(acc);
                 }
                 ParameterValue reportName = new ParameterValue();
-                // This name comes from the "CN" prefix of the DocNumber property, not from the
+                // This name comes from the "CN" prefix of the chosen document's number, not from the
                 // total's sign used for Title above.
-                if (DocNumber.StartsWith("CN"))
+                if ((entity.DocNumber ?? string.Empty).StartsWith("CN"))
                     reportName.Value = "Credit Note";
                 else
                     reportName.Value = "TAX INVOICE";
