@@ -140,17 +140,16 @@ namespace Palladium.ViewModels.PointOfSale
                                     if (!IsNumeric(strQty))
                                         CustomMessageBoxPOS.Show(ExceptionMessage.BarcodeFormatMismatchForQuantityException, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                     decimal qty = Convert.ToDecimal(strQty);
-                                    // Shifts the decimal point left by embeddedQtyDec digits,
-                                    // always at least once because of the do-while. Example: field
-                                    // "01250" with embeddedQtyDec 3 gives 1250 / 10 / 10 / 10 =
-                                    // 1.250. With embeddedQtyDec 0 it still divides once, giving
-                                    // 125.0.
+                                    // Shifts the decimal point left by embeddedQtyDec digits.
+                                    // Example: field "01250" with embeddedQtyDec 3 gives
+                                    // 1250 / 10 / 10 / 10 = 1.250. With embeddedQtyDec 0 the
+                                    // quantity is used as is, giving 1250.
                                     int i = 0;
-                                    do
+                                    while (i < embeddedQtyDec)
                                     {
                                         qty /= 10;
                                         i++;
-                                    } while (i < embeddedQtyDec);
+                                    }
                                     SaleQty = qty;
                                     SalesEntities.ElementAt(row).IsApplyEmbeddedTypeQuantity = true;
                                 }
@@ -170,14 +169,14 @@ namespace Palladium.ViewModels.PointOfSale
                                         CustomMessageBoxPOS.Show(ExceptionMessage.BarcodeFormatMismatchForPriceException, Application.ProductName,
                              MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                     decimal price = Convert.ToDecimal(strPrice);
-                                    // Same left shift as for quantity, at least one division.
+                                    // Same left shift as for quantity.
                                     // Example: field "00499" with _embeddedPriceDec 2 gives 4.99.
                                     int i = 0;
-                                    do
+                                    while (i < _embeddedPriceDec)
                                     {
                                         price /= 10;
                                         i++;
-                                    } while (i < _embeddedPriceDec);
+                                    }
                                     priceEmbedded = price;
                                     // Guards the division below; a zero embedded quantity is
                                     // treated as one unit.
@@ -825,12 +824,12 @@ namespace Palladium.ViewModels.PointOfSale
                                 res = EventOpenAuthorization(_authorizationViewModel);
                             }
 
-                            // Cancelling puts back the quantity from StockQty rounded to a whole
-                            // number, and flags the line to be discarded by a caller that checks
+                            // Cancelling puts back the previous selling quantity derived from
+                            // StockQty, and flags the line to be discarded by a caller that checks
                             // _isDiscountLineDiscard.
                             if (!res)
                             {
-                                SalesEntities.ElementAt(row).Qty = Math.Round(SalesEntities.ElementAt(row).StockQty, 0);
+                                SalesEntities.ElementAt(row).Qty = Convert.ToDecimal(SalesEntities.ElementAt(row).SellFromStock) != decimal.Zero ? SalesEntities.ElementAt(row).StockQty / Convert.ToDecimal(SalesEntities.ElementAt(row).SellFromStock) : Math.Round(SalesEntities.ElementAt(row).StockQty, 0);
                                 _isDiscountLineDiscard = true;
                                 return;
                             }
@@ -1205,9 +1204,9 @@ namespace Palladium.ViewModels.PointOfSale
                     SalesEntities.ElementAt(row).DiscountPercentage = Math.Round((SalesEntities.ElementAt(row).DiscountPercentage), 2);
                     SalesEntities.ElementAt(row).MarginPercentage = GetLineMarginPercentage(row);
                     SalesEntities.ElementAt(row).IsMarginOverride = false;
-                    // Line Discount is stored negative, so this margin check only runs for a
-                    // positive value.
-                    if (SalesEntities.ElementAt(row).Discount > 0)
+                    // Line Discount is stored negative, so this margin check runs when a
+                    // discount is applied.
+                    if (SalesEntities.ElementAt(row).Discount < 0)
                     {
                         GridAfterEdit(8, row);
                     }                    
@@ -1387,11 +1386,11 @@ namespace Palladium.ViewModels.PointOfSale
                     }
                 }
 
-                // Tax edited: rounded to a whole number, which drops any cents entered.
+                // Tax edited: rounded to 2 decimal places.
                 if (col == 9)
                 {
                     SetDecimal(row);
-                    SalesEntities.ElementAt(row).Tax = Math.Round(SalesEntities.ElementAt(row).Tax);
+                    SalesEntities.ElementAt(row).Tax = Math.Round(SalesEntities.ElementAt(row).Tax, 2);
                     if (!isBypassContractPricing)
                     {
                         CalcContractPricing();
