@@ -296,7 +296,6 @@ namespace Palladium.ViewModels.PointOfSale
                     if (listOrderDocDT != null && listOrderDocDT.Count > 0)
                     {
                         clTaxExemptions NoTaxMembership = new clTaxExemptions();
-                        clTaxLine oTxLine = new clTaxLine(ref oTaxCodes, ref CustomerExemptions, ref NoTaxMembership);
 
                         // Each detail row becomes one SalesEntity at the same index, so
                         // SalesEntities[i] and listOrderDocDT[i] always refer to the same line for
@@ -341,13 +340,8 @@ namespace Palladium.ViewModels.PointOfSale
 
                             salesEntity.Tax = !fisForeign ? listOrderDocDT[i].LineTaxAmt : listOrderDocDT[i].LineTaxAmtF;
                             salesEntity.Amount = !fisForeign ? listOrderDocDT[i].LineTotInc : listOrderDocDT[i].TotIncTaxF;
-                            // Each line gets the tax line object current at that point in the
-                            // loop, which is the one created before the loop or the last one
-                            // deserialized from an earlier row. A row's own stored tax object
-                            // replaces oTxLine only after its assignment, so the next row receives
-                            // it.
-                            salesEntity.TaxObject = oTxLine;
                             salesEntity.IsSerialDimension = listOrderDocDT[i].IsDimensionExist;
+                            clTaxLine oTxLine = new clTaxLine(ref oTaxCodes, ref CustomerExemptions, ref NoTaxMembership);
                             // Once one cast failure is recorded, deserialization is skipped for
                             // every later row and for later conversions that read the same flag.
                             if (!_isDeserializeExceptionForDocConversion && listOrderDocDT[i].TaxObj != null)
@@ -370,6 +364,9 @@ namespace Palladium.ViewModels.PointOfSale
                                     }
                                 }
                             }
+                            // Each line gets its own stored tax object when one was deserialized
+                            // above; otherwise an empty one.
+                            salesEntity.TaxObject = oTxLine;
                             if (_posSalesDiscountEntity != null && SalesEntities.ElementAt(i).Number == _posSalesDiscountEntity.strPartNumber)
                             {
                                 SalesEntities.ElementAt(i).IsApplyDiscountRow = true;
@@ -434,9 +431,10 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 // On failure the form is cleared and the method returns before the serial, journal
                 // and pick-ticket steps run.
-                DontCalcTotals = false;
+                DontCalcTotals = Posted = false;
                 ErrorDialog.ShowDialog(ex);
                 ClearForm(true);
+                IsLoadingOrConverting = false; //Set the system being to be loaded
                 return;
             }
 
