@@ -307,6 +307,7 @@ namespace Palladium.ViewModels.PointOfSale
                         var ob_InvExtBinEntities = new InvExtBinEntity();
                         ob_InvExtBinEntities.IssueQty = Convert.ToDecimal(invbom.Qty);
                         ob_InvExtBinEntities.MainRowId = SalesEntities.ElementAt(row).RowId;
+                        ob_InvExtBinEntities.RowId = invbom.LineNo;
                         ob_InvExtBinEntities.BinId = invbom.BinIdLong;
                         ob_InvExtBinEntities.BinCode = invbom.BinCode;
                         ob_InvExtBinEntities.LocName = invbom.LocName;
@@ -317,13 +318,12 @@ namespace Palladium.ViewModels.PointOfSale
                 }
             }
 
-            // The line price becomes the per-unit total. A line Qty of 0 here throws
-            // DivideByZeroException. The price is written to SelectedSalesItem, not to
-            // SalesEntities[row].
-            if (_pOSBOMDB.GetBOMIsSumComp(SalesEntities[row].Number).Result)
+            // The line price becomes the per-unit total. A line Qty of 0 leaves the price
+            // as it is. The price is written to SalesEntities[row].
+            if (SalesEntities.ElementAt(row).Qty != 0 && _pOSBOMDB.GetBOMIsSumComp(SalesEntities[row].Number).Result)
             {
-                SelectedSalesItem.Price = totalAmount / SalesEntities.ElementAt(row).Qty;
-                GridAfterEdit(6, SalesEntities.IndexOf(SelectedSalesItem), 0.00m, 0.00m, false, true);
+                SalesEntities.ElementAt(row).Price = totalAmount / SalesEntities.ElementAt(row).Qty;
+                GridAfterEdit(6, row, 0.00m, 0.00m, false, true);
                 RefreshApplyDiscount(false);
             }
         }
@@ -561,7 +561,15 @@ namespace Palladium.ViewModels.PointOfSale
                         }
                     }
 
-                    await RetrieveCustomerSettings();
+                    try
+                    {
+                        await RetrieveCustomerSettings();
+                    }
+                    catch (Exception ex)
+                    {
+                        ErrorDialog.ShowDialog(ex, true);
+                        return;
+                    }
 
                     var pricelist = SystemVariables.PL_UsePosPricelist
                         ? SystemVariables.PL_PosPricelist
