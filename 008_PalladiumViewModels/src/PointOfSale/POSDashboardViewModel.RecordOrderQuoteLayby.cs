@@ -223,7 +223,7 @@ namespace Palladium.ViewModels.PointOfSale
                 sales.ReceiptsHelper.oTaxCodes = null;
             }
 
-            if (IsOrderChecked)
+            if (transactionType == ARSalesType.Sales_Order)
             {
                 // On a terminal, a new document is recorded first and then kept as a JSON offline
                 // copy. The number passed (1 order, 2 quote, 3 layby) tells the stored copies
