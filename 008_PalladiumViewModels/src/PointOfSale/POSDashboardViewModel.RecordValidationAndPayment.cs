@@ -652,6 +652,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                                             CustomMessageBoxPOS.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                             this._authorizationViewModel.Password = null;
+                                            selectedUser = string.Empty;
                                         }
 
                                         ////Auth.Tracking.
@@ -718,7 +719,7 @@ namespace Palladium.ViewModels.PointOfSale
                 return await RecordPaymentProcess(IsLBToInvoiceDueBalance);
             }
 
-            if (splitOrderDiff > 0 && this.GrandTotal < 0)
+            if (splitOrderDiff < 0 && this.GrandTotal < 0)
             {
                 CustomMessageBoxPOS.Show(ExceptionMessage.PaymentAmountMoreThanCreditException, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 return await RecordPaymentProcess(IsLBToInvoiceDueBalance);
