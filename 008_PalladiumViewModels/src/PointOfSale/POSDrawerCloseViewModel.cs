@@ -480,6 +480,9 @@ namespace Palladium.ViewModels.PointOfSale
 
         public async void OkButtonClick()
         {
+            if (!IsOkEnabled)
+                return;
+            IsOkEnabled = false;
             try
             {
                 POSCloseDrawerHelperEntity helperEntity = new POSCloseDrawerHelperEntity();
@@ -514,6 +517,10 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 ErrorDialog.ShowDialog(ex);
                 return;
+            }
+            finally
+            {
+                IsOkEnabled = true;
             }
         }
 
