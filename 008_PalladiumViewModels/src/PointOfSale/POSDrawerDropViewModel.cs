@@ -313,7 +313,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // still leaves the drop saved.
                 await _pOSDrawerDropDB.UpdateDrawerTables(NudDropCash, drawerSessionID, SelectedTenderType.Name, CommentText);
 
-                PrintCashDrop();
+                await PrintCashDrop();
 
                 // The form only closes after the print prompts are finished.
                 if (EventCloseForm != null)
@@ -329,13 +329,13 @@ namespace Palladium.ViewModels.PointOfSale
         /// "Re-Print?" is asked. Without it, "Print?" is asked first and then "Re-Print?". Each Yes
         /// prints again and asks again, so the prompts repeat until the user answers No.
         /// </summary>
-        public void PrintCashDrop(bool isReprint = false)
+        public async System.Threading.Tasks.Task PrintCashDrop(bool isReprint = false)
         {
             try
             {
                 if (PL_POSAutoPrint)
                 {
-                    Print();
+                    await Print();
                     // Treats the automatic print as the first copy, so the next question is about
                     // reprinting.
                     isReprint = true;
@@ -346,19 +346,19 @@ namespace Palladium.ViewModels.PointOfSale
                     {
                         if (!PL_POSAutoPrint)
                         {
-                            Print();
+                            await Print();
                         }
                         // The recursive call asks the reprint question. With auto-print on, that
                         // call prints the copy itself, which is why Print is skipped here in that
                         // case.
-                        PrintCashDrop(true);
+                        await PrintCashDrop(true);
                     }
                 }
                 else if (MessageBox.Show("Would you like to Re-Print?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.Yes)
                 {
                     if (!PL_POSAutoPrint)
-                        Print();
-                    PrintCashDrop(true);
+                        await Print();
+                    await PrintCashDrop(true);
                 }
             }
             catch (Exception)
