@@ -226,11 +226,12 @@ namespace Palladium.ViewModels.PointOfSale
                     POSDrawerEntities.Add(drawer);
                 }
 
-                // The selection is set only when nothing is selected. An existing selection is
-                // kept even though it points at an entity from the old list.
-                if (POSDrawerEntities != null && POSDrawerEntities.Count > 0 && SelectedPOSDrawerEntity == null)
+                // The selection moves to the drawer with the same name in the new list, or to the
+                // first drawer when there is no match.
+                if (POSDrawerEntities != null)
                 {
-                    SelectedPOSDrawerEntity = POSDrawerEntities.FirstOrDefault();
+                    var previousSelection = SelectedPOSDrawerEntity;
+                    SelectedPOSDrawerEntity = (previousSelection == null ? null : POSDrawerEntities.FirstOrDefault(x => x.DrawerName == previousSelection.DrawerName)) ?? POSDrawerEntities.FirstOrDefault();
                 }
             }
             catch (Exception ex)
