@@ -748,7 +748,7 @@ namespace Palladium.ViewModels.PointOfSale
                                 customerData.DueAmountExcl = invoice.InvAmountF != 0 ? (invoice.InvAmountF - invoice.VATF) * (invoice.AmountF / invoice.InvAmountF) : 0;
                                 customerData.WHTax = invoice.InvAmountF != 0 ? (WithholdTax / 100) * customerData.DueAmountExcl : 0;
                                 customerData.DueAmtHome = invoice.Amount;
-                                customerData.DiscAvailF = (invoice.DiscExpires >= DocumentDate) ? invoice.DiscAvailable : (decimal)0;
+                                customerData.DiscAvailF = (invoice.DiscExpires >= DocumentDate) ? invoice.DiscAvailF : (decimal)0;
                                 customerData.DiscAvailable = 0;
                             }
 
