@@ -867,13 +867,24 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public async void SetProfileMenuItems()
         {
-            if (SelectedItem != null)
+            var selected = SelectedItem;
+            if (selected != null)
             {
-                // The items and images load in two separate awaits. A fast change of selection can
-                // let an older load finish after a newer one.
-                ProfileItemEntities = (await _profileDB.GetProfileItems(SelectedItem.ProfileId)).ToList();
+                // The items and images load in two separate awaits. A load whose profile is no
+                // longer selected when an await returns stops there, so an older load never
+                // overwrites a newer one.
+                var items = (await _profileDB.GetProfileItems(selected.ProfileId)).ToList();
+                if (selected != SelectedItem)
+                {
+                    return;
+                }
+                ProfileItemEntities = items;
 
-                var profileImages = await _profileDB.GetProfileMenuImgs(SelectedItem.ProfileId);
+                var profileImages = await _profileDB.GetProfileMenuImgs(selected.ProfileId);
+                if (selected != SelectedItem)
+                {
+                    return;
+                }
                 ProfileImages = new ObservableCollection<ProfileImgEntity>(profileImages.ToList());
             }
         }
