@@ -471,10 +471,17 @@ namespace Palladium.ViewModels
                 LoadCustomer();
             }
             
-            var retVal = await _posDashboardDB.GetInventoryItemCodes();
-            // Both lists start as the same full code list. AddMenuItem matches typed text against
-            // ItemCodeList.
-            AllItemCodeList = ItemCodeList = retVal.ToList();
+            try
+            {
+                var retVal = await _posDashboardDB.GetInventoryItemCodes();
+                // Both lists start as the same full code list. AddMenuItem matches typed text against
+                // ItemCodeList.
+                AllItemCodeList = ItemCodeList = retVal.ToList();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, _isPOS);
+            }
             if (string.IsNullOrEmpty(InvNumber))
                 return;
 
@@ -538,8 +545,8 @@ namespace Palladium.ViewModels
         {
             try
             {
-                ItemStockList.Clear();
-                ItemPricelist.Clear();
+                if (ItemStockList != null) ItemStockList.Clear();
+                if (ItemPricelist != null) ItemPricelist.Clear();
 
                 // In customer-pricelist mode no prices are loaded until a customer's pricelist is
                 // known. This stops the general prices from being shown as if they were the
@@ -681,7 +688,7 @@ namespace Palladium.ViewModels
         {
             if (!string.IsNullOrEmpty(autoSearch))
             {
-                if (ItemCodeList.Contains(autoSearch))
+                if (ItemCodeList != null && ItemCodeList.Contains(autoSearch))
                 {
                     InvNumber = autoSearch;
                     RefreshItemDesc();
@@ -689,21 +696,28 @@ namespace Palladium.ViewModels
                 }
                 else
                 {
-                    var inv = await _priceCheckDB.GetInventoryFromBarcode(autoSearch);
-                    if (inv != null)
+                    try
                     {
-                        InvNumber = inv.PartNumber;
-                        InvDescription = inv.Desc;
-                        RefreshForm();
-                    }
-                    else
-                    {
-
-                        var evNotNull = EventOpenInventoryPickerFormFromSearchTextBox != null;
-                        if (evNotNull && EventOpenInventoryPickerFormFromSearchTextBox(autoSearch))
+                        var inv = await _priceCheckDB.GetInventoryFromBarcode(autoSearch);
+                        if (inv != null)
                         {
+                            InvNumber = inv.PartNumber;
+                            InvDescription = inv.Desc;
                             RefreshForm();
                         }
+                        else
+                        {
+
+                            var evNotNull = EventOpenInventoryPickerFormFromSearchTextBox != null;
+                            if (evNotNull && EventOpenInventoryPickerFormFromSearchTextBox(autoSearch))
+                            {
+                                RefreshForm();
+                            }
+                        }
+                    }
+                    catch (Exception ex)
+                    {
+                        ErrorDialog.ShowDialog(ex, _isPOS);
                     }
                 }
             }
