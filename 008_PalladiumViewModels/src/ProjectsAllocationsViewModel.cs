@@ -239,33 +239,40 @@ namespace Palladium.ViewModels
                 // ProjectNumber; the stage lookup below relies on that order.
                 RaisePropertyChanged(() => SelectedProjectAllocation.ProjNumber);
             }
-            if (IsByLines)
+            try
             {
-                // In by-lines mode the stage list follows the selected grid row's project; a row
-                // with no project keeps the previous grid stage list.
-                if (SelectedProjectAllocation.ProjNumber != null)
+                if (IsByLines)
                 {
-                    var stageList = await GetStageList(SelectedProjectAllocation.ProjNumber);
-                    StageListGridCol = new ObservableCollection<string>(stageList);
-                    if (StageListGridCol != null && StageListGridCol.Count > 0)
+                    // In by-lines mode the stage list follows the selected grid row's project; a row
+                    // with no project keeps the previous grid stage list.
+                    if (SelectedProjectAllocation != null && SelectedProjectAllocation.ProjNumber != null)
                     {
-                        // When the project has stages, the stage cell offers only the list; when
-                        // it has none, free text entry is allowed instead.
-                        IsStageTextEdit = false;
+                        var stageList = await GetStageList(SelectedProjectAllocation.ProjNumber);
+                        StageListGridCol = new ObservableCollection<string>(stageList);
+                        if (StageListGridCol != null && StageListGridCol.Count > 0)
+                        {
+                            // When the project has stages, the stage cell offers only the list; when
+                            // it has none, free text entry is allowed instead.
+                            IsStageTextEdit = false;
+                        }
+                        else
+                        {
+                            IsStageTextEdit = true;
+                        }
                     }
-                    else
+                }
+                else
+                {
+                    if (!string.IsNullOrEmpty(ProjectNumber))
                     {
-                        IsStageTextEdit = true;
+                        var stageList = await GetStageList(ProjectNumber);
+                        StageList = new ObservableCollection<string>(stageList);
                     }
                 }
             }
-            else
+            catch (Exception ex)
             {
-                if (!string.IsNullOrEmpty(ProjectNumber))
-                {
-                    var stageList = await GetStageList(ProjectNumber);
-                    StageList = new ObservableCollection<string>(stageList);
-                }
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
