@@ -7,6 +7,7 @@ using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.ObjectModel;
+using Exception = System.Exception;
 using System.Linq;
 using System.Windows;
 using Palladium.Common.Helpers;
