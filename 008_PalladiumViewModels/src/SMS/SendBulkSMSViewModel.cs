@@ -650,6 +650,7 @@ namespace Palladium.ViewModels.SMS
                    Recipients.Add(entity.CellNumber);
                }
             }
+            CheckCreditsRequired();
             // The list is cleared so the next open of the window starts from a fresh load.
             SMSOutlookEntities.Clear();
             eventCloseSMSBulkOutlook.Invoke();
