@@ -318,31 +318,41 @@ namespace Palladium.ViewModels
                 else
                 {
                     DataTable table = new DataTable();
-                    long lineNo = 0;
+                    table.Columns.Add("RowId", typeof(Int32));
+                    // Rows count from the first saved line: 0 for entries saved by these screens,
+                    // 1 for entries saved by the older forms.
+                    int lineNo = -1;
                     foreach (var dimension in DimensionsObject.ProfileItems)
                     {
-                        if ((SalesDimensionsDataTableEntities.Rows.Count - 1) < dimension.LineNo)
+                        // Entries saved by these screens also hold the RowId cell (column 0) and
+                        // the quantity cell; both are rebuilt here.
+                        if (dimension.ColNo == 0 || dimension.ColHeading == "Sell Qty" || dimension.ColHeading == "Buy Qty")
+                        {
+                            continue;
+                        }
+                        if (lineNo == -1)
+                        {
+                            lineNo = dimension.LineNo;
+                        }
+                        while ((table.Rows.Count - 1) < dimension.LineNo - lineNo)
                         {
                             var row = table.NewRow();
                             table.Rows.Add(row);
-                        }
-                        if (lineNo == 0)
-                        {
-                            lineNo = dimension.LineNo;
                         }
 
                         if (lineNo == dimension.LineNo)
                         {
                             table.Columns.Add(dimension.ColHeading);
                         }
-                        // The cell is addressed by the item's LineNo and ColNo, so the table must
+                        // The cell is addressed by the item's line and ColNo, so the table must
                         // already have that row and that column.
-                        table.Rows[dimension.LineNo][dimension.ColNo] = dimension.Value;
+                        table.Rows[dimension.LineNo - lineNo][dimension.ColNo] = dimension.Value;
+                    }
 
                         table.Columns.Add(_isAccountsPayable ? "Buy Qty" : "Sell Qty");
-                        // Row 0 is skipped, and so is column 0 for each row. The product covers
-                        // every column except the last one, which holds the quantity.
-                        for (int i = 1; i <= table.Rows.Count - 1; i++)
+                        // Column 0 (RowId) is skipped for each row. The product covers every
+                        // column except the last one, which holds the quantity.
+                        for (int i = 0; i <= table.Rows.Count - 1; i++)
                         {
                             decimal multi = 1;
                             for (int j = 1; j <= table.Columns.Count - 2; j++)
@@ -351,8 +361,12 @@ namespace Palladium.ViewModels
                             }
                             table.Rows[i][table.Columns.Count - 1] = FetchSellQuantity(multi);
                         }
+                        for (int lr = 0; lr < table.Rows.Count; lr++)
+                        {
+                            table.Rows[lr][0] = _rowId++;
+                        }
+                        table.Columns[0].ColumnMapping = MappingType.Hidden;
                         SalesDimensionsDataTableEntities = table;
-                    }
                     // Keeps the page width between 380 and 800, with at least 525 when the serial
                     // number field is shown. Convert.ToInt32 treats a null PageWidth as 0.
                     if (Convert.ToInt32(PageWidth) < 380)
@@ -370,7 +384,10 @@ namespace Palladium.ViewModels
                 }
                 
                 BindSalesDimensionsGrid();
-                GetTotal();
+                if (DimensionsObject != null)
+                {
+                    GetTotal();
+                }
                 if (EventToSalesDimensionsGridStyle != null)
                 {
                     EventToSalesDimensionsGridStyle();
