@@ -1063,9 +1063,9 @@ namespace Palladium.ViewModels
             _isPOS = isPOS;
             _commonAccessDB = new CommonAccessDB();
             _salesDocPickerDB = new SalesDocPickerDB();
-            // The customer passed in is not stored here. A non-blank value only triggers an extra
+            // The customer passed in is stored by LoadData. A non-blank value also triggers an extra
             // reload after setup.
-            LoadData(toFind, startDate, endDate, isConverting, allowMultiple, isCriteriaWorkflow, customerNumber, isSPLineLevel, currency, "");
+            LoadData(toFind, startDate, endDate, isConverting, allowMultiple, isCriteriaWorkflow, customerNumber, isSPLineLevel, currency, pickedCustomer);
             if (!string.IsNullOrWhiteSpace(pickedCustomer))
                 this.GetSalesDocuments();
 
@@ -1416,7 +1416,7 @@ namespace Palladium.ViewModels
                 DepartmentList.Insert(0, SystemVariables.AllDepartments);
                 // The user's saved department is used only when it is still in the list. Otherwise
                 // the first entry, "all departments", is used.
-                SelectedDepartment = DepartmentList.Contains(mSysVariables.PL_UserSettings.StockPickDept) ? mSysVariables.PL_UserSettings.StockPickDept : DepartmentList.FirstOrDefault();
+                SelectedDepartment = mSysVariables.PL_UserSettings != null && DepartmentList.Contains(mSysVariables.PL_UserSettings.StockPickDept) ? mSysVariables.PL_UserSettings.StockPickDept : DepartmentList.FirstOrDefault();
 
             }
             catch (Exception ex)
@@ -2089,7 +2089,7 @@ namespace Palladium.ViewModels
                 // may still hold its value from before this load.
                 LoadGrid();
                 IsExpandCollapseEnable = salesDocList.Where(x => x.IsSelected == true).ToList().Count > 0 ? true : false;
-                IsValidToPick = DetailsList.Where(x => x.blnSelected == true).ToList().Count > 0 ? true : false; 
+                IsValidToPick = DetailsList != null && DetailsList.Where(x => x.blnSelected == true).ToList().Count > 0 ? true : false; 
                 ExpandCollapseText = "Collapse Selection";
             }
             else
