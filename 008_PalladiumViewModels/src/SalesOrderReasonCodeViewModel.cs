@@ -20,6 +20,7 @@ namespace Palladium.ViewModels
 
         public delegate void dlgtSalesOrderReasonCodePicker();
         private ObservableCollection<SalesOrderReasonEntity> _salesOrderReasonEntities;
+        private ObservableCollection<SalesOrderReasonEntity> _allSalesOrderReasonEntities;
         private SalesOrderReasonEntity _selectedSalesOrderReasonEntity;
         private SalesOrderReasonCodeDB _salesOrderReasonCodeDB;
         private string _searchText;
@@ -110,6 +111,7 @@ namespace Palladium.ViewModels
             {
                 var resultData = await _salesOrderReasonCodeDB.GetSalesReserveUseInvoiceData();
                 SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(resultData);
+                _allSalesOrderReasonEntities = SalesOrderReasonEntities;
             }
             catch (Exception ex)
             {
@@ -118,8 +120,8 @@ namespace Palladium.ViewModels
         }
         /// <summary>
         /// Matching is a case-insensitive substring test on the code and the description. The
-        /// filtered collection is kept in a local variable and is not assigned back, so
-        /// SalesOrderReasonEntities is left as it was.
+        /// filtered collection is taken from the full loaded list and assigned to
+        /// SalesOrderReasonEntities.
         /// </summary>
         private void DoSearch()
         {
@@ -131,19 +133,19 @@ namespace Palladium.ViewModels
             }
             if (SalesOrderReasonEntities != null)
             {
-                salesOrderReasons = SalesOrderReasonEntities;
+                salesOrderReasons = _allSalesOrderReasonEntities ?? SalesOrderReasonEntities;
                 try
                 {
                     if (!string.IsNullOrEmpty(SearchText) && salesOrderReasons != null &&
                         salesOrderReasons.Count > 0)
                     {
-                        salesOrderReasons = new ObservableCollection<SalesOrderReasonEntity>(salesOrderReasons.Where(p => p.SOReasonCode.ToLower().Contains(searchText) || p.SOReasonDesc.ToLower().Contains(searchText)));
+                        SalesOrderReasonEntities = new ObservableCollection<SalesOrderReasonEntity>(salesOrderReasons.Where(p => p.SOReasonCode.ToLower().Contains(searchText) || p.SOReasonDesc.ToLower().Contains(searchText)));
                     }
                     else
                     {
                         SalesOrderReasonEntities = salesOrderReasons;
                     }
-                    // Selects the first entry of the full list so OK has a default choice.
+                    // Selects the first entry of the shown list so OK has a default choice.
                     if (SalesOrderReasonEntities != null && SalesOrderReasonEntities.Count > 0)
                     {
                         SelectedSalesOrderReasonEntity = SalesOrderReasonEntities.FirstOrDefault();
