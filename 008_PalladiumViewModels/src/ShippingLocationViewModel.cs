@@ -569,6 +569,8 @@ namespace Palladium.ViewModels
         /// </summary>
         public async void LoadInitialData()
         {
+            try
+            {
             // Label texts come from system variables, so the city, province, postal and customer
             // wording follows the configured terms.
             CityLabel = SystemVariables.PL_NameCityProv + ":";
@@ -594,6 +596,11 @@ namespace Palladium.ViewModels
             // Validation runs last, after the lists, labels and mandatory settings are in place,
             // so the required markers and OK button reflect the loaded state.
             ValidationProcess();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
 
         }
         #endregion
