@@ -835,9 +835,10 @@ namespace Palladium.ViewModels
                     }
                 }
                 #endregion
-                // Only tenders with a positive amount are processed. _isSucessful ends up holding
-                // the result of the last tender handled, and that result alone decides whether the
-                // form closes.
+                // Only tenders with a positive amount are processed. A plain tender sets
+                // _isSucessful only when it is handled first, so a card or voucher result is not
+                // overwritten by a later plain tender.
+                bool isFirstTender = true;
                 foreach (TenderTypesEntity my in TenderTypesEntities.Where(t => t.MethodAmount > decimal.Zero))
                 {
                     if (my.IsEFTIntegration)
@@ -902,7 +903,8 @@ namespace Palladium.ViewModels
                     }
                     else
                     {
-                        _isSucessful = true;
+                        if (isFirstTender)
+                            _isSucessful = true;
                         // When a lay-by converts with a due balance, the totals fixed at load time
                         // are kept and not taken again from the view.
                         if (!this.IsLBtoInvoiceDueBalance)
@@ -925,11 +927,12 @@ namespace Palladium.ViewModels
                             my.MethodAmount = Math.Round(my.MethodAmount * my.ExchangeValue, 2);
                         }
                     }
+                    isFirstTender = false;
                 }
                 if (EventUpdateProgressStatus != null)
                     EventUpdateProgressStatus("");
 
-                // The form closes only when the last tender processed succeeded. When no tender
+                // The form closes only when the held payment result is a success. When no tender
                 // had an amount, _isSucessful is never set here and keeps its earlier value.
                 if (EventCloseForm != null && _isSucessful)
                     EventCloseForm();
