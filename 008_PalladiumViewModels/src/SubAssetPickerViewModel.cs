@@ -73,6 +73,7 @@ namespace Palladium.ViewModels
         }
 
         ObservableCollection<AssetImgEntity> AssetImages = null;
+        string _imageAssetCode = null;
 
         ObservableCollection<DepreciationHistoryEntity> _depreciationHistoryData = null;
         public ObservableCollection<DepreciationHistoryEntity> DepreciationHistoryData
@@ -88,7 +89,7 @@ namespace Palladium.ViewModels
             }
         }
 
-        ObservableCollection<DepreciationHistoryEntity> _selectedDepreciationHistoryData = null;
+        ObservableCollection<DepreciationHistoryEntity> _selectedDepreciationHistoryData = new ObservableCollection<DepreciationHistoryEntity>();
         public ObservableCollection<DepreciationHistoryEntity> SelectedDepreciationHistoryData
         {
             get
@@ -102,7 +103,7 @@ namespace Palladium.ViewModels
             }
         }
 
-        ObservableCollection<DepreciationHistoryEntity> _depreciationHistoryItems = null;
+        ObservableCollection<DepreciationHistoryEntity> _depreciationHistoryItems = new ObservableCollection<DepreciationHistoryEntity>();
         public ObservableCollection<DepreciationHistoryEntity> DepreciationHistoryItems
         {
             get
@@ -325,6 +326,7 @@ namespace Palladium.ViewModels
                     // A new asset starts with no profit or loss on sale.
                     asset.ProfitOrLossOnSale = 0;
                     await _assetDB.AssetSave(asset);
+                    _imageAssetCode = asset.AssetCode;
 
 
                     AssetImages = objAssetViewModel.AssetImages;
@@ -531,10 +533,10 @@ namespace Palladium.ViewModels
                         _asset.TagNumber = objAssetViewModel.TagNumber;
 
                         _asset.DisposalDate = objAssetViewModel.DisposalDate;
-                        // The condition tests the stored asset, not the dialog, so a disposal
-                        // number is carried over only when the asset already had one; otherwise
+                        // The condition tests the dialog, so a disposal number is carried over
+                        // only when one was entered; otherwise
                         // DisposalCode stays at the entity default.
-                        if (asset.DisposalCode != null && asset.DisposalCode.Length > 0)
+                        if (objAssetViewModel.DisposalNumber != null && objAssetViewModel.DisposalNumber.Length > 0)
                         {
                             _asset.DisposalCode = objAssetViewModel.DisposalNumber;
                         }
@@ -594,19 +596,20 @@ namespace Palladium.ViewModels
                         objHistorySearch.strAssetCode = objAssetViewModel.AssetCode;
                         objFreshHistoryTemplateData = new ObservableCollection<DepreciationHistoryEntity>(await _assetDB.GetHistorySearchItemsToInsert(objHistorySearch));
 
-                        // The total is reset to 0 here, so ProfitOrLossOnSale is saved as 0 on
-                        // either branch below.
+                        // The total is reset to 0 here; ProfitOrLossOnSale keeps the dialog's
+                        // value, or is saved as 0 when it has none.
                         depreciationSum = 0;
                         objAssetViewModel.TotalAccumulatedDepreciation = depreciationSum;                        
-                        if (_asset.ProfitOrLossOnSale != null)
+                        if (objAssetViewModel.ProfitOrLossOnSale != null)
                         {
-                            _asset.ProfitOrLossOnSale = depreciationSum;
+                            _asset.ProfitOrLossOnSale = objAssetViewModel.ProfitOrLossOnSale;
                         }
                         else
                         {
                             _asset.ProfitOrLossOnSale = 0;
                         }
                         await _assetDB.AssetSave(_asset);
+                        _imageAssetCode = _asset.AssetCode;
 
                         AssetImages = objAssetViewModel.AssetImages;
                         SaveAssetImageData();
@@ -627,29 +630,31 @@ namespace Palladium.ViewModels
 
         #region AssetImages
         /// <summary>
-        /// Replaces the stored images for AssetCode, the code this picker was opened with, not the
-        /// code of the asset just saved in the dialog. A null list deletes all images; an empty
+        /// Replaces the stored images for the asset just saved in the dialog, or for AssetCode when
+        /// no saved asset code was set. A null list deletes all images; an empty
         /// list leaves stored images untouched; otherwise the old images are deleted, each new one
-        /// is stamped with AssetCode, and the list is saved and then cleared. It is async void, so
+        /// is stamped with that code, and the list is saved and then cleared. It is async void, so
         /// callers continue before the save finishes and see failures only through the dialog.
         /// </summary>
         public async void SaveAssetImageData()
         {
             try
             {
+                string imageAssetCode = _imageAssetCode ?? AssetCode;
+                _imageAssetCode = null;
                 if (AssetImages == null)
                 {
-                    await _assetDB.DeleteAssetImages(AssetCode);
+                    await _assetDB.DeleteAssetImages(imageAssetCode);
                     return;
                 }
                 if (AssetImages != null && AssetImages.Count > 0)
                 {
-                    await _assetDB.DeleteAssetImages(AssetCode);
+                    await _assetDB.DeleteAssetImages(imageAssetCode);
                     foreach (AssetImgEntity img in AssetImages)
                     {
                         // Every image must carry the owning asset code before saving, since the
                         // list may come from a dialog that did not set it.
-                        img.AssetCode = AssetCode;
+                        img.AssetCode = imageAssetCode;
                     }
                     await _assetDB.SaveAssetImg(AssetImages.ToList());
                     // The list is cleared after saving so the same images are not saved again by a
