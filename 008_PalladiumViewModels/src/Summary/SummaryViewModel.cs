@@ -22,6 +22,7 @@ namespace Palladium.ViewModels.Summary
         private string _currentRatioPresentYear;
         private bool _isPiChart;
         private int _selectedListitemIndex;
+        private int _loadVersion;
 
 
         public RelayCommand<int> ListViewSelectionChanged { get; set; }
@@ -117,11 +118,15 @@ namespace Palladium.ViewModels.Summary
         private async void ListView_SelectionChanged(int selectedIndex)
         {
             _selectedListitemIndex = selectedIndex;
+            int loadVersion = ++_loadVersion;
             try
             {
                 // The result is cached in chartPoints so that switching the year tab can rebind
                 // without querying the database again.
-                chartPoints = await SetChartLabelsAndValues();
+                var loadedPoints = await SetChartLabelsAndValues();
+                if (loadVersion != _loadVersion)
+                    return;
+                chartPoints = loadedPoints;
                 if (chartPoints != null)
                 {
                     ChartPointsBinding();
@@ -167,9 +172,9 @@ namespace Palladium.ViewModels.Summary
                 {
                     if (_isCurrentYearSelected)
                     {
-                        // Every entry in barChartPoints is bound, current-year and previous-year
-                        // alike. Only the value field that matches the chosen year is read.
-                        foreach (var point in chartPoints.barChartPoints)
+                        // Current-year entries leave ChartValue1PY at 0 and previous-year entries
+                        // leave ChartValue1CY at 0, so only the chosen year's entries are bound.
+                        foreach (var point in chartPoints.barChartPoints.Where(p => p.ChartValue1PY == 0))
                         {
                             PointsCollectionBarChart.Add(new ChartPoint(point.ChartLabel1, point.ChartValue1CY));
                         }
@@ -179,7 +184,7 @@ namespace Palladium.ViewModels.Summary
                     }
                     else
                     {
-                        foreach (var point in chartPoints.barChartPoints)
+                        foreach (var point in chartPoints.barChartPoints.Where(p => p.ChartValue1CY == 0))
                         {
                             PointsCollectionBarChart.Add(new ChartPoint(point.ChartLabel1, point.ChartValue1PY));
                         }
@@ -222,6 +227,7 @@ namespace Palladium.ViewModels.Summary
             // awaits run.
             PointsCollection = new PointsCollection();
             ChartLabelsAndValue labelValue = new ChartLabelsAndValue();
+            int selectedIndex = _selectedListitemIndex;
             decimal d=0;
             decimal e=0;
             try
@@ -580,7 +586,7 @@ namespace Palladium.ViewModels.Summary
                             });
                         }
 
-                        foreach (var item in (await _summarydb.GetSummaryDetailDataPY(_selectedListitemIndex)).ToList())
+                        foreach (var item in (await _summarydb.GetSummaryDetailDataPY(selectedIndex)).ToList())
                         {
                             labelValue.barChartPoints.Add(new ChartLabelsAndValue
                             {
@@ -605,7 +611,7 @@ namespace Palladium.ViewModels.Summary
                             });
                         }
 
-                        foreach (var item in (await _summarydb.GetSummaryDetailDataPY(_selectedListitemIndex)).ToList())
+                        foreach (var item in (await _summarydb.GetSummaryDetailDataPY(selectedIndex)).ToList())
                         {
                             labelValue.barChartPoints.Add(new ChartLabelsAndValue
                             {
