@@ -33,6 +33,7 @@ namespace Palladium.ViewModels
             {
                 _selectedTax = value;                
                 RaisePropertyChanged(() => SelectedTax);
+                RaisePropertyChanged(() => IsValidSave);
             }
         }
         
