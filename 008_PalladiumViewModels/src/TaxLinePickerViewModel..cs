@@ -63,9 +63,10 @@ namespace Palladium.ViewModels
             {
                 _selectedTaxLine = value;
                 RaisePropertyChanged(() => SelectedTaxLine);
-                // Each check can only clear IsAllowEdit, never set it; a line counts as editable
-                // only if its status is exactly "Taxable" and it is neither item- nor
+                // IsAllowEdit is set first and each check can only clear it; a line counts as
+                // editable only if its status is exactly "Taxable" and it is neither item- nor
                 // source-exempt.
+                IsAllowEdit = true;
                 if (String.Compare(TaxLineList.ElementAt(SelectedRowIndex).Status, "Taxable") != 0)
                     IsAllowEdit = false;
                 if (TaxLineList.ElementAt(SelectedRowIndex).IsItemExempt != Convert.ToBoolean(TaxStatusEnum.Taxable))
