@@ -198,6 +198,7 @@ namespace Palladium.ViewModels
         }
 
         CommonAccessDB _commonAccessDB;
+        private int _refreshVersion;
         #endregion
 
         #region Variables
@@ -323,6 +324,7 @@ namespace Palladium.ViewModels
         {
             try
             {
+                int refreshVersion = ++_refreshVersion;
                 _commonAccessDB = new CommonAccessDB();
                 getVendorPickerFormDataSetEntity = new GetVendorPickerFormDataSetEntity();
 
@@ -353,6 +355,9 @@ namespace Palladium.ViewModels
                 getVendorPickerFormDataSetEntity.Option = (int)vendorFilter;
 
                 var vendorData = await _commonAccessDB.GetVendorPickerData(getVendorPickerFormDataSetEntity);
+                // A newer refresh has started since this one; its result takes precedence.
+                if (refreshVersion != _refreshVersion)
+                    return;
 
                 VendorPickerData = new ObservableCollection<VendorCustomEntity>(vendorData);
 
