@@ -392,7 +392,7 @@ namespace Palladium.ViewModels.ViewModels.Business.BankManager
                         ImportExportFieldMappingEntity objfieldMapping = new ImportExportFieldMappingEntity()
                         {
                             FieldName = objLayoutMapping.DestField,
-                            FieldIndex = objLayoutMapping.DestFieldId,
+                            FieldIndex = objLayoutMapping.SourceFieldId,
                             SourceFieldName = objLayoutMapping.SourceField
                         };
                         ImportExportFieldMappingList.Add(objfieldMapping);
