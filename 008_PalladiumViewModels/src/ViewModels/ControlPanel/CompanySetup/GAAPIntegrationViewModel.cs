@@ -111,6 +111,8 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
 
         private async void RefreshData()
         {
+            try
+            {
             // The stores are fetched twice so that the grid and the full list hold separate
             // objects. Decrypting one list then leaves the other list's items untouched, and each
             // list is decrypted exactly once.
@@ -135,6 +137,11 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
             // Passing true applies the current filter without flipping IsInactive. The search text
             // is not reapplied, so a refresh shows the unsearched list.
             FilterActiveRecordClick(true);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         private void AddEditGAAPStore(bool isEdit)
