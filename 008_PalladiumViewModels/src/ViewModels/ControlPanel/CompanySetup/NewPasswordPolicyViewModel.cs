@@ -349,8 +349,8 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
                 // ModifiedBy comes from the signed-in user, which must be set before this form can
                 // save.
                 PasswordPolicyEntity.ModifiedBy = CommonProperties.PL_oCurrentUser.UserName;
-                // This call is not awaited, so Close runs at once and a failure in the save will
-                // not reach this catch.
+                // The save is synchronous, so Close runs only after it completes and a failure in
+                // the save reaches this catch.
                 _passwordPolicyDB.AddUpdatePasswordPolicy(PasswordPolicyEntity, IsEdit);
                 Close();
             }
