@@ -237,17 +237,18 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
         #region Constructor
         /// <summary>
         /// The entity is created before anything else because every field getter dereferences it.
-        /// LoadTheForm is async and not awaited, so the loaded entity can arrive after
-        /// LoadInvoiceKind and DoValidation have already run against the placeholder.
+        /// LoadInvoiceKind and DoValidation run against the placeholder first. LoadTheForm is
+        /// async and not awaited; it refreshes the fields, the invoice kind and the validation for
+        /// the loaded entity whenever that arrives.
         /// </summary>
         public UgandaEFRISRegisterConfigViewModel()
         {
             UgandaEFRISConfigSettings = new UgandaEFRISTransactionHelperEntity();
             _ugandaEFRISRegisterConfigDB = new UgandaEFRISRegisterConfigDB();
             SaveCommand = new RelayCommand<bool>(SaveClick);
-            LoadTheForm();
             LoadInvoiceKind();
             DoValidation();
+            LoadTheForm();
         }
         #endregion Constructor
 
@@ -289,6 +290,29 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
                 var response = await _ugandaEFRISRegisterConfigDB.GetEFRISRegisterUgandaSettings();
                 // A null response is replaced with an empty entity, so the getters never see null.
                 UgandaEFRISConfigSettings = response ?? new UgandaEFRISTransactionHelperEntity();
+                RaisePropertyChanged(() => InterfaceCode);
+                RaisePropertyChanged(() => InvoiceRowAllowed);
+                RaisePropertyChanged(() => UgandaIPAddress);
+                RaisePropertyChanged(() => UgandaTIN);
+                RaisePropertyChanged(() => UgandaLegalName);
+                RaisePropertyChanged(() => UgandaEmail);
+                RaisePropertyChanged(() => UgandaMobilePhone);
+                RaisePropertyChanged(() => UgandaLinePhone);
+                RaisePropertyChanged(() => UgandaBranchID);
+                RaisePropertyChanged(() => UgandaBusinessName);
+                RaisePropertyChanged(() => UgandaAddress);
+                RaisePropertyChanged(() => UgandaDeviceNo);
+                RaisePropertyChanged(() => UgandaPlaceOfBusiness);
+                // Apply the default invoice kind to the loaded entity when it has none.
+                if (string.IsNullOrEmpty(SelectedInvoiceKind))
+                {
+                    LoadInvoiceKind();
+                }
+                else
+                {
+                    RaisePropertyChanged(() => SelectedInvoiceKind);
+                }
+                DoValidation();
             }
             catch (Exception ex)
             {
