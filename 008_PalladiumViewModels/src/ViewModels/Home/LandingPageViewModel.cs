@@ -1112,6 +1112,8 @@ namespace Palladium.ViewModels.ViewModels.Home
 
                 IsPOSCashierVisible = CommonProperties.PL_oCurrentUser.POSCashier;
 
+                RaisePropertyChanged(() => IsFavoriteVisible);
+
                 clServerSet svrSet = new clServerSet(clServerSet.PalladiumApplication.Palladium);
                 mSysVariables.PL_VPNModeOn = svrSet.ActiveServer.VPNMode;
 
@@ -1601,7 +1603,7 @@ namespace Palladium.ViewModels.ViewModels.Home
                 if (DateTime.Compare(mSysVariables.dteSessionDate, sessiondate) != 0)
                 {
                     SessionDate = sessiondate;
-                    mSysVariables.dteSessionDate = SelectedSessionDate;
+                    mSysVariables.dteSessionDate = sessiondate;
                 }
             }
             catch (Exception exception)
