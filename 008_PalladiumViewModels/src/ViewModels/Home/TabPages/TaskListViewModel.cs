@@ -395,6 +395,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
             try
             {
                 var data = await _customerCategoriesDB.GetUserList();
+                var currentAssignUser = SelectedAssignUser;
                 AssignUsers = new ObservableCollection<string>(data);
                 // If no users are returned, the current user becomes the only choice, so the combo
                 // is never empty.
@@ -402,7 +403,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                 {
                     AssignUsers.Add(CommonProperties.PL_oCurrentUser.UserName);
                 }
-                SelectedAssignUser = AssignUsers.FirstOrDefault();
+                SelectedAssignUser = !string.IsNullOrEmpty(currentAssignUser) ? currentAssignUser : AssignUsers.FirstOrDefault();
             }
             catch (Exception exception)
             {
@@ -448,7 +449,9 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                             SelectedTaskStatus = "In Progress";
                             break;
                         case TaskStatusEnums.OverdueTask:
-                            SelectedTaskStatus = "OverdueTask";
+                            // Set directly, so the setter starts no load of its own that sets the
+                            // status back to "Open" before the overdue check below.
+                            _selectedTaskStatus = "OverdueTask";
                             break;
                     }
                 }
@@ -456,16 +459,17 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                 IEnumerable<ToDoEntity> data;
 
                 // "OverdueTask" is not an entry in TaskStatusList. It is used as a one-off flag
-                // meaning "fetch overdue tasks". Afterwards the combo is set back to "Open", and
-                // because isFromComboBox is false on that path the setter's reload does not loop.
+                // meaning "fetch overdue tasks". Afterwards the combo is set back to "Open"
+                // without starting another load.
                 // A null status throws here.
                 if (SelectedTaskStatus.Equals("OverdueTask"))
                 {
                     data = await _taskListDB.GetTaskList(CommonProperties.PL_oCurrentUser.IsAdmin, CommonProperties.PL_oCurrentUser.UserName, (int)TaskStatusEnums.OverdueTask);
                     TaskList = new ObservableCollection<ToDoEntity>(data);
-                    // This assignment fires the setter, which starts another load for "Open". That
-                    // load can replace the overdue list shown just above.
-                    SelectedTaskStatus = "Open";
+                    // The backing field is set directly so the setter does not start a load for
+                    // "Open" that would replace the overdue list shown just above.
+                    _selectedTaskStatus = "Open";
+                    RaisePropertyChanged(() => SelectedTaskStatus);
                 }
                 else
                 {
@@ -520,8 +524,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                     string enteredUser = string.Empty;
 
                     // This call is async and not awaited, so AssignUsers is rebuilt after this
-                    // method has set SelectedAssignUser. Its first entry can therefore replace the
-                    // task's assigned user.
+                    // method has set SelectedAssignUser. The rebuild keeps that selection.
                     BindAssignedToComboBox();
                     BindModulesComboBox();
 
@@ -745,6 +748,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
             try
             {
                 AssignUsers.Clear();
+                SelectedAssignUser = null;
                 ModuleList.Clear();
                 // Setting TaskName to empty calls Validation, so OK starts out disabled. If the
                 // name was already empty, the setter's guard skips Validation and IsOkEnabled
