@@ -309,6 +309,7 @@ namespace Palladium.ViewModels.ViewModels.LogIn
             }
             catch (Exception ex)
             {
+                this.ShowLoadingPanel = false;
                 ErrorDialog.ShowDialog(ex);
             }
         }
@@ -383,9 +384,9 @@ namespace Palladium.ViewModels.ViewModels.LogIn
             {
                 this._forgotPasswordDB.SaveNewPassword(userName, this.NewPassword);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ErrorDialog.ShowDialog(ex);
+                throw;
             }
         }
 
@@ -444,11 +445,10 @@ namespace Palladium.ViewModels.ViewModels.LogIn
 
                 return generatedToken;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
 
-                ErrorDialog.ShowDialog(ex);
-                throw ex;
+                throw;
             }
         }
 
