@@ -314,9 +314,10 @@ namespace Palladium.ViewModels.ViewModels.LogIn
             {
                 this._resetPasswordDB.SaveNewPassword(userName, this.NewPassword);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ErrorDialog.ShowDialog(ex);
+                // The caller shows the error and skips the success steps.
+                throw;
             }
         }
 
