@@ -488,9 +488,9 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                 CoOptEntity retCoOpt = getSalesPersonDepartment.Result;
                 _isARDefDept = Convert.ToBoolean(retCoOpt.ARDefDept);
                 TenderTypes = await _posDrawersDB.GetTenderTypes();
-                // Assigns the backing field, not the property, so no change notification for
-                // TenderTypesList is raised here.
-                _tenderTypesList = new ObservableCollection<ListItem>();
+                // Assigns through the property, so a change notification for TenderTypesList is
+                // raised here.
+                TenderTypesList = new ObservableCollection<ListItem>();
                 foreach (TenderTypesEntity row in TenderTypes)
                 {
                     _tenderTypesList.Add(new ListItem { Item = row.Name });
@@ -581,6 +581,8 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
         /// </summary>
         public async void LoadEditData()
         {
+            try
+            {
             if (IsEdit)
             {
                 var selectedDrawersData = _posDrawersDB.GetPOSDrByDrName(EditDrawerName).Result;
@@ -709,6 +711,11 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                     }
                     GoodToGo();
                 }
+            }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -929,7 +936,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
             IsOkEnable = false;
 
             if (!string.IsNullOrEmpty(DrawerName) &&
-                TenderTypesList.Count > 0 &&
+                TenderTypesList != null && TenderTypesList.Count > 0 &&
                 !string.IsNullOrEmpty(PettyCash) &&
                 !string.IsNullOrEmpty(CustName))
             {
