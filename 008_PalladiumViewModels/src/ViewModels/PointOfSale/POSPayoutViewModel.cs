@@ -353,6 +353,8 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
         private async void Print(POSPayoutEntity posPayoutEntity)
         {
+            try
+            {
             string reportPath = string.Empty;
             string formPrinter = String.Empty;
 
@@ -504,6 +506,11 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
             // report's resources are released after each print.
             GC.WaitForPendingFinalizers();
             GC.Collect();
+            }
+            catch (Exception exc)
+            {
+                ErrorDialog.ShowDialog(exc, true);
+            }
         }
 
         private bool RecordDataValidation()
@@ -649,7 +656,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                 SelectedTenderType.IsForeignTenderType = isForeignAccount;
                 if (isForeignAccount)
                 {
-                    Task<decimal> task = GetExchangeRate(ce.CurrencyCode);
+                    Task<decimal> task = Task.Run(() => GetExchangeRate(ce.CurrencyCode));
                     // Reading Result blocks the calling thread until the exchange rate arrives.
                     SelectedTenderType.ExchangeValue = task.Result;
                 }
