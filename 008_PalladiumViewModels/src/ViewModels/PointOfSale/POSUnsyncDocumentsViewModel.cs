@@ -14,6 +14,7 @@ using Palladium.ViewModels.ViewModels.PointOfSale;
 using System.Windows.Forms;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
+using System.Threading;
 using System.Threading.Tasks;
 using Palladium.ViewModels.HelperClasses;
 
@@ -180,10 +181,10 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
             }
             finally
             {
-                // Always restarts the timer, immediately and then every 45 seconds, even after an
-                // error. StartSync returns before its background task ends, so the timer can
-                // restart while the manual push is still running.
-                if (SyncOfflinePos._timer != null)
+                // Restarts the timer, immediately and then every 45 seconds, even after an
+                // error. While a manual push is still running, its task restarts the timer when
+                // it ends.
+                if (SyncOfflinePos._timer != null && (_syncTask == null || _syncTask.IsCompleted))
                 {
                     SyncOfflinePos._timer.Change(0, 45000);
                 }
@@ -236,21 +237,34 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                     EventOpenProgressDialog();
                     if (_syncTask == null || _syncTask.IsCompleted)
                     {
+                        var uiScheduler = TaskScheduler.FromCurrentSynchronizationContext();
                         _syncTask = Task.Run(() =>
                         {
-                            // Progress events are raised from the pool thread, so handlers must
-                            // marshal to the UI thread themselves. An empty status string marks
-                            // the end of the push.
-                            EventUpdateProgressStatus("Sending documents to server ...");
-                            new SyncOfflinePos().ApplyManualSync();
-                            if (EventUpdateProgressStatus != null)
+                            try
                             {
-                                EventUpdateProgressStatus(string.Empty);
+                                // Progress events are raised from the pool thread, so handlers must
+                                // marshal to the UI thread themselves. An empty status string marks
+                                // the end of the push.
+                                EventUpdateProgressStatus("Sending documents to server ...");
+                                new SyncOfflinePos().ApplyManualSync();
                             }
-                            // Reloading replaces both lists from the pool thread and drops the
-                            // current search text's effect.
-                            LoadDocumentsData();
+                            finally
+                            {
+                                if (SyncOfflinePos._timer != null)
+                                {
+                                    SyncOfflinePos._timer.Change(0, 45000);
+                                }
+                                if (EventUpdateProgressStatus != null)
+                                {
+                                    EventUpdateProgressStatus(string.Empty);
+                                }
+                                // Reloading replaces both lists from the pool thread and drops the
+                                // current search text's effect.
+                                LoadDocumentsData();
+                            }
                         });
+                        _syncTask.ContinueWith(t => ErrorDialog.ShowDialog(t.Exception.GetBaseException(), false),
+                            CancellationToken.None, TaskContinuationOptions.OnlyOnFaulted, uiScheduler);
                     }
                 }
             }
