@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
+using System.Threading.Tasks;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
@@ -626,9 +627,8 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                 DeliveryInfo = _picking.ShipTo;
                 Reference = _picking.Reference;
 
-                // This call is not awaited, so the loop below may run over the grid as it stood
-                // before the details arrived.
-                LoadDocumentForConversionDetails(pickTicketsDocId, false);
+                // The details are loaded into the grid before the loop below runs over it.
+                await LoadDocumentForConversionDetails(pickTicketsDocId, false);
 
                 _serialNumberAdjusts = new List<SerialNumberAdjustEntity>();
 
@@ -790,7 +790,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                 Reference = _picking.Reference;
                 _isCleared = _picking.IsCleared;
 
-                LoadDocumentForConversionDetails(pickTicketsDocId, true);
+                await LoadDocumentForConversionDetails(pickTicketsDocId, true);
 
                 // On credit hold the method returns early. Serial assignment, bin lookup and the
                 // edit unlock are all skipped, and IsPosted stays true because the final reset is
@@ -973,7 +973,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                     }
                     // The row id passed here is the line's 1-based grid position. Bin availability
                     // is then checked for the same line by its 0-based index.
-                    GetAllBinItems(i.PartNumber, i.Location, StockPickTicketsDTEntities.IndexOf(i) + 1, DocumentNumber);
+                    await GetAllBinItems(i.PartNumber, i.Location, StockPickTicketsDTEntities.IndexOf(i) + 1, DocumentNumber);
                     CheckQtyAvailableInBin(StockPickTicketsDTEntities.IndexOf(i));
                 }
 
@@ -996,10 +996,10 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         /// Replaces the grid lines with the details of one document. With isLoadPT true (a pick
         /// ticket being converted), each line starts fully picked: QuantityPicked = Quantity, RowId
         /// takes a running counter, and any bin is cleared. With false (a posted pick), RowId takes
-        /// the stored LineNo and the bin candidates are fetched for each line. Because this is
-        /// async void, callers that do not await it continue before the grid is replaced.
+        /// the stored LineNo and the bin candidates are fetched for each line. Callers that do not
+        /// await it continue before the grid is replaced.
         /// </summary>
-        private async void LoadDocumentForConversionDetails(string pickTicketsDocId, bool isLoadPT)
+        private async Task LoadDocumentForConversionDetails(string pickTicketsDocId, bool isLoadPT)
         {
             try
             {
@@ -1029,10 +1029,9 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                             // SellFromStock 12 gives StockQty 36.
                             i.StockQty = i.QuantityPicked * i.SellFromStock;
                             _rowId++; i.RowId = _rowId; i.BinId = 0; i.Bin = string.Empty; i.BinCode = string.Empty; i.OldQty = i.QuantityPicked; i.InvSerialTypeID = i.InvSerialTypeID;
-                            // _rowId here is the count after the increment, so [_rowId - 1]
-                            // indexes the current line itself. The comparison therefore counts a
-                            // location change only where _rowId and the line's own index differ.
-                            if (_rowId > 1 && StockPickTicketsDTEntities[_rowId - 1].Location != i.Location)
+                            // _rowId here is the count after the increment, so [_rowId - 2]
+                            // indexes the previous line, and a location change from it is counted.
+                            if (_rowId > 1 && StockPickTicketsDTEntities[_rowId - 2].Location != i.Location)
                                 locCount += 1;
                         }
                     }
@@ -1057,8 +1056,8 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                             i.StockQty = Math.Round(i.QuantityPicked * i.SellFromStock, 4);
                             _rowId++; i.RowId = i.LineNo;
                             i.OldQty = i.QuantityPicked; i.InvSerialTypeID = i.InvSerialTypeID;
-                            GetAllBinItems(i.PartNumber, i.Location, _rowId);
-                            if (_rowId > 1 && StockPickTicketsDTEntities[_rowId - 1].Location != i.Location)
+                            await GetAllBinItems(i.PartNumber, i.Location, _rowId);
+                            if (_rowId > 1 && StockPickTicketsDTEntities[_rowId - 2].Location != i.Location)
                                 locCount += 1;
                         }
                     }
@@ -1197,18 +1196,17 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         }
 
         /// <summary>
-        /// _isRecordInProgress blocks a second click while recording. Because FileRecord is async
-        /// void, the flag is released as soon as its first await is reached, not when recording
-        /// finishes.
+        /// _isRecordInProgress blocks a second click while recording. The flag is released when
+        /// recording finishes.
         /// </summary>
-        private void FileRecordClick()
+        private async void FileRecordClick()
         {
             if (_isRecordInProgress)
                 return;
             try
             {
                 _isRecordInProgress = true;
-                FileRecord();
+                await FileRecord();
             }
             catch (Exception ex)
             {
@@ -1227,7 +1225,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         /// and, unless negative inventory is allowed, refuses type-4 items with no stock on hand at
         /// the line's location.
         /// </summary>
-        private async void FileRecord()
+        private async Task FileRecord()
         {
             try
             {
@@ -1296,7 +1294,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                 if (StockPickTicketsDTEntities.Count == 0)
                     throw new InvalidUserOperationException(ExceptionMessage.TransactionCancledMessage);
 
-                ProcessDocument();
+                await ProcessDocument();
             }
             catch (Exception ex)
             {
@@ -1309,7 +1307,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         /// _serialNumberAdjusts from what was saved, so a later adjust or remove works from the
         /// recorded serials, and locks the screen.
         /// </summary>
-        private async void ProcessDocument()
+        private async Task ProcessDocument()
         {
             try
             {
@@ -2066,7 +2064,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         /// nothing found, the search is repeated without the user filter. Finding bins then means
         /// they are blocked by bin security; finding none means the part has no bins set up.
         /// </summary>
-        private async void GetAllBinItems(string partNumber, string locName, int rowId, string docId="")
+        private async Task GetAllBinItems(string partNumber, string locName, int rowId, string docId="")
         {
             try
             {
@@ -2364,8 +2362,8 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
         }
 
         /// <summary>
-        /// Prints the stock pick, offering to record an unposted document first. FileRecord is not
-        /// awaited, so the IsPosted check right after it sees the state before recording completes.
+        /// Prints the stock pick, offering to record an unposted document first. FileRecord is
+        /// awaited, so the IsPosted check right after it sees the state after recording completes.
         /// </summary>
         public async void PrintData()
         {
@@ -2377,7 +2375,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                     return;
 
                 //Save the data first
-                FileRecord();
+                await FileRecord();
                 if (!IsPosted)
                     return;
             }
@@ -2430,7 +2428,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
 
                 PageReport _pageReport = new PageReport(_formFile);
 
-                report = new PageDocument(_pageReport);
+                var report = this.report = new PageDocument(_pageReport);
 
                 report.PageReport.Report.DataSources[0].ConnectionProperties.ConnectString = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString;
 
@@ -2539,7 +2537,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                     return;
                 }
 
-                FileRecord();
+                await FileRecord();
                 if (!IsPosted)
                     return;
             }
@@ -2551,7 +2549,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                 formLocation = _reportFormSet.SPDefault;
                 bool _isSPShowTotalsOnDoc = false;
                 _isSPShowTotalsOnDoc = _reportFormSet.SPShowTotalsOnDoc;
-                PreviewCommonData(formLocation, _isSPShowTotalsOnDoc);
+                await PreviewCommonData(formLocation, _isSPShowTotalsOnDoc);
             }
             catch (Exception ex)
             {
@@ -2561,9 +2559,9 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
 
         /// <summary>
         /// Builds the same report as the print path and hands it to the viewer form. Exceptions
-        /// here are not caught inside this async void method.
+        /// here are not caught inside this method and pass to the caller.
         /// </summary>
-        private async void PreviewCommonData(string formLocation, bool isSPShowTotalsOnDoc)
+        private async Task PreviewCommonData(string formLocation, bool isSPShowTotalsOnDoc)
         {
             //Create Report
             var _formFile = new System.IO.FileInfo(formLocation);
@@ -2665,7 +2663,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                     return;
                 }
 
-                FileRecord();
+                await FileRecord();
                 if (!IsPosted)
                     return;
             }
@@ -2714,7 +2712,7 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
 
                 PageReport pageReport = new PageReport(formFile);
 
-                report = new PageDocument(pageReport);
+                var report = this.report = new PageDocument(pageReport);
 
                 report.PageReport.Report.DataSources[0].ConnectionProperties.ConnectString = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString;
 
