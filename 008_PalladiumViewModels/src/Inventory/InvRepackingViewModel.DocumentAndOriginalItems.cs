@@ -167,6 +167,7 @@ namespace Palladium.ViewModels.Inventory
 
                 DocNumber = _invRepackDocEntity.RepackDocIDText;
                 _tempGuid = _invRepackDocEntity.RepackDocIDText;
+                SetAttachedFiles(_tempGuid);
                 _journalID = _invRepackDocEntity.JourID;
 
                 // The lower bound is lowered so that an older stored date can still be shown in
@@ -324,9 +325,6 @@ namespace Palladium.ViewModels.Inventory
                         return;
 
                     LoadDocument(docNumber);
-                    // LoadDocument is async void, so this line runs as soon as the load reaches
-                    // its first await.
-                    SetAttachedFiles(_tempGuid);
                 }
             }
             catch (Exception ex)
@@ -377,7 +375,7 @@ namespace Palladium.ViewModels.Inventory
             }
             catch (Exception ex)
             {
-                throw ex;
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -405,7 +403,7 @@ namespace Palladium.ViewModels.Inventory
             }
             catch (Exception ex)
             {
-                throw ex;
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
