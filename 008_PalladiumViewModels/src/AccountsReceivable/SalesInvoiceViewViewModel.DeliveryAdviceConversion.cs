@@ -110,18 +110,18 @@ namespace Palladium.ViewModels.AccountsReceivable
             // Each optional field is matched by substring, so the first list entry containing the
             // stored value wins. A short value such as "A" can match a longer entry such as "BA"
             // if that entry comes first.
-            OptionalField0 = FieldDataList[0].Where(x => x.Contains(orderDocDAEntity.Field1)).FirstOrDefault();
-            OptionalField1 = FieldDataList[1].Where(x => x.Contains(orderDocDAEntity.Field2)).FirstOrDefault();
-            OptionalField2 = FieldDataList[2].Where(x => x.Contains(orderDocDAEntity.Field3)).FirstOrDefault();
-            OptionalField3 = FieldDataList[3].Where(x => x.Contains(orderDocDAEntity.Field4)).FirstOrDefault();
-            OptionalField4 = FieldDataList[4].Where(x => x.Contains(orderDocDAEntity.Field5)).FirstOrDefault();
-            OptionalField5 = FieldDataList[5].Where(x => x.Contains(orderDocDAEntity.Field6)).FirstOrDefault();
-            OptionalField6 = FieldDataList[6].Where(x => x.Contains(orderDocDAEntity.Field7)).FirstOrDefault();
-            OptionalField7 = FieldDataList[7].Where(x => x.Contains(orderDocDAEntity.Field8)).FirstOrDefault();
-            OptionalField8 = FieldDataList[8].Where(x => x.Contains(orderDocDAEntity.Field9)).FirstOrDefault();
-            OptionalField9 = FieldDataList[9].Where(x => x.Contains(orderDocDAEntity.Field10)).FirstOrDefault();
-            OptionalField10 = FieldDataList[10].Where(x => x.Contains(orderDocDAEntity.Field11)).FirstOrDefault();
-            OptionalField11 = FieldDataList[11].Where(x => x.Contains(orderDocDAEntity.Field12)).FirstOrDefault();
+            OptionalField0 = FieldDataList[0].Where(x => orderDocDAEntity.Field1 != null && x.Contains(orderDocDAEntity.Field1)).FirstOrDefault();
+            OptionalField1 = FieldDataList[1].Where(x => orderDocDAEntity.Field2 != null && x.Contains(orderDocDAEntity.Field2)).FirstOrDefault();
+            OptionalField2 = FieldDataList[2].Where(x => orderDocDAEntity.Field3 != null && x.Contains(orderDocDAEntity.Field3)).FirstOrDefault();
+            OptionalField3 = FieldDataList[3].Where(x => orderDocDAEntity.Field4 != null && x.Contains(orderDocDAEntity.Field4)).FirstOrDefault();
+            OptionalField4 = FieldDataList[4].Where(x => orderDocDAEntity.Field5 != null && x.Contains(orderDocDAEntity.Field5)).FirstOrDefault();
+            OptionalField5 = FieldDataList[5].Where(x => orderDocDAEntity.Field6 != null && x.Contains(orderDocDAEntity.Field6)).FirstOrDefault();
+            OptionalField6 = FieldDataList[6].Where(x => orderDocDAEntity.Field7 != null && x.Contains(orderDocDAEntity.Field7)).FirstOrDefault();
+            OptionalField7 = FieldDataList[7].Where(x => orderDocDAEntity.Field8 != null && x.Contains(orderDocDAEntity.Field8)).FirstOrDefault();
+            OptionalField8 = FieldDataList[8].Where(x => orderDocDAEntity.Field9 != null && x.Contains(orderDocDAEntity.Field9)).FirstOrDefault();
+            OptionalField9 = FieldDataList[9].Where(x => orderDocDAEntity.Field10 != null && x.Contains(orderDocDAEntity.Field10)).FirstOrDefault();
+            OptionalField10 = FieldDataList[10].Where(x => orderDocDAEntity.Field11 != null && x.Contains(orderDocDAEntity.Field11)).FirstOrDefault();
+            OptionalField11 = FieldDataList[11].Where(x => orderDocDAEntity.Field12 != null && x.Contains(orderDocDAEntity.Field12)).FirstOrDefault();
             OptionalField12 = orderDocDAEntity.Field13;
             OptionalField13 = orderDocDAEntity.Field14;
             DiscountPercent = orderDocDAEntity.DiscPerc;
@@ -621,9 +621,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// Loads a delivery document as part of a multi-document conversion. SalesEntities is set
-        /// to null first. If there are no lines, SalesEntities stays null and the loop over
-        /// SalesEntities.Count below throws.
+        /// Loads a delivery document as part of a multi-document conversion. SalesEntities is
+        /// emptied first. If there are no lines, SalesEntities stays empty.
         /// </summary>
         public async void LoadMultipleDAsForConversion(string docNumber)
         {
@@ -634,7 +633,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 _isDontCalcTotals = true;
                 IsPosted = true;
-                SalesEntities = null;
+                SalesEntities = new ObservableCollection<SalesEntity>();
                 DeliveryLocationSelected = null;
                 SelectedDeliveryMethod = string.Empty;
 
