@@ -326,11 +326,12 @@ namespace Palladium.ViewModels.PointOfSale
         {
             var data = new List<PriceListByStartEndDateEntity>(await _posDashboardDB.GetPriceListByDocDate(partnumber, priceList));
             var selectDate = Convert.ToDateTime(docDate);
-            // Both date bounds are exclusive, so a document dated exactly on a start or end date
-            // finds no price row and prcDetail is null.
-            var prcDetail = data.Where(a => selectDate > a.StartDate && selectDate < a.EndDate).FirstOrDefault();
+            // Both date bounds are inclusive; when no price row matches, the price is zero.
+            var prcDetail = data.Where(a => selectDate >= a.StartDate && selectDate <= a.EndDate).FirstOrDefault();
+            if (prcDetail == null)
+                return 0;
 
-            if (prcDetail.IsPromotionalPricing && selectDate > prcDetail.PromotionalStartDate && selectDate < prcDetail.PromotionalEndDate)
+            if (prcDetail.IsPromotionalPricing && selectDate >= prcDetail.PromotionalStartDate && selectDate <= prcDetail.PromotionalEndDate)
                 return prcDetail.PromotionalPrice;
                 
             return prcDetail.Price;
