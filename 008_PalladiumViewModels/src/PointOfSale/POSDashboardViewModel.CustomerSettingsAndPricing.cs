@@ -219,7 +219,7 @@ namespace Palladium.ViewModels.PointOfSale
                             continue;
                         if (record.Type == 1 || record.Type == 11)
                         {
-                            quantity = record.Type;
+                            quantity = record.Qty;
                         }
                         else
                         {
@@ -596,7 +596,7 @@ namespace Palladium.ViewModels.PointOfSale
             }
             // Check Multicurrency is enabled or not
             //Retrieve the currency code for the supplied customer
-            CustomerCurrencyCode = !SystemVariables.PL_MulticurrencyEnabled ? SystemVariables.PL_HomeCurrencyCode : RetrieveCustomerSetting.Currency;
+            CustomerCurrencyCode = !SystemVariables.PL_MulticurrencyEnabled ? SystemVariables.PL_HomeCurrencyCode : (RetrieveCustomerSetting?.Currency ?? SystemVariables.PL_HomeCurrencyCode);
             // The exchange controls are shown only when multicurrency is on and the customer
             // currency differs from the home currency. When multicurrency is on and the currencies
             // match, IsExchangeVisible is left as it was.
