@@ -421,9 +421,6 @@ namespace Palladium.ViewModels.PointOfSale
                             _mandatoryFields.Add(obj);
                             if (Convert.ToBoolean(LoadOptionalFieldNames.IsRecDoc9))
                             {
-                                // Unlike the other slots, an empty ninth field with the required
-                                // flag set is filled with its own label text.
-                                OptionalField8 = LoadOptionalFieldNames.RecDoc9;
                                 SelectedFieldDataList[8] = "This is mandatory field.";
                             }
                         }
