@@ -177,7 +177,7 @@ namespace Palladium.ViewModels.PointOfSale
             catch(Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
-                return true;
+                return false;
             }
             
         }
@@ -353,6 +353,8 @@ namespace Palladium.ViewModels.PointOfSale
 
         private async void PrintCashOut()
         {
+            try
+            {
             string ReportPath = string.Empty;
             string formPrinter = string.Empty;
 
@@ -406,6 +408,11 @@ namespace Palladium.ViewModels.PointOfSale
                 }
             }
             GrapeCity.ActiveReports.PrintExtension.Print(report, false);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }     
 
 
