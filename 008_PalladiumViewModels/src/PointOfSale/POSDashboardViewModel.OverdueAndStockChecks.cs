@@ -345,7 +345,7 @@ namespace Palladium.ViewModels.PointOfSale
                         return false;
                     }
                     //Remove blank one
-                    foreach (SalesEntity s in SalesEntities)
+                    foreach (SalesEntity s in SalesEntities.ToList())
                     {
                         if (string.IsNullOrEmpty(s.Number))
                         {
@@ -486,7 +486,7 @@ namespace Palladium.ViewModels.PointOfSale
             if (result != null)
             {
                 //Checking if the item is on specials/promotions
-                if (result.IsPromotionalPricing && selectDate > result.PromotionalStartDate && selectDate < result.PromotionalEndDate)
+                if (result.IsPromotionalPricing && selectDate >= result.PromotionalStartDate && selectDate <= result.PromotionalEndDate)
                 {
                     return result.PromotionalPrice; //for specials items
                 }
