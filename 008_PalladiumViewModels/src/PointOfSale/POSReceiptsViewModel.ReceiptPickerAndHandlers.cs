@@ -168,12 +168,7 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 LoadRC(_payIDLoaded, "", false);
             }
-            // The attachment count is keyed on the receipt's source document, so it must be read
-            // after LoadRC sets SourceDoc. LoadRC is async and is not awaited, so SourceDoc may
-            // still hold the previous value here.
-            _tempGuid = SourceDoc;
-            FileBrowserViewModel fileBrowserViewModel = new FileBrowserViewModel(FileBrowserTransactionTypes.ReceiptsAFS, _tempGuid, "");
-            FileCount = fileBrowserViewModel.AttachmentCount;
+            // LoadRC refreshes the attachment count once it has set SourceDoc.
         }
 
         /// <summary>
@@ -436,6 +431,8 @@ namespace Palladium.ViewModels.PointOfSale
                     CustomersListBinding.Add(receiptsCustomerEntity);
                 }
                 _tempGuid = SourceDoc;
+                FileBrowserViewModel fileBrowserViewModel = new FileBrowserViewModel(FileBrowserTransactionTypes.ReceiptsAFS, _tempGuid, "");
+                FileCount = fileBrowserViewModel.AttachmentCount;
             }
             catch (Exception ex)
             {
