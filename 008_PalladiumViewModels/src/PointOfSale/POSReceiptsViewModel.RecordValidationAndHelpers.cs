@@ -78,12 +78,18 @@ namespace Palladium.ViewModels.PointOfSale
 
                 if (DocumentDate > NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate.AddDays(7))
                 {
-                    Palladium.CustomControls.CustomMessageBoxPOS.Show(ExceptionMessage.TransactionDateBeyondSessionDate, System.Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question);
+                    if (Palladium.CustomControls.CustomMessageBoxPOS.Show(ExceptionMessage.TransactionDateBeyondSessionDate, System.Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) != DialogResult.Yes)
+                    {
+                        return false;
+                    }
                 }
 
                 if (DocumentDate < NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate.AddDays(-7))
                 {
-                    Palladium.CustomControls.CustomMessageBoxPOS.Show(ExceptionMessage.TransactionDateBeforeSessionDate, System.Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question);
+                    if (Palladium.CustomControls.CustomMessageBoxPOS.Show(ExceptionMessage.TransactionDateBeforeSessionDate, System.Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) != DialogResult.Yes)
+                    {
+                        return false;
+                    }
                 }
 
                 if (String.IsNullOrEmpty(SourceDoc))
