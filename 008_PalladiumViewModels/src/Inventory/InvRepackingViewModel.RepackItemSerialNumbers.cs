@@ -430,12 +430,10 @@ namespace Palladium.ViewModels.Inventory
             }
             catch (Exception)
             {
+                // This reset runs after an exception; otherwise the record path resets the cursor
+                // and both guards when the save ends, and recording can be tried again.
+                ResetRecordState();
             }
-            // Exceptions from FileRecord are not rethrown. This means the cursor and both guards
-            // are always reset here, and recording can be tried again.
-            EventSetCursor?.Invoke(false);
-            _isRecordInProgress = false;
-            _recordTag = string.Empty;
         }
     }
 }
