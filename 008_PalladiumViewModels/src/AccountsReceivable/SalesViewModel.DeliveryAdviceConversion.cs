@@ -529,7 +529,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 _isDontCalcTotals = true;
                 IsPosted = true;
-                SalesEntities = null;
+                SalesEntities = new ObservableCollection<SalesEntity>();
                 DeliveryLocationSelected = null;
                 SelectedDeliveryMethod = string.Empty;
                 OrderDocDAEntity orderDocDAEntity = await _salesDB.GetOrderDocDA(_existingDANumber);

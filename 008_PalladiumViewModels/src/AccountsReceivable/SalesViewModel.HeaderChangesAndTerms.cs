@@ -597,29 +597,29 @@ namespace Palladium.ViewModels.AccountsReceivable
             // Saved values are matched to list entries by substring, and the first entry that
             // contains the value is taken. Fields 13 and 14 are stored as free text.
             OptionalField0 =
-                FieldDataList[0].Where(x => x.Contains(orderDocDAEntity.Field1)).FirstOrDefault();
+                FieldDataList[0].Where(x => orderDocDAEntity.Field1 != null && x.Contains(orderDocDAEntity.Field1)).FirstOrDefault();
             OptionalField1 =
-                FieldDataList[1].Where(x => x.Contains(orderDocDAEntity.Field2)).FirstOrDefault();
+                FieldDataList[1].Where(x => orderDocDAEntity.Field2 != null && x.Contains(orderDocDAEntity.Field2)).FirstOrDefault();
             OptionalField2 =
-                FieldDataList[2].Where(x => x.Contains(orderDocDAEntity.Field3)).FirstOrDefault();
+                FieldDataList[2].Where(x => orderDocDAEntity.Field3 != null && x.Contains(orderDocDAEntity.Field3)).FirstOrDefault();
             OptionalField3 =
-                FieldDataList[3].Where(x => x.Contains(orderDocDAEntity.Field4)).FirstOrDefault();
+                FieldDataList[3].Where(x => orderDocDAEntity.Field4 != null && x.Contains(orderDocDAEntity.Field4)).FirstOrDefault();
             OptionalField4 =
-                FieldDataList[4].Where(x => x.Contains(orderDocDAEntity.Field5)).FirstOrDefault();
+                FieldDataList[4].Where(x => orderDocDAEntity.Field5 != null && x.Contains(orderDocDAEntity.Field5)).FirstOrDefault();
             OptionalField5 =
-                FieldDataList[5].Where(x => x.Contains(orderDocDAEntity.Field6)).FirstOrDefault();
+                FieldDataList[5].Where(x => orderDocDAEntity.Field6 != null && x.Contains(orderDocDAEntity.Field6)).FirstOrDefault();
             OptionalField6 =
-                FieldDataList[6].Where(x => x.Contains(orderDocDAEntity.Field7)).FirstOrDefault();
+                FieldDataList[6].Where(x => orderDocDAEntity.Field7 != null && x.Contains(orderDocDAEntity.Field7)).FirstOrDefault();
             OptionalField7 =
-                FieldDataList[7].Where(x => x.Contains(orderDocDAEntity.Field8)).FirstOrDefault();
+                FieldDataList[7].Where(x => orderDocDAEntity.Field8 != null && x.Contains(orderDocDAEntity.Field8)).FirstOrDefault();
             OptionalField8 =
-                FieldDataList[8].Where(x => x.Contains(orderDocDAEntity.Field9)).FirstOrDefault();
+                FieldDataList[8].Where(x => orderDocDAEntity.Field9 != null && x.Contains(orderDocDAEntity.Field9)).FirstOrDefault();
             OptionalField9 =
-                FieldDataList[9].Where(x => x.Contains(orderDocDAEntity.Field10)).FirstOrDefault();
+                FieldDataList[9].Where(x => orderDocDAEntity.Field10 != null && x.Contains(orderDocDAEntity.Field10)).FirstOrDefault();
             OptionalField10 =
-                FieldDataList[10].Where(x => x.Contains(orderDocDAEntity.Field11)).FirstOrDefault();
+                FieldDataList[10].Where(x => orderDocDAEntity.Field11 != null && x.Contains(orderDocDAEntity.Field11)).FirstOrDefault();
             OptionalField11 =
-                FieldDataList[11].Where(x => x.Contains(orderDocDAEntity.Field12)).FirstOrDefault();
+                FieldDataList[11].Where(x => orderDocDAEntity.Field12 != null && x.Contains(orderDocDAEntity.Field12)).FirstOrDefault();
             OptionalField12 = orderDocDAEntity.Field13;
             OptionalField13 = orderDocDAEntity.Field14;
 
