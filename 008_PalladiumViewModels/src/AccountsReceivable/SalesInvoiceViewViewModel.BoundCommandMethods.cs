@@ -70,7 +70,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     // A single picked number loads one delivery advice. Otherwise the checked
-                    // documents are loaded together as a quoted, comma separated list.
+                    // documents are loaded together as a comma separated list.
                     if (PickedDocumentNumber.Length > 0)
                     {
                         this.LoadDAForConversion(PickedDocumentNumber);
@@ -95,11 +95,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                         {
                             if (multipleSOs.Length == 0)
                             {
-                                multipleSOs = "'" + SO.JournalDate + "'";
+                                multipleSOs = SO.DocumentNumber;
                             }
                             else
                             {
-                                multipleSOs += ",'" + SO.JournalDate + "'";
+                                multipleSOs += "," + SO.DocumentNumber;
                             }
                         }
                         // This flag stops buyout edits from overwriting the part number and stops
