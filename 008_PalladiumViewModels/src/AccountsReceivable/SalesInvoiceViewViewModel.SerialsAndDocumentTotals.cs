@@ -332,9 +332,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// Returns the price whose date range strictly contains the document date, so a date
-        /// exactly on a start or end date does not match. It returns 0 when no range matches. If
-        /// ranges overlap, the first one in the list wins.
+        /// Returns the price whose date range contains the document date, both dates included.
+        /// It returns 0 when no range matches. If ranges overlap, the first one in the list wins.
         /// </summary>
         public async Task<decimal> GetPricebyDocDate(string partnumber, string docDate, string priceList)
         {
@@ -344,7 +343,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             // parse.
             DateTime selectDate = Convert.ToDateTime(docDate);
 
-            var sellenddate = _priceList.Where(a => selectDate > a.StartDate && selectDate < a.EndDate).Select(a => a.Price).FirstOrDefault();
+            var sellenddate = _priceList.Where(a => selectDate >= a.StartDate && selectDate <= a.EndDate).Select(a => a.Price).FirstOrDefault();
 
             return sellenddate;
         }

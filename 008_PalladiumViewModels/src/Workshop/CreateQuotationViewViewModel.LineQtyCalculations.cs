@@ -333,8 +333,8 @@ namespace Palladium.ViewModels.Workshop
         }
 
         /// <summary>
-        /// Returns the price of the first entry whose start and end dates lie strictly around the
-        /// document date. It returns 0 when no entry matches, because FirstOrDefault on decimal
+        /// Returns the price of the first entry whose start and end dates include the document
+        /// date. It returns 0 when no entry matches, because FirstOrDefault on decimal
         /// yields 0. docDate is parsed with the current culture.
         /// </summary>
         public async Task<decimal> GetPricebyDocDate(string partnumber, string docDate, string priceList)
@@ -343,7 +343,7 @@ namespace Palladium.ViewModels.Workshop
             List<PriceListByStartEndDateEntity> _priceList = new List<PriceListByStartEndDateEntity>(priceResults);
             DateTime selectDate = Convert.ToDateTime(docDate);
 
-            decimal price = _priceList.Where(a => selectDate > a.StartDate && selectDate < a.EndDate).Select(a => a.Price).FirstOrDefault();
+            decimal price = _priceList.Where(a => selectDate >= a.StartDate && selectDate <= a.EndDate).Select(a => a.Price).FirstOrDefault();
             return price;
         }
 

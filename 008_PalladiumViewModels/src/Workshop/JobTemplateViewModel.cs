@@ -1832,9 +1832,8 @@ namespace Palladium.ViewModels.Workshop
         {
             List<PriceListByStartEndDateEntity> priceByQty = new List<PriceListByStartEndDateEntity>(await _salesDB.GetPriceListByDocDate(partnumber, priceList));
             DateTime selectDate = Convert.ToDateTime(docDate);
-            // Both date bounds are exclusive, so a document dated exactly on a start or end date
-            // matches no price and gets 0.
-            return priceByQty.Where(a => selectDate > a.StartDate && selectDate < a.EndDate).Select(a => a.Price).FirstOrDefault();
+            // Both date bounds are inclusive; a date outside every range gets 0.
+            return priceByQty.Where(a => selectDate >= a.StartDate && selectDate <= a.EndDate).Select(a => a.Price).FirstOrDefault();
         }
 
         /// <summary>
