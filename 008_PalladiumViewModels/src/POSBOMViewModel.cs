@@ -824,9 +824,10 @@ namespace Palladium.ViewModels
             // that and falls back to a selling price of zero.
             if (entity.IsPromotionalPricing)
             {
-                // A promotional price applies only while the session date is strictly inside the
-                // promotional window. Otherwise the regular price of the same row is returned.
-                if ((selectDate > entity.PromotionalStartDate) && (selectDate < entity.PromotionalEndDate))
+                // A promotional price applies while the session date is inside the promotional
+                // window, both dates included. Otherwise the regular price of the same row is
+                // returned.
+                if ((selectDate >= entity.PromotionalStartDate) && (selectDate <= entity.PromotionalEndDate))
                 {
                     return entity.PromotionalPrice;
                 }
