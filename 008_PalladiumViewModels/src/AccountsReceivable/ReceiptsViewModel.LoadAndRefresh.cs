@@ -355,9 +355,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             newCustomerEntity.WHTax = customerEntity.InvAmountF != decimal.Zero ? ((WithholdTax / 100) * newCustomerEntity.DueAmountExcl) : decimal.Zero;
                             newCustomerEntity.DueAmtHome = customerEntity.Amount;
                             // For a foreign customer, the foreign discount column takes
-                            // DiscAvailable and the home discount column is zeroed. The grid
+                            // DiscAvailF and the home discount column is zeroed. The grid
                             // therefore offers only one discount figure.
-                            newCustomerEntity.DiscAvailF = customerEntity.DiscExpires >= this.DocumentDate ? customerEntity.DiscAvailable : 0;
+                            newCustomerEntity.DiscAvailF = customerEntity.DiscExpires >= this.DocumentDate ? customerEntity.DiscAvailF : 0;
                             newCustomerEntity.DiscAvailable = decimal.Zero;
                         }
                         newCustomerEntity.TransType = customerEntity.TransType;
