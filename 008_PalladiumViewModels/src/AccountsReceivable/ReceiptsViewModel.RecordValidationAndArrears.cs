@@ -264,22 +264,28 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
 
-                // These are warnings only. A date more than 7 days either side of the session date
-                // does not stop the record.
+                // A date more than 7 days either side of the session date stops the record unless
+                // the user answers Yes.
                 if (DocumentDate > mSysVariables.dteSessionDate.AddDays(7))
                 {
 
-                    MessageBox.Show(ExceptionMessage.TransactionDateBeyondSessionDate, Application.ProductName,
+                    if (MessageBox.Show(ExceptionMessage.TransactionDateBeyondSessionDate, Application.ProductName,
                                     MessageBoxButtons.YesNo,
-                                    MessageBoxIcon.Question);
+                                    MessageBoxIcon.Question) != DialogResult.Yes)
+                    {
+                        return false;
+                    }
                 }
 
                 if (DocumentDate < mSysVariables.dteSessionDate.AddDays(-7))
                 {
 
-                    MessageBox.Show(ExceptionMessage.TransactionDateBeforeSessionDate, Application.ProductName,
+                    if (MessageBox.Show(ExceptionMessage.TransactionDateBeforeSessionDate, Application.ProductName,
                                     MessageBoxButtons.YesNo,
-                                    MessageBoxIcon.Question);
+                                    MessageBoxIcon.Question) != DialogResult.Yes)
+                    {
+                        return false;
+                    }
                 }
 
                 if (string.IsNullOrEmpty(SourceDoc))
