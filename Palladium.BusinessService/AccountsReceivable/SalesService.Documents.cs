@@ -332,10 +332,25 @@ namespace Palladium.BusinessService.AccountsReceivable
                 "FROM tblOrderDocDT D WHERE D.strOrdDocID = @SQDoc GROUP BY D.strPartNumber", new { SQDoc = documentId });
         }
 
-        public OrderDocDAEntity GetOrderDocDA(string docNumber) => Single<OrderDocDAEntity>("SELECT * FROM tblOrderDocDA WHERE strOrdDADocID = @SQDoc", new { SQDoc = docNumber }, "decDiscPerc=DiscPerc,decExchange=Exchange");
+        /// <summary>A list of delivery advices such as 'DA1','DA2' as one parameter a number, as 001 frmSales binds them.</summary>
+        private static Dictionary<string, object> DANumbers(string docNumber) =>
+            docNumber.Replace("'", "").Split(',').Select((d, i) => new { d, i }).ToDictionary(x => "SQDoc" + x.i, x => (object)x.d.Trim());
 
+        /// <summary>The header of the advice, or of the first found of a list of them.</summary>
+        public OrderDocDAEntity GetOrderDocDA(string docNumber)
+        {
+            var numbers = DANumbers(docNumber);
+            return Single<OrderDocDAEntity>("SELECT * FROM tblOrderDocDA WHERE strOrdDADocID IN (@" + string.Join(", @", numbers.Keys) + ")", numbers, "decDiscPerc=DiscPerc,decExchange=Exchange");
+        }
+
+        /// <summary>The lines of one advice, or for several the lines still to deliver, advice by advice, as 001 frmSales loads them.</summary>
         public IEnumerable<OrderDocDADTEntity> GetOrderDocDADT(string docNumber, bool isMultipleDA)
         {
+            if (isMultipleDA)
+            {
+                var numbers = DANumbers(docNumber);
+                return Query<OrderDocDADTEntity>("SELECT *, decStockQtyRemain AS StockQtyRemain FROM tblOrderDocDADT WHERE strOrdDADocID IN (@" + string.Join(", @", numbers.Keys) + ") AND decStockDAQtyRemain <> 0 AND bitDiscountTax = 0 ORDER BY strOrdDADocID, intLineNo", numbers, "bitDelCost=IsDelCost,strLocation=Location,strStockUnit=Unit");
+            }
             return Query<OrderDocDADTEntity>("SELECT *, decStockQtyRemain AS StockQtyRemain FROM tblOrderDocDADT WHERE strOrdADocID = @SQDoc ORDER BY intLineNo".Replace("strOrdADocID", "strOrdDADocID"), new { SQDoc = docNumber }, "bitDelCost=IsDelCost,strLocation=Location,strStockUnit=Unit");
         }
 
