@@ -4,6 +4,7 @@
 // the second open with what remains.
 using System;
 using System.Data.SqlClient;
+using System.Linq;
 using System.Threading.Tasks;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Xunit;
@@ -59,6 +60,16 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             Assert.False(Convert.ToBoolean(Value("SELECT bitCleared FROM tblOrderDoc WHERE strOrdDocID = 'SO-2'")));
             // Made from two advices, the invoice is not given one sales order.
             Assert.Equal(DBNull.Value, Value("SELECT strOrdDocID FROM tblInvoiceDoc WHERE strInvDocID = 'IN-1'"));
+        }
+
+        [Fact]
+        public async Task AdvicesConvertedTogetherLoadWithTheLinesOfEach()
+        {
+            // The list the sales screen passes for the advices checked in the picker.
+            var db = new SalesDB();
+
+            Assert.Equal("C1", (await db.GetOrderDocDA("DA-1,DA-2"))?.CustName);
+            Assert.Equal(new[] { ("DA-1", 4m), ("DA-2", 6m) }, (await db.GetOrderDocDADT("DA-1,DA-2", true)).Select(l => (l.OrdDADocID, l.Qty)));
         }
     }
 }

@@ -51,5 +51,28 @@ namespace Palladium.Tests.ViewModels.ControlPanel
             Assert.Equal(vm.InvoiceKind[1], Scalar("SELECT selectedInvoiceKind FROM tblEFRISRegisterConfigUganda"));
             Assert.Equal("1000023516", Scalar("SELECT tin FROM tblEFRISRegisterConfigUganda"));
         }
+
+        [Fact]
+        public async Task SavedInvoiceKindIsShownWhenTheFormIsOpenedAgain()
+        {
+            var first = new UgandaEFRISRegisterConfigViewModel();
+            var initial = first.UgandaEFRISConfigSettings;
+            for (int i = 0; i < 100 && ReferenceEquals(first.UgandaEFRISConfigSettings, initial); i++)
+                await Task.Delay(50);
+            first.UgandaIPAddress = "127.0.0.1:9880"; first.UgandaTIN = "1000023516"; first.UgandaLegalName = "Acme Ltd"; first.UgandaEmail = "tax@acme.test";
+            first.UgandaMobilePhone = "0772000000"; first.UgandaLinePhone = "0414000000"; first.UgandaBranchID = "01"; first.UgandaBusinessName = "Acme";
+            first.UgandaAddress = "Plot 1"; first.UgandaDeviceNo = "TCS01"; first.UgandaPlaceOfBusiness = "Kampala";
+            first.SelectedInvoiceKind = first.InvoiceKind[1];
+            first.SaveCommand.Execute(true);
+            for (int i = 0; i < 100 && Convert.ToInt32(Scalar("SELECT COUNT(*) FROM tblEFRISRegisterConfigUganda")) == 0; i++)
+                await Task.Delay(50);
+
+            var vm = new UgandaEFRISRegisterConfigViewModel();
+            for (int i = 0; i < 100 && vm.UgandaTIN != "1000023516"; i++)
+                await Task.Delay(50);
+
+            Assert.Equal(vm.InvoiceKind[1], vm.SelectedInvoiceKind);
+            Assert.True(vm.IsValidSave);
+        }
     }
 }

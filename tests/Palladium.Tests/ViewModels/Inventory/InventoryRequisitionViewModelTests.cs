@@ -1,8 +1,14 @@
 // The workshop inventory requisition screen without its window: clearing the form empties its
 // lines, opens it for a new requisition and numbers it with the user's requisition prefix and the
-// next number of tblWSLastIDs.
+// next number of tblWSLastIDs; a line an invoice job hands over is filed without a bin when bins
+// are off.
+using System;
+using System.Collections.ObjectModel;
 using System.Data.SqlClient;
+using System.Linq;
 using System.Threading.Tasks;
+using Palladium.Common;
+using Palladium.Common.Shared;
 using Palladium.Entities;
 using Palladium.Tests.Repository;
 using Palladium.ViewModels;
@@ -45,6 +51,36 @@ namespace Palladium.Tests.ViewModels.Inventory
             finally
             {
                 CommonProperties.PL_oCurrentUser.WSWIPNumber = prefix;
+            }
+        }
+
+        static async Task Until(Func<bool> condition)
+        {
+            for (int i = 0; i < 100 && !condition(); i++)
+                await Task.Delay(50);
+            Assert.True(condition());
+        }
+
+        [Fact]
+        public async Task InvoiceJobLineWithoutABinIsFiledWhenBinsAreOff()
+        {
+            bool binAllow = SystemVariables.PL_BinAllow;
+            SystemVariables.PL_BinAllow = false;
+            try
+            {
+                // as the invoice job opens the requisition for its labour line
+                var vm = new InventoryRequisitionViewModel("IJB-7", false, true);
+                vm.ProcessDocListFromIJB = new ObservableCollection<SalesEntity> { new SalesEntity { Number = "LABOUR", Location = "MAIN", Type = (int)Global.ItemType.Charge, UsedQty = 2 } };
+                vm.LoadJobComponents();
+                await Until(() => vm.InventoryRequisitionEntities.Count == 1);
+
+                vm.FileRecordClick();
+
+                Assert.Equal(new[] { "LABOUR" }, vm.RequisitionHelperEntityForInvoiceJob.InventoryRequisitionEntities.Select(l => l.PartNumber).ToArray());
+            }
+            finally
+            {
+                SystemVariables.PL_BinAllow = binAllow;
             }
         }
     }
