@@ -257,12 +257,7 @@ namespace Palladium.ViewModels
         /// async void, so callers continue before the list is replaced; code run right after a call
         /// still sees the old collection.
         /// </summary>
-        private async void RefreshForm()
-        {
-            await LoadInvWorkCentresAsync();
-        }
-
-        private async Task LoadInvWorkCentresAsync()
+        private async Task RefreshForm()
         {
             try
             {
@@ -297,7 +292,7 @@ namespace Palladium.ViewModels
                 await _invWorkCentresDB.AddUpdateInvWorkCentre(_invWorkCentreEntity, string.Empty, _isEdit);
                 if (mSysVariables.PL_VPNModeOn)
                 {
-                    await LoadInvWorkCentresAsync();
+                    await RefreshForm();
                 }
 
                 // The reload is awaited, so this search runs against the reloaded list.
@@ -327,7 +322,7 @@ namespace Palladium.ViewModels
                 CloseAddForm();
                 if (mSysVariables.PL_VPNModeOn)
                 {
-                    await LoadInvWorkCentresAsync();
+                    await RefreshForm();
                 }
 
                 DoSearch(TextInvWorkCentresCode);

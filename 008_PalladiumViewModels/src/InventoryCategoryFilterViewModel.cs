@@ -136,7 +136,7 @@ namespace Palladium.ViewModels
                 SelectedCategory = CategoryList.ElementAt(0);
                 // The sub-category load is awaited so the group lookup sees the chosen
                 // SelectedSubCategory.
-                await LoadSubCategoryList();
+                await PopulateSubCategory();
                 PopulateSubCategoryGroup();
             }
             catch (Exception ex)
@@ -149,23 +149,19 @@ namespace Palladium.ViewModels
 
         #region SubCategory
 
-        public async void PopulateSubCategory()
+        public async Task PopulateSubCategory()
         {
             try
             {
-                await LoadSubCategoryList();
+                var subCategoryList = await _inventoryPickerDB.GetInventorySubCategoryList(SelectedCategory);
+                SubCategoryList = new ObservableCollection<string>(subCategoryList);
+                SubCategoryList.Insert(0, SystemVariables.AllSubCategories);
+                SelectedSubCategory = SubCategoryList.ElementAt(0);
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
             }
-        }
-        private async Task LoadSubCategoryList()
-        {
-            var subCategoryList = await _inventoryPickerDB.GetInventorySubCategoryList(SelectedCategory);
-            SubCategoryList = new ObservableCollection<string>(subCategoryList);
-            SubCategoryList.Insert(0, SystemVariables.AllSubCategories);
-            SelectedSubCategory = SubCategoryList.ElementAt(0);
         }
         #endregion
 

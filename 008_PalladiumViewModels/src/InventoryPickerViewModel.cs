@@ -2043,12 +2043,7 @@ namespace Palladium.ViewModels
         /// Copies only the fields the caller uses and looks up the default sale quantity. Throws
         /// into the error dialog when nothing is highlighted.
         /// </summary>
-        private async void AddItemToSelected()
-        {
-            await AddItemToSelectedAsync();
-        }
-
-        private async Task AddItemToSelectedAsync()
+        private async Task AddItemToSelected()
         {
             try
             {
@@ -2084,7 +2079,7 @@ namespace Palladium.ViewModels
                 if (!IsMultiSelect)
                 {
                     CheckValidation();
-                    await AddItemToSelectedAsync();
+                    await AddItemToSelected();
                 }
 
                 PickedInventoryList = new List<InventoryEntity>(MultiInventoryItemList);
