@@ -561,9 +561,11 @@ namespace Palladium.ViewModels.ViewModels.Workshop.Maintenance
                     Province = SelectedOwner.Province;
                     Postal = SelectedOwner.Postal;
                     // The stored country may hold either a name or a code; the first country whose
-                    // name or code contains it is chosen, and if none matches the field stays null
-                    // and counts as missing.
-                    SelectedCountry = countries.Where(s => s.CountryName.Contains(SelectedOwner.Country) | s.CountryCode.Contains(SelectedOwner.Country))
+                    // name or code equals it is chosen, else the first whose name or code contains it,
+                    // and if none matches the field stays null and counts as missing.
+                    SelectedCountry = countries.Where(s => s.CountryName == SelectedOwner.Country | s.CountryCode == SelectedOwner.Country)
+                        .Select(s => s.CountryName).FirstOrDefault()
+                        ?? countries.Where(s => s.CountryName.Contains(SelectedOwner.Country) | s.CountryCode.Contains(SelectedOwner.Country))
                         .Select(s => s.CountryName).FirstOrDefault();
                     Phone = SelectedOwner.Phone;
                     Mobile = SelectedOwner.Mobile;
