@@ -337,7 +337,10 @@ namespace Palladium.ViewModels
         {
             try
             {
-                var deliveryList = await _deliverydb.GetDeliveryList((int)DeliveryType, IsSortByCode);
+                var requestedType = DeliveryType;
+                var deliveryList = await _deliverydb.GetDeliveryList((int)requestedType, IsSortByCode);
+                if (requestedType != DeliveryType)
+                    return;
                 DeliveryEntities = new ObservableCollection<DeliveryPickEntity>(deliveryList);
                 _deliveryEntitiesAll = new ObservableCollection<DeliveryPickEntity>(DeliveryEntities);
             }
