@@ -493,7 +493,15 @@ namespace Palladium.ViewModels
             // Fill Inv23 Document
             InvDocListCombo = new ObservableCollection<FormDocsEntity>();
             _CurrentLabelFormDocSets = new FormDocSets();
-            await _CurrentLabelFormDocSets.LoadData(false, PL_INV_SO_DocType.Label, true, false);
+            try
+            {
+                await _CurrentLabelFormDocSets.LoadData(false, PL_INV_SO_DocType.Label, true, false);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+                return;
+            }
             InvDocListCombo = new ObservableCollection<FormDocsEntity>();
             bool hasGlobalDoc = false;
             // Non-global documents come first. The first one sets hasGlobalDoc, after which global
