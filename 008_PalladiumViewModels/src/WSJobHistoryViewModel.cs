@@ -520,6 +520,11 @@ namespace Palladium.ViewModels
 
                 ServiceableItemEntities = new ObservableCollection<ServiceableItemsEntity>(serviceableItems);
 
+                if (ServiceableItemsEntity.IsAll)
+                {
+                    SelectAllServiceableItemClick();
+                }
+
                 // Re-evaluated after each load because the OK button depends on the selection
                 // state.
                 GoodToGo();
@@ -571,6 +576,11 @@ namespace Palladium.ViewModels
                     var customers = await _wsJobHistoryDB.LoadCustomers(CustomersEntity.IsSearch, customerFormCode, IsCheckedInactiveCustomer);
 
                     CustomerEntities = new ObservableCollection<CustomerEntity>(customers);
+                }
+
+                if (CustomersEntity.IsAll)
+                {
+                    SelectAllCustomerClick();
                 }
 
                 GoodToGo();
