@@ -395,6 +395,12 @@ namespace Palladium.ViewModels
                 // JobTemplateEntities and the grid rebinds to the loaded rows.
                 JobTemplateEntities = new ObservableCollection<JobTemplateEntity>(loadData);
 
+                // In "all" mode every loaded row is selected once the load has finished.
+                if (JobTemplateEntity.IsAll)
+                {
+                    SelectAllJobTemplateClick();
+                }
+
                 GoodToGo();
              }
             catch (Exception ex)
@@ -450,6 +456,12 @@ namespace Palladium.ViewModels
                 // Replacing the instance raises ServiceableItemTypesEntities so the bound grid
                 // picks up the new rows.
                 ServiceableItemTypesEntities = new ObservableCollection<ServiceableItemTypesEntity>(loadData);
+
+                // In "all" mode every loaded row is selected once the load has finished.
+                if (ServiceableItemTypeEntity.IsAll)
+                {
+                    SelectAllServiceableItemTypeClick();
+                }
 
                 GoodToGo();
             }
