@@ -62,6 +62,7 @@ namespace Palladium.ViewModels
         List<string> _locationList;
         string _selectedLocation;
         ObservableCollection<InvLocSecEntity> _invLocSecEntities;
+        int _refreshFormItemVersion;
 
         #endregion
         #endregion
@@ -470,11 +471,13 @@ namespace Palladium.ViewModels
 
         /// <summary>
         /// This is async void, so the constructor does not wait for it. LocationList and
-        /// SelectedLocation are filled in later, and any exception here is not caught by this
-        /// method.
+        /// SelectedLocation are filled in later, and any exception here is shown in an error
+        /// dialog.
         /// </summary>
         private async void LoadLocations()
         {
+            try
+            {
             var repInvLocSec = await _WSResourceUsageReportDB.LoadInvLocSec(CommonProperties.PL_oCurrentUser.UserName);
             _invLocSecEntities = new ObservableCollection<InvLocSecEntity>(repInvLocSec);
 
@@ -498,11 +501,17 @@ namespace Palladium.ViewModels
 
             // This stays null when the user's default location is not in the allowed list.
             SelectedLocation = LocationList.Where(x => x == CommonProperties.PL_oCurrentUser.DefaultInvLocation).FirstOrDefault();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         // Report Controls
         private async void RefreshFormItem()
         {
+            int version = ++_refreshFormItemVersion;
             try
             {
                 if (ItemEntities != null)
@@ -511,6 +520,10 @@ namespace Palladium.ViewModels
                 }
 
                 var repItemEntities = await _WSWorkInProgressReportDB.LoadItems(SearchTextItem, IsCheckedInactiveItem, _filterItem, CommonProperties.PL_oCurrentUser.UserName);                
+                if (version != _refreshFormItemVersion)
+                {
+                    return;
+                }
                 ItemEntities = new ObservableCollection<InventoryFilterReportEntity>(repItemEntities);
 
                 GoodToGo();
