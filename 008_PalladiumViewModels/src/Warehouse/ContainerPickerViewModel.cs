@@ -210,11 +210,11 @@ namespace Palladium.ViewModels.Warehouse
                         ContainerPickEntities.Remove(ContainerPickEntities.Where(x => x.ShpDocID == item.ShpDocID).FirstOrDefault());
 
                 IsEnableRemove = true;
+                ShowOk = true;
             }
             catch (Exception ex)
             {
-                // After a failed load the OK button is hidden, and it stays hidden for the life of
-                // this view model because nothing here sets it back to true.
+                // After a failed load the OK button is hidden until a later load succeeds.
                 ShowOk = false;
                 ErrorDialog.ShowDialog(ex, false);
             }
