@@ -23,6 +23,7 @@ namespace Palladium.ViewModels.Warehouse
         #region Properties
 
         private bool _isFormLoad;
+        private Task _initialization;
         private bool _isFormRefiltering;
         private bool _isAPToMDap;
         private bool _isNoPrompts;
@@ -221,7 +222,7 @@ namespace Palladium.ViewModels.Warehouse
             CheckAllCommand = new RelayCommand(CheckAllItem);
             IssueCommand = new RelayCommand(IssueSelectedItems);
             DoubleClickCommand = new RelayCommand(DoubleClick);
-            Initialization();
+            _initialization = Initialization();
         }
 
         #endregion Constructor
@@ -284,7 +285,7 @@ namespace Palladium.ViewModels.Warehouse
             }
         }
 
-        private async void GetDeliveryMethods()
+        private async Task GetDeliveryMethods()
         {
             try
             {
@@ -302,7 +303,7 @@ namespace Palladium.ViewModels.Warehouse
             }
         }
 
-        private void Initialization()
+        private async Task Initialization()
         {
             try
             {
@@ -312,9 +313,9 @@ namespace Palladium.ViewModels.Warehouse
                 _isFormLoad = true;
 
                 GetDocumentTypes();
-                GetLocations();
-                GetDepartments();
-                GetDeliveryMethods();
+                await GetLocations();
+                await GetDepartments();
+                await GetDeliveryMethods();
 
             }
             catch (Exception ex)
@@ -328,10 +329,10 @@ namespace Palladium.ViewModels.Warehouse
 
             // The flag is cleared before this call, so this runs the query that the load
             // suppressed.
-            GetPickTicketData();
+            await GetPickTicketData();
         }
 
-        private async void GetPickTicketData()
+        private async Task GetPickTicketData()
         {
             if (_isFormLoad)
             {
@@ -378,6 +379,10 @@ namespace Palladium.ViewModels.Warehouse
 
         private void CheckAllItem()
         {
+            if (PickTicketsEntities == null)
+            {
+                return;
+            }
             foreach (var item in PickTicketsEntities)
             {
                 // In auto-issue mode, only the row whose document number equals the requested
@@ -401,7 +406,7 @@ namespace Palladium.ViewModels.Warehouse
             OnCheckClick();
         }
 
-        private async void SetAPToMDaP()
+        private async Task SetAPToMDaP()
         {
             try
             {
@@ -449,7 +454,7 @@ namespace Palladium.ViewModels.Warehouse
                 }
             }
 
-            SetAPToMDaP();
+            await SetAPToMDaP();
             try
             {
                 var result = await _pickTicketsDB.IssueSelected(CheckedPickTicketsEntities, _isAPToMDap, CommonProperties.PL_oCurrentUser.TKNumber, releaseRemaining);
@@ -527,14 +532,14 @@ namespace Palladium.ViewModels.Warehouse
             }
         }
 
-        public void AutoIssue(string documentID)
+        public async void AutoIssue(string documentID)
         {
-            // Prompts are suppressed and only the given order is checked. The list is reloaded,
-            // that order is checked, and then it is issued.
+            // Prompts are suppressed and only the given order is checked. The constructor's load
+            // is awaited, that order is checked, and then it is issued.
             _isNoPrompts = true;
             _autoIssueOrderNr = documentID;
     
-            Initialization();
+            await _initialization;
             CheckAllItem();
             IssueSelectedItems();
             // Restores prompting for later manual issues.
