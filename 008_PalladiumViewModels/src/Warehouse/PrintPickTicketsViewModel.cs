@@ -330,7 +330,8 @@ namespace Palladium.ViewModels.Warehouse
             {
                 _isFormLoad = false;
             }
-            // A single explicit load once every filter has its initial value.
+            // An explicit load; it is skipped until every filter list is loaded, and the last
+            // loader's setter then loads the list.
             GetPrintPickTicketData();
             
         }
@@ -340,6 +341,8 @@ namespace Palladium.ViewModels.Warehouse
             // because each filter setter calls this method.
             if (_isFormLoad) { return; }
             if (_isSuspendRefresh) { return; }
+            // Waits until every filter list has been loaded.
+            if (DeliveryMethodList == null || LocationList == null || DepartmentList == null) { return; }
             try
             {
                 // Index 0 is always the inserted "all" entry, so only a real choice filters. A
@@ -400,10 +403,7 @@ namespace Palladium.ViewModels.Warehouse
                             // Every listed ticket must have a matching order row. FirstOrDefault
                             // returning null would throw here.
                             string thisSQ = deliveryMethodFilter.Where(p => p.PickTicketID == item.DocumentNumber).FirstOrDefault().OrderDocID;
-                            if (thisSQ == _autoIssueOrderNr)
-                            {
-                                item.IsSelected = true;
-                            }
+                            item.IsSelected = thisSQ == _autoIssueOrderNr;
                         }
 
                         // Ticked tickets are collected only when running without prompts.
@@ -620,6 +620,7 @@ namespace Palladium.ViewModels.Warehouse
                         ErrorDialog.ShowDialog(exception);
                         // A print failure stops the remaining tickets, and nothing is marked
                         // printed.
+                        _isSuspendRefresh = false;
                         return;
                     }
 
@@ -673,6 +674,7 @@ namespace Palladium.ViewModels.Warehouse
             catch (Exception exception)
             {
                 ErrorDialog.ShowDialog(exception);
+                _isSuspendRefresh = false;
                 return;
 
             }
