@@ -662,7 +662,7 @@ namespace Palladium.ViewModels.Warehouse
         /// <summary>
         /// E-mails the manifest as a PDF to the customer, recording it first if needed. For a
         /// multi-customer manifest the address is looked up by document number instead of customer.
-        /// Unlike Print and Preview, the form settings are not loaded with LoadData before
+        /// As in Print and Preview, the form settings are loaded with LoadData before
         /// MSDefault is read.
         /// </summary>
         public async void EmailClick()
@@ -681,6 +681,7 @@ namespace Palladium.ViewModels.Warehouse
                 var email = new Email();
                 
                 var forms = new FormsSets(false, "");
+                await forms.LoadData();
                 //MSDefault is used via Container CubeRect
                 var report = new PageReport(new FileInfo(forms.MSDefault));
                 this.report = new PageDocument(report);
@@ -862,14 +863,17 @@ namespace Palladium.ViewModels.Warehouse
         /// <summary>
         /// async void, so the caller does not wait for it. In ClearData, GetNextDocNumber runs
         /// right after this call and can format the previous _nextMSNumber before the database
-        /// value arrives.
+        /// value arrives; the new document's number is refreshed once the value arrives.
         /// </summary>
         private async void GetNextMSNumber()
         {
             try
             {
                 long docNumber = await _shipmentContainersDB.GetLastMSNumber();
+                string staleNumber = GetNextDocNumber();
                 _nextMSNumber = docNumber + 1;
+                if (!IsPosted && DocumentNumber == staleNumber)
+                    DocumentNumber = GetNextDocNumber();
             }
             catch (Exception ex)
             {
