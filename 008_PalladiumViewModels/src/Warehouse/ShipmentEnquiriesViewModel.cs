@@ -90,6 +90,11 @@ namespace Palladium.ViewModels.Warehouse
         /// </summary>
         private ShipmentEnquiryEntity _selectedShipmentEnquiryEntity;
 
+        /// <summary>
+        ///     _gridRequestId
+        /// </summary>
+        private int _gridRequestId;
+
         #endregion Field
 
         #region Property
@@ -411,6 +416,7 @@ namespace Palladium.ViewModels.Warehouse
         /// </summary>
         private async void GetGridData()
         {
+            var requestId = ++_gridRequestId;
             if (string.IsNullOrEmpty(CustName))
             {
                 return;
@@ -432,6 +438,11 @@ namespace Palladium.ViewModels.Warehouse
                     CustName,
                     IsShipments,
                     IsCustomer);
+
+                if (requestId != _gridRequestId)
+                {
+                    return;
+                }
 
                 ShipmentEnquiryEntities = new ObservableCollection<ShipmentEnquiryEntity>(shipmentEnquiryEntityDbLstCollection);
 
