@@ -624,6 +624,7 @@ namespace Palladium.ViewModels.Warehouse
                 }
 
                 IsEnableRemove = true;
+                ShowOk = true;
             }
             catch (Exception ex)
             {
@@ -682,8 +683,8 @@ namespace Palladium.ViewModels.Warehouse
             // the ones used for the shipment.
             var customerName = selectedItem.FirstOrDefault().CustomerName;
             // Flattens ShipTo by removing line breaks and spaces. A null ShipTo on the first
-            // selected row throws here, outside the try.
-            var shipTo = selectedItem.FirstOrDefault().ShipTo.Replace(Environment.NewLine, "").Replace(" ", "");
+            // selected row is treated as empty.
+            var shipTo = (selectedItem.FirstOrDefault().ShipTo ?? string.Empty).Replace(Environment.NewLine, "").Replace(" ", "");
 
             try
             {
