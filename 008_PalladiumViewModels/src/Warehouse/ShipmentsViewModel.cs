@@ -753,6 +753,7 @@ namespace Palladium.ViewModels.Warehouse
         public bool _isAdjusting;
         private int? _copyCount;
         private bool _isRecordInProgress;
+        private Task _recordTask = Task.FromResult(0);
         private long _nextSHNumber;
 
         private string _customerNumber;
@@ -942,22 +943,29 @@ namespace Palladium.ViewModels.Warehouse
             ClearData(true);
             PopulateFactor();
 
-            var fieldList = await _companyOptionsDB.GetCompanyOptions();
-            CompanyOptionsFields = new ObservableCollection<CoOptEntity>(fieldList);
-            // The first company option row decides whether shipments load from sales orders or
-            // from invoices.
-            bool isFromSo = CompanyOptionsFields.FirstOrDefault().WHShipmentsFromSO == 1;
-            if (!isFromSo)
+            try
             {
-                LoadContent = "Load INV";
-                DocumentHeader = "Invoice";
-                IsShipmentFromSO = false;
+                var fieldList = await _companyOptionsDB.GetCompanyOptions();
+                CompanyOptionsFields = new ObservableCollection<CoOptEntity>(fieldList);
+                // The first company option row decides whether shipments load from sales orders or
+                // from invoices.
+                bool isFromSo = CompanyOptionsFields.FirstOrDefault()?.WHShipmentsFromSO == 1;
+                if (!isFromSo)
+                {
+                    LoadContent = "Load INV";
+                    DocumentHeader = "Invoice";
+                    IsShipmentFromSO = false;
+                }
+                else
+                {
+                    LoadContent = "Load SO";
+                    DocumentHeader = "Order";
+                    IsShipmentFromSO = true;
+                }
             }
-            else
+            catch (Exception ex)
             {
-                LoadContent = "Load SO";
-                DocumentHeader = "Order";
-                IsShipmentFromSO = true;
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -1187,10 +1195,9 @@ namespace Palladium.ViewModels.Warehouse
 
         /// <summary>
         /// The _isRecordInProgress flag blocks a second record from starting while one is running.
-        /// FileRecord starts ProcessDocument without awaiting it, so the flag is cleared before the
-        /// save finishes.
+        /// FileRecord awaits ProcessDocument, so the flag stays set until the save finishes.
         /// </summary>
-        private void FileRecordClick()
+        private async void FileRecordClick()
         {
             if (_isRecordInProgress)
             {
@@ -1199,7 +1206,8 @@ namespace Palladium.ViewModels.Warehouse
             try
             {
                 _isRecordInProgress = true;
-                FileRecord();
+                _recordTask = FileRecord();
+                await _recordTask;
             }
             catch
             {
@@ -1273,7 +1281,7 @@ namespace Palladium.ViewModels.Warehouse
                         return;
                     }
                     _isRecordInProgress = true;
-                    FileRecord();
+                    await FileRecord();
                 }
                 catch
                 {
@@ -1371,8 +1379,8 @@ namespace Palladium.ViewModels.Warehouse
                                     throw new InvalidPrinterException(forms.PrinterSHLBL);
                                 }
                             }
-                            // The number of copies is driven by InvQuantity on each label entry.
-                            for (int i = 0; i < labelQtyMultipleEntity.InvQuantity; i++)
+                            // The number of copies is driven by ShipQuantity on each label entry.
+                            for (int i = 0; i < labelQtyMultipleEntity.ShipQuantity; i++)
                             {
                                 PrintExtension.Print(report, false, false);
                             }
@@ -1578,7 +1586,7 @@ namespace Palladium.ViewModels.Warehouse
             }
         }
 
-        private void FileRecord()
+        private async Task FileRecord()
         {
             try
             {
@@ -1665,10 +1673,10 @@ namespace Palladium.ViewModels.Warehouse
                     ErrorDialog.ShowDialog(ex);
                 }
             }
-            ProcessDocument();
+            await ProcessDocument();
         }
 
-        private async void ProcessDocument()
+        private async Task ProcessDocument()
         {
             try
             {
@@ -1971,6 +1979,7 @@ namespace Palladium.ViewModels.Warehouse
                 // Record is attempted first. If the user cancels or validation fails, IsPosted
                 // stays false and nothing prints.
                 FileRecordClick();
+                await _recordTask;
 
                 if (!IsPosted)
                 {
@@ -2129,6 +2138,7 @@ namespace Palladium.ViewModels.Warehouse
                 }
 
                 FileRecordClick();
+                await _recordTask;
 
                 if (!IsPosted)
                 {
@@ -2302,6 +2312,7 @@ namespace Palladium.ViewModels.Warehouse
                 }
 
                 FileRecordClick();
+                await _recordTask;
 
                 if (!IsPosted)
                 {
@@ -2451,6 +2462,8 @@ namespace Palladium.ViewModels.Warehouse
             // Opens the picker only when the selected row has no part number, so a filled line is
             // never replaced. The first picked line fills the selected row, and the rest are
             // appended at the end.
+            try
+            {
             if(ShipmentsDTEntities.ElementAt(SelectedRowIndex) == null || string.IsNullOrEmpty(ShipmentsDTEntities.ElementAt(SelectedRowIndex).PartNumber))
             {
             if (!OpenDocumentPicker())
@@ -2488,6 +2501,11 @@ namespace Palladium.ViewModels.Warehouse
                 counter++;
             }
             CorrectRowNumberForAddDeleteRow();
+            }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
