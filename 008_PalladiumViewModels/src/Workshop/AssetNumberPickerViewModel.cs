@@ -46,6 +46,7 @@ namespace Palladium.ViewModels.Workshop
         private ObservableCollection<AssetEntity> _assets;
         private ObservableCollection<AssetEntity> _activeAssetItems;
         private AssetEntity _selectedAssetItem;
+        private ObservableCollection<AssetEntity> _pagedSourceItems;
 
         public ObservableCollection<AssetEntity> AllAssets
         {
@@ -199,6 +200,9 @@ namespace Palladium.ViewModels.Workshop
                 // The first display holds only assets whose Inactive flag is false, while
                 // AllAssets keeps every asset for later searches.
                 ActiveAssetItems = new ObservableCollection<AssetEntity>(AllAssets.Where(t => t.Inactive == false));
+                _pagedSourceItems = ActiveAssetItems;
+                MaxPage = Math.Max(1, (int)Math.Ceiling(_pagedSourceItems.Count / (double)SystemVariables.VendorPageSize));
+                PageNumber = 1;
             }
             catch (Exception e)
             {
@@ -265,6 +269,10 @@ namespace Palladium.ViewModels.Workshop
                     ActiveAssetItems = new ObservableCollection<AssetEntity>(ActiveAssetItems.Where(t => t.AssetCode.ToLower().Contains(searchText) ||
                                                                                                    t.AssetDesc.ToLower().Contains(searchText)));
                 }
+                // The matches are paged from the first page, like the full list after a load.
+                _pagedSourceItems = ActiveAssetItems;
+                MaxPage = _pagedSourceItems == null ? 1 : Math.Max(1, (int)Math.Ceiling(_pagedSourceItems.Count / (double)SystemVariables.VendorPageSize));
+                PageNumber = 1;
             }
             catch (Exception e)
             {
@@ -277,7 +285,7 @@ namespace Palladium.ViewModels.Workshop
         {
             try
             {
-                if (_activeAssetItems == null)
+                if (_pagedSourceItems == null)
                 {
                     ActiveAssetItems = null;
                 }
@@ -285,7 +293,7 @@ namespace Palladium.ViewModels.Workshop
                 {
                     // Pages are 1-based. With a page size of 20, page 3 skips 40 items and takes
                     // the next 20.
-                    ActiveAssetItems = new ObservableCollection<AssetEntity>(_activeAssetItems.Skip((PageNumber - 1) * SystemVariables.VendorPageSize).Take(SystemVariables.VendorPageSize));
+                    ActiveAssetItems = new ObservableCollection<AssetEntity>(_pagedSourceItems.Skip((PageNumber - 1) * SystemVariables.VendorPageSize).Take(SystemVariables.VendorPageSize));
                 }
                 // Both directions start enabled and are then switched off by the edge cases below.
                 IsEnablePageBackward = IsEnablePageForward = true;
