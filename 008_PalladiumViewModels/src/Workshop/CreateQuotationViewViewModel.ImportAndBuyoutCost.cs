@@ -248,7 +248,7 @@ namespace Palladium.ViewModels.Workshop
                         Description = item.Description,
                         Quantity = Qty == 0 ? 1 : Qty,
                         Cost = item.Cost,
-                        ExtendedCost = item.Qty * item.Cost
+                        ExtendedCost = (Qty == 0 ? 1 : Qty) * item.Cost
                     });
                 }
 
