@@ -233,7 +233,7 @@ namespace Palladium.ViewModels.Workshop
                             // be lower than the count of stored detail lines.
                             if (item.DiscountTax)
                             {
-                                DiscountVAT = isForeign == false ? item.LineTaxAmt : item.LineTaxAmt;
+                                DiscountVAT = isForeign == false ? item.LineTaxAmt : item.LineTaxAmtF;
                             }
                             else
                             {
