@@ -86,6 +86,7 @@ namespace Palladium.ViewModels.Workshop
                 // so those edits do not leave their own totals on the line.
                 ProcessDocDTEntities.ElementAt(count).Price = ProcessDocDTEntities.ElementAt(count).Amount = Discount;
                 ProcessDocDTEntities.ElementAt(count).Tax = DiscountVAT;
+                var discountRow = ProcessDocDTEntities.ElementAt(count);
 
                 for (int i = 0; i < ProcessDocDTEntities.Count; i++)
                 {
@@ -97,7 +98,7 @@ namespace Palladium.ViewModels.Workshop
                 }
 
                 _isDiscountLine = false;
-                ProcessDocDTEntities.ElementAt(count).IsVisible = false;
+                discountRow.IsVisible = false;
 
                 EventHideSalesGridRow?.Invoke();
             }
