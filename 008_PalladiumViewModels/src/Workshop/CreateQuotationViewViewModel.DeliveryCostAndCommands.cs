@@ -349,6 +349,7 @@ namespace Palladium.ViewModels.Workshop
                     }
                     catch (Exception ex)
                     {
+                        ErrorDialog.ShowDialog(ex);
 
                     }
                 }
