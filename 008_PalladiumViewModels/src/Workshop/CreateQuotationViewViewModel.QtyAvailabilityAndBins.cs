@@ -294,7 +294,7 @@ namespace Palladium.ViewModels.Workshop
                 // quantity; otherwise this is 0.
                 invBinExt.BinQtyFromRequision = isFromJobConversion ? qty : 0;
 
-                var index = _listInvBinExt.FindIndex(x => x.LocName.Equals(invBinExt.LocName) && x.PartNumber.Equals(invBinExt.PartNumber) && x.BinCode.Equals(invBinExt.BinCode) && x.RowId.Equals(invBinExt.RowId)); 
+                var index = _listInvBinExt.FindIndex(x => x.LocName.Equals(invBinExt.LocName) && x.PartNumber.Equals(invBinExt.PartNumber) && x.BinCode.Equals(invBinExt.BinCode)); 
                 if (index > -1)
                 {
                     // Net effect with the add-back below is Avail - qty + previous IssueQty for
