@@ -169,7 +169,10 @@ namespace Palladium.ViewModels.Workshop
                             // this step does not check it.
                             IEnumerable<string> names = await _commonAccessDB.GetTaxInvName(ProcessDocDTEntities[i].Number);
                             List<string> SKU = new List<string>(names);
-                            TaxOptions.Add(SKU.ToString());
+                            foreach (string sku in SKU)
+                            {
+                                TaxOptions.Add(sku);
+                            }
 
                             //Set Value of Input Tax Line
                             clTaxLine ProcessTaxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref TaxOptions);
