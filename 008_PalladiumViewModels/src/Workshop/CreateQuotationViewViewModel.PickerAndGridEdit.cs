@@ -530,7 +530,7 @@ namespace Palladium.ViewModels.Workshop
                             }
                             else
                             {
-                                ProcessDocDTEntities.ElementAt(row).Price = ProcessDocDTEntities.ElementAt(row).OrigPrice = Convert.ToDecimal(SalesDB._dbEntity.Price);
+                                ProcessDocDTEntities.ElementAt(row).Price = ProcessDocDTEntities.ElementAt(row).OrigPrice;
                                 MessageBox.Show(string.Format(ExceptionMessage.ExceedingMaximumPrice, SystemVariables.PL_MessageDisplay),
                                             System.Windows.Forms.Application.ProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information);
                             }
@@ -583,7 +583,7 @@ namespace Palladium.ViewModels.Workshop
                                                 }
                                                 else
                                                 {
-                                                    ProcessDocDTEntities.ElementAt(row).Price = orgPrice;
+                                                    ProcessDocDTEntities.ElementAt(row).Price = ProcessDocDTEntities.ElementAt(row).OrigPrice;
                                                     if (SystemVariables.IsInternalAssetPrice == false)
                                                         ProcessDocDTEntities.ElementAt(row).DiscountPercentage = 0;
 
@@ -610,7 +610,7 @@ namespace Palladium.ViewModels.Workshop
                                                 }
                                                 else
                                                 {
-                                                    ProcessDocDTEntities.ElementAt(row).Price = orgPrice;
+                                                    ProcessDocDTEntities.ElementAt(row).Price = ProcessDocDTEntities.ElementAt(row).OrigPrice;
                                                     if (SystemVariables.IsInternalAssetPrice == false)
                                                         ProcessDocDTEntities.ElementAt(row).DiscountPercentage = 0;
 
