@@ -120,6 +120,7 @@ namespace Palladium.ViewModels.Workshop
                 {
                     ProcessDocDTEntities.ElementAt(row).DiscountPercentage = 100;
                     ProcessDocDTEntities.ElementAt(row).OrigDiscountPercent = 100;
+                    dscAmt = baseAmount * -1;
                 }
 
                 else if (ProcessDocDTEntities.ElementAt(row).DiscountPercentage < 0)
