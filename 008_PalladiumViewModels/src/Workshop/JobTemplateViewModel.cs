@@ -1026,8 +1026,13 @@ namespace Palladium.ViewModels.Workshop
                 EventGetJobInstructionDataFromRichEditControl(true);
             }
 
-            // These loaded totals are shown as stored. The private amounts used for saving are set
-            // only when CalculateSummaryAmount runs.
+            // These loaded totals are shown as stored and kept as the amounts used for saving
+            // until CalculateSummaryAmount runs.
+            _inventoryTotal = jobTemplateEntity.InventoryTotal;
+            _labourTotal = jobTemplateEntity.LabourTotal;
+            _buyoutTotal = jobTemplateEntity.BuyOutsTotal;
+            _recoveryTotal = jobTemplateEntity.RecoveryTotal;
+            _totalSummaryAmount = jobTemplateEntity.Total;
             InventoryTypeTotal = "R " + jobTemplateEntity.InventoryTotal.ToString("#,##0.00");
             LabourTypeTotal = "R " + jobTemplateEntity.LabourTotal.ToString("#,##0.00");
             BuyoutTypeTotal = "R " + jobTemplateEntity.BuyOutsTotal.ToString("#,##0.00");
@@ -1442,7 +1447,7 @@ namespace Palladium.ViewModels.Workshop
         /// <param name="row">The row.</param>
         /// <param name="fieldName">Name of the field.</param>
         /// <param name="inventoryPickerViewModel">The inventory picker view model.</param>
-        public void PopulateResultsToGrid(int row, string fieldName, InventoryPickerViewModel inventoryPickerViewModel)
+        public async void PopulateResultsToGrid(int row, string fieldName, InventoryPickerViewModel inventoryPickerViewModel)
         {
             try
             {
@@ -1465,9 +1470,9 @@ namespace Palladium.ViewModels.Workshop
                     JobTemplateDTEntities.ElementAt(row).LineDiscPerc = decimal.Zero;
                     JobTemplateDTEntities.ElementAt(row).Amount = decimal.Zero;
 
-                    // GridAfterEdit is async and not awaited. The quantity set just below can be
-                    // overwritten when its lookup finishes.
-                    GridAfterEdit(fieldName, row);
+                    // GridAfterEdit is awaited, so the quantity set just below replaces the one
+                    // from its lookup.
+                    await GridAfterEdit(fieldName, row);
 
                     JobTemplateDTEntities.ElementAt(row).Qty = inventoryEntity.DefSaleQty;
 
@@ -1488,7 +1493,7 @@ namespace Palladium.ViewModels.Workshop
         /// </summary>
         /// <param name="fieldName">Name of the field.</param>
         /// <param name="row">The row.</param>
-        private async void GridAfterEdit(string fieldName, int row)
+        private async Task GridAfterEdit(string fieldName, int row)
         {
             try
             {
@@ -1575,9 +1580,8 @@ namespace Palladium.ViewModels.Workshop
                 }
                 if (string.Compare(fieldName, EnumHelper.GetDescriptionAttribute(JobTemplateFieldName.Qty, true)) == 0)
                 {
-                    // SetDecimal is async and is not awaited, so the rounding below uses the
-                    // decimal places already in _decPlaces when this line runs.
-                    SetDecimal(row);
+                    // The part's decimal places are loaded before the quantity is rounded below.
+                    await SetDecimal(row);
                     var qtyValue = JobTemplateDTEntities.ElementAt(row).Qty;
                     // A zero or negative quantity is replaced with 1 before rounding and pricing,
                     // so a priced line never has a quantity below one.
@@ -1587,7 +1591,8 @@ namespace Palladium.ViewModels.Workshop
                         JobTemplateDTEntities.ElementAt(row).Qty = 1;
                         MessageBox.Show(string.Format(SystemVariables.QuantityCannotZeroMessage + SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation));
                     }
-                    JobTemplateDTEntities.ElementAt(row).Qty = Math.Round(qtyValue, _decPlaces);
+                    qtyValue = Math.Round(qtyValue, _decPlaces);
+                    JobTemplateDTEntities.ElementAt(row).Qty = qtyValue;
                     // For item types other than stock and buy-out, the line is priced for a
                     // quantity of one, whatever quantity the row holds.
                     var qtyForTotals = 1m;
@@ -1883,7 +1888,7 @@ namespace Palladium.ViewModels.Workshop
         /// Sets the decimal.
         /// </summary>
         /// <param name="row">The row.</param>
-        public async void SetDecimal(int row)
+        public async Task SetDecimal(int row)
         {
             try
             {
