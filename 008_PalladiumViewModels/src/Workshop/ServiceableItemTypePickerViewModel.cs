@@ -249,13 +249,14 @@ namespace Palladium.ViewModels.Workshop
         {
             try
             {
+                ServiceableItemTypeSearch();
                 if (_serviceableItemTypeData == null)
                 {
                     ServiceableItemTypeData = null;
                 }
                 else
                 {
-                    // Takes one page from whatever ServiceableItemTypeData holds right now. For
+                    // Takes one page from the full or filtered list rebuilt just above. For
                     // example, with PageNumber 3 and a page size of 10 it skips 20 items and takes
                     // 10. A null list stays null.
                     ServiceableItemTypeData = new ObservableCollection<ServiceableItemTypesEntity>(_serviceableItemTypeData.Skip((PageNumber - 1) * SystemVariables.VendorPageSize).Take(SystemVariables.VendorPageSize).ToList());
