@@ -561,6 +561,10 @@ namespace Palladium.ViewModels.Workshop
                         break;
                 }
                 RefreshForm();
+                if (_filterCustOwnerWise)
+                {
+                    GetCustomerRecord();
+                }
             }
             catch (Exception ex)
             {
