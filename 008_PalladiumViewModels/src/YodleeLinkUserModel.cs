@@ -416,7 +416,7 @@ namespace Palladium.ViewModels
                         YodleeDatasetAdditionalStatuses.NONE)
                 {
                     // The enum name is turned into readable text, for example
-                    // ACCOUNT_SUMMARY_RECEIVED becomes "account summary received".
+                    // ACCOUNT_SUMMARY_NOT_AVAILABLE becomes "account summary not available".
                     AddDistinct(
                         messages,
                         "Account data status: " +
@@ -478,15 +478,15 @@ namespace Palladium.ViewModels
         }
 
         /// <summary>
-        /// ACCOUNT_SUMMARY_NOT_AVAILABLE is reported to the user as ACCOUNT_SUMMARY_RECEIVED; every
-        /// other status uses its own name.
+        /// ACCOUNT_SUMMARY_NOT_AVAILABLE is reported to the user as ACCOUNT_SUMMARY_NOT_AVAILABLE;
+        /// every other status uses its own name.
         /// </summary>
         private static string CreateAdditionalStatusText(
             YodleeDatasetAdditionalStatuses status)
         {
             return status == YodleeDatasetAdditionalStatuses
                 .ACCOUNT_SUMMARY_NOT_AVAILABLE
-                    ? "ACCOUNT_SUMMARY_RECEIVED"
+                    ? "ACCOUNT_SUMMARY_NOT_AVAILABLE"
                     : status.ToString();
         }
     }
