@@ -410,6 +410,13 @@ namespace Palladium.ViewModels
             Append(message, "exception", entry.ExceptionType);
             Append(message, "retry", entry.RetryDecision.ToString());
             Append(message, "workflow", entry.WorkflowState);
+            Append(message, "providerStatus", string.Join(",", entry.ProviderStatuses ?? Enumerable.Empty<string>()));
+            Append(message, "datasetStatuses", string.Join(",", entry.DatasetStatuses ?? Enumerable.Empty<string>()));
+            Append(message, "updateEligibilities", string.Join(",", entry.UpdateEligibilities ?? Enumerable.Empty<string>()));
+            Append(
+                message,
+                "loginChallenge",
+                entry.EventType == YodleeDiagnosticEventType.ProviderStatus ? entry.HasLoginChallenge.ToString() : null);
             return message.ToString();
         }
 
