@@ -168,30 +168,20 @@ public partial class ExportToExcel<T, U>
     /// <returns></returns>
     private object[] CreateHeader()
     {
-        // Headers come from the type's properties, not the column list, so properties with no
-        // matching column still get a header cell.
+        // Headers come from the column list in column order, one per visible non-image column,
+        // matching the data columns.
         var headerInfo = typeof(T).GetProperties();
         List<object> headercells = new List<object>();
 
         //loop thru each of the grid columns
-        for (int i = 0; i < headerInfo.Length; i++)
+        for (int i = 0; i < _gridDisplayColumns.Count; i++)
         {
-            GridDisplayColumn obj = _gridDisplayColumns.Find(p =>
-            p.FieldName == headerInfo[i].Name);
+            GridDisplayColumn obj = _gridDisplayColumns[i];
 
-            if (obj == null)
+            if (obj.Width > 0 &&
+                obj.ColumnDataType != GridDisplayColumn.eColumnDataType.Image)
             {
-                headercells.Add(headerInfo[i].Name);
-            }
-            else
-            {
-                if(obj.Width>0)
-                {
-                    if (obj.DisplayName.ToUpper() != "IMAGE")
-                    {
-                        headercells.Add(obj.DisplayName);
-                    }
-                }
+                headercells.Add(obj.DisplayName);
             }
         }
 
