@@ -262,6 +262,8 @@ namespace Palladium.Controls
                         memoryStream.Position = 0;
                         memoryStream.Read(_data, 0, (int)memoryStream.Length);
 
+                        bool _alreadyCached = File.Exists(strFullPathWithName);
+
                         // copy file to destination path
                         FileStream writer = new FileStream(strFullPathWithName, FileMode.Create);
                         writer.Write(_data, 0, _data.Length);
@@ -273,9 +275,9 @@ namespace Palladium.Controls
                         var _bytes1 = System.IO.File.ReadAllBytes(strFullPathWithName);
                         _doc.varFile = _bytes1;
 
-                        // The attachment has just been written to this very path, so this check
-                        // finds the file and AddFile is not reached for it.
-                        if (File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\" + _doc.FileName) == false)
+                        // The attachment is added only if no file of the same name was in the
+                        // cache folder before it was written.
+                        if (_alreadyCached == false)
                             AddFile(_doc);
                     }
                 }
@@ -361,10 +363,10 @@ namespace Palladium.Controls
                 }
                 foreach (var item in Children)
                 {
-                    // Each file is read from its cached or dropped path, not from the bytes held
-                    // in DocumentFile. If that path no longer exists, the exception ends the loop,
-                    // and the records deleted above stay deleted.
-                    var _bytes = System.IO.File.ReadAllBytes(item.DocumentFile.FullPathWithName);
+                    // Each file is read from its cached or dropped path. If that path no longer
+                    // exists, the bytes held in DocumentFile are used instead.
+                    var _bytes = System.IO.File.Exists(item.DocumentFile.FullPathWithName) ? System.IO.File.ReadAllBytes(item.DocumentFile.FullPathWithName) : item.DocumentFile.varFile;
+                    item.DocumentFile.varFile = _bytes;
 
 
                     Document _documents = new Document();
