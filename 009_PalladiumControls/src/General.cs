@@ -192,12 +192,12 @@ namespace Palladium.Controls
 
                 if (intCount == 0)
                 {
-                    Buttons.Icon = Paperclip;
+                    Buttons.Icon = new System.Windows.Controls.Image { Source = ((System.Drawing.Bitmap)Paperclip).ToBitmapImage() };
                     Buttons.InputGestureText = "Attach Files";
                 }
                 else
                 {
-                    Buttons.Icon = PaperclipHot;
+                    Buttons.Icon = new System.Windows.Controls.Image { Source = ((System.Drawing.Bitmap)PaperclipHot).ToBitmapImage() };
                     Buttons.InputGestureText = string.Format("Attach Files ({0})", intCount);
                 }
             }
