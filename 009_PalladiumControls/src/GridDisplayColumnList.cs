@@ -9,7 +9,7 @@ namespace Palladium.Controls
     public class GridDisplayColumnList : List<GridDisplayColumn>, ICloneable
 
     {
-        public object Clone() { return MemberwiseClone(); }
+        public object Clone() { GridDisplayColumnList myClone = new GridDisplayColumnList(); myClone.AddRange(this); return myClone; }
 
         /// <summary>
         /// Builds a new list with one entry per column, keeping column order, that holds only the
