@@ -204,8 +204,12 @@ namespace Palladium.Controls
                     return;
                 }
 
-                e.Handled = true;
                 var viewInfo = (e.Cell as GridCellInfo).ViewInfo as TextEditViewInfo;
+                if (viewInfo == null)
+                {
+                    return;
+                }
+                e.Handled = true;
                 // Handled is already true, so the default background is suppressed and must be
                 // filled here before the text is drawn.
                 e.Appearance.FillRectangle(e.Cache, e.Bounds);
