@@ -38,7 +38,7 @@ namespace Palladium.Controls
             var scaledSrc = new System.Windows.Media.Imaging.FormatConvertedBitmap(
                 new System.Windows.Media.Imaging.TransformedBitmap(
                     src,
-                    new ScaleTransform(image.Width, image.Height)),
+                    new ScaleTransform(1.0, 1.0)),
                 System.Windows.Media.PixelFormats.Pbgra32,
                 null,
                 0.0);
