@@ -246,7 +246,7 @@ namespace Palladium.Controls
                     // A foreground thread keeps the process alive until the command finishes.
                     Thread.CurrentThread.IsBackground = false;
 
-                    scmd.ExecuteNonQuery();
+                    try { scmd.ExecuteNonQuery(); } catch (Exception ex) { LogError(ex); }
 
                 }).Start();
             }
@@ -268,7 +268,7 @@ namespace Palladium.Controls
                 {
                     Thread.CurrentThread.IsBackground = false;
 
-                    scmd.ExecuteNonQuery();
+                    try { scmd.ExecuteNonQuery(); } catch (Exception ex) { LogError(ex); }
 
                 }).Start();
             }
