@@ -165,7 +165,7 @@ namespace Palladium.Controls
                             sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
                             break;
                         case SqlDbType.Timestamp:
-                            sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
+                            sq = sq.Replace(p.ParameterName, BinaryLiteral(p.Value));
                             break;
                         case SqlDbType.TinyInt:
                             sq = sq.Replace(p.ParameterName, IntegerLiteral(p.Value));
@@ -177,7 +177,7 @@ namespace Palladium.Controls
                             sq = sq.Replace(p.ParameterName, GuidLiteral(p.Value));
                             break;
                         case SqlDbType.VarBinary:
-                            sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
+                            sq = sq.Replace(p.ParameterName, BinaryLiteral(p.Value));
                             break;
                         case SqlDbType.VarChar:
                             sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
@@ -266,10 +266,10 @@ namespace Palladium.Controls
                         sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
                         break;
                     case SqlDbType.Date:
-                        sq = sq.Replace(p.ParameterName, "'" + Convert.ToDateTime(p.Value.ToString()).ToString("yyyy/MM/dd HH:mm:ss") + "'");
+                        sq = sq.Replace(p.ParameterName, "'" + Convert.ToDateTime(p.Value.ToString()).ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) + "'");
                         break;
                     case SqlDbType.DateTime:
-                        sq = sq.Replace(p.ParameterName, "'" + Convert.ToDateTime(p.Value.ToString()).ToString("yyyy/MM/dd HH:mm:ss") + "'");
+                        sq = sq.Replace(p.ParameterName, "'" + Convert.ToDateTime(p.Value.ToString()).ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) + "'");
                         break;
                     case SqlDbType.DateTime2:
                         sq = sq.Replace(p.ParameterName, "'" + Convert.ToDateTime(p.Value.ToString()).ToString("yyyy/MM/dd HH:mm:ss") + "'");
@@ -313,7 +313,7 @@ namespace Palladium.Controls
                         sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
                         break;
                     case SqlDbType.NVarChar:
-                        sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
+                        sq = sq.Replace(p.ParameterName, "N'" + p.Value.ToString().Replace("'", "''") + "'");
                         break;
                     case SqlDbType.Real:
                         sq = sq.Replace(p.ParameterName, FloatLiteral(p.Value));
@@ -349,7 +349,7 @@ namespace Palladium.Controls
                         sq = sq.Replace(p.ParameterName, GuidLiteral(p.Value));
                         break;
                     case SqlDbType.VarBinary:
-                        sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
+                        sq = sq.Replace(p.ParameterName, BinaryLiteral(p.Value));
                         break;
                     case SqlDbType.VarChar:
                         sq = sq.Replace(p.ParameterName, "'" + p.Value.ToString().Replace("'", "''") + "'");
