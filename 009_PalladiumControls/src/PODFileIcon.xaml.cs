@@ -117,10 +117,17 @@ namespace Palladium.Controls
             // exist, or WriteAllBytes throws.
             string caTempFile = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\" + Path.GetFileName(DocumentFile.strFileName);
 
-            // A file of the same name from an earlier open is replaced.
-            if (File.Exists(caTempFile))
-                File.Delete(caTempFile);
-            File.WriteAllBytes(caTempFile, DocumentFile.varFile);
+            // A file of the same name from an earlier open is replaced; while its viewer still
+            // holds it, that copy of this document is opened again.
+            try
+            {
+                if (File.Exists(caTempFile))
+                    File.Delete(caTempFile);
+                File.WriteAllBytes(caTempFile, DocumentFile.varFile);
+            }
+            catch (IOException)
+            {
+            }
 
             // Opens the file with the program Windows associates with its extension.
             Process.Start(caTempFile);
@@ -159,10 +166,10 @@ namespace Palladium.Controls
                 {
                     mySelection = Parent.Children.FindAll(p => p.Index <= _startIndex && p.Index >= Index);
                 }
+                Parent.SelectedItems.Clear();
                 foreach (var mySelect in mySelection)
                 {
-                    // Items already in the list are added again, because no duplicate check is
-                    // made.
+                    // The list is rebuilt from the range alone.
                     Parent.SelectedItems.Add(mySelect);
                 }
                 Parent.SelectedItem = this;
@@ -172,7 +179,7 @@ namespace Palladium.Controls
                 {
                     // On the first Ctrl-click, the single selection moves into the list so it
                     // stays highlighted.
-                    if (Parent.SelectedItems.Count == 0)
+                    if (Parent.SelectedItems.Count == 0 && Parent.SelectedItem != null)
                     {
                         Parent.SelectedItems.Add(Parent.SelectedItem);
                     }
