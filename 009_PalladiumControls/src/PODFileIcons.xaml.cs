@@ -170,6 +170,7 @@ namespace Palladium.Controls
                 // the second is ignored.
                 if(!File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + @"\Palladium\" + Path.GetFileName(doc.strFileName)) && !existingFiles.Contains(Path.GetFileName(doc.strFileName)))
                 {
+                    doc.varFile = File.ReadAllBytes(file);
                     AddFile(doc);
                 }
                
@@ -273,6 +274,10 @@ namespace Palladium.Controls
                 doc.intSize = icon.DocumentFile.intSize;
                 doc.bitEnc = false;
                 doc.varFile = icon.DocumentFile.varFile;
+                doc.strDescription = icon.DocumentFile.strDescription;
+                doc.strType = icon.DocumentFile.strType;
+                doc.intAttachOn = icon.DocumentFile.intAttachOn;
+                doc.strUserName = _userName;
                 Documents_Save(doc);
                 // Documents_Save has already removed this temporary copy on success, so this check
                 // normally finds nothing to delete.
