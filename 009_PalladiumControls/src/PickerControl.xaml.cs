@@ -340,7 +340,7 @@ namespace Palladium.Controls
                     return;
                 }
                 _dt = InteropHelper.ToDataTable<tblInv>(InteropHelper.Filteredlists);
-                string Filt = "([strPartNumber] like '%*replace*%') Or ([strDesc] like '%*replace*%') Or ([strCategory] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strBarCode] like '%*replace*%') Or ([strBarCode2] like '%*replace*%')";
+                string Filt = "([strPartNumber] like '%*replace*%') Or ([strDesc] like '%*replace*%') Or ([strCategory] like '%*replace*%') Or ([strField1] like '%*replace*%') Or ([strField2] like '%*replace*%') Or ([strField3] like '%*replace*%') Or ([strField4] like '%*replace*%') Or ([strField5] like '%*replace*%') Or ([strField6] like '%*replace*%') Or ([strBarCode] like '%*replace*%') Or ([strBarCode2] like '%*replace*%')";
                 Filt = Filt.Replace("*replace*", (SearchString.Replace("'", "''")));
                 DataSet set = new DataSet();
                 DataView view = new DataView(_dt);
