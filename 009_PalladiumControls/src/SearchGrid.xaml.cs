@@ -560,8 +560,8 @@ namespace Palladium.Controls
             col.FieldName = "strVendName";
             col.DisplayName = "Number";
             col.Width = 120;
-            // Indexes here start at 1 rather than 0, unlike the other column lists.
-            col.Index = 1;
+            // Indexes here start at 0, like the other column lists.
+            col.Index = 0;
             gridColumns.Add(col);
 
             col = new GridDisplayColumn();
@@ -569,21 +569,21 @@ namespace Palladium.Controls
             col.DisplayName = "Name";
             col.Width = 250;
             col.IsStar = true;
-            col.Index = 2;
+            col.Index = 1;
             gridColumns.Add(col);
 
             col = new GridDisplayColumn();
             col.FieldName = "strCity";
             col.DisplayName = "City";
             col.Width = 115;
-            col.Index = 3;
+            col.Index = 2;
             gridColumns.Add(col);
 
             col = new GridDisplayColumn();
             col.FieldName = "strPhone";
             col.DisplayName = "Phone";
             col.Width = 110;
-            col.Index = 4;
+            col.Index = 3;
             gridColumns.Add(col);
 
             col = new GridDisplayColumn();
@@ -591,7 +591,7 @@ namespace Palladium.Controls
             col.DisplayName = "Balance Due";
             col.ColumnDataType = GridDisplayColumn.eColumnDataType.Currency;
             col.Width = 100;
-            col.Index = 5;
+            col.Index = 4;
             gridColumns.Add(col);
 
             SetColumns(gridColumns, RefreshData, IgnoreSettings);
@@ -613,6 +613,7 @@ namespace Palladium.Controls
             int pageIndex = gridPaging1.PageIndex;
             int pageSize = gridPaging1.PageSize;
             if (_gridType == eGridType.InventoryPicker) { gridPaging1.TotalCount = RunInvoicePickerSearch(pageIndex, pageSize); }
+            else if (_gridType == eGridType.InventoryPickerJournal) { gridPaging1.TotalCount = RunInventoryPickerJournalSearch(pageIndex, pageSize); }
             else if (_gridType == eGridType.InventoryMaster) { gridPaging1.TotalCount = RunInvoiceMasterSearch(pageIndex, pageSize); }
             else if (_gridType == eGridType.VendorPicker) { gridPaging1.TotalCount = RunVendorPickerSearch(pageIndex, pageSize); }
             else if (_gridType == eGridType.CustomerPicker) { gridPaging1.TotalCount = RunCustomerPickerSearch(pageIndex, pageSize); }
@@ -674,8 +675,8 @@ namespace Palladium.Controls
             try
             {
                 int resultCount;
-                var result = _dal.GetGridInventoryJournals(pageIndex, pageSize, _inventoryPickerOptions.OrderByField,
-                    true, _inventoryPickerOptions.SearchText,out resultCount);
+                var result = _dal.GetGridInventoryJournals(pageIndex, pageSize, _journalOptions.OrderByField,
+                    true, _journalOptions.SearchText,out resultCount);
 
                 _list = new ObservableCollection<object>();
                 foreach (var item in result)
