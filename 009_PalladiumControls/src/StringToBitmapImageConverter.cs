@@ -11,9 +11,12 @@ namespace Palladium.Controls
         public object Convert(object value, System.Type targetType, object parameter,
           System.Globalization.CultureInfo culture)
         {
-            // A null or non-string value becomes a null string, and the Uri constructor throws on
+            // A null or non-string value gives no image, since the Uri constructor would throw on
             // it.
-            return new System.Windows.Media.Imaging.BitmapImage(new Uri(value as string, UriKind.RelativeOrAbsolute));
+            var path = value as string;
+            if (path == null)
+                return null;
+            return new System.Windows.Media.Imaging.BitmapImage(new Uri(path, UriKind.RelativeOrAbsolute));
         }
 
         public object ConvertBack(object value, System.Type targetType, object parameter,
