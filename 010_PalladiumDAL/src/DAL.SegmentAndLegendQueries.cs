@@ -61,9 +61,8 @@ namespace Palladium.DAL {
                 BindingList<DataTransferObjects.GLSegmentSetup> result = new BindingList<DataTransferObjects.GLSegmentSetup>();
                 // When no criterion is set, this returns an empty list and never opens a
                 // connection, so an all-blank screen filter does not list the whole table. An
-                // intSegmentId of -1 counts as unset here. If any other criterion is set, the -1
-                // is still sent to the procedure as a real value (see the intSegmentId parameter
-                // below).
+                // intSegmentId of -1 counts as unset here, and it is not sent to the procedure
+                // (see the intSegmentId parameter below).
                 if ((glSegmentSetup.intSegmentSetupId != null || (glSegmentSetup.intSegmentId != null && glSegmentSetup.intSegmentId != -1) || glSegmentSetup.strCode != null || glSegmentSetup.strDescription != null || glSegmentSetup.bitIsPrimary != null || glSegmentSetup.intAccType != null || glSegmentSetup.intAccClass != null || glSegmentSetup.intGroupCode != null)) {
                     // The connection is opened here and disposed when the using block exits,
                     // including on the early return inside it.
@@ -75,9 +74,9 @@ namespace Palladium.DAL {
                             // null, so it is sent and matched as a value.
                             if (glSegmentSetup.intSegmentSetupId != null)
                                 command.Parameters.AddWithValue("intSegmentSetupId", glSegmentSetup.intSegmentSetupId);
-                            // This checks only for null. A -1 that got past the guard above is
-                            // passed to the procedure unchanged.
-                            if (glSegmentSetup.intSegmentId != null)
+                            // A -1 counts as unset, as in the guard above, and is not passed to
+                            // the procedure.
+                            if (glSegmentSetup.intSegmentId != null && glSegmentSetup.intSegmentId != -1)
                                 command.Parameters.AddWithValue("intSegmentId", glSegmentSetup.intSegmentId);
                             if (glSegmentSetup.strCode != null)
                                 command.Parameters.AddWithValue("strCode", glSegmentSetup.strCode);
@@ -143,7 +142,7 @@ namespace Palladium.DAL {
                             command.CommandType = System.Data.CommandType.StoredProcedure;
                             if (glSegmentSetup.intSegmentSetupId != null)
                                 command.Parameters.AddWithValue("intSegmentSetupId", glSegmentSetup.intSegmentSetupId);
-                            if (glSegmentSetup.intSegmentId != null)
+                            if (glSegmentSetup.intSegmentId != null && glSegmentSetup.intSegmentId != -1)
                                 command.Parameters.AddWithValue("intSegmentId", glSegmentSetup.intSegmentId);
                             if (glSegmentSetup.strCode != null)
                                 command.Parameters.AddWithValue("strCode", glSegmentSetup.strCode);
