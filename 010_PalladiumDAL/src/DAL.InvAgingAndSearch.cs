@@ -147,10 +147,10 @@ namespace Palladium.DAL
                     cmd.Parameters.AddWithValue("SQLocName", SQLocName);
 
                     // ExecuteScalar returns null when there are no rows and DBNull when the value
-                    // is SQL NULL. The cast to DateTime throws NullReferenceException for the
-                    // first and InvalidCastException for the second, and either one reaches the
-                    // catch.
-                    DateTime result = (DateTime)cmd.ExecuteScalar();
+                    // is SQL NULL. Either one gives DateTime.MinValue instead of being cast to
+                    // DateTime.
+                    object scalar = cmd.ExecuteScalar();
+                    DateTime result = (scalar == null || scalar == DBNull.Value) ? DateTime.MinValue : (DateTime)scalar;
                     return result;
                 }
             }
