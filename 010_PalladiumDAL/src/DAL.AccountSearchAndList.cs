@@ -462,9 +462,10 @@ namespace Palladium.DAL
                             if (reader.GetValue(reader.GetOrdinal("decLYEndBalanceF")) != DBNull.Value) _account_.decLYEndBalanceF = reader.GetDecimal(reader.GetOrdinal("decLYEndBalanceF"));
                             _account_.bitLinkGRV = reader.GetBoolean(reader.GetOrdinal("bitLinkGRV"));
                             _account_.bitLinkAddCost = reader.GetBoolean(reader.GetOrdinal("bitLinkAddCost"));
-                            // bitLinkDelAdvice and bitLinkWIP are not read in this method. Records
-                            // from it hold those two properties at their Account defaults,
-                            // whatever the database contains.
+                            // bitLinkDelAdvice and bitLinkWIP are read the same way as the other
+                            // bit columns.
+                            _account_.bitLinkDelAdvice = reader.GetBoolean(reader.GetOrdinal("bitLinkDelAdvice"));
+                            _account_.bitLinkWIP = reader.GetBoolean(reader.GetOrdinal("bitLinkWIP"));
                             _account_.bitLinkManStandardCost = reader.GetBoolean(reader.GetOrdinal("bitLinkManStandardCost"));
 
                             // Adding to a BindingList raises a ListChanged event for each row.
