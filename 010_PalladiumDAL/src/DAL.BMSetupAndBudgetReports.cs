@@ -23,8 +23,8 @@ namespace Palladium.DAL
             BindingList<BMSetup> _blist = new BindingList<BMSetup>();
             try
             {
-                // These start as empty strings and are not reassigned in this method. A General
-                // Ledger line with a blank tax code therefore ends up with an empty TaxCode.
+                // These start as empty strings and are set below from the default tax codes. A
+                // General Ledger line with a blank tax code therefore gets the matching default.
                 string TaxCodeReceipt = "";
                 string TaxCodePayment = "";
                 using (SqlConnection sqlConnection = General.OpenConnection(_connectionString))
@@ -49,6 +49,7 @@ namespace Palladium.DAL
                                     bool Included = Convert.ToBoolean(sqlDataReader1["bitIncluded"]);
 
                                     decimal decPayment = Convert.ToDecimal(sqlDataReader1["decRate"]);
+                                    TaxCodePayment = Convert.ToString(sqlDataReader1["strTaxCode"]);
                                    
                                 }
                                 if (Convert.ToBoolean(sqlDataReader1["bitDefCBReceipts"]))
@@ -56,6 +57,7 @@ namespace Palladium.DAL
                                     bool Included = Convert.ToBoolean(sqlDataReader1["bitIncluded"]);
 
                                     decimal decReceipt = Convert.ToDecimal(sqlDataReader1["decRate"]);
+                                    TaxCodeReceipt = Convert.ToString(sqlDataReader1["strTaxCode"]);
                                 
                                 }
                             }
