@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.Data.Common;
+using System.Globalization;
 using System.Windows.Forms;
 using System.Windows;
 
@@ -47,19 +48,19 @@ namespace Palladium.DAL
                         // _strYear is an Int32, so @SQYear is sent as int, whatever the name
                         // suggests.
                         acSQLCom.Parameters.AddWithValue("@SQYear", _strYear);
-                        // Sent as text, not as a date. Convert.ToString formats the DateTime with
-                        // the current thread culture, and Replace strips any '#' characters from
-                        // that text. Whether the procedure reads the value correctly therefore
-                        // depends on the client's regional settings. Changing the culture or the
-                        // format changes what the server receives.
-                        acSQLCom.Parameters.AddWithValue("@SQStart", Convert.ToString(_dteJournalDate).Replace("#", ""));
+                        // Sent as text, not as a date. The DateTime is formatted in the invariant
+                        // ISO 8601 form, and Replace strips any '#' characters from that text.
+                        // The procedure therefore reads the value the same way whatever the
+                        // client's regional settings. Changing the format changes what the
+                        // server receives.
+                        acSQLCom.Parameters.AddWithValue("@SQStart", _dteJournalDate.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture).Replace("#", ""));
                         acSQLCom.Parameters.AddWithValue("@SQDescription", _strDescription);
                         // Sent as uniqueidentifier. Guid.Empty is passed through as an ordinary
                         // value, not as NULL.
                         acSQLCom.Parameters.AddWithValue("@SQuidYearID", _uidYearID);
                         // Formatted the same way as @SQStart, so both range ends reach the
-                        // procedure in the same culture-dependent text form.
-                        acSQLCom.Parameters.AddWithValue("@SQEnd", Convert.ToString(_dteJournalDate2).Replace("#", ""));
+                        // procedure in the same invariant text form.
+                        acSQLCom.Parameters.AddWithValue("@SQEnd", _dteJournalDate2.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture).Replace("#", ""));
                         // Sent as decimal, with precision and scale inferred from the value
                         // passed.
                         acSQLCom.Parameters.AddWithValue("@SQExchange", _decExchange);
@@ -663,7 +664,7 @@ namespace Palladium.DAL
                     {
                         acSQLCom.CommandType = System.Data.CommandType.StoredProcedure;
                         // Unlike the general ledger report, the dates here go as typed datetime
-                        // values, not as culture-formatted text.
+                        // values, not as formatted text.
                         acSQLCom.Parameters.AddWithValue("@SQStart", StartDate);
                         acSQLCom.Parameters.AddWithValue("@SQEnd", EndDate);
                         // Modules is sent as one nvarchar value; any list format inside it is for
