@@ -331,15 +331,13 @@ namespace Palladium.DAL {
             int retVal = 0;
 
             try {
-                using (SqlConnection connection2 = General.OpenConnection(_connectionString)) {
-                    using (SqlCommand cmd = new SqlCommand("prUpdateLocationNameToInvBinTables", connection2)) {
-                        cmd.CommandType = CommandType.StoredProcedure;
-                        // Both names are always sent, even when null or empty.
-                        cmd.Parameters.AddWithValue("@SQstrOldLocationName", oldStrLocationName);
-                        cmd.Parameters.AddWithValue("@SQstrNewLocationName", newStrLocationName);
+                using (SqlCommand cmd = new SqlCommand("prUpdateLocationNameToInvBinTables", connection, transaction)) {
+                    cmd.CommandType = CommandType.StoredProcedure;
+                    // Both names are always sent, even when null or empty.
+                    cmd.Parameters.AddWithValue("@SQstrOldLocationName", oldStrLocationName);
+                    cmd.Parameters.AddWithValue("@SQstrNewLocationName", newStrLocationName);
 
-                        retVal = cmd.ExecuteNonQuery();
-                    }
+                    retVal = cmd.ExecuteNonQuery();
                 }
             } catch (Exception ex) {
                 General.CloseConnection();
