@@ -133,9 +133,8 @@ public  partial class DAL
                            _costTypesRow.strCode = General.SafeGetString(_reader, _reader.GetOrdinal("strCode"));
                            _costTypesRow.strDescription = General.SafeGetString(_reader, _reader.GetOrdinal("strDescription"));
                            _costTypesRow.strUOM = General.SafeGetString(_reader, _reader.GetOrdinal("strUOM"));
-                           // A NULL inactive flag throws here, because GetBoolean has no NULL
-                           // guard.
-                           _costTypesRow.bitInactive = _reader.GetBoolean(_reader.GetOrdinal("bitInactive"));
+                           // A NULL inactive flag is left unset (null).
+                           _costTypesRow.bitInactive = _reader.IsDBNull(_reader.GetOrdinal("bitInactive")) ? (bool?)null : _reader.GetBoolean(_reader.GetOrdinal("bitInactive"));
 
                            _costTypess.Add(_costTypesRow);
                        }
@@ -178,7 +177,7 @@ public  partial class DAL
                            _costTypes.strCode = General.SafeGetString(_reader, _reader.GetOrdinal("strCode"));
                            _costTypes.strDescription = General.SafeGetString(_reader, _reader.GetOrdinal("strDescription"));
                            _costTypes.strUOM = General.SafeGetString(_reader, _reader.GetOrdinal("strUOM"));
-                           _costTypes.bitInactive = _reader.GetBoolean(_reader.GetOrdinal("bitInactive"));
+                           _costTypes.bitInactive = _reader.IsDBNull(_reader.GetOrdinal("bitInactive")) ? (bool?)null : _reader.GetBoolean(_reader.GetOrdinal("bitInactive"));
                        }
 
                        // The reader is left open on return and is closed only when the connection
