@@ -347,19 +347,18 @@ namespace Palladium.DAL
                             objReturn[ctr].strCostCode = General.SafeGetString(sqlReader, sqlReader.GetOrdinal("strCostCode"));
                             objReturn[ctr].strVendNumber = General.SafeGetString(sqlReader, sqlReader.GetOrdinal("strVendNumber"));
                             objReturn[ctr].strInvPDocID = General.SafeGetString(sqlReader, sqlReader.GetOrdinal("strInvPDocID"));
-                            // decCost is read with GetDecimal and has no DBNull check, so a NULL
-                            // cost in any returned row throws and the whole search fails. The
-                            // other nullable columns in this loop are guarded.
-                            objReturn[ctr].decCost = sqlReader.GetDecimal(sqlReader.GetOrdinal("decCost"));
+                            // decCost is only assigned when the column is not NULL, so a NULL
+                            // cost keeps the value a new AssetRepair starts with.
+                            if (!sqlReader.IsDBNull(sqlReader.GetOrdinal("decCost"))) objReturn[ctr].decCost = sqlReader.GetDecimal(sqlReader.GetOrdinal("decCost"));
                             objReturn[ctr].strAddInfo = General.SafeGetString(sqlReader, sqlReader.GetOrdinal("strAddInfo"));
                             objReturn[ctr].strPartNumber = General.SafeGetString(sqlReader, sqlReader.GetOrdinal("strPartNumber"));
                             // intLineNo keeps a null from SafeGetInt32 as it is, while lngID above
                             // turns null into 0. Code that reads these results must allow
                             // intLineNo to be null.
                             objReturn[ctr].intLineNo = General.SafeGetInt32(sqlReader, sqlReader.GetOrdinal("intLineNo"));
-                            // Like decCost, intAssetCostType is read without a DBNull check, so a
-                            // NULL value throws instead of yielding 0 or null.
-                            objReturn[ctr].intAssetCostType = sqlReader.GetInt32(sqlReader.GetOrdinal("intAssetCostType"));
+                            // Like decCost, intAssetCostType is only assigned when the column is
+                            // not NULL.
+                            if (!sqlReader.IsDBNull(sqlReader.GetOrdinal("intAssetCostType"))) objReturn[ctr].intAssetCostType = sqlReader.GetInt32(sqlReader.GetOrdinal("intAssetCostType"));
 
                             ctr = ctr + 1;
                         }
