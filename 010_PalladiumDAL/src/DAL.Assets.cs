@@ -231,7 +231,7 @@ namespace Palladium.DAL
                     cmd.Parameters.AddWithValue("@strPartNumber", _partNumber);
                     // The parameter names here must match the @ names used in the query text
                     // exactly, or the query fails with an undeclared variable error.
-                    cmd.Parameters.AddWithValue("@intLineNo", _intLineNo);
+                    cmd.Parameters.AddWithValue("@intLineNo", (object)_intLineNo ?? DBNull.Value);
 
                     SqlDataReader rd = cmd.ExecuteReader();
                     List<Asset> rslt = new List<Asset>();
