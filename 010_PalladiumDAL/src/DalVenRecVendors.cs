@@ -90,6 +90,7 @@ namespace Palladium.DAL
             catch (Exception e)
             {
                 General.CloseConnection();
+                throw e;
             }
         }
 
@@ -239,13 +240,13 @@ namespace Palladium.DAL
                                     // Each detail line carries its parent's lngVenReconID. For
                                     // example, header 42 with three lines yields three items, each
                                     // with lngVenReconID 42.
-                                    venReconDT.lngVenReconID = Convert.ToInt64(ds.Tables[1].Rows[i]["lngVenReconID"] == null ? "0" : ds.Tables[1].Rows[i]["lngVenReconID"].ToString());
-                                    venReconDT.lngReconReason = ds.Tables[1].Rows[i]["lngReconReason"] == null ? 0 : Convert.ToInt64(ds.Tables[1].Rows[i]["lngReconReason"].ToString());
+                                    venReconDT.lngVenReconID = Convert.ToInt64(ds.Tables[1].Rows[i]["lngVenReconID"] == DBNull.Value ? "0" : ds.Tables[1].Rows[i]["lngVenReconID"].ToString());
+                                    venReconDT.lngReconReason = ds.Tables[1].Rows[i]["lngReconReason"] == DBNull.Value ? 0 : Convert.ToInt64(ds.Tables[1].Rows[i]["lngReconReason"].ToString());
                                     venReconDT.strSource = ds.Tables[1].Rows[i]["strSource"] == null ? "" : ds.Tables[1].Rows[i]["strSource"].ToString();
-                                    venReconDT.dteDate = ds.Tables[1].Rows[i]["dteDate"] == null ? DateTime.Now : Convert.ToDateTime(ds.Tables[1].Rows[i]["dteDate"].ToString());
+                                    venReconDT.dteDate = ds.Tables[1].Rows[i]["dteDate"] == DBNull.Value ? DateTime.Now : Convert.ToDateTime(ds.Tables[1].Rows[i]["dteDate"].ToString());
                                     venReconDT.strComment = ds.Tables[1].Rows[i]["strComment"] == null ? "" : ds.Tables[1].Rows[i]["strComment"].ToString();
-                                    venReconDT.decCredit = ds.Tables[1].Rows[i]["decCredit"] == null ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decCredit"].ToString());
-                                    venReconDT.decDebit = ds.Tables[1].Rows[i]["decDebit"] == null ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decDebit"].ToString());
+                                    venReconDT.decCredit = ds.Tables[1].Rows[i]["decCredit"] == DBNull.Value ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decCredit"].ToString());
+                                    venReconDT.decDebit = ds.Tables[1].Rows[i]["decDebit"] == DBNull.Value ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decDebit"].ToString());
                                     vendorReconDT.Add(venReconDT);
                                 }
                                 VenReconlist.VendorReconDT = vendorReconDT;
@@ -459,12 +460,12 @@ namespace Palladium.DAL
                                 {
                                     VendorReconREDT venReconDT = new VendorReconREDT();
                                     venReconDT.strREName = ds.Tables[1].Rows[i]["strREName"] == null ? "" : ds.Tables[1].Rows[i]["strREName"].ToString();
-                                    venReconDT.lngReconReason = ds.Tables[1].Rows[i]["lngReconReason"] == null ? 0 : Convert.ToInt64(ds.Tables[1].Rows[i]["lngReconReason"].ToString());
+                                    venReconDT.lngReconReason = ds.Tables[1].Rows[i]["lngReconReason"] == DBNull.Value ? 0 : Convert.ToInt64(ds.Tables[1].Rows[i]["lngReconReason"].ToString());
                                     venReconDT.strSource = ds.Tables[1].Rows[i]["strSource"] == null ? "" : ds.Tables[1].Rows[i]["strSource"].ToString();
-                                    venReconDT.dteDate = ds.Tables[1].Rows[i]["dteDate"] == null ? DateTime.Now : Convert.ToDateTime(ds.Tables[1].Rows[i]["dteDate"].ToString());
+                                    venReconDT.dteDate = ds.Tables[1].Rows[i]["dteDate"] == DBNull.Value ? DateTime.Now : Convert.ToDateTime(ds.Tables[1].Rows[i]["dteDate"].ToString());
                                     venReconDT.strComment = ds.Tables[1].Rows[i]["strComment"] == null ? "" : ds.Tables[1].Rows[i]["strComment"].ToString();
-                                    venReconDT.decCredit = ds.Tables[1].Rows[i]["decCredit"] == null ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decCredit"].ToString());
-                                    venReconDT.decDebit = ds.Tables[1].Rows[i]["decDebit"] == null ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decDebit"].ToString());
+                                    venReconDT.decCredit = ds.Tables[1].Rows[i]["decCredit"] == DBNull.Value ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decCredit"].ToString());
+                                    venReconDT.decDebit = ds.Tables[1].Rows[i]["decDebit"] == DBNull.Value ? 0 : Convert.ToDecimal(ds.Tables[1].Rows[i]["decDebit"].ToString());
                                     vendorReconDT.Add(venReconDT);
                                 }
                                 VenReconlist.VendorReconDT = vendorReconDT;
