@@ -3,6 +3,7 @@ using System.IO;
 using System.Diagnostics;
 using System.Reflection;
 using System.ComponentModel;
+using System.Threading.Tasks;
 
 namespace GrantPermissions
 {
@@ -55,8 +56,9 @@ namespace GrantPermissions
                 Process process = Process.Start(startInfo);
                 // Both streams are read to the end before waiting, so the captured text is
                 // complete when the log is written.
+                Task<string> errorTask = process.StandardError.ReadToEndAsync();
                 string output = process.StandardOutput.ReadToEnd();
-                string error = process.StandardError.ReadToEnd();
+                string error = errorTask.Result;
                 process.WaitForExit();
 
                 // Delete the temp file
