@@ -532,7 +532,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 // API only.
                 var _getCustomerTransactionsOpenBal = new ArrayList { customerNumber, ConvertToUniversalDateFormat(fromDate), ConvertToUniversalDateFormat(toDate) };
                 if (SharedConstants.IsApiAvail)
-                    _displayTrendsEntity = await ServiceManager<DisplayTrendsEntity>.PostResponseAsyncEntity("BrowserAR/GetCustomerTransactionsOpenBal", _getCustomerTransactionsOpenBal);
+                    _displayTrendsEntity = await ServiceManager<DisplayTrendsEntity>.PostResponseAsyncEntity("BrowserAR/GetTrendsData", _getCustomerTransactionsOpenBal);
                 else
                     _displayTrendsEntity = _browserARService.GetTrendsData(customerNumber, fromDate, toDate);
 
