@@ -107,11 +107,10 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             {
                 IEnumerable<DisplayCollectionLettersEntity> _displayCollectionLettersEntity;
 
-                // The as-at date is added to the route using DateTime's default string conversion,
-                // not ConvertToUniversalDateFormat. This differs from the POST calls, which
-                // convert their dates first.
+                // The as-at date is added to the route after ConvertToUniversalDateFormat,
+                // in the same way as the POST calls, which convert their dates first.
                 if (SharedConstants.IsApiAvail)
-                    _displayCollectionLettersEntity = await ServiceManager<DisplayCollectionLettersEntity>.GetResponseAsync("CollectionLetters/GetCollectionLettersList/" + asAtDate);
+                    _displayCollectionLettersEntity = await ServiceManager<DisplayCollectionLettersEntity>.GetResponseAsync("CollectionLetters/GetCollectionLettersList/" + CommonFunctions.ConvertToUniversalDateFormat(asAtDate));
                 else
                     _displayCollectionLettersEntity = _collectionLettersService.GetCollectionLettersList(asAtDate).ToList()
 ;
