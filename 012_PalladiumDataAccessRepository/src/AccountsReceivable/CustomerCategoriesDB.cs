@@ -69,8 +69,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             catch (Exception Ex) { throw Ex; }
         }
         /// <summary>
-        /// The category name goes into the route unencoded, so the API path only matches names that
-        /// are valid as a single URL segment.
+        /// The category name is escaped into the route, so the API path receives it as a single URL
+        /// segment.
         /// </summary>
         public async Task<string> DeleteCategory(string categoryName)
         {
@@ -79,7 +79,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 string result;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<String>.GetResponseResultStringAsync("CustomerCategories/DeleteCategory/" + categoryName);
+                    result = await ServiceManager<String>.GetResponseResultStringAsync("CustomerCategories/DeleteCategory/" + Uri.EscapeDataString(categoryName));
                 }
                 else
                 {
@@ -101,7 +101,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 string result;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<String>.GetResponseResultStringAsync("CustomerCategories/DeleteCustomerCatSec/" + categoryName);
+                    result = await ServiceManager<String>.GetResponseResultStringAsync("CustomerCategories/DeleteCustomerCatSec/" + Uri.EscapeDataString(categoryName));
                 }
                 else
                 {
