@@ -275,9 +275,9 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<ValueBasedPricingDTEntity> customerOrderFormSend;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // This posts to the GetCustomerTaxCodeData route while the local branch calls
-                    // GetCustomerValueBasedData, so the two branches use different operations.
-                    customerOrderFormSend = await ServiceManager<ValueBasedPricingDTEntity>.PostResponseAsyncEntity("CustomerOrderFormSend/GetCustomerTaxCodeData", arrayList);
+                    // This posts to the GetCustomerValueBasedData route, the same operation the
+                    // local branch calls.
+                    customerOrderFormSend = await ServiceManager<ValueBasedPricingDTEntity>.PostResponseAsyncEntity("CustomerOrderFormSend/GetCustomerValueBasedData", arrayList);
                 }
                 else
                 {
