@@ -6,6 +6,7 @@ using System.Threading.Tasks;
 
 using Palladium.BusinessService.AccountsReceivable;
 using Palladium.Common;
+using Palladium.Common.Helpers;
 using Palladium.Common.Services;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
@@ -282,7 +283,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             {
                 return
                     SharedConstants.IsApiAvail
-                        ? await ServiceManager<CustomerEntity>.GetSingleResponseAsync("Receipts/GetCustData / " + custName)
+                        ? await ServiceManager<CustomerEntity>.GetSingleResponseAsync("Receipts/GetCustData/" + custName)
                         : _receiptsService.GetCustData(custName);
             }
             catch (Exception ex)
@@ -297,7 +298,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             {
                 return
                     SharedConstants.IsApiAvail
-                        ? await ServiceManager<CustomerPayEntity>.GetSingleResponseAsync("Receipts/GetCustPayDataByPayID / " + PayID)
+                        ? await ServiceManager<CustomerPayEntity>.GetSingleResponseAsync("Receipts/GetCustPayDataByPayID/" + PayID)
                         : _receiptsService.GetCustPayDataByPayID(PayID);
             }
             catch (Exception ex)
@@ -313,7 +314,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             {
                 return
                        SharedConstants.IsApiAvail
-                           ? await ServiceManager<ReceiptsCustomerEntity>.GetResponseAsync("Receipts/GetCustTransData / " + payID+"/"+transType)
+                           ? await ServiceManager<ReceiptsCustomerEntity>.GetResponseAsync("Receipts/GetCustTransData/" + payID+"/"+transType)
                            : _receiptsService.GetCustTransData(payID, transType);
             }
             catch (Exception ex)
@@ -507,8 +508,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
         }
 
         /// <summary>
-        /// The route is built by string concatenation. documentDate is formatted with
-        /// DateTime.ToString in the current culture, and the bool becomes "True" or "False".
+        /// The route is built by string concatenation. documentDate is formatted by
+        /// CommonFunctions.ConvertToUniversalDateFormat, and the bool becomes "True" or "False".
         /// </summary>
         public async Task<IEnumerable<ReceiptsCustomerEntity>> GetReceiptsData(string custName, DateTime documentDate, string DocumentSearch,bool isAllowReceiptOnSalesOrder)
         {
@@ -516,7 +517,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
             {
                 return
                       SharedConstants.IsApiAvail
-                          ? await ServiceManager<ReceiptsCustomerEntity>.GetResponseAsync("Receipts/GetReceiptsData / " + custName + " / "+ documentDate + " / "+ DocumentSearch+" / "+ isAllowReceiptOnSalesOrder.ToString())
+                          ? await ServiceManager<ReceiptsCustomerEntity>.GetResponseAsync("Receipts/GetReceiptsData/" + custName + "/"+ CommonFunctions.ConvertToUniversalDateFormat(documentDate) + "/"+ DocumentSearch+"/"+ isAllowReceiptOnSalesOrder.ToString())
                           : _receiptsService.GetReceiptsData(custName,documentDate,DocumentSearch, isAllowReceiptOnSalesOrder);
             }
             catch (Exception ex)
