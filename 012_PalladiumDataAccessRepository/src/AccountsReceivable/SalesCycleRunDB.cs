@@ -36,9 +36,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<SalesCycleRunEntity> salescycleRun;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // The API route carries no cycName, so only the local path filters by cycle.
-                    // The two paths can give different rows for the same argument.
-                    salescycleRun = await ServiceManager<SalesCycleRunEntity>.GetResponseAsync($"SalesCycleRun/GetDelMethods");
+                    // The API route carries cycName, so both paths filter by cycle.
+                    salescycleRun = await ServiceManager<SalesCycleRunEntity>.GetResponseAsync($"SalesCycleRun/GetDelMethods/" + cycName);
                 }
                 else
                 {
@@ -67,8 +66,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<InventoryPickerSalesCyclesEntity> salescycleRun;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // As with GetDelMethods, cycName reaches only the local service.
-                    salescycleRun = await ServiceManager<InventoryPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycleRun/GetInvoiceItems");
+                    // As with GetDelMethods, cycName is sent to the API route.
+                    salescycleRun = await ServiceManager<InventoryPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycleRun/GetInvoiceItems/" + cycName);
                 }
                 else
                 {
@@ -97,9 +96,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 string result;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // Neither the cycle name nor any time value is sent. Only the local call says
-                    // which cycle is updated.
-                    result = await ServiceManager<string>.GetResponseString($"SalesCycleRun/UpdateRunTime");
+                    // The cycle name is sent; no time value is sent.
+                    result = await ServiceManager<string>.GetResponseString($"SalesCycleRun/UpdateRunTime/" + cycName);
                 }
                 else
                 {
@@ -129,13 +127,12 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 string result;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // docID and doPrint are not sent to the API, and the route name UpdateDelivery
-                    // differs from the local method name.
-                    result = await ServiceManager<string>.GetResponseString($"SalesCycleRun/UpdateDelivery");
+                    // The route name UpdateDelivery differs from the local method name.
+                    result = await ServiceManager<string>.GetResponseString($"SalesCycleRun/UpdateDelivery/" + docID + "/" + doPrint);
                 }
                 else
                 {
-                    // Only this path passes the document id and the print flag through.
+                    // This path passes the document id and the print flag to the local service.
                     result = _salesCycleRunService.UpdateDeliveryMethod(docID, doPrint);
                 }
                 return result;
