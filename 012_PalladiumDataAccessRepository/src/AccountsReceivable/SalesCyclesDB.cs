@@ -67,8 +67,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<UserPickerSalesCyclesEntity> returndata;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // cycName is not part of the route, so it has effect only on the local path.
-                    returndata = await ServiceManager<UserPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycles/GetCustomersSalesCycles");
+                    // cycName is sent as the last route segment, as on the local path it filters the cycle.
+                    returndata = await ServiceManager<UserPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycles/GetCustomersSalesCycles/" + cycName);
                 }
                 else
                 {
@@ -97,8 +97,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<InventoryPickerSalesCyclesEntity> returndata;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // cycName is not part of the route, so it has effect only on the local path.
-                    returndata = await ServiceManager<InventoryPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycles/GetInventorySalesCycles");
+                    // cycName is sent as the last route segment, as on the local path it filters the cycle.
+                    returndata = await ServiceManager<InventoryPickerSalesCyclesEntity>.GetResponseAsync($"SalesCycles/GetInventorySalesCycles/" + cycName);
                 }
                 else
                 {
@@ -160,8 +160,8 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
                 IEnumerable<InvPriceEntity> returnData;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // partNumber is not sent to the API, so only the local path filters by part.
-                    returnData = await ServiceManager<InvPriceEntity>.GetResponseAsync($"SalesCycles/GetPriceListSalesCycles");
+                    // partNumber is sent as the last route segment, so both paths filter by part.
+                    returnData = await ServiceManager<InvPriceEntity>.GetResponseAsync($"SalesCycles/GetPriceListSalesCycles/" + partNumber);
                 }
                 else
                 {
