@@ -591,10 +591,9 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 
 				if (SharedConstants.IsApiAvail)
 				{
-					// docDate is turned into text with the current culture's default DateTime
-					// format. Its slashes, for example in "12/31/2023 00:00:00", become extra path
-					// segments, and the format changes with the machine's culture.
-					salesInventoryEntity = await ServiceManager<SalesInventoryEntity>.GetSingleResponseAsync("Sales/GetInvInformation/" + number + "/" + customerPrice + "/" + barCode + "/" + docDate);
+					// docDate is turned into text with ConvertToUniversalDateFormat, so the
+					// segment has no slashes and does not change with the machine's culture.
+					salesInventoryEntity = await ServiceManager<SalesInventoryEntity>.GetSingleResponseAsync("Sales/GetInvInformation/" + number + "/" + customerPrice + "/" + barCode + "/" + docDate.ConvertToUniversalDateFormat());
 				}
 				else
 				{
@@ -1346,9 +1345,9 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 
 				if (SharedConstants.IsApiAvail)
 				{
-					// The entity is concatenated into the URL, so the route receives the object's
-					// ToString text rather than its field values.
-					invoiceDocEntity = await ServiceManager<InvoiceDocEntity>.GetSingleResponseAsync("Sales/UpdateSalesPersonToLines/" + isSPLine.ToString() + "/" + invoiceDocData + "/" + isInvoice.ToString());
+					// The flags and the entity are posted in the body, so the route receives the
+					// entity's field values.
+					invoiceDocEntity = await ServiceManager<InvoiceDocEntity>.PostResponseAsyncSingle("Sales/UpdateSalesPersonToLines", new ArrayList { isSPLine, invoiceDocData, isInvoice });
 				}
 				else
 				{
@@ -3260,9 +3259,9 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 
 				if (SharedConstants.IsApiAvail)
 				{
-					// The list is concatenated into the URL, so its ToString text, not its items,
-					// becomes the segment.
-					result = await ServiceManager<string>.GetResponseString("Sales/OrderDocParcelDimensionInsert/" + docNumber + "/" + parcelDetailData);
+					// The document number and the list are posted in the body, so the items
+					// reach the server.
+					result = await ServiceManager<string>.PostResponseAsync("Sales/OrderDocParcelDimensionInsert", new ArrayList { docNumber, parcelDetailData });
 				}
 				else
 				{
@@ -3729,7 +3728,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 
 				if (SharedConstants.IsApiAvail)
 				{
-					result = await ServiceManager<string>.GetResponseString("Sales/UpdateCustTranDetailTable/" + updateCustTranDTEntity);
+					result = await ServiceManager<UpdateCustTranDTEntity>.PostResponseAsync("Sales/UpdateCustTranDetailTable", updateCustTranDTEntity);
 				}
 				else
 				{
@@ -4675,9 +4674,9 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 
 				if (SharedConstants.IsApiAvail)
 				{
-					// The list is concatenated into the URL, so the route receives the list's
-					// ToString text plus tempGuid.
-					result = await ServiceManager<string>.GetResponseString("Sales/SaveDocumentData/" + documents + "/" + tempGuid);
+					// The list and tempGuid are posted in the body, so the route receives the
+					// documents themselves.
+					result = await ServiceManager<string>.PostResponseAsync("Sales/SaveDocumentData", new ArrayList { documents, tempGuid });
 				}
 				else
 				{
