@@ -1,5 +1,6 @@
 using Palladium.BusinessService.Inventory;
 using Palladium.Common;
+using Palladium.Common.Helpers;
 using Palladium.Common.Services;
 using Palladium.Entities;
 using System;
@@ -106,7 +107,7 @@ namespace Palladium.DataAccess.Repository
             try
             {
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<InvStockAgeTabCustomEntity>.GetResponseAsync("BrowserInv/GetStockAgeInfoForBrowserInv/" + partNumber + "/" + userName + "/" + toDate);
+                    return await ServiceManager<InvStockAgeTabCustomEntity>.GetResponseAsync("BrowserInv/GetStockAgeInfoForBrowserInv/" + partNumber + "/" + userName + "/" + CommonFunctions.ConvertToUniversalDateFormat(toDate));
                 return _browserInvService.GetStockAgeInfoForBrowserInv(partNumber, userName, toDate);
             }
             catch (Exception)
