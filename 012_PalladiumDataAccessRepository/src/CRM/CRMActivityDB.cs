@@ -822,9 +822,9 @@ namespace Palladium.DataAccess.Repository.CRM
                 IEnumerable<CRMFunnelChartEntity> iCRMFunnelChartEntity;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // This API route is the user-field route given only a group name, while the
-                    // local branch calls GetSalesGroupFunnelChartListCRM.
-                    iCRMFunnelChartEntity = await ServiceManager<CRMFunnelChartEntity>.GetResponseAsync("CRMActvity/GetActivityUserFieldListByID/" + groupName); ;
+                    // This API route and the local branch both use GetSalesGroupFunnelChartListCRM
+                    // with the group name.
+                    iCRMFunnelChartEntity = await ServiceManager<CRMFunnelChartEntity>.GetResponseAsync("CRMActvity/GetSalesGroupFunnelChartListCRM/" + groupName); ;
                 }
                 else
                 {
