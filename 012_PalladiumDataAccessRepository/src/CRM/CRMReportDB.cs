@@ -205,8 +205,8 @@ namespace Palladium.DataAccess.Repository.CRM
             }
         }
         /// <summary>
-        /// The local path passes searchByDueCreated, but the ArrayList sent to the API holds only
-        /// the first ten values and leaves it out, so the two paths do not receive the same filter.
+        /// Both paths pass searchByDueCreated; it is the eleventh and last item of the ArrayList
+        /// sent to the API, so the two paths receive the same filter.
         /// </summary>
         public async Task<IEnumerable<CRMActivityTaskEntity>> GetTaskListData(string customerName, string vendorName, string partNumber, string projectNumber,
             string statusType, DateTime startDueDate, DateTime endDuedate, string activityGroupList, string activityList, string assignToList, int searchByDueCreated)
@@ -224,13 +224,13 @@ namespace Palladium.DataAccess.Repository.CRM
                     endDuedate,
                     activityGroupList,
                     activityList,
-                    assignToList
+                    assignToList,
+                    searchByDueCreated
                 };
-                // This posts to the same route string as GetOverdueListData,
-                // GetCRMProductivityTask and GetCRMStatusGroupTask; the server tells these calls
-                // apart only by the list it receives.
+                // This posts to its own CRMReport route, as GetOverdueListData,
+                // GetCRMProductivityTask and GetCRMStatusGroupTask do.
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadCustomers", pRequest);
+                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("CRMReport/GetTaskListData", pRequest);
                 else
                     return _cRMReportService.GetTaskListData(customerName, vendorName, partNumber, projectNumber, statusType, startDueDate, endDuedate, activityGroupList, activityList, assignToList, searchByDueCreated);
             }
@@ -261,7 +261,7 @@ namespace Palladium.DataAccess.Repository.CRM
                     assignToList
                 };
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadCustomers", pRequest);
+                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("CRMReport/GetOverdueListData", pRequest);
                 else
                     return _cRMReportService.GetOverdueListData(customerName, vendorName, partNumber, projectNumber, createDate, activityGroupList, activityList, assignToList);
             }
@@ -272,7 +272,7 @@ namespace Palladium.DataAccess.Repository.CRM
         }
         /// <summary>
         /// Here searchByDueCreated is the eleventh and last item of the request, after the due-date
-        /// range, unlike GetTaskListData.
+        /// range, as in GetTaskListData.
         /// </summary>
         public async Task<IEnumerable<CRMActivityTaskEntity>> GetCRMProductivityTask(string customerName, string vendorName, string partNumber, string projectNumber,
             string activityGroupList, string activityList, string assignToList, string activityStatus, DateTime startDue, DateTime endDue, int searchByDueCreated)
@@ -294,7 +294,7 @@ namespace Palladium.DataAccess.Repository.CRM
                     searchByDueCreated
                 };
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadCustomers", pRequest);
+                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("CRMReport/GetCRMProductivityTask", pRequest);
                 else
                     return _cRMReportService.GetCRMProductivityTask(customerName,vendorName,partNumber,projectNumber,activityGroupList,activityList,assignToList,
                                                                     activityStatus,startDue,endDue,searchByDueCreated);
@@ -305,8 +305,8 @@ namespace Palladium.DataAccess.Repository.CRM
             }
         }
         /// <summary>
-        /// The request starts at statusGroupNumber and holds eight values; statusGroupType reaches
-        /// only the local service call.
+        /// The request starts at statusGroupType and holds nine values, in the same order as the
+        /// local service call.
         /// </summary>
         public async Task<IEnumerable<CRMActivityTaskEntity>> GetCRMStatusGroupTask(string statusGroupType, string statusGroupNumber, string activityGroupList,
             string activityList,string assignToList,string activityStatus, DateTime startDue, DateTime endDue, int searchByDueCreated)
@@ -315,6 +315,7 @@ namespace Palladium.DataAccess.Repository.CRM
             {
                 ArrayList pRequest = new ArrayList
                 {
+                    statusGroupType,
                     statusGroupNumber,
                     activityGroupList,
                     activityList,
@@ -325,7 +326,7 @@ namespace Palladium.DataAccess.Repository.CRM
                     searchByDueCreated
                 };
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadCustomers", pRequest);
+                    return await ServiceManager<CRMActivityTaskEntity>.PostResponseAsyncEntity<ArrayList>("CRMReport/GetCRMStatusGroupTask", pRequest);
                 else
                     return _cRMReportService.GetCRMStatusGroupTask(statusGroupType, statusGroupNumber, activityGroupList, activityList, assignToList, activityStatus, startDue, endDue, searchByDueCreated);
             }
