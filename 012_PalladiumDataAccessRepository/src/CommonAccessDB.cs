@@ -159,7 +159,7 @@ namespace Palladium.DataAccess.Repository
                 string result="";
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<string>.GetSingleResponseAsync("Common/SetDBSingleUser");
+                    result = await ServiceManager<string>.GetSingleResponseAsync("Common/SetDBSingleUser/" + databaseName);
                 }
                 else
                 {
@@ -180,7 +180,7 @@ namespace Palladium.DataAccess.Repository
                 string result ="";
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<string>.GetSingleResponseAsync("Common/SetDBMultiUser");
+                    result = await ServiceManager<string>.GetSingleResponseAsync("Common/SetDBMultiUser/" + databaseName);
                 }
                 else
                 {
@@ -1089,7 +1089,7 @@ namespace Palladium.DataAccess.Repository
                 IEnumerable<CustomerEntity> iResult = new List<CustomerEntity>();
                 if (SharedConstants.IsApiAvail)
                 {
-                    iResult =await ServiceManager<CustomerEntity>.GetResponseAsync("Common/GetDocumentList");
+                    iResult =await ServiceManager<CustomerEntity>.GetResponseAsync("Common/GetDocumentList/" + searchText);
                 }else
                 {
                     iResult = _commonService.GetDocumentList(searchText);
@@ -1132,7 +1132,7 @@ namespace Palladium.DataAccess.Repository
                 bool recCount = false;
                 if (SharedConstants.IsApiAvail)
                 {
-                    recCount =await ServiceManager<string>.GetResponseResultBoolAsync("Common/GetOrderReceiptCount");
+                    recCount =await ServiceManager<string>.GetResponseResultBoolAsync("Common/GetOrderReceiptCount/" + docId);
                 }
                 else
                 {
@@ -2497,7 +2497,7 @@ namespace Palladium.DataAccess.Repository
                 var result=0L;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<string>.GetResponseResultLongAsync("Common/SaveInvBinLocation/" + invLocationBin);
+                    result = (long)await ServiceManager<string>.PostResponseAsyncDecimal("Common/SaveInvBinLocation", new ArrayList { invLocationBin });
                 }
                 else
                 {
@@ -2681,7 +2681,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result=await ServiceManager<string>.GetResponseResultIntAsync("Common/SaveInvBinExtItems/"+invBinExt);
+                    result=await ServiceManager<string>.PostResponseAsyncInt("Common/SaveInvBinExtItems", new ArrayList { invBinExt });
                 } else
                 {
                     result= _commonService.SaveInvBinExtItems(invBinExt);
@@ -2722,7 +2722,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseResultIntAsync("Common/DeleteInvBinExtItem/"+invBinExt);
+                    result =await ServiceManager<string>.PostResponseAsyncInt("Common/DeleteInvBinExtItem", new ArrayList { invBinExt });
                 }
                 else
                 {
@@ -2795,7 +2795,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseResultIntAsync("Common/SaveInvIssReqDocDTBin/"+invDocDTBin);
+                    result =await ServiceManager<string>.PostResponseAsyncInt("Common/SaveInvIssReqDocDTBin", new ArrayList { invDocDTBin });
                 }
                 else
                 {
@@ -2816,7 +2816,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseResultIntAsync("Common/SaveInvoiceDocBin/"+invDocDTBin);
+                    result =await ServiceManager<string>.PostResponseAsyncInt("Common/SaveInvoiceDocBin", new ArrayList { invDocDTBin });
                 }else
                 {
                     result = _commonService.SaveInvoiceDocBin(invDocDTBin);
@@ -2836,7 +2836,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseResultIntAsync("Common/SaveSalesREDTBin/"+invDocDTBin);
+                    result =await ServiceManager<string>.PostResponseAsyncInt("Common/SaveSalesREDTBin", new ArrayList { invDocDTBin });
                 } else
                 {
                     result = _commonService.SaveSalesREDTBin(invDocDTBin);
@@ -2937,7 +2937,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseResultIntAsync("Common/SavePickTicketsDTBin/"+invDocDT);
+                    result =await ServiceManager<string>.PostResponseAsyncInt("Common/SavePickTicketsDTBin", new ArrayList { invDocDT });
                 }
                 else
                 {
@@ -2998,7 +2998,7 @@ namespace Palladium.DataAccess.Repository
                 var result = 0;
                 if (SharedConstants.IsApiAvail)
                 {
-                    result = await ServiceManager<string>.GetResponseResultIntAsync("Common/SaveInvRepackDocDTBin/"+invDocDTBin);
+                    result = await ServiceManager<string>.PostResponseAsyncInt("Common/SaveInvRepackDocDTBin", new ArrayList { invDocDTBin });
                 }
                 else
                 {
@@ -3149,7 +3149,7 @@ namespace Palladium.DataAccess.Repository
                 var result = "";
                 if (SharedConstants.IsApiAvail)
                 {
-                    result =await ServiceManager<string>.GetResponseString("Common/SaveOrderDocDABin/"+invDocDTBin);
+                    result =await ServiceManager<string>.PostResponseAsync("Common/SaveOrderDocDABin", new ArrayList { invDocDTBin });
                 }
                 else
                 {
@@ -3562,8 +3562,8 @@ namespace Palladium.DataAccess.Repository
         }
 
         /// <summary>
-        /// The remote route receives no document argument, and the response is read as one
-        /// collection value. Only the local branch gets strDocument.
+        /// The document argument is appended to the remote route, and the response is read as one
+        /// collection value.
         /// </summary>
         public async Task<IEnumerable<DocumentViewEntity>> GetPaymentDocuments(string strDocument)
         {
@@ -3572,7 +3572,7 @@ namespace Palladium.DataAccess.Repository
                 IEnumerable<DocumentViewEntity> documents = new List<DocumentViewEntity>();
                 if (SharedConstants.IsApiAvail)
                 {
-                    documents =await ServiceManager<IEnumerable<DocumentViewEntity>>.GetSingleResponseAsync("Common/GetPaymentDocuments");
+                    documents =await ServiceManager<IEnumerable<DocumentViewEntity>>.GetSingleResponseAsync("Common/GetPaymentDocuments/" + strDocument);
                 }else
                 {
                     documents = _commonService.GetPaymentDocuments(strDocument);
