@@ -35,14 +35,14 @@ namespace Palladium.DataAccess.Repository.ControlPanel
             }
         }
         /// <summary>
-        /// The API path requests the GetAllAbbreviations route as a single response and never sends
-        /// the Abbreviation argument; only the local path filters by it.
+        /// The API path requests the given Abbreviation by route; the local path looks it up
+        /// through the AbbreviationService.
         /// </summary>
         public async Task<AbbreviationEntity> GetAbbreviation(string Abbreviation)
         {
             if (SharedConstants.IsApiAvail)
             {
-                return await ServiceManager<AbbreviationEntity>.GetSingleResponseAsync("Abbreviation/GetAllAbbreviations");
+                return await ServiceManager<AbbreviationEntity>.GetSingleResponseAsync("Abbreviation/GetAbbreviation/" + Abbreviation);
             }
             else
             {
