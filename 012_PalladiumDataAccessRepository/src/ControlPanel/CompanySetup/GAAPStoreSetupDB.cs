@@ -41,7 +41,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 // can take different paths if the flag changes between them.
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    gaapStoreSetupService = await ServiceManager<GAAPStoreEntity>.GetSingleResponseAsync("GAAPStoreSetup/GetGAAPStoreDetails");
+                    gaapStoreSetupService = await ServiceManager<GAAPStoreEntity>.GetSingleResponseAsync("GAAPStoreSetup/GetGAAPStoreDetails/" + storeId);
                 }
                 else
                 {
@@ -68,7 +68,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 IEnumerable<GAAPDepartmentEntity> gaapGAAPDepartments;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    gaapGAAPDepartments = await ServiceManager<GAAPDepartmentEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPDepartments");
+                    gaapGAAPDepartments = await ServiceManager<GAAPDepartmentEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPDepartments/" + storeId);
                 }
                 else
                 {
@@ -93,7 +93,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 IEnumerable<GAAPCustomerEntity> gaapGAAPCustomers;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    gaapGAAPCustomers = await ServiceManager<GAAPCustomerEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPCustomers");
+                    gaapGAAPCustomers = await ServiceManager<GAAPCustomerEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPCustomers/" + storeId);
                 }
                 else
                 {
@@ -119,7 +119,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 IEnumerable<GAAPTenderTypeEntity> gaapTenderTypes;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    gaapTenderTypes = await ServiceManager<GAAPTenderTypeEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPCustomers");
+                    gaapTenderTypes = await ServiceManager<GAAPTenderTypeEntity>.GetResponseAsync("GAAPStoreSetup/GetGAAPTenderTypes/" + storeId);
                 }
                 else
                 {
@@ -144,7 +144,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 IEnumerable<GAAPSupplierEntity> gaapGAAPSuppliers;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    gaapGAAPSuppliers = await ServiceManager<GAAPSupplierEntity>.GetResponseAsync("GAAPIntegration/GetGAAPSupplier");
+                    gaapGAAPSuppliers = await ServiceManager<GAAPSupplierEntity>.GetResponseAsync("GAAPIntegration/GetGAAPSupplier/" + storeId);
                 }
                 else
                 {
@@ -242,7 +242,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 string response;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/AddUpdateStore", gAAPDepartmentEntities);
+                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/StoreDepartmentTransaction/" + storeId, gAAPDepartmentEntities);
                 }
                 else
                 {
@@ -267,7 +267,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 string response;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/AddUpdateStore", gAAPCustomerEntities);
+                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/StoreCustomerTransaction/" + storeId, gAAPCustomerEntities);
                 }
                 else
                 {
@@ -292,7 +292,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 string response;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/AddUpdateStore", gAAPTenderTypeEntities);
+                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/StoreTenderTypeTransaction/" + storeId, gAAPTenderTypeEntities);
                 }
                 else
                 {
@@ -317,7 +317,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel.CompanySetup
                 string response;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/AddUpdateStore", gAAPSupplierEntities);
+                    response = await ServiceManager<string>.PostResponseAsyncSingle("GAAPStoreSetup/StoreSupplierTransaction/" + storeId, gAAPSupplierEntities);
                 }
                 else
                 {
