@@ -248,9 +248,9 @@ namespace Palladium.DataAccess.Repository.ControlPanel
                 string result;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // The location name is appended to the route unescaped, so a name with "/",
-                    // "?" or "#" changes the URL that is requested.
-                    result = await ServiceManager<CompanyLocEntity>.DeleteResponseAsync("CompanySetup/DeleteCompanyLoc/" + LocName);
+                    // The location name is escaped before it is appended to the route, so a name
+                    // with "/", "?" or "#" does not change the URL that is requested.
+                    result = await ServiceManager<CompanyLocEntity>.DeleteResponseAsync("CompanySetup/DeleteCompanyLoc/" + Uri.EscapeDataString(LocName));
                 }
                 else
                 {
