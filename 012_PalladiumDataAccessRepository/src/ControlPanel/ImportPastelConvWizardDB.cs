@@ -1966,7 +1966,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
                 ArrayList paramlist = new ArrayList();
                 paramlist.Add(Cust1);
                 paramlist.Add(Cust2);
-                return SharedConstants.IsApiAvail ? await ServiceManager<string>.PostResponseAsync("ImportPastelConvWizard/UpdateCustomersOnOpenSO", paramlist) : _importPastelConvWizardService.UpdateVendorsOnOpenPO(Cust1, Cust2);
+                return SharedConstants.IsApiAvail ? await ServiceManager<string>.PostResponseAsync("ImportPastelConvWizard/UpdateVendorsOnOpenPO", paramlist) : _importPastelConvWizardService.UpdateVendorsOnOpenPO(Cust1, Cust2);
             }
             catch (Exception ex)
             {
