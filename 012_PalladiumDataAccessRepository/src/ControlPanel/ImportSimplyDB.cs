@@ -186,7 +186,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
 				sendData.Add(homeCurrency);
 
 				if (SharedConstants.IsApiAvail)
-					return await ServiceManager<CustomerEntity>.PostResponseAsyncInt("ImportSimply/ImportSimplyCustomer", fileLocation);
+					return await ServiceManager<ArrayList>.PostResponseAsyncInt("ImportSimply/ImportSimplyCustomer", sendData);
 
 				else
 					return _importSimplyService.ImportSimplyCustomer(fileLocation, customerTerm, homeCurrency);
@@ -212,7 +212,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
 				sendData.Add(isGL);
 
 				if (SharedConstants.IsApiAvail)
-					return await ServiceManager<CustomerEntity>.PostResponseAsyncInt("ImportSimply/ImportSimplyVendor", fileLocation);
+					return await ServiceManager<ArrayList>.PostResponseAsyncInt("ImportSimply/ImportSimplyVendor", sendData);
 
 				else
 					return _importSimplyService.ImportSimplyVendor(fileLocation, customerTerm, homeCurrency, isGL);
@@ -239,7 +239,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
 				sendData.Add(isLinkSets);
 
 				if (SharedConstants.IsApiAvail)
-					return await ServiceManager<CustomerEntity>.PostResponseAsyncInt("ImportSimply/ImportSimplyInventory", fileLocation);
+					return await ServiceManager<ArrayList>.PostResponseAsyncInt("ImportSimply/ImportSimplyInventory", sendData);
 
 				else
 					return _importSimplyService.ImportSimplyInventory(fileLocation, category, acctSetInv, acctSetService, isLinkSets);
