@@ -206,7 +206,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
             {
                 // The result is read as a long. The docType is passed to the local service.
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<string>.GetResponseResultLongAsync("POSDashboard/GetSIAndLbCount")
+                    ? await ServiceManager<string>.GetResponseResultLongAsync("POSDashboard/GetSIAndLbCount/" + docType)
                     : _tenderTypesService.GetSIAndLbCount(docType);
             }
             catch (Exception ex)
@@ -254,10 +254,10 @@ namespace Palladium.DataAccess.Repository.ControlPanel
         {
             try
             {
-                // The API route contains no account number and expects a single entity back, not a
+                // The API route contains the account number and expects a single entity back, not a
                 // list.
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<CurrencyEntity>.GetSingleResponseAsync("SplitPayments/GetAccountCurrency")
+                    ? await ServiceManager<CurrencyEntity>.GetSingleResponseAsync("SplitPayments/GetAccountCurrency/" + accountNumber)
                     : _tenderTypesService.GetAccountCurrency(accountNumber);
             }
             catch (Exception ex)
