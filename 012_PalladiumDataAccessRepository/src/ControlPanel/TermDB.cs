@@ -92,10 +92,10 @@ namespace Palladium.DataAccess.Repository.ControlPanel
         /// </summary>
         public async Task<string> DeleteTerm(string term)
         {
-            // The term goes into the route unencoded. The local result is turned into a string so
+            // The term goes into the route URL-escaped. The local result is turned into a string so
             // it matches the API return type.
             return SharedConstants.IsApiAvail
-                ? await ServiceManager<TermEntity>.DeleteResponseAsync("Term/DeleteTerm/" + term)
+                ? await ServiceManager<TermEntity>.DeleteResponseAsync("Term/DeleteTerm/" + Uri.EscapeDataString(term))
                 : _termService.DeleteTerm(term).ToString();
         }
 
