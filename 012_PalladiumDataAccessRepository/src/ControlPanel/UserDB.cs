@@ -504,7 +504,7 @@ namespace Palladium.DataAccess.Repository.ControlPanel
             {
                 string data;
                 if (SharedConstants.IsApiAvail)
-                    data = await ServiceManager<string>.GetSingleResponseAsync("User/UpdateUserEditData/" +userEntity);
+                    data = await ServiceManager<UserEntity>.PostResponseAsync("User/UpdateUserEditData", userEntity);
 
                 else
                     data = _userService.UpdateUserEditData(userEntity);
