@@ -184,9 +184,9 @@ namespace Palladium.DataAccess.Repository
                 IEnumerable<CustomerEntity> customerLisData;
                 if (SharedConstants.IsApiAvail)
                 {
-                    // Posts to the same API route as GetCustomerData but with a CustomerEntity
-                    // body, while the local branch calls GetCustomers.
-                    customerLisData = await ServiceManager<CustomerEntity>.PostResponseAsyncEntity<CustomerEntity>("Customer/GetCustomerGridData", customerEntity);
+                    // Posts the CustomerEntity body to the GetCustomers API route, matching the
+                    // local branch that calls GetCustomers.
+                    customerLisData = await ServiceManager<CustomerEntity>.PostResponseAsyncEntity<CustomerEntity>("Customer/GetCustomers", customerEntity);
                 }
                 else
                 {
@@ -684,7 +684,7 @@ namespace Palladium.DataAccess.Repository
 
         /// <summary>
         /// Over the API the string is wrapped in a one-item ArrayList and posted to the route named
-        /// ExcludeCustomerFromCommission.
+        /// SaveOfflineCustomerData.
         /// </summary>
         public async Task<string> SaveOfflineCustomerData(string customerDetailEntity)
         {
@@ -696,7 +696,7 @@ namespace Palladium.DataAccess.Repository
                 string response;
                 if (SharedConstants.IsApiAvail)
                 {
-                    response = await ServiceManager<string>.PostResponseAsync<ArrayList>("Customer/ExcludeCustomerFromCommission", arrCustomer);
+                    response = await ServiceManager<string>.PostResponseAsync<ArrayList>("Customer/SaveOfflineCustomerData", arrCustomer);
 
                 }
                 else
