@@ -208,7 +208,7 @@ namespace Palladium.DataAccess.Repository
                 {
                     // PostResponseAsyncSingle is used because a single warehouse entity is
                     // expected.
-                    warehouseDetailCustomEntity = await ServiceManager<WarehouseDetailCustomEntity>.PostResponseAsyncSingle<ArrayList>("Sales/ProcessInvoice", parameters);
+                    warehouseDetailCustomEntity = await ServiceManager<WarehouseDetailCustomEntity>.PostResponseAsyncSingle<ArrayList>("InvItems/GetWarehouseData", parameters);
                 }
                 else
                 {
@@ -231,7 +231,7 @@ namespace Palladium.DataAccess.Repository
                 IEnumerable<OptFieldValueEntity> optFieldValueEntity;
                 if (SharedConstants.IsApiAvail)
                 {
-                    optFieldValueEntity = await ServiceManager<OptFieldValueEntity>.PostResponseAsyncEntity<ArrayList>("Common/LoadInvForecastingData", parameters);
+                    optFieldValueEntity = await ServiceManager<OptFieldValueEntity>.PostResponseAsyncEntity<ArrayList>("InvItems/GetWebtoreAttributesOptFields", parameters);
                 }
                 else
                 {
