@@ -36,7 +36,7 @@ namespace Palladium.DataAccess.Repository
                 {
                     // The part number goes as the POST body rather than in the route. It does not
                     // need path escaping here, unlike the GET-by-route repositories.
-                    result = await ServiceManager<InvUpsellItemsEntity>.PostResponseAsyncEntity<string>("InvVendorPicker/GetInvVendorData", PartNumber);
+                    result = await ServiceManager<InvUpsellItemsEntity>.PostResponseAsyncEntity<string>("InvUpsellItems/GetInvUpsellData", PartNumber);
                 }
                 else
                 {
