@@ -229,7 +229,7 @@ namespace Palladium.DataAccess.Repository.Inventory
             try
             {
                 if (SharedConstants.IsApiAvail)
-                    return await ServiceManager<InvExtEntity>.GetSingleResponseAsync("InvTransfer/GetInventoryTransferDocByDocNumber/" + partNumber + "/" + fromLocation);
+                    return await ServiceManager<InvExtEntity>.GetSingleResponseAsync("InvTransfer/GetInventoryExtData/" + partNumber + "/" + fromLocation);
                 else
                     return _invTransferService.GetInventoryExtData(partNumber, fromLocation);
 
