@@ -7,6 +7,7 @@ using Palladium.Entities;
 using Palladium.BusinessService.PointOfSale;
 using Palladium.Common.Services;
 using Palladium.Common;
+using Palladium.Common.Helpers;
 namespace Palladium.DataAccess.Repository.PointOfSale
 {
     /// <summary>
@@ -49,7 +50,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
                 IEnumerable<InvBOMEntity> items;
                 if (SharedConstants.IsApiAvail)
                 {
-                    items = await ServiceManager<InvBOMEntity>.GetResponseAsync("POSBOM/GetInvTypeForBOM/" + docDate + "/" + partNumber + "/" + location + "/" + docId + "/" + docType + "/" + lineNo);
+                    items = await ServiceManager<InvBOMEntity>.GetResponseAsync("POSBOM/GetInvTypeForBOM/" + CommonFunctions.ConvertToUniversalDateFormat(docDate) + "/" + partNumber + "/" + location + "/" + docId + "/" + docType + "/" + lineNo);
                 }
                 else
                 {
