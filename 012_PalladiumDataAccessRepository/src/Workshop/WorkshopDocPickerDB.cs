@@ -38,7 +38,7 @@ namespace Palladium.DataAccess.Repository.Workshop
                     // The flag and search text become path segments, for example true with "pump"
                     // gives "GetServiceableItems/True/pump"; with the default empty search text
                     // the path ends in a trailing slash.
-                    return await ServiceManager<ServiceableItemsEntity>.GetResponseAsync("WorkshopDocPicker/GetServiceableItems/" + isAllItems + '/' + searchText);
+                    return await ServiceManager<ServiceableItemsEntity>.GetResponseAsync("WorkshopDocPicker/GetServiceableItems/" + isAllItems + '/' + System.Uri.EscapeDataString(searchText ?? string.Empty));
                 }
                 else
                 {
