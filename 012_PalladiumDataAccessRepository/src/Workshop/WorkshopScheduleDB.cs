@@ -34,9 +34,9 @@ namespace Palladium.DataAccess.Repository.Workshop
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    // The technician and job status are joined with no separator, so technician
-                    // "T1" with status 3 gives "GetSelectedTechnicianData/T13".
-                    return await ServiceManager<ProcessDocEntity>.GetResponseAsync("WorkshopSchedule/GetSelectedTechnicianData/" + selectedTechnician + jobStatus);
+                    // The technician and job status are separate route segments, so technician
+                    // "T1" with status 3 gives "GetSelectedTechnicianData/T1/3".
+                    return await ServiceManager<ProcessDocEntity>.GetResponseAsync("WorkshopSchedule/GetSelectedTechnicianData/" + selectedTechnician + "/" + jobStatus);
                 }
                 else
                 {
