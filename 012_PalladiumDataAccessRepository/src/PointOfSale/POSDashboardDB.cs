@@ -1,6 +1,7 @@
 using Palladium.BusinessService.PointOfSale;
 using Palladium.Common;
 using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
 using Palladium.Common.Services;
 using Palladium.Entities;
 using Palladium.Entities.AutoComplete;
@@ -72,8 +73,8 @@ namespace Palladium.DataAccess.Repository.PointOfSale
 
         /// <summary>
         /// Every argument is joined into the URL path in the order the route expects. The date is
-        /// turned into text with DateTime's default ToString, which follows the current culture.
-        /// Its separators and any time part become part of the path.
+        /// written with ConvertToUniversalDateFormat, so no separator of the current culture becomes
+        /// part of the path.
         /// </summary>
         public async Task<InvEntity> GetPOSInventoryData(string part, string barCode, string priceList, string docNumber, DateTime date, int calcInvLevel, int calcLPP, string location)
         {
@@ -83,7 +84,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
                 {
                     // A value that contains '/' adds extra path segments and shifts every later
                     // argument. An empty value leaves an empty segment, "//".
-                    return await ServiceManager<InvEntity>.GetSingleResponseAsync("POSDashboard/GetPOSInventoryData/" + part + "/" + barCode + "/" + priceList + "/" + docNumber + "/" + date + "/" + calcInvLevel + "/" + calcLPP + "/" + location);
+                    return await ServiceManager<InvEntity>.GetSingleResponseAsync("POSDashboard/GetPOSInventoryData/" + part + "/" + barCode + "/" + priceList + "/" + docNumber + "/" + date.ConvertToUniversalDateFormat() + "/" + calcInvLevel + "/" + calcLPP + "/" + location);
                 }
                 else
                 {
@@ -391,20 +392,16 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         }
 
         /// <summary>
-        /// The local terminal configuration is loaded first and is replaced by the API copy only
-        /// when the API is available. The local service therefore has to answer even in online
-        /// mode.
+        /// The terminal configuration comes from the API when it is available, else from the
+        /// local service, which is not asked in online mode.
         /// </summary>
         public TerminalServerConfiguration GetTerminalServerConfiguration()
         {
             try
             {
-                var result = _posDashboardService.GetTerminalServerConfiguration();
-                if (SharedConstants.IsApiAvail)
-                {
-                    result = ServiceManager<TerminalServerConfiguration>.GetSingleResponse("TerminalSetup/GetTerminalServerConfiguration");
-                }
-                return result;
+                return SharedConstants.IsApiAvail
+                    ? ServiceManager<TerminalServerConfiguration>.GetSingleResponse("TerminalSetup/GetTerminalServerConfiguration")
+                    : _posDashboardService.GetTerminalServerConfiguration();
             }
             catch (Exception ex)
             {
@@ -649,7 +646,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return ServiceManager<byte[]>.GetSingleResponse("POSDashboard/GetItemImageByPartName");
+                    return ServiceManager<byte[]>.GetSingleResponse("POSDashboard/GetItemImageByPartName/" + partName + "");
                 }
                 else
                 {
@@ -814,7 +811,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return ServiceManager<NextDocNumbersPosSalesEntity>.GetSingleResponse("POSDashboard/GetItemImageByPartName");
+                    return ServiceManager<NextDocNumbersPosSalesEntity>.GetSingleResponse("POSDashboard/GetNextDocNumbersPosSales");
                 }
                 else
                 {
@@ -1099,7 +1096,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<GetDrawerDeptReciptByDrawerNameEntity>.GetSingleResponseAsync("ImportPastelConvWizard/GetCustomerCount/" + DrawerName + "");
+                    return await ServiceManager<GetDrawerDeptReciptByDrawerNameEntity>.GetSingleResponseAsync("POSDashboard/GetDrawerDeptReciptByDrawerName/" + DrawerName + "");
                 }
                 else
                 {
@@ -1269,8 +1266,8 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             }
         }
         /// <summary>
-        /// As in GetPOSInventoryData, the date is written into the path with the current culture's
-        /// default format. The order of the segments must match the server route.
+        /// As in GetPOSInventoryData, the date is written into the path with
+        /// ConvertToUniversalDateFormat. The order of the segments must match the server route.
         /// </summary>
         public async Task<IEnumerable<OrderDocDTEntity>> GetOrderDocDTData(string docNumber, int gpCalcInvLevel, int gpCalcLPP,
             string defaultLocation, string priceList, DateTime date)
@@ -1278,7 +1275,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             if (SharedConstants.IsApiAvail)
             {
                 return await ServiceManager<OrderDocDTEntity>.GetResponseAsync("Sales/GetOrderDocumentDT/" + docNumber + "/" + gpCalcInvLevel + "/" + gpCalcLPP + "/" + defaultLocation + "/"
-                    + priceList + "/" + date + "");
+                    + priceList + "/" + date.ConvertToUniversalDateFormat() + "");
             }
             else
             {
@@ -1364,7 +1361,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<CompanyEntity>.GetSingleResponseAsync("POSDashboard/GetCustomerSettings");
+                    return await ServiceManager<CompanyEntity>.GetSingleResponseAsync("POSDashboard/GetCompanyData");
                 }
                 else
                 {
@@ -1520,7 +1517,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/UpdatePOSDrsStatusAndTerminal/" + userName + "/" + uidSessionID);
+                    return await ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/UpdatePOSDrawerUserName/" + userName + "/" + uidSessionID);
                 }
                 else
                 {
@@ -1650,7 +1647,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             }
         }
         /// <summary>
-        /// nextRCNumber is passed only to the local service.
+        /// nextRCNumber is the last path segment.
         /// </summary>
         public async Task<string> UpdateNextRCNumberForTerminal(long nextRCNumber)
         {
@@ -1658,7 +1655,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/UpdateNextDocNumberForTerminal");
+                    return await ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/UpdateNextRCNumberForTerminal/" + nextRCNumber + "");
                 }
                 else
                 {
@@ -2291,7 +2288,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<OfflineChangeUserEntity>.GetSingleResponseAsync("POSDashboard/GetInvSerialTypeDataPOS");
+                    return await ServiceManager<OfflineChangeUserEntity>.GetSingleResponseAsync("POSDashboard/GetOfflineChangeData");
                 }
                 else
                 {
@@ -2379,7 +2376,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             }
         }
         /// <summary>
-        /// docNumber is passed only to the local service.
+        /// docNumber is the last path segment.
         /// </summary>
         public async Task<RePrintLastInvoiceEntity> GetPOSRePrintLastInvoiceDetails(string docNumber)
         {
@@ -2387,7 +2384,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<RePrintLastInvoiceEntity>.GetSingleResponseAsync("POSDashboard/GetDocumentsEmailDetails");
+                    return await ServiceManager<RePrintLastInvoiceEntity>.GetSingleResponseAsync("POSDashboard/GetPOSRePrintLastInvoiceDetails/" + docNumber + "");
                 }
                 else
                 {
@@ -2506,7 +2503,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + docNumer + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadOrderDocDtData/" + docNumer + "");
                 }
                 else
                 {
@@ -2528,7 +2525,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + docNumer + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadCustTransData/" + docNumer + "");
                 }
                 else
                 {
@@ -2549,7 +2546,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + custPayIds + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadCustPayData/" + custPayIds + "");
                 }
                 else
                 {
@@ -2571,7 +2568,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + journalIds + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadJournalData/" + journalIds + "");
                 }
                 else
                 {
@@ -2593,7 +2590,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + journalIds + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadJournalEntData/" + journalIds + "");
                 }
                 else
                 {
@@ -2615,7 +2612,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/GetOpenLaybyForSync/" + custTransId + "");
+                    return await ServiceManager<DataTable>.GetDatatTableResponseAsync("POSDashboard/DownloadCustTransDTData/" + custTransId + "");
                 }
                 else
                 {
@@ -2707,7 +2704,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<string>.PostResponseAsyncInt<DataTable>("POSDashboard/InsertCustTransData", dataTable);
+                    return await ServiceManager<string>.PostResponseAsyncInt<DataTable>("POSDashboard/InsertJornalData", dataTable);
                 }
                 else
                 {
@@ -2730,7 +2727,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 if (SharedConstants.IsApiAvail)
                 {
-                    return await ServiceManager<string>.PostResponseAsync("POSDashboard/InsertCustTransData", dataTable);
+                    return await ServiceManager<string>.PostResponseAsync("POSDashboard/InsertJornalEntData", dataTable);
                 }
                 else
                 {
