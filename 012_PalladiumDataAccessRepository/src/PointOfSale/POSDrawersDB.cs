@@ -1,6 +1,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Linq;
 using System.Threading.Tasks;
 using Palladium.BusinessService.PointOfSale;
@@ -122,9 +123,8 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // Only the local branch uses userName. The API route carries no user, so the two
-                // paths can return different sets.
-                return SharedConstants.IsApiAvail ? await ServiceManager<GetPOSDrsLocationsEntity>.GetResponseAsync("POSDrawer/GetPOSDrsLocations") : _pOSDrawersService.GetPOSDrsLocations(userName);
+                // Both branches use userName. The API route carries the user as its last segment.
+                return SharedConstants.IsApiAvail ? await ServiceManager<GetPOSDrsLocationsEntity>.GetResponseAsync("POSDrawer/GetPOSDrsLocations/" + userName) : _pOSDrawersService.GetPOSDrsLocations(userName);
             }
             catch (Exception ex)
             {
@@ -162,9 +162,9 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // The drawer name goes only to the local service. The API route has no name in it,
-                // so the API branch cannot filter by drawer.
-                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrTenderTypesEntity>.GetResponseAsync("POSDrawer/GetPOSDrTenderTypesByDrawerName") : _pOSDrawersService.GetPOSDrTenderTypesByDrawerName(drawerName);
+                // The drawer name goes to the local service and into the API route, so both
+                // branches filter by drawer.
+                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrTenderTypesEntity>.GetResponseAsync("POSDrawer/GetPOSDrTenderTypesByDrawerName/" + drawerName) : _pOSDrawersService.GetPOSDrTenderTypesByDrawerName(drawerName);
             }
             catch (Exception ex)
             {
@@ -176,7 +176,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrawerEntity>.GetSingleResponseAsync("POSDrawer/GetPOSDrByDrName") : _pOSDrawersService.GetPOSDrByDrName(drawerName);
+                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrawerEntity>.GetSingleResponseAsync("POSDrawer/GetPOSDrByDrName/" + drawerName) : _pOSDrawersService.GetPOSDrByDrName(drawerName);
             }
             catch (Exception ex)
             {
@@ -203,7 +203,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                return SharedConstants.IsApiAvail ? await ServiceManager<CustomerCenterEntity>.GetSingleResponseAsync("POSDrawer/GetProfitCentersByCenterId") : _pOSDrawersService.GetProfitCentersByCenterId(centerID);
+                return SharedConstants.IsApiAvail ? await ServiceManager<CustomerCenterEntity>.GetSingleResponseAsync("POSDrawer/GetProfitCentersByCenterId/" + centerID) : _pOSDrawersService.GetProfitCentersByCenterId(centerID);
             }
             catch (Exception ex)
             {
@@ -302,9 +302,8 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // The API branch uses the GetPOSAssignUsers route and does not send the drawer
-                // name, but it expects tender types back. The local branch filters by drawerName.
-                return SharedConstants.IsApiAvail ? await ServiceManager<TenderTypesEntity>.GetResponseAsync("POSDrawers/GetPOSAssignUsers") : _pOSDrawersService.GetPOSDrsAssignAllocation(drawerName).ToList();
+                // Both branches return tender types filtered by drawerName.
+                return SharedConstants.IsApiAvail ? await ServiceManager<TenderTypesEntity>.GetResponseAsync("POSDrawers/GetPOSDrsAssignAllocation/" + drawerName) : _pOSDrawersService.GetPOSDrsAssignAllocation(drawerName).ToList();
             }
             catch (Exception ex)
             {
@@ -337,7 +336,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrawersEntity>.GetSingleResponseAsync("POSDrawers/GetPOSDrawersForStats") : _pOSDrawersService.GetPOSDrawersForStats(drawerName);
+                return SharedConstants.IsApiAvail ? await ServiceManager<POSDrawersEntity>.GetSingleResponseAsync("POSDrawers/GetPOSDrawersForStats/" + drawerName) : _pOSDrawersService.GetPOSDrawersForStats(drawerName);
             }
             catch (Exception ex)
             {
@@ -408,9 +407,9 @@ namespace Palladium.DataAccess.Repository.PointOfSale
                 // The local query always runs first, even when the API answers, so a database
                 // failure throws here whatever the flag says.
                 var offlineDrawersDtData = _pOSDrawersService.GetOfflineDrawersData();
-                // The API branch calls the GetOfflineInvoiceData route and maps the result to
+                // The API branch calls the GetOfflineDrawersData route and maps the result to
                 // OfflineDrawersDTEntity.
-                return !SharedConstants.IsApiAvail ? offlineDrawersDtData : ServiceManager<OfflineDrawersDTEntity>.GetResponse("POSDashboard/GetOfflineInvoiceData");
+                return !SharedConstants.IsApiAvail ? offlineDrawersDtData : ServiceManager<OfflineDrawersDTEntity>.GetResponse("POSDashboard/GetOfflineDrawersData");
             }
             catch (Exception ex)
             {
@@ -434,11 +433,10 @@ namespace Palladium.DataAccess.Repository.PointOfSale
 
         public async Task<string> UpdateOfflineDrawersDTSyncError(int id, string syncError, int syncErrorCode, string syncDrawerName, int syncErrorType, bool requiredAdminAction, string displayErrorMessage)
         {
-            // The API receives only id and syncError, and it goes to the
-            // UpdateOfflineReceiptsDTSyncError route. Error code, drawer name, error type, admin
-            // flag and display message are used only on the local path.
-            var offlineReceiptDtParams = new ArrayList { id, syncError };
-            return SharedConstants.IsApiAvail ? await ServiceManager<string>.PostResponseAsyncSingle("POSDashboard/UpdateOfflineReceiptsDTSyncError", offlineReceiptDtParams) : _pOSDrawersService.UpdateOfflineDrawersDTSyncError(id, syncError, syncErrorCode, syncDrawerName, syncErrorType, requiredAdminAction, displayErrorMessage);
+            // The API receives all error details, and it goes to the
+            // UpdateOfflineDrawersDTSyncError route, the same as the local path.
+            var offlineReceiptDtParams = new ArrayList { id, syncError, syncErrorCode, syncDrawerName, syncErrorType, requiredAdminAction, displayErrorMessage };
+            return SharedConstants.IsApiAvail ? await ServiceManager<string>.PostResponseAsyncSingle("POSDashboard/UpdateOfflineDrawersDTSyncError", offlineReceiptDtParams) : _pOSDrawersService.UpdateOfflineDrawersDTSyncError(id, syncError, syncErrorCode, syncDrawerName, syncErrorType, requiredAdminAction, displayErrorMessage);
         }
 
         public async Task<string> UpdatePOSDrsStatusAndTerminal(POSDrsStatusHelperEnity pOSDrsStatusHelperEnity)
@@ -458,10 +456,10 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // The API value is read as a long and then converted to decimal, so any fraction
-                // is lost on that path. For example, a cash drop of 12.50 would come back as a
-                // whole number. The local path returns a full decimal.
-                return SharedConstants.IsApiAvail ? Convert.ToDecimal(await ServiceManager<string>.GetResponseResultLongAsync("POSDashboard/GetCashDropForTenderType/" + cashTenderName + "/" + drawerName)) : _pOSDrawersService.GetCashDropForTenderType(cashTenderName, drawerName);
+                // The API value is read as a string and then converted to decimal, so any fraction
+                // is kept on that path. For example, a cash drop of 12.50 comes back as 12.50.
+                // The local path returns a full decimal.
+                return SharedConstants.IsApiAvail ? Convert.ToDecimal(await ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/GetCashDropForTenderType/" + cashTenderName + "/" + drawerName), CultureInfo.InvariantCulture) : _pOSDrawersService.GetCashDropForTenderType(cashTenderName, drawerName);
             }
             catch (Exception ex)
             {
