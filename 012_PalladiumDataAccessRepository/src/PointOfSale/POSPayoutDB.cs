@@ -52,9 +52,8 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // vendorCode reaches only the local service. The API route is fixed, so it cannot
-                // select a vendor.
-                return SharedConstants.IsApiAvail ? await ServiceManager<VendorCurrencyEntity>.GetSingleResponseAsync("POSPayout/GetVendorCurrencyCode") : _POSPayoutService.GetVendorCurrencyCode(vendorCode);
+                // vendorCode goes into the API route, or to the local service.
+                return SharedConstants.IsApiAvail ? await ServiceManager<VendorCurrencyEntity>.GetSingleResponseAsync("POSPayout/GetVendorCurrencyCode/" + vendorCode) : _POSPayoutService.GetVendorCurrencyCode(vendorCode);
             }
             catch (Exception ex)
             {
@@ -92,9 +91,9 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // Neither sessionId nor paymentTypeName goes to the API. Only the local branch
-                // narrows the balance by session and tender.
-                return SharedConstants.IsApiAvail ? await ServiceManager<string>.GetResponseResultDecimalAsync("POSPayout/GetPOSDrsAvailBalByuidSessionID") : _POSPayoutService.GetPOSDrsAvailBalByuidSessionID(sessionId, paymentTypeName);
+                // Both sessionId and paymentTypeName go into the API route, and both branches
+                // narrow the balance by session and tender.
+                return SharedConstants.IsApiAvail ? await ServiceManager<string>.GetResponseResultDecimalAsync("POSPayout/GetPOSDrsAvailBalByuidSessionID/" + sessionId + "/" + paymentTypeName) : _POSPayoutService.GetPOSDrsAvailBalByuidSessionID(sessionId, paymentTypeName);
             }
             catch (Exception ex)
             {
