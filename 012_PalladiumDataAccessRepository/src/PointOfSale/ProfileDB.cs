@@ -166,7 +166,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             try
             {
                 return SharedConstants.IsApiAvail
-                    ? ServiceManager<byte[]>.GetSingleResponse("Profile/GetItemImageByPartName/" + profileId)
+                    ? ServiceManager<byte[]>.GetSingleResponse("Profile/GetProfileImageByProfileId/" + profileId)
                     : _profileService.GetProfileImageByProfileId(profileId);
             }
             catch (Exception ex)
