@@ -90,13 +90,10 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         {
             try
             {
-                // The local configuration is read before the flag is checked. The local service is
-                // therefore queried in API mode too, and a local failure throws before the API is
-                // tried.
-                TerminalServerConfiguration result = _terminalSetupService.GetTerminalServerConfiguration();
+                // The local configuration is read only when the API is not available.
                 return SharedConstants.IsApiAvail
                     ? await ServiceManager<TerminalServerConfiguration>.GetSingleResponseAsync("TerminalSetup/GetTerminalServerConfiguration")
-                    : result;
+                    : _terminalSetupService.GetTerminalServerConfiguration();
 
             }
             catch (Exception ex)
@@ -300,7 +297,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 var para = new ArrayList { terminalSetupEntity, status, errorMessage, synDateTime };
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<string>.PostResponseAsyncSingle<ArrayList>("TerminalSetup/SyncDefaultDataMainServerToLocalServer", para)
+                    ? await ServiceManager<string>.PostResponseAsyncSingle<ArrayList>("TerminalSetup/UpdatePOSSyncStatus", para)
                     : _terminalSetupService.UpdatePOSSyncStatus(terminalSetupEntity, status, errorMessage, synDateTime, tableName);
             }
             catch (Exception ex)
@@ -317,7 +314,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             {
                 var para = new ArrayList { status, errorMessage, synDateTime, tableName };
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<string>.PostResponseAsyncSingle<ArrayList>("TerminalSetup/SyncDefaultDataMainServerToLocalServer", para)
+                    ? await ServiceManager<string>.PostResponseAsyncSingle<ArrayList>("TerminalSetup/UpdatePOSSyncStatus", para)
                     : _terminalSetupService.UpdatePOSSyncStatus(status, errorMessage, synDateTime, tableName);
             }
             catch (Exception ex)
@@ -345,7 +342,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             try
             {
                 return SharedConstants.IsApiAvail
-                    ? ServiceManager<NextDocNumbersPosSalesEntity>.GetSingleResponse("POSDashboard/GetItemImageByPartName")
+                    ? ServiceManager<NextDocNumbersPosSalesEntity>.GetSingleResponse("TerminalSetup/GetNextDocNumbersPosSales")
                     : _terminalSetupService.GetNextDocNumbersPosSales();
             }
             catch (Exception ex)
@@ -366,7 +363,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
                 para.Add(terminalSetupEntity);
                 para.Add(nextDocNumbersPosSalesEntity);
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<string>.PostResponseAsync<ArrayList>("InventoryPicker/GetInventorySubCategoryGroupList",para)
+                    ? await ServiceManager<string>.PostResponseAsync<ArrayList>("TerminalSetup/UpdateLastIDs",para)
                     : _terminalSetupService.UpdateLastIDs(terminalSetupEntity,nextDocNumbersPosSalesEntity);
             }
             catch (Exception ex)
@@ -383,7 +380,7 @@ namespace Palladium.DataAccess.Repository.PointOfSale
             try
             {
                 return SharedConstants.IsApiAvail
-                    ? Convert.ToDateTime(ServiceManager<string>.GetResponseResultStringAsync("POSDashboard/GetItemImageByPartName"))
+                    ? Convert.ToDateTime(ServiceManager<string>.GetResponseResultStringAsync("TerminalSetup/GetPOSSyncDate/" + tableName).GetAwaiter().GetResult())
                     : _terminalSetupService.GetPOSSyncDate(tableName);
             }
             catch (Exception ex)
