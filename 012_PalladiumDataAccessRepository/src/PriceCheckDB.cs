@@ -137,7 +137,7 @@ namespace Palladium.DataAccess.Repository
                 var arrayList = new ArrayList { partNumber, userName };
 
                 return SharedConstants.IsApiAvail
-                   ? await ServiceManager<InvExtEntity>.PostResponseAsyncEntity("PriceCheck/GetInvCatSecCount", arrayList)
+                   ? await ServiceManager<InvExtEntity>.PostResponseAsyncEntity("PriceCheck/GetInventoryStockData", arrayList)
                     : _priceCheckService.GetInventoryStockData(partNumber, userName);
             }
             catch (Exception)
@@ -159,7 +159,7 @@ namespace Palladium.DataAccess.Repository
                 var arrayList = new ArrayList { partNumber };
 
                 return SharedConstants.IsApiAvail
-                   ? await ServiceManager<InvEntity>.PostResponseAsync("PriceCheck/GetInvCatSecCount", arrayList)
+                   ? await ServiceManager<InvEntity>.PostResponseAsync("PriceCheck/GetInventoryDescription", arrayList)
                     : _priceCheckService.GetInventoryDescription(partNumber);
             }
             catch (Exception)
