@@ -150,7 +150,7 @@ namespace Palladium.DataAccess.Repository
                 {
                     // The project number is the only route segment; the response is read as one
                     // string collection.
-                    stage = await ServiceManager<IEnumerable<string>>.GetSingleResponseAsync("ProjectAllocation/GetAllProjectAllocations/" + projectNumber);
+                    stage = await ServiceManager<IEnumerable<string>>.GetSingleResponseAsync("ProjectAllocation/GetProjectAllocationStage/" + projectNumber);
                 }
                 else
                 {
