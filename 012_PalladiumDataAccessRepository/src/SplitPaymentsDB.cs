@@ -121,7 +121,7 @@ namespace Palladium.DataAccess.Repository
         }
 
         /// <summary>
-        /// The API path calls the GetInvoiceDocSplitPmt route but reads the reply as
+        /// The API path calls the GetAdvancePaymentTenderTypesForLayBy route and reads the reply as
         /// TenderTypesEntity items. The local path calls GetAdvancePaymentTenderTypesForLayBy.
         /// </summary>
         public async Task<IEnumerable<TenderTypesEntity>> GetAdvancePaymentTenderTypesForLayBy(string documentNo)
@@ -131,7 +131,7 @@ namespace Palladium.DataAccess.Repository
                 IEnumerable<TenderTypesEntity> _tenderTypes;
                 if (SharedConstants.IsApiAvail)
                 {
-                    _tenderTypes = await ServiceManager<TenderTypesEntity>.GetResponseAsync("SplitPayments/GetInvoiceDocSplitPmt/" + documentNo);
+                    _tenderTypes = await ServiceManager<TenderTypesEntity>.GetResponseAsync("SplitPayments/GetAdvancePaymentTenderTypesForLayBy/" + documentNo);
                 }
                 else
                 {
