@@ -151,8 +151,8 @@ namespace Palladium.DataAccess.Repository.Warehouse
                 }
                 else
                 {
-                    // This local call passes the literal true as its second argument.
-                    return _stockPickService.GetPickTicketsDetailSerialData(pickTicketsDocId, true);
+                    // This local call passes the same flag as its second argument.
+                    return _stockPickService.GetPickTicketsDetailSerialData(pickTicketsDocId, isPickTickets);
                 }
             }
             catch (Exception ex)
