@@ -95,7 +95,7 @@ namespace Palladium.DataAccess.Repository.Workshop
             {
                 LastIDEntity docNumber;
                 if (SharedConstants.IsApiAvail)
-                    docNumber = await ServiceManager<LastIDEntity>.GetSingleResponseAsync("CommonWorkshop/GetCustomerAccountInfo");
+                    docNumber = await ServiceManager<LastIDEntity>.GetSingleResponseAsync("CommonWorkshop/GetNextServiceableItemNumber");
                 else
                     docNumber = _commonWorkshopService.GetNextServiceableItemNumber();
                 return docNumber;
@@ -155,7 +155,7 @@ namespace Palladium.DataAccess.Repository.Workshop
             {
                 ProcessDocEntity docNumber;
                 if (SharedConstants.IsApiAvail)
-                    docNumber = await ServiceManager<ProcessDocEntity>.GetSingleResponseAsync("CreateQuotation/GetQuotationFromCode/" + invoiceDocID);
+                    docNumber = await ServiceManager<ProcessDocEntity>.GetSingleResponseAsync("CreateQuotation/GetWSInvoiceDataFromCode/" + invoiceDocID);
                 else
                     docNumber = _createQuotationService.GetWSInvoiceDataFromCode(invoiceDocID);
                 return docNumber;
@@ -196,7 +196,7 @@ namespace Palladium.DataAccess.Repository.Workshop
             {
                 IEnumerable<InvEntity> invDataList;
                 if (SharedConstants.IsApiAvail)
-                    invDataList = await ServiceManager<InvEntity>.GetResponseAsync("WorkshopDocPicker/GetServiceableItems");
+                    invDataList = await ServiceManager<InvEntity>.GetResponseAsync("Sales/GeInvData/" + partNumberList);
                 else
                     invDataList = _salesService.GeInvData(partNumberList);
                 return invDataList;
@@ -264,7 +264,7 @@ namespace Palladium.DataAccess.Repository.Workshop
             {
                 IEnumerable<InvEntity> invData;
                 if (SharedConstants.IsApiAvail)
-                    invData = await ServiceManager<InvEntity>.GetResponseAsync("CreateQuotation/GetInventoryEntriesData");
+                    invData = await ServiceManager<InvEntity>.GetResponseAsync("CreateQuotation/GetInventoryEntriesDataForPartNumbers/" + PartNumbersCSV);
                 else
                     invData = _createQuotationService.GetInventoryEntriesDataForPartNumbers(PartNumbersCSV);
                 return invData;
@@ -634,7 +634,7 @@ namespace Palladium.DataAccess.Repository.Workshop
             IEnumerable<WorkshopWIPCompDTEntity> data;
 
             if (SharedConstants.IsApiAvail)
-                data = await ServiceManager<WorkshopWIPCompDTEntity>.GetResponseAsync("CreateQuotation/GetQtyForInvoiceData/" + docNumber);
+                data = await ServiceManager<WorkshopWIPCompDTEntity>.GetResponseAsync("CreateQuotation/GetProcessDocDTDataFromInvReq/" + docNumber);
             else
                 data = _createQuotationService.GetProcessDocDTDataFromInvReq(docNumber);
             return data;
