@@ -112,10 +112,8 @@ namespace Palladium.DataAccess.Repository.Workshop
                 IEnumerable<OwnerEntity> ownerList;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    // This uses the LoadCustomers route while the local branch calls LoadOwners,
-                    // so the API response is deserialized as OwnerEntity from the customers
-                    // endpoint.
-                    ownerList = await ServiceManager<OwnerEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadCustomers", arrayList);
+                    // This uses the LoadOwners route, matching the local branch's LoadOwners call.
+                    ownerList = await ServiceManager<OwnerEntity>.PostResponseAsyncEntity<ArrayList>("JobProfitabilityReport/LoadOwners", arrayList);
                 }
                 else
                 {
