@@ -50,8 +50,8 @@ namespace Palladium.DataAccess.Repository.Workshop
         }
 
         /// <summary>
-        /// Only the local branch receives jobTemplateDTEntity. The API post sends only the header
-        /// entity.
+        /// Both branches receive jobTemplateDTEntity. The API post sends the header entity
+        /// followed by the detail lines.
         /// </summary>
         public async Task<string> SaveJobTemplate(JobTemplateEntity selectedJobTemplateEntity, ObservableCollection<JobTemplateDTEntity> jobTemplateDTEntity)
         {
@@ -60,6 +60,7 @@ namespace Palladium.DataAccess.Repository.Workshop
                 // The API expects a list holding the template entity as its first element.
                 var model = new ArrayList();
                 model.Add(selectedJobTemplateEntity);
+                model.Add(jobTemplateDTEntity);
                 return SharedConstants.IsApiAvail ? await ServiceManager<string>.PostResponseAsync<ArrayList>("JobTemplate/SaveJobTemplate", model) : _jobTemplateService.SaveJobTemplate(selectedJobTemplateEntity, jobTemplateDTEntity);
             }
             catch (Exception ex)
@@ -87,9 +88,8 @@ namespace Palladium.DataAccess.Repository.Workshop
         {
             try
             {
-                // The API branch calls the GetJobTemplateFromID route with a part number, while
-                // the local branch calls GetInventoryDetails.
-                return SharedConstants.IsApiAvail ? await ServiceManager<InvEntity>.GetSingleResponseAsync("JobTemplate/GetJobTemplateFromID/" + partNumber) : _jobTemplateService.GetInventoryDetails(partNumber);
+                // Both branches request the inventory details for the part number.
+                return SharedConstants.IsApiAvail ? await ServiceManager<InvEntity>.GetSingleResponseAsync("JobTemplate/GetInventoryDetails/" + partNumber) : _jobTemplateService.GetInventoryDetails(partNumber);
             }
             catch (Exception ex)
             {
@@ -140,9 +140,8 @@ namespace Palladium.DataAccess.Repository.Workshop
         {
             try
             {
-                // The API branch calls the GetJobTemplateIdFromCode route with a numeric ID and
-                // reads the result as a bool. The local branch calls CheckJobTemplateExists.
-                return SharedConstants.IsApiAvail ? await ServiceManager<string>.GetResponseResultBoolAsync("JobTemplate/GetJobTemplateIdFromCode/" + jobTemplateID) : _jobTemplateService.CheckJobTemplateExists(jobTemplateID);
+                // Both branches check whether the template ID exists and return the result as a bool.
+                return SharedConstants.IsApiAvail ? await ServiceManager<string>.GetResponseResultBoolAsync("JobTemplate/CheckJobTemplateExists/" + jobTemplateID) : _jobTemplateService.CheckJobTemplateExists(jobTemplateID);
             }
             catch (Exception ex)
             {
