@@ -127,9 +127,9 @@ namespace Palladium.DataAccess.Repository.Workshop
                 Entities.Workshop.OwnerEntity ownerAccountDetails;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    // The API branch calls the GetCustomerAccountInfo route while the local branch
-                    // calls GetOwnerAccountInfo; the result is read as an OwnerEntity either way.
-                    ownerAccountDetails = await ServiceManager<Entities.Workshop.OwnerEntity>.GetSingleResponseAsync("Common/GetCustomerAccountInfo/" + ownerName);
+                    // Both branches call GetOwnerAccountInfo; the result is read as an OwnerEntity
+                    // either way.
+                    ownerAccountDetails = await ServiceManager<Entities.Workshop.OwnerEntity>.GetSingleResponseAsync("Common/GetOwnerAccountInfo/" + ownerName);
                 }
                 else
                 {
@@ -172,9 +172,8 @@ namespace Palladium.DataAccess.Repository.Workshop
                 LastIDEntity customerAccountDetails;
                 if (Common.SharedConstants.IsApiAvail)
                 {
-                    // The API route is named GetCustomerAccountInfo, with no argument, while the
-                    // local branch asks for the next serviceable item number.
-                    customerAccountDetails = await ServiceManager<LastIDEntity>.GetSingleResponseAsync("CommonWorkshop/GetCustomerAccountInfo");
+                    // Both branches ask for the next serviceable item number, with no argument.
+                    customerAccountDetails = await ServiceManager<LastIDEntity>.GetSingleResponseAsync("CommonWorkshop/GetNextServiceableItemNumber");
                 }
                 else
                 {
