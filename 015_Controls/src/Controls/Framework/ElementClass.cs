@@ -64,8 +64,8 @@ namespace Controls.Framework
         }
         public ElementCollection SelectionItems
         {
-            // Returns the tab area's children, the same collection as TabArea.Children.
-            get { return TabArea.Children; }
+            // Returns the selection area's children, the same collection as SelectionArea.Children.
+            get { return SelectionArea.Children; }
         }
         public void ClearTabs()
         {
