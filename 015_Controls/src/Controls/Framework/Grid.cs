@@ -157,7 +157,7 @@ namespace Controls.Framework
                     // before the first.
                     bounds.Height = lastRow.Bottom - bounds.Y + Spacing;
                 }
-                if (Columns.Count > 0)
+                if (Columns.Count > 0 && Rows.Count > 0)
                 {
                     // The width comes from the last row's bounds; ArrangeItems gives every row the
                     // right edge of the last column, so this equals the column extent.
@@ -293,10 +293,6 @@ namespace Controls.Framework
         /// </summary>
         private void UpdateSpannedCells()
         {
-            if (!hasSpans)
-            {
-                return;
-            }
             for (int rowIndex = 0; rowIndex < Rows.Count; rowIndex++)
             {
                 IEnumerator enumerator = Rows[rowIndex].Items.GetEnumerator();
@@ -308,6 +304,10 @@ namespace Controls.Framework
                         cell.SetVisible(true);
                     }
                 }
+            }
+            if (!hasSpans)
+            {
+                return;
             }
             int spanRow;
             for (spanRow = 0; spanRow < Rows.Count; spanRow++)
@@ -772,7 +772,11 @@ namespace Controls.Framework
         {
             int low = 0;
             int high = Rows.Count - 1;
-            // Assumes at least one row; with none, Rows[middle] is read at index 0.
+            // With no rows there is nothing to search, so index 0 is returned.
+            if (Rows.Count == 0)
+            {
+                return 0;
+            }
             do
             {
                 int middle = (low + high) / 2;
