@@ -184,8 +184,8 @@ namespace Controls.Framework
         {
             // Throws FormatException when data is not valid base64.
             byte[] bytes = Convert.FromBase64String(data);
-            using (MemoryStream ms = new MemoryStream(bytes))
-                return Image.FromStream(ms);
+            MemoryStream ms = new MemoryStream(bytes);
+            return Image.FromStream(ms);
         }
     }
 }
