@@ -9,7 +9,10 @@ Public Class Ent_ContractCancelledReport
             LineTaxAmount.Value = Me.Fields.Item("decLineTaxAmt").Value
             LineTotal.Value = Me.Fields.Item("decLineTot").Value
         Else
+            strUnitPrice.Value = Me.Fields.Item("decPriceF").Value
             LineDiscount.Value = Me.Fields.Item("decLineDiscAmtF").Value
+            LineTaxAmount.Value = Me.Fields.Item("decLineTaxAmtF").Value
+            LineTotal.Value = Me.Fields.Item("decLineTotF").Value
         End If
 
         ' A "CN" document ID prefix titles the page Credit Note. The Else restores the default so
