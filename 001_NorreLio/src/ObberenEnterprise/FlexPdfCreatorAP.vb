@@ -71,8 +71,8 @@ Public Class FlexPdfCreatorAP
             Dim zoomH As Single = pageSize.Height / total.Height
             If zoomW < 1 OrElse zoomH < 1 Then
                 ' Example: a 500 by 700 page area and a largest size of 1000 by 700 give 0.5 and
-                ' 1, so zoom is 0.75.
-                _zoom = (zoomW + zoomH) / 2
+                ' 1, so zoom is 0.5.
+                _zoom = Math.Min(zoomW, zoomH)
             End If
         End If
 
