@@ -54,6 +54,7 @@ Friend NotInheritable Class ImageHelper
         newStream = New MemoryStream()
 
         newImage.Save(newStream, encoderInfo, encoderParams)
+        newImage.Dispose()
 
         Return newStream.ToArray()
     End Function
@@ -66,7 +67,9 @@ Friend NotInheritable Class ImageHelper
         Dim result As Byte()
         ' An empty array is returned unchanged instead of being decoded.
         If imageData.Length > 0 Then
-            result = ConvertImage(New Bitmap(New MemoryStream(imageData)), width, height, 100, "")
+            Using source As New Bitmap(New MemoryStream(imageData))
+                result = ConvertImage(source, width, height, 100, "")
+            End Using
         Else
             result = imageData
         End If
@@ -82,6 +85,7 @@ Friend NotInheritable Class ImageHelper
 
         Dim bmp As New BitmapImage
         Dim ms As IO.MemoryStream = New IO.MemoryStream(ConvertImage(converted, width, height, 100, ""))
+        converted.Dispose()
 
         bmp.BeginInit()
         bmp.StreamSource = ms
