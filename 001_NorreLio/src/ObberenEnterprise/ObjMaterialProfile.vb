@@ -11,7 +11,7 @@ Public Class ObjMaterialProfile
             Return _intBudgetFreq
         End Get
         Set(value As List(Of BudgetFreq))
-            _intBudgetFreq = intBudgetFreqList
+            _intBudgetFreq = value
         End Set
     End Property
     Private _lngID As Long
