@@ -381,6 +381,7 @@ namespace Palladium.ViewModels.Workshop
 
                             // to add a record into the main list
                             this.ProcessDocDTEntities.Add(salesItem);
+                            rowCount++;
                             // to calculate the line margin value
                             ProcessDocDTEntities[procItem.LineNo].MarginPercentage = GetLineMarginPercentage(procItem.LineNo);
 
