@@ -19,10 +19,12 @@ public partial class CreateQuotationViewViewModel : BaseViewModel
 /// <summary>
 /// Builds the page report from the form file, points its first data source at the current
 /// connection, fills the named report parameters and hands the document to the report viewer.
-/// Throws NoDataFoundException when no company record exists, before any parameter is set.
+/// When no company record exists, or any step fails, the error is shown and no preview opens.
 /// </summary>
 private async void PreviewCommonData(string formLocation, bool isProcessJob)
 	{
+		try
+		{
 			var pageReport = new GrapeCity.ActiveReports.PageReport(new FileInfo(formLocation));
 				report = new GrapeCity.ActiveReports.Document.PageDocument(pageReport);
 				// Only the first data source is repointed; a form with more data sources keeps the
@@ -127,6 +129,11 @@ private async void PreviewCommonData(string formLocation, bool isProcessJob)
 					GC.WaitForPendingFinalizers();
 					GC.Collect();
 				}catch(Exception){}
+		}
+		catch (Exception ex)
+		{
+			ErrorDialog.ShowDialog(ex, false);
+		}
 	}
 
 /// <summary>
