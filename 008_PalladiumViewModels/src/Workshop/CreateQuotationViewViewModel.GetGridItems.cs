@@ -546,12 +546,13 @@ namespace Palladium.ViewModels.Workshop
                         // negative value.
                         decimal amountTemp = Math.Round(price * unitQty, 2);
 
-                        // A discount of 100% or more is clamped to 100, but discount stays zero in
-                        // that branch, so the full amount is kept.
+                        // A discount of 100% or more is clamped to 100, and the discount removes
+                        // the whole rounded amount.
                         if (ProcessDocDTEntities.ElementAt(row).DiscountPercentage >= 100)
                         {
                             ProcessDocDTEntities.ElementAt(row).DiscountPercentage = 100;
                             ProcessDocDTEntities.ElementAt(row).OrigDiscountPercent = 100;
+                            discount = amountTemp * -1;
                         }
                         else if (ProcessDocDTEntities.ElementAt(row).DiscountPercentage < 0)
                         {
@@ -692,6 +693,7 @@ namespace Palladium.ViewModels.Workshop
                         {
                             ProcessDocDTEntities.ElementAt(row).DiscountPercentage = 100;
                             ProcessDocDTEntities.ElementAt(row).OrigDiscountPercent = 100;
+                            discount = amountTemp * -1;
                         }
                         else if (ProcessDocDTEntities.ElementAt(row).DiscountPercentage < 0)
                         {
