@@ -88,8 +88,9 @@ namespace Palladium.ViewModels.Workshop
                 PaymentList = new ObservableCollection<TenderTypesEntity>(paymentlist);
 
                 // OnAccount becomes the name of the last tender type flagged as an account. Only
-                // that name is kept, and it replaces the "On Account" default set on the field.
-                OnAccount = PaymentList.Where(p => p.IsAccount == true).LastOrDefault().Name;
+                // that name is kept, and it replaces the "On Account" default set on the field;
+                // with no account tender the default stays.
+                OnAccount = PaymentList.Where(p => p.IsAccount == true).LastOrDefault()?.Name ?? OnAccount;
                 // This first selection is only a fallback. Both branches below overwrite
                 // SelectedPayment.
                 SelectedPayment = PaymentList.FirstOrDefault().Name;
@@ -130,7 +131,7 @@ namespace Palladium.ViewModels.Workshop
                 }
                 else
                 {
-                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault().Name;
+                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault()?.Name;
                     IsPaymentEnabled = false;
                     IsToolPaymentVisible = false;
                 }
