@@ -494,6 +494,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
                     // change the discount figures.
                     SalesEntities.ElementAt(rowCount).Price = SalesEntities.ElementAt(rowCount).Amount = Discount;
                     SalesEntities.ElementAt(rowCount).Tax = DiscountVAT;
+                    var discountRow = SalesEntities.ElementAt(rowCount);
 
                     
                     for (int i = 0; i < SalesEntities.Count; i++)
@@ -507,7 +508,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
                     }
 
                     _isDiscountLine = false;
-                    SalesEntities.ElementAt(rowCount).IsVisible = false;
+                    discountRow.IsVisible = false;
                     if (EventHideSalesGridRow != null)
                     {
                         EventHideSalesGridRow();

@@ -494,6 +494,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // holds exactly Discount and DiscountVAT.
                 this.SalesEntities.ElementAt(rowCount).Price = this.SalesEntities.ElementAt(rowCount).Amount = this.Discount;
                 this.SalesEntities.ElementAt(rowCount).Tax = this.DiscountVAT;
+                var discountRow = this.SalesEntities.ElementAt(rowCount);
                 for (int items = 0; items < SalesEntities.Count; items++)
                 {
                     var deleteSalesEntity = SalesEntities.ElementAt(items);
@@ -505,7 +506,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // Cleared before the row is hidden. This step is skipped when an exception goes to
                 // the dialog, which leaves the flag set.
                 _isDiscountLine = false;
-                this.SalesEntities[rowCount].IsVisible = false;
+                discountRow.IsVisible = false;
                
                 if (this.EventHideSalesGridRow != null)
                 {
