@@ -257,7 +257,7 @@ namespace Palladium.ViewModels
                     }
                     catch (Exception ex)
                     {
-                        //Do Nothing
+                        ErrorDialog.ShowDialog(ex, false);
                     }
                 }
 

@@ -471,8 +471,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             });
                         }
                     }
-                    catch (Exception)
+                    catch (Exception ex)
                     {
+                        ErrorDialog.ShowDialog(ex, false);
                     }                    
                 }
                 else

@@ -462,9 +462,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (!String.IsNullOrEmpty(delMethodEntityTemp.PartNumber))
                             deliveryCostsViewModel.DeliveryCostList.Add(new DeliveryCostsEntity() { IsInclude = true, PartNumber = delMethodEntityTemp.PartNumber, PartDescription = delMethodEntityTemp.Description, BillingMethod = delMethodEntityTemp.BillingMethods, DeliveryCost = deliveryCost > delMethodEntityTemp.MinCharge ? deliveryCost : delMethodEntityTemp.MinCharge, TaxCode = delMethodEntityTemp.TaxCode });
                     }
-                    catch (Exception)
+                    catch (Exception ex)
                     {
-
+                        ErrorDialog.ShowDialog(ex, false);
                     }
                 }
 
