@@ -2583,7 +2583,7 @@ namespace Palladium.ViewModels.Workshop
                     formLocation = xreportdtls.INDefaultWSSI;
                 }
 
-                PreviewCommonData(formLocation);
+                await PreviewCommonData(formLocation);
             }
             catch (Exception ex)
             {
@@ -2720,15 +2720,14 @@ namespace Palladium.ViewModels.Workshop
         /// <summary>
         /// Builds the report like PrintGoto and hands it to the viewer. isProcessJob is not used.
         /// </summary>
-        private async void PreviewCommonData(string formLocation, bool isProcessJob = false)
+        private async System.Threading.Tasks.Task PreviewCommonData(string formLocation, bool isProcessJob = false)
         {
             GrapeCity.ActiveReports.PageReport rpt = new GrapeCity.ActiveReports.PageReport(new FileInfo(formLocation));
             report = new PageDocument(rpt);
             report.PageReport.Report.DataSources[0].ConnectionProperties.ConnectString = mSysVariables.PL_CurrentConnectionString;
 
             var companyData = await _contractBillingDB.GetCompanyData();
-            // Thrown outside any try in an async void method, so it is not caught by PreviewData's
-            // handler.
+            // Caught by PreviewData's handler, which awaits this method.
             if (companyData == null) { throw new NoDataFoundException(ExceptionMessage.CompanyInfoMissing); }
             else
             {
