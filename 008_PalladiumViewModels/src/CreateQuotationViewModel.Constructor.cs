@@ -740,7 +740,7 @@ namespace Palladium.ViewModels
                 PaymentList = new ObservableCollection<TenderTypesEntity>(payments);
 
                 // the last account tender type is used as the 'on account' payment method
-                OnAccount = PaymentList.Where(p => p.IsAccount).LastOrDefault().Name;
+                OnAccount = PaymentList.Where(p => p.IsAccount).LastOrDefault()?.Name ?? OnAccount;
 
                 // assigning the first element to the payment method
                 SelectedPayment = PaymentList.FirstOrDefault().Name;
@@ -783,7 +783,7 @@ namespace Palladium.ViewModels
                 {
                     // With InvRec off, payment is fixed to the account tender, and both the
                     // payment field and the toolbar are locked out.
-                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault().Name; // default selection for payment dropdown
+                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault()?.Name; // default selection for payment dropdown
                     IsPaymentEnabled = false;
                     IsToolPaymentVisible = false;
                 }
