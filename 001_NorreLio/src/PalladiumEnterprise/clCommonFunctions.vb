@@ -847,6 +847,7 @@ Public Class clCommonFunctions
                         Dim fileBytes As Byte() = New Byte(ms.Length - 1) {}
                         ms.Position = 0
                         ms.Read(fileBytes, 0, ms.Length)
+                        Dim blnCached As Boolean = System.IO.File.Exists(path)
                         Dim fs As New System.IO.FileStream(path, System.IO.FileMode.Create)
                         fs.Write(fileBytes, 0, fileBytes.Length)
                         fs.Close()
@@ -855,7 +856,7 @@ Public Class clCommonFunctions
                         objDocumentFile.FullPathWithName = path
                         Dim savedFileBytes As Byte() = System.IO.File.ReadAllBytes(path)
                         objDocumentFile.varFile = savedFileBytes
-                        If System.IO.File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Palladium\" + objDocumentFile.FileName) = False Then
+                        If blnCached = False Then
                             lstDocuments.Add(objDocumentFile)
                         End If
                     End If
