@@ -192,10 +192,9 @@ namespace Palladium.Controls
                 }
 
                 // Select the Items
+                Parent.SelectedItems.Clear();
                 foreach (var item in _Items)
                 {
-                    // Items are added without checking for duplicates, so Shift-clicks repeated
-                    // over the same range add those icons again.
                     Parent.SelectedItems.Add(item);
                 }
                 // Reset me
