@@ -96,9 +96,8 @@ namespace Palladium.DataAccess.Repository.Workshop
 
                 if (SharedConstants.IsApiAvail)
                 {
-                    // Owners use the same LoadCustomers API route as customers, and the result is
-                    // read as OwnerEntity objects.
-                    return await ServiceManager<OwnerEntity>.PostResponseAsyncEntity("JobProfitabilityReport/LoadCustomers", arrList);
+                    // Owners use the LoadOwners API route, matching the local LoadOwners call.
+                    return await ServiceManager<OwnerEntity>.PostResponseAsyncEntity("JobProfitabilityReport/LoadOwners", arrList);
                 }
                 else
                 {
