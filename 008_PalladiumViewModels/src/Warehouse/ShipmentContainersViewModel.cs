@@ -495,6 +495,7 @@ namespace Palladium.ViewModels.Warehouse
         public RelayCommand NewLineAddCommand { get; set; }
 
         private bool _isRecordInProgress;
+        private Task _recordTask = Task.FromResult(0);
         private long _nextMSNumber;
         private string _customerNumber;
         private string _customerInfo;
@@ -672,6 +673,7 @@ namespace Palladium.ViewModels.Warehouse
                 if (MessageBox.Show(SystemVariables.TransactionRecord, SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
                 FileRecordClick();
+                await _recordTask;
                 if (!(IsPosted))
                     return;
             }
@@ -1019,18 +1021,18 @@ namespace Palladium.ViewModels.Warehouse
             await GetCustomerDescription();
         }
         /// <summary>
-        /// Guard against a second record while one is running. The flag is cleared as soon as
-        /// FileRecord returns, which can happen before the asynchronous save in ProcessDocument
-        /// completes.
+        /// Guard against a second record while one is running. FileRecord awaits ProcessDocument,
+        /// so the flag stays set until the save finishes.
         /// </summary>
-        private void FileRecordClick()
+        private async void FileRecordClick()
         {
             if (_isRecordInProgress)
                 return;
             try
             {
                 _isRecordInProgress = true;
-                FileRecord();
+                _recordTask = FileRecord();
+                await _recordTask;
             }
             catch (Exception)
             {
@@ -1082,7 +1084,7 @@ namespace Palladium.ViewModels.Warehouse
         /// Prints labels, recording the manifest first if needed. The label-quantity dialog chooses
         /// how many print passes are made.
         /// </summary>
-        private void LabelShipment()
+        private async void LabelShipment()
         {
             if (_isRecordInProgress)
                 return;
@@ -1095,7 +1097,7 @@ namespace Palladium.ViewModels.Warehouse
                         return;
 
                     _isRecordInProgress = true;
-                    FileRecord();
+                    await FileRecord();
                 }
                 catch (Exception)
                 {
@@ -1240,7 +1242,7 @@ namespace Palladium.ViewModels.Warehouse
         /// then the date window, then the line filter. Any prompt answered No or Cancel returns
         /// without saving, and the blank lines stay in the grid.
         /// </summary>
-        private void FileRecord()
+        private async Task FileRecord()
         {
             try
             {
@@ -1295,14 +1297,13 @@ namespace Palladium.ViewModels.Warehouse
                 ErrorDialog.ShowDialog(ex);
                 return;
             }
-            ProcessDocument();
+            await ProcessDocument();
         }
         /// <summary>
-        /// async void: FileRecord and FileRecordClick return before this finishes. Callers that
-        /// check IsPosted right after FileRecordClick (Print, Preview, Email, Labels) can therefore
-        /// still see false on the first attempt.
+        /// FileRecord awaits this, so callers that check IsPosted after awaiting the record (Print,
+        /// Preview, Email, Labels) see the result of the save.
         /// </summary>
-        private async void ProcessDocument()
+        private async Task ProcessDocument()
         {
             try
             {
@@ -1528,6 +1529,7 @@ namespace Palladium.ViewModels.Warehouse
                         SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
                 FileRecordClick();
+                await _recordTask;
                 if (!IsPosted)
                     return;
             }
@@ -1666,6 +1668,7 @@ namespace Palladium.ViewModels.Warehouse
                         SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
                 FileRecordClick();
+                await _recordTask;
                 if (!IsPosted)
                     return;
             }
