@@ -87,6 +87,8 @@ namespace Palladium.DAL {
 						_account.decLYEndBalanceF = dR.GetDecimal(dR.GetOrdinal("decLYEndBalanceF"));
 					_account.bitLinkGRV = dR.GetBoolean(dR.GetOrdinal("bitLinkGRV"));
 					_account.bitLinkAddCost = dR.GetBoolean(dR.GetOrdinal("bitLinkAddCost"));
+					_account.bitLinkDelAdvice = dR.GetBoolean(dR.GetOrdinal("bitLinkDelAdvice"));
+					_account.bitLinkWIP = dR.GetBoolean(dR.GetOrdinal("bitLinkWIP"));
 					_account.bitLinkManStandardCost = dR.GetBoolean(dR.GetOrdinal("bitLinkManStandardCost"));
 					_accountCol.Add(_account);
 				}
