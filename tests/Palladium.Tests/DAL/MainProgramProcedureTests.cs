@@ -5,6 +5,11 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
+using System.Threading.Tasks;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.BusinessService;
+using Palladium.DataAccess.Repository.ControlPanel;
+using Palladium.Entities;
 using Xunit;
 
 namespace Palladium.Tests.Dal
@@ -160,6 +165,31 @@ namespace Palladium.Tests.Dal
                 "VALUES ('bank', '', 'General Ledger', '4000', 'Bank', 2, 0), ('charges', 'Payment', 'General Ledger', '6000', '', 1, 1), ('charges', 'Receipt', 'General Ledger', '4000', '', 0, 0)");
             var mapped = _dal.BMSetup_Select(7, "prBMPreview_Select").Single();
             Assert.Equal(new[] { "General Ledger", "6000", "Bank charges", "Monthly bank charges", "charges" }, new[] { mapped.AccountType, mapped.AccountName, mapped.AccountDescription, mapped.Comment, mapped.MappingName });
+        }
+
+        [Fact]
+        public async Task GeneralLedgerStatementLineWithoutATaxCodeTakesTheCashBookPaymentDefault()
+        {
+            // The taxes screen's repository, on this company as the repository tests open theirs.
+            mSysVariables.PL_CurrentConnectionString = _cnn;
+            new ManageConnectionString().SetConnectionString();
+            var taxes = new TaxesDB();
+            await taxes.AddTaxCode(new TaxCodeEntity { TaxCode = "S", Description = "Standard", IsDefPayment = true });
+            await taxes.AddTaxCodeExt(new TaxCodeExtEntity { TaxCode = "S", TaxName = "VAT", Rate = 15m });
+            Run("INSERT INTO tblBankManagerImports (lngImportedID, strUserName, dteDate, strStatementDescription, strDocumentType, strAccountType, intGLNumber, decAmount) " +
+                "VALUES (8, 'u', '2026-01-05', 'Fee', 'Payment', 'General Ledger', '6000', -12.5)");
+
+            Assert.Equal("S", _dal.BMSetup_Select(8, "prBMPreview_Select").Single().TaxCode);
+        }
+
+        [Fact]
+        public void SegmentCodeSearchWithTheSegmentLeftUnsetLooksInEverySegment()
+        {
+            _dal.GLSegmentSetup_Save(new Palladium.DAL.GLSegmentSetup { intSegmentId = 2, strCode = "20", strDescription = "Sales dept", bitIsPrimary = false });
+            var criteria = new Palladium.DAL.GLSegmentSetup { intSegmentId = -1, strCode = "20" };
+
+            Assert.Equal("Sales dept", _dal.GLSegmentSetup_Search(criteria).Single().strDescription);
+            Assert.Equal(2, _dal.GLSegmentSetup_Search_Binding(criteria).Single().intSegmentId);
         }
 
         [Fact]

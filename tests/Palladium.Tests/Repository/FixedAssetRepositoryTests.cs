@@ -14,9 +14,11 @@ namespace Palladium.Tests.Repository
     [Collection("SqlServer")]
     public class FixedAssetRepositoryTests
     {
+        readonly string _connection;
+
         public FixedAssetRepositoryTests(SqlServerFixture server)
         {
-            RepositoryDatabase.Open(server);
+            _connection = RepositoryDatabase.Open(server);
         }
 
         [Fact]
@@ -80,6 +82,19 @@ namespace Palladium.Tests.Repository
             await db.InsertDepreciationHistoryTracking(history);
             await db.DeleteDepreciationHistoy(history.lngID);
             Assert.Equal("", await db.GetFirstDepreciationDate("A2"));
+        }
+
+        [Fact]
+        public async Task RepairSavedFromTheAssetScreenIsFoundByTheMainProgramsRepairSearch()
+        {
+            var db = new AssetDB();
+            await db.AssetSave(new AssetEntity { AssetCode = "A3", AssetDesc = "Truck" });
+            // The asset screen's save sends no cost type, so the row keeps it NULL.
+            await db.AssetRepairSave(new AssetRepairEntity { AssetCode = "A3", RepairDate = new DateTime(2026, 4, 1), CostCode = "RM", Cost = 250m, AddInfo = "Brakes", PartNumber = "" });
+
+            var repair = new Palladium.DAL.DAL(_connection).AssetRepairs_Search(new Palladium.DAL.AssetRepair { strAssetCode = "A3" }).Single();
+            Assert.Equal("Brakes", repair.strAddInfo);
+            Assert.Equal(250m, repair.decCost);
         }
     }
 }
