@@ -16,11 +16,9 @@ namespace Palladium.Tests.ViewModels.Workshop
     [Collection("SqlServer")]
     public class OwnersViewModelTests
     {
-        readonly string _cnnString;
-
         public OwnersViewModelTests(SqlServerFixture server)
         {
-            _cnnString = RepositoryDatabase.Open(server);
+            RepositoryDatabase.Open(server);
         }
 
         static async Task Until(Func<bool> condition)
