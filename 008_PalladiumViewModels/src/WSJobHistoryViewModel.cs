@@ -641,7 +641,6 @@ namespace Palladium.ViewModels
                     IsEnabledSelectAllBtnServiceableItem = false;
                     IsEnabledInactiveServiceableItem = false;
                     RefreshFormServiceableItem();
-                    SelectAllServiceableItemClick();
                 }
             }
             catch (Exception ex)
@@ -928,7 +927,6 @@ namespace Palladium.ViewModels
                     IsEnabledInactiveCustomer = false;
 
                     RefreshFormCustomer();
-                    SelectAllCustomerClick();
                 }
             }
             catch (Exception ex)

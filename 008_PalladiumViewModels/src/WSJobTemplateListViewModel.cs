@@ -605,9 +605,6 @@ namespace Palladium.ViewModels
 
                     // Refresh controls view, grid
                     RefreshForm();
-
-                    // Select all
-                    SelectAllJobTemplateClick();
                 }
             }
 
@@ -715,9 +712,6 @@ namespace Palladium.ViewModels
 
                     // Refresh controls view, grid
                     RefreshFormServiceableItemType();
-
-                    // Select all
-                    SelectAllServiceableItemTypeClick();
                 }
             }
             catch (Exception ex)

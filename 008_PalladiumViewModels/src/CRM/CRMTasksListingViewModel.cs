@@ -1062,7 +1062,6 @@ namespace Palladium.ViewModels.CRM
                     IsEnabledSelectAllBtnActivity = false;
                     IsEnabledInactiveActivity = false;
                     RefreshFormActivity();
-                    SelectAllActivityClick();
                 }
             }
             catch (Exception loEx)
@@ -1191,7 +1190,6 @@ namespace Palladium.ViewModels.CRM
                     IsEnabledSelectAllBtnActivityGroup = false;
                     IsEnabledInactiveActivityGroup = false;
                     RefreshFormActivityGroup();
-                    SelectAllActivityGroupClick();
                 }
             }
             catch (Exception loEx)
@@ -1331,7 +1329,6 @@ namespace Palladium.ViewModels.CRM
                     IsEnabledSelectAllBtnAgent = false;
                     IsEnabledInactiveAgent = false;
                     RefreshFormAgent();
-                    SelectAllAgentClick();
                 }
             }
             catch (Exception loEx)
