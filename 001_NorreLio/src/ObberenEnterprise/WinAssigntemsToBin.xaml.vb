@@ -190,7 +190,7 @@ Public Class winAssignItemsToBin
             End If
 
             ' Changes to listInvBinExt from Add Item Window
-            If Not dtInvBinExt Is Nothing And dtInvBinExt.Rows.Count > 0 AndAlso (Not listInvBinExt Is Nothing And listInvBinExt.Count > 0) Then
+            If Not dtInvBinExt Is Nothing And dtInvBinExt.Rows.Count > 0 AndAlso (Not listInvBinExt Is Nothing AndAlso listInvBinExt.Count > 0) Then
                 ' checkAll and uncheckAll count list entries with Allowed True and False.
                 ' Whichever side is larger picks the value written to every row first. A tie goes
                 ' to allowed.
@@ -198,34 +198,42 @@ Public Class winAssignItemsToBin
                 Dim uncheckAll = listInvBinExt.Where(Function(x) x.bitAllowed = False).Count
 
                 If checkAll = listInvBinExt.Count Then
-                    Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr) dr("bitAllowed") = True And dr("decMaximumQty") = 0D)
+                    Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr)
+                                                                          dr("bitAllowed") = True
+                                                                          dr("decMaximumQty") = 0D
+                                                                      End Sub)
                     ' Entries with a maximum quantity then overwrite their rows. Every part number
                     ' in listInvBinExt must exist in dtInvBinExt, because First throws otherwise
                     ' and the Catch reports it.
                     For Each row In listInvBinExt.Where(Function(x) x.decMaximumQty > 0).ToList
                         Dim i = row
                         Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                        ' Written as text with group separators and no decimals, e.g. 1234 becomes
-                        ' "1,234".
-                        dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                        ' Written as the decimal value itself, so fractional quantities are kept.
+                        dtRow("decMaximumQty") = i.decMaximumQty
                         dtRow("bitAllowed") = i.bitAllowed
                     Next
                 ElseIf uncheckAll = listInvBinExt.Count Then
-                    Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr) dr("bitAllowed") = False And dr("decMaximumQty") = 0D)
+                    Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr)
+                                                                          dr("bitAllowed") = False
+                                                                          dr("decMaximumQty") = 0D
+                                                                      End Sub)
                     For Each row In listInvBinExt.Where(Function(x) x.decMaximumQty > 0).ToList
                         Dim i = row
                         Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                        dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                        dtRow("decMaximumQty") = i.decMaximumQty
                         dtRow("bitAllowed") = i.bitAllowed
                     Next
                 Else
                     If checkAll >= uncheckAll Then
-                        Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr) dr("bitAllowed") = True And dr("decMaximumQty") = 0D)
+                        Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr)
+                                                                              dr("bitAllowed") = True
+                                                                              dr("decMaximumQty") = 0D
+                                                                          End Sub)
                         ' Once the Item is checked checked with Max Qty > 0, need to refresh the Qty and default bin by setting the bitAllowed.
                         For Each row In listInvBinExt.Where(Function(x) x.decMaximumQty > 0).ToList
                             Dim i = row
                             Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                            dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                            dtRow("decMaximumQty") = i.decMaximumQty
                             dtRow("bitAllowed") = i.bitAllowed
                         Next
                         ' Entries in the minority state are applied last, so they win over the
@@ -233,22 +241,25 @@ Public Class winAssignItemsToBin
                         For Each row In listInvBinExt.Where(Function(x) x.bitAllowed = False).ToList
                             Dim i = row
                             Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                            dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                            dtRow("decMaximumQty") = i.decMaximumQty
                             dtRow("bitAllowed") = i.bitAllowed
                         Next
                     Else
-                        Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr) dr("bitAllowed") = False And dr("decMaximumQty") = 0D)
+                        Array.ForEach(dtInvBinExt.AsEnumerable.ToArray(), Sub(dr)
+                                                                              dr("bitAllowed") = False
+                                                                              dr("decMaximumQty") = 0D
+                                                                          End Sub)
                         ' Once the Item is checked checked with Max Qty > 0, need to refresh the Qty and default bin by setting the bitAllowed.
                         For Each row In listInvBinExt.Where(Function(x) x.decMaximumQty > 0).ToList
                             Dim i = row
                             Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                            dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                            dtRow("decMaximumQty") = i.decMaximumQty
                             dtRow("bitAllowed") = i.bitAllowed
                         Next
                         For Each row In listInvBinExt.Where(Function(x) x.bitAllowed = True).ToList
                             Dim i = row
                             Dim dtRow = dtInvBinExt.AsEnumerable.Where(Function(dr) dr("strPartNumber") = i.strPartNumber).First
-                            dtRow("decMaximumQty") = i.decMaximumQty.ToString("N0")
+                            dtRow("decMaximumQty") = i.decMaximumQty
                             dtRow("bitAllowed") = i.bitAllowed
                         Next
                     End If
@@ -356,103 +367,106 @@ Public Class winAssignItemsToBin
             ' The single-bin rule applies only when PL_BinAllow is False, and only when the row is
             ' allowed.
             If PL_BinAllow = False Then
-                If CBool(dgItems.GetCellValue(e.RowHandle, "bitAllowed")) Then
+                If CBool(e.Value) Then
                     Dim index As Integer = -1
 
                     If (cn.State <> ConnectionState.Open) Then
                         cn.Open()
                     End If
-                    Dim lngID As Integer = 0
-                    ' This warning does not stop the check. The bin rules below still run.
-                    If CBool(dgItems.GetCellValue(e.RowHandle, "bitInactive")) Then
-                        MessageBox.Show("This Location is Inactive for Inventory Item (" & dgItems.GetCellValue(e.RowHandle, "strPartNumber") & ").", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
+                    Try
+                        Dim lngID As Integer = 0
+                        ' This warning does not stop the check. The bin rules below still run.
+                        If CBool(dgItems.GetCellValue(e.RowHandle, "bitInactive")) Then
+                            MessageBox.Show("This Location is Inactive for Inventory Item (" & dgItems.GetCellValue(e.RowHandle, "strPartNumber") & ").", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
 
-                    End If
-                    ' A non-zero lngID means this bin already exists at the location. In that
-                    ' case, only other bins are searched. Otherwise, every bin at the location for
-                    ' the item is searched.
-                    Dim comm As SqlClient.SqlCommand = New SqlClient.SqlCommand("select lngID from tblInvLocBin where strLocName=@strLocName and strBinCode = @strBinCode", cn)
-                    comm.Parameters.AddWithValue("@strLocName", strLocationName)
-                    comm.Parameters.AddWithValue("@strBinCode", strBinCode)
-                    Using dtreader As SqlClient.SqlDataReader = comm.ExecuteReader
-                        If dtreader.HasRows = True Then
-                            dtreader.Read()
-                            lngID = CStr(dtreader(0))
                         End If
-                        dtreader.Close()
-                    End Using
+                        ' A non-zero lngID means this bin already exists at the location. In that
+                        ' case, only other bins are searched. Otherwise, every bin at the location for
+                        ' the item is searched.
+                        Dim comm As SqlClient.SqlCommand = New SqlClient.SqlCommand("select lngID from tblInvLocBin where strLocName=@strLocName and strBinCode = @strBinCode", cn)
+                        comm.Parameters.AddWithValue("@strLocName", strLocationName)
+                        comm.Parameters.AddWithValue("@strBinCode", strBinCode)
+                        Using dtreader As SqlClient.SqlDataReader = comm.ExecuteReader
+                            If dtreader.HasRows = True Then
+                                dtreader.Read()
+                                lngID = CStr(dtreader(0))
+                            End If
+                            dtreader.Close()
+                        End Using
 
-
-                    If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
-
-                        If lngID <> 0 Then
-                            ' An entry in another bin that cannot be edited blocks the change
-                            ' outright. The row is set back to False and the user is warned.
-                            index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And Not x.IsAllowEditing)
-                        Else
-                            index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And Not x.IsAllowEditing)
-                        End If
-
-                        If index > -1 Then
-                            dtInvBinExt.Rows(e.RowHandle).Item("bitAllowed") = False
-                            ' Clearing ItemsSource and binding it again makes the grid reload the
-                            ' reverted value from the table.
-                            dgItems.ItemsSource = ""
-                            dgItems.ItemsSource = dtInvBinExt
-                            dgItems.SetCellValue(e.RowHandle, "bitAllowed", False)
-
-                            MessageBox.Show("Multiple Bins per Item is Inactive – You can only change the Default Bin where there is no Inventory On Hand.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
-                            Return
-                        End If
 
                         If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
+
                             If lngID <> 0 Then
-                                ' If the item is allowed in another bin, the user must confirm
-                                ' moving it here. Answering No reverts the row.
-                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And x.bitAllowed = True)
+                                ' An entry in another bin that cannot be edited blocks the change
+                                ' outright. The row is set back to False and the user is warned.
+                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And Not x.IsAllowEditing)
                             Else
-                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.bitAllowed = True)
+                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And Not x.IsAllowEditing)
                             End If
 
                             If index > -1 Then
-                                Dim answer As MessageBoxResult = MessageBox.Show("Multiple Bins per Item is Inactive – You can only change the Default Bin where there is no Inventory On Hand. Are you sure you want to delete from there and add here?", System.Windows.Forms.Application.ProductName, MessageBoxButton.YesNo, MessageBoxImage.Question)
+                                CType(dgItems.GetRow(e.RowHandle), DataRowView).Row.Item("bitAllowed") = False
+                                ' Clearing ItemsSource and binding it again makes the grid reload the
+                                ' reverted value from the table.
+                                dgItems.ItemsSource = ""
+                                dgItems.ItemsSource = dtInvBinExt
+                                dgItems.SetCellValue(e.RowHandle, "bitAllowed", False)
 
-                                If answer <> MessageBoxResult.Yes Then
-                                    dtInvBinExt.Rows(e.RowHandle).Item("bitAllowed") = False
-                                    dgItems.ItemsSource = ""
-                                    dgItems.ItemsSource = dtInvBinExt
-                                    dgItems.SetCellValue(e.RowHandle, "bitAllowed", False)
-                                    Return
+                                MessageBox.Show("Multiple Bins per Item is Inactive – You can only change the Default Bin where there is no Inventory On Hand.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
+                                Return
+                            End If
+
+                            If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
+                                If lngID <> 0 Then
+                                    ' If the item is allowed in another bin, the user must confirm
+                                    ' moving it here. Answering No reverts the row.
+                                    index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And x.bitAllowed = True)
                                 Else
-                                    If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
-                                        If lngID <> 0 Then
-                                            index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And x.bitAllowed = True)
-                                        Else
-                                            index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.bitAllowed = True)
-                                        End If
-                                        If index > -1 Then
-                                            ' On Yes, the other bin's entry loses Allowed.
-                                            listInvBinExtAll(index).bitAllowed = False
-                                        End If
-                                    End If
+                                    index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.bitAllowed = True)
+                                End If
 
-                                    If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
-                                        If lngID <> 0 Then
-                                            ' This bin's entry gains Allowed only when the bin
-                                            ' already exists, since only then does
-                                            ' listInvBinExtAll hold an entry for it.
-                                            index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode = strBinCode)
+                                If index > -1 Then
+                                    Dim answer As MessageBoxResult = MessageBox.Show("Multiple Bins per Item is Inactive – You can only change the Default Bin where there is no Inventory On Hand. Are you sure you want to delete from there and add here?", System.Windows.Forms.Application.ProductName, MessageBoxButton.YesNo, MessageBoxImage.Question)
+
+                                    If answer <> MessageBoxResult.Yes Then
+                                        CType(dgItems.GetRow(e.RowHandle), DataRowView).Row.Item("bitAllowed") = False
+                                        dgItems.ItemsSource = ""
+                                        dgItems.ItemsSource = dtInvBinExt
+                                        dgItems.SetCellValue(e.RowHandle, "bitAllowed", False)
+                                        Return
+                                    Else
+                                        If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
+                                            If lngID <> 0 Then
+                                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode <> strBinCode And x.bitAllowed = True)
+                                            Else
+                                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.bitAllowed = True)
+                                            End If
                                             If index > -1 Then
-                                                listInvBinExtAll(index).bitAllowed = True
+                                                ' On Yes, the other bin's entry loses Allowed.
+                                                listInvBinExtAll(index).bitAllowed = False
                                             End If
                                         End If
 
+                                        If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
+                                            If lngID <> 0 Then
+                                                ' This bin's entry gains Allowed only when the bin
+                                                ' already exists, since only then does
+                                                ' listInvBinExtAll hold an entry for it.
+                                                index = listInvBinExtAll.FindIndex(Function(x) x.strPartNumber = dgItems.GetCellValue(e.RowHandle, "strPartNumber") And x.strLocName = strLocationName And x.strBinCode = strBinCode)
+                                                If index > -1 Then
+                                                    listInvBinExtAll(index).bitAllowed = True
+                                                End If
+                                            End If
+
+                                        End If
                                     End If
                                 End If
                             End If
                         End If
+                    Finally
                         cn.Close()
-                    End If
+                    End Try
                 End If
 
             End If
@@ -507,6 +521,7 @@ Public Class winAssignItemsToBin
                         dgItems.SetCellValue(row, "bitAllowed", False)
 
                         MessageBox.Show("Multiple Bins per Item is Inactive – You can only change the Default Bin where there is no Inventory On Hand.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
+                        cn.Close()
                         Return
                     End If
 
@@ -528,6 +543,7 @@ Public Class winAssignItemsToBin
                                 dgItems.ItemsSource = ""
                                 dgItems.ItemsSource = dtInvBinExt
                                 dgItems.SetCellValue(row, "bitAllowed", False)
+                                cn.Close()
                                 Return
                             Else
                                 If Not listInvBinExtAll Is Nothing And listInvBinExtAll.Count > 0 Then
@@ -552,8 +568,8 @@ Public Class winAssignItemsToBin
                             End If
                         End If
                     End If
-                    cn.Close()
                 End If
+                cn.Close()
             End If
 
         End If
