@@ -194,7 +194,7 @@ Partial Public Class arAssetDisposals
         'strDisposalCode1
         '
         Me.strDisposalCode1.CanGrow = False
-        Me.strDisposalCode1.DataField = "decAccumulatedDepreciation"
+        Me.strDisposalCode1.DataField = "strDisposalCode"
         Me.strDisposalCode1.Height = 0.1534722!
         Me.strDisposalCode1.Left = 3.97875!
         Me.strDisposalCode1.Name = "strDisposalCode1"
