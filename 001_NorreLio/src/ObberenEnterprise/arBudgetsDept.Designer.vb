@@ -650,7 +650,7 @@ Partial Public Class arBudgetsDept
         Me.Label2.Left = 0.687!
         Me.Label2.Name = "Label2"
         Me.Label2.Style = ""
-        Me.Label2.Text = "Account"
+        Me.Label2.Text = "Description"
         Me.Label2.Top = 0.6535434!
         Me.Label2.Width = 0.987!
         '
@@ -737,7 +737,7 @@ Partial Public Class arBudgetsDept
         Me.SumofPeriodTotal.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
         Me.SumofPeriodTotal.Style = "background-color: White; color: Black; font-size: 8pt; font-style: normal; text-align: right; white-space: nowrap; ddo-char-set: 1; ddo-wrap-mode: nowrap"
         Me.SumofPeriodTotal.SummaryGroup = "GroupHeaderSection1"
-        Me.SumofPeriodTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+        Me.SumofPeriodTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
         Me.SumofPeriodTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofPeriodTotal.Text = Nothing
         Me.SumofPeriodTotal.Top = 0.062!
