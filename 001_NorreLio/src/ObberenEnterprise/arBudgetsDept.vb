@@ -92,7 +92,7 @@ Public Class arBudgetsDept
         nAmount = Convert.ToDecimal(SumofPeriod11.Text) + Convert.ToDecimal(SumofPeriod21.Text) + Convert.ToDecimal(SumofPeriod31.Text) + Convert.ToDecimal(SumofPeriod41.Text) + Convert.ToDecimal(SumofPeriod51.Text) + Convert.ToDecimal(SumofPeriod61.Text) + Convert.ToDecimal(SumofPeriod71.Text) + Convert.ToDecimal(SumofPeriod81.Text) + Convert.ToDecimal(SumofPeriod91.Text) + Convert.ToDecimal(SumofPeriod101.Text) + Convert.ToDecimal(SumofPeriod111.Text) + Convert.ToDecimal(SumofPeriod121.Text)
         ' This replaces the grand sum box's own summary, since that box has no data field to
         ' total.
-        SumofPeriodTotal.Text = nAmount
+        SumofPeriodTotal.Text = nAmount.ToString(SumofPeriodTotal.OutputFormat)
     End Sub
 
     Private Sub Section2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Section2.Format
