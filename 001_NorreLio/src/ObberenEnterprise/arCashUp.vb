@@ -13,7 +13,7 @@ Public Class arCashUp
         Dim rand As New Random
         For Each row As DataRow In dt.Rows
             Dim lnTotal As Decimal = 0
-            Dim dv As DataView = DsCashUp1.tblCashUp.DefaultView
+            Dim dv As New DataView(DsCashUp1.tblCashUp)
             ' Quotes are doubled so a payment type containing an apostrophe still forms a valid
             ' filter expression.
             dv.RowFilter = String.Format("PaymentType = '{0}'", row(0).ToString().Replace("'", "''"))
