@@ -134,7 +134,7 @@ Partial Public Class arContacts
         '
         'TextAddress
         '
-        Me.TextAddress.DataField = "=""Address"
+        Me.TextAddress.DataField = "=""Address:" & Global.Microsoft.VisualBasic.ChrW(10) & """ + strStreet1 + """ & Global.Microsoft.VisualBasic.ChrW(10) & """ + strStreet2 + """ & Global.Microsoft.VisualBasic.ChrW(10) & """ + strCity + """ & Global.Microsoft.VisualBasic.ChrW(10) & """ + strProvince + """ & Global.Microsoft.VisualBasic.ChrW(10) & """ + strPostal"
         Me.TextAddress.Height = 0.913!
         Me.TextAddress.HyperLink = Nothing
         Me.TextAddress.Left = 1.063!
