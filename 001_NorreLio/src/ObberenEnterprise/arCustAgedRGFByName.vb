@@ -100,11 +100,11 @@ Public Class arCustAgedRGFByName
 
             ' The title is changed by inserting text after the word "Detail". If the title wording
             ' loses that word, no date basis is shown.
-            Text13.Text = Text13.Text.Replace("Detail", "Detail (Document Due Date)")
+            Text13.Text = Text13.Text.Replace("Detail (Document Due Date)", "Detail").Replace("Detail", "Detail (Document Due Date)")
 
         Else
 
-            Text13.Text = Text13.Text.Replace("Detail", "Detail (Document Date)")
+            Text13.Text = Text13.Text.Replace("Detail (Document Date)", "Detail").Replace("Detail", "Detail (Document Date)")
 
         End If
 
