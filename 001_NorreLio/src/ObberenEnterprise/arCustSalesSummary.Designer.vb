@@ -371,7 +371,7 @@ Partial Public Class arCustSalesSummary
     "ode: nowrap"
         Me.SumofTotalCost1.SummaryGroup = "GroupHeaderSection1"
         Me.SumofTotalCost1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-        Me.SumofTotalCost1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageTotal
+        Me.SumofTotalCost1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofTotalCost1.Text = "Sum ({tblVendorPurch.TotalCost}, {tblVendorPurch.Name})"
         Me.SumofTotalCost1.Top = 0.051!
         Me.SumofTotalCost1.Width = 0.9689999!
