@@ -50,8 +50,9 @@ Public Class arCustSalesSummary
                 End If
             End If
         End If
-        ' Links to the first whitespace-separated word of the customer name.
-        TotalCost1.HyperLink = CStr(Fields("Name").Value).Split()(0)
+        ' Links to the first whitespace-separated word of the customer name, with any leading
+        ' whitespace kept so the drill-down matches the stored customer name exactly.
+        TotalCost1.HyperLink = System.Text.RegularExpressions.Regex.Match(CStr(Fields("Name").Value), "^\s*\S*").Value
     End Sub
 
 
