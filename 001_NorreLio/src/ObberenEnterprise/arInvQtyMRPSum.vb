@@ -11,17 +11,17 @@ Public Class arInvQtyMRPSum
     ''' </summary>
     Private Sub arInvQtyMRPSum_ReportStart(sender As Object, e As EventArgs) Handles MyBase.ReportStart
 
-        TotalOnHand1.OutputFormat = "#,##0"
-        OnOrder1.OutputFormat = "#,##0"
-        OnSO1.OutputFormat = "#,##0"
-        OnManuf1.OutputFormat = "#,##0"
-        EconomicOrderQty1.OutputFormat = "#,##0"
-        MinimumOrderQuantity1.OutputFormat = "#,##0"
-        MinLevel1.OutputFormat = "#,##0"
-        MaxLevel1.OutputFormat = "#,##0"
-        ToOrder1.OutputFormat = "#,##0"
-        TransferOrder1.OutputFormat = "#,##0"
-        GoodsInTransit1.OutputFormat = "#,##0"
+        TotalOnHand1.OutputFormat = "#,##0.###"
+        OnOrder1.OutputFormat = "#,##0.###"
+        OnSO1.OutputFormat = "#,##0.###"
+        OnManuf1.OutputFormat = "#,##0.###"
+        EconomicOrderQty1.OutputFormat = "#,##0.###"
+        MinimumOrderQuantity1.OutputFormat = "#,##0.###"
+        MinLevel1.OutputFormat = "#,##0.###"
+        MaxLevel1.OutputFormat = "#,##0.###"
+        ToOrder1.OutputFormat = "#,##0.###"
+        TransferOrder1.OutputFormat = "#,##0.####"
+        GoodsInTransit1.OutputFormat = "#,##0.####"
 
     End Sub
 
