@@ -20,17 +20,17 @@ Public Class arInvQtySumLoc
     Private Sub arInvQtySumLoc_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
 
         'Math.Formatting
-        Me.TotalOnHand1.OutputFormat = "#,##0"
-        Me.OnOrder1.OutputFormat = "#,##0"
-        Me.OnSO1.OutputFormat = "#,##0"
-        Me.Manufacture1.OutputFormat = "#,##0"
-        Me.EconomicOrderQty1.OutputFormat = "#,##0"
-        Me.MinimumOrderQuantity1.OutputFormat = "#,##0"
-        Me.MinLevel1.OutputFormat = "#,##0"
-        Me.MaxLevel1.OutputFormat = "#,##0"
-        Me.ToOrder1.OutputFormat = "#,##0"
-        Me.TransferOrder1.OutputFormat = "#,##0"
-        Me.GoodsInTransit1.OutputFormat = "#,##0"
+        Me.TotalOnHand1.OutputFormat = "#,##0.####"
+        Me.OnOrder1.OutputFormat = "#,##0.####"
+        Me.OnSO1.OutputFormat = "#,##0.####"
+        Me.Manufacture1.OutputFormat = "#,##0.####"
+        Me.EconomicOrderQty1.OutputFormat = "#,##0.####"
+        Me.MinimumOrderQuantity1.OutputFormat = "#,##0.####"
+        Me.MinLevel1.OutputFormat = "#,##0.####"
+        Me.MaxLevel1.OutputFormat = "#,##0.####"
+        Me.ToOrder1.OutputFormat = "#,##0.####"
+        Me.TransferOrder1.OutputFormat = "#,##0.####"
+        Me.GoodsInTransit1.OutputFormat = "#,##0.####"
 
     End Sub
 
