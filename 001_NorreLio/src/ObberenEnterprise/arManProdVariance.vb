@@ -10,11 +10,11 @@ Partial Public Class arManProdVariance
     Private Sub arManProdVariance_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart
 
 
-        decManQtyClosed1.OutputFormat = "#,##0"
+        decManQtyClosed1.OutputFormat = "#,##0.####"
         decManAmountClosed1.OutputFormat = "#,##0.00"
-        decManQty1.OutputFormat = "#,##0"
+        decManQty1.OutputFormat = "#,##0.####"
         decManAmount1.OutputFormat = "#,##0.00"
-        decManQtyVar1.OutputFormat = "#,##0"
+        decManQtyVar1.OutputFormat = "#,##0.####"
         decManAmountVar1.OutputFormat = "#,##0.00"
 
         SumofdecManQtyClosed1.OutputFormat = "#,##0"
