@@ -983,14 +983,14 @@ Public Class arManVariance
 
     Private Sub arManProdVariance_ReportStart(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 
-        ' Quantities use no decimal places and amounts use two, with thousands separators. These
-        ' apply to detail rows and to both subtotal levels, so the three blocks must stay in step
-        ' with each other.
-        Me.decManQtyClosed1.OutputFormat = "#,##0"
+        ' Detail quantities show up to four decimal places, matching the rounding in Detail1_Format,
+        ' while subtotal quantities use none. Amounts use two at every level. All use thousands
+        ' separators.
+        Me.decManQtyClosed1.OutputFormat = "#,##0.####"
         Me.decManAmountClosed1.OutputFormat = "#,##0.00"
-        Me.decManQty1.OutputFormat = "#,##0"
+        Me.decManQty1.OutputFormat = "#,##0.####"
         Me.decManAmount1.OutputFormat = "#,##0.00"
-        Me.decManQtyVar1.OutputFormat = "#,##0"
+        Me.decManQtyVar1.OutputFormat = "#,##0.####"
         Me.decManAmountVar1.OutputFormat = "#,##0.00"
 
         Me.SumofdecManQtyClosed1.OutputFormat = "#,##0"
