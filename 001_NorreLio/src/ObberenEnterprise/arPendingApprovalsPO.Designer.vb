@@ -400,7 +400,7 @@ Partial Public Class arPendingApprovalsPO
     "-space: nowrap; ddo-wrap-mode: nowrap"
 		Me.SumofTotal1.SummaryGroup = "GroupHeaderSection1"
 		Me.SumofTotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-		Me.SumofTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+		Me.SumofTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
 		Me.SumofTotal1.Text = "Sum Total"
 		Me.SumofTotal1.Top = 0.016!
 		Me.SumofTotal1.Width = 1.032!
