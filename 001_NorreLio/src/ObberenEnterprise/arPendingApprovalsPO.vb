@@ -38,8 +38,10 @@ Public Class arPendingApprovalsPO
 
         ' Runs once per document group, not once per approval row, so a document with three
         ' approver rows and a total of 100 adds 100, not 300.
-        SubTotal += Total1.Value
-        GrandTotal += Total1.Value
+        If IsNumeric(Total1.Value) Then
+            SubTotal += Total1.Value
+            GrandTotal += Total1.Value
+        End If
 
     End Sub
 
