@@ -30,6 +30,8 @@ Public Class arPendingPQSummary
         ' And evaluates both sides; the total links to its document number only when both hold.
         If IsNumeric(Me.Fields("Total").Value) And Me.Fields("DocNumber").Value <> "" Then
             Me.Total1.HyperLink = Me.Fields("DocNumber").Value
+        Else
+            Me.Total1.HyperLink = ""
         End If
     End Sub
 
