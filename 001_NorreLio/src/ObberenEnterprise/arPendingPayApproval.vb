@@ -51,7 +51,7 @@ Public Class arPendingPayApproval
                 Me.decPendingApproval1.Text = "-"
             End If
 
-            If (IsNumeric(Me.Fields("decOweAmount").Value) And Me.Fields("decOweAmount").Value <> 0) Then
+            If (IsNumeric(Me.Fields("decOweAmount").Value) AndAlso Me.Fields("decOweAmount").Value <> 0) Then
 
                 ' Only rows whose owing amount is numeric and nonzero link to their document ID.
                 Me.decOrgAmount1.HyperLink = Me.Fields("strInvPDocID").Value
