@@ -423,7 +423,7 @@ Partial Public Class arPendingSO
     "de: nowrap"
         Me.SumofRemain1.SummaryGroup = "GroupHeaderSection1"
         Me.SumofRemain1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-        Me.SumofRemain1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+        Me.SumofRemain1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofRemain1.Text = "Sum ({tblPendingSO.Remain}, {tblPendingSO.Name})"
         Me.SumofRemain1.Top = 0.028!
         Me.SumofRemain1.Width = 1.016!
