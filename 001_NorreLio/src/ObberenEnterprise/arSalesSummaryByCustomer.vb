@@ -36,6 +36,8 @@ Public Class arSalesSummaryByCustomer
         ' Only a non-empty document number becomes the link on the Incl amount.
         If Me.Fields("Document").Value <> "" Then
             Me.txtIncl1.HyperLink = Me.Fields("Document").Value
+        Else
+            Me.txtIncl1.HyperLink = ""
         End If
     End Sub
 
