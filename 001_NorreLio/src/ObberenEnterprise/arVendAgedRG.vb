@@ -307,13 +307,18 @@ Partial Public Class arVendAgedRG
     Private Sub GroupHeaderSection3_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection3.Format
         ' An empty GroupByTerms hides the terms header and footer. Any other value is converted to
         ' Boolean, so it must be text such as "True" or "False". Because this runs on every terms
-        ' header, it sets the terms footer's visibility again after ReportStart.
+        ' header, it sets the terms footer's visibility again after ReportStart, except that a new
+        ' page per vendor keeps the terms footer hidden.
         If GroupByTerms.Value = "" Then
             GroupHeaderSection3.Visible = False
             GroupFooterSection3.Visible = False
         Else
             GroupHeaderSection3.Visible = GroupByTerms.Value
-            GroupFooterSection3.Visible = GroupByTerms.Value
+            If NewPagePerVendor.Value = True Then
+                GroupFooterSection3.Visible = False
+            Else
+                GroupFooterSection3.Visible = GroupByTerms.Value
+            End If
         End If
     End Sub
 
