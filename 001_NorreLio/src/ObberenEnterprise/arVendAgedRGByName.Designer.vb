@@ -1143,7 +1143,7 @@ Partial Public Class arVendAgedRGByName
         '
         Me.SumofAmount15.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
         Me.SumofAmount15.CanGrow = false
-        Me.SumofAmount15.DataField = "Amount1"
+        Me.SumofAmount15.DataField = "AmountTotal"
         Me.SumofAmount15.Height = 0.15!
         Me.SumofAmount15.Left = 3.095!
         Me.SumofAmount15.Name = "SumofAmount15"
