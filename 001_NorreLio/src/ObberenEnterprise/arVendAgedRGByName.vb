@@ -93,8 +93,8 @@ Partial Public Class arVendAgedRGByName
 
         End If
         ' With NewPagePerVendor set, the terms footer is hidden and pages break before each terms
-        ' header and after each vendor footer. GroupHeaderSection3_Format also sets the terms
-        ' footer's visibility each time a terms header formats.
+        ' header and after each vendor footer. GroupHeaderSection3_Format keeps the terms footer
+        ' hidden each time a terms header formats.
         If CBool(NewPagePerVendor.Value) = True Then
             Me.GroupFooterSection3.Visible = False
             Me.GroupHeaderSection3.NewPage = GrapeCity.ActiveReports.SectionReportModel.NewPage.Before
@@ -282,7 +282,7 @@ Partial Public Class arVendAgedRGByName
             Me.GroupFooterSection3.Visible = False
         Else
             Me.GroupHeaderSection3.Visible = CBool(GroupByTerms.Value)
-            Me.GroupFooterSection3.Visible = CBool(GroupByTerms.Value)
+            Me.GroupFooterSection3.Visible = CBool(GroupByTerms.Value) AndAlso Not CBool(NewPagePerVendor.Value)
         End If
 
     End Sub
