@@ -1461,8 +1461,8 @@ Public Class arVendAgedRGFByName
         End If
 
         If NewPagePerVendor.Value = True Then
-            ' This is set once at report start, but GroupHeaderSection3_Format sets this footer's
-            ' Visible again each time a Terms header formats.
+            ' This is set once at report start, and GroupHeaderSection3_Format keeps this footer
+            ' hidden each time a Terms header formats.
             Me.GroupFooterSection3.Visible = False
             ' With NewPagePerVendor, each Terms group starts a page and each supplier footer ends
             ' one. For example, two suppliers under one term print on two pages.
@@ -1598,13 +1598,15 @@ Public Class arVendAgedRGFByName
 
     Private Sub GroupHeaderSection3_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection3.Format
         ' GroupByTerms defaults to "", so the empty case is checked first and hides both Terms
-        ' sections. Any other value is assigned as the visibility of the header and footer.
+        ' sections. Any other value is assigned as the visibility of the header and, unless
+        ' NewPagePerVendor is True, the footer.
         If GroupByTerms.Value = "" Then
             GroupHeaderSection3.Visible = False
             GroupFooterSection3.Visible = False
         Else
             GroupHeaderSection3.Visible = GroupByTerms.Value
             GroupFooterSection3.Visible = GroupByTerms.Value
+            If NewPagePerVendor.Value = True Then GroupFooterSection3.Visible = False
         End If
     End Sub
 
