@@ -451,7 +451,7 @@ Public Class frmAccountItemAlloc
 
                         'GL Debits line
                         lngFlx(8) = CDec(dtrRead(3)) - CDec(dtrRead(9))
-                        lngFlx(8) = 0
+                        lngFlx(9) = 0
                     Else
                         'GL Credits line
                         lngFlx(8) = 0 'Unallocated Net
