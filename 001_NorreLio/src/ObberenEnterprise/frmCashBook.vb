@@ -119,11 +119,12 @@ Public Class frmCashBook
                 If CStr(ReadAcct.Item(2)) = mSystemVariables.PL_HomeCurrencyCode Then
                     decOpeningBalance = CType(ReadAcct.Item(0), Decimal) 'Return home balance
                     blnIsForeign = False
-                    btnVATPayments.Enabled = True
+                    btnVATPayments.Enabled = mSystemVariables.PL_oCurrentUser.APPayTaxes
                 Else
                     decOpeningBalance = CType(ReadAcct.Item(1), Decimal) 'Return foreign balance
                     blnIsForeign = True
                     btnVATPayments.Enabled = False
+                    mnuVATPayments.Enabled = False
                 End If
                 ReadAcct.Close()
             End Using
