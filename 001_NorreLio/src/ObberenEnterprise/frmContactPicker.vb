@@ -148,6 +148,7 @@ Public Class frmContactPicker
     ''' </summary>
     Private Sub optSortName_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optSortName.CheckedChanged
         RefreshForm()
+        DoSearch()
     End Sub
 
     ''' <summary>
