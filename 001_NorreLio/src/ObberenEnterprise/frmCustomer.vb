@@ -8,8 +8,8 @@ Partial Public Class frmCustomer
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Contacts are linked to the customer by this name, not by an ID. It is written into each
-    ''' edited contact's strCustName.
+    ''' Contacts are linked to the customer by this name, not by an ID. Once blnIsNew is False, it
+    ''' is written into each edited contact's strCustName.
     ''' </summary>
     Dim strCustNameInDB As String
     ''' <summary>
@@ -204,7 +204,7 @@ Partial Public Class frmCustomer
                     With Dialog
                         insertCommand.Parameters.AddWithValue("@SQintContactId", intContactId)
                         insertCommand.Parameters.AddWithValue("@SQstrName", .txtName.Text)
-                        insertCommand.Parameters.AddWithValue("@SQstrCustName", strCustNameInDB)
+                        insertCommand.Parameters.AddWithValue("@SQstrCustName", IIf(blnIsNew, guidTempNumber, strCustNameInDB))
                         insertCommand.Parameters.AddWithValue("@SQintJobTitle", intJobTitleID)
                         insertCommand.Parameters.AddWithValue("@SQstrEmail", .txtEmail.Text)
                         insertCommand.Parameters.AddWithValue("@SQstrTel", .txtPhone.Text)
@@ -417,7 +417,7 @@ Partial Public Class frmCustomer
             ' person.
             If blnARDefSP AndAlso PL_oCurrentUser.ARDefaultSalesPerson.Length > 0 Then
                 ' Use default AR Sales Person
-                Dialog.cboSalesPerson.SelectedIndex = cboSalesPerson.FindStringExact(PL_oCurrentUser.ARDefaultSalesPerson)
+                Dialog.cboSalesPerson.SelectedIndex = Dialog.cboSalesPerson.FindStringExact(PL_oCurrentUser.ARDefaultSalesPerson)
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
