@@ -115,6 +115,7 @@ Public Class frmCustomerLocation
         Dim frmProv As New frmProvince
         Dim result As DialogResult
         result = frmProv.ShowDialog(Me)
+        frmProv.Dispose()
         If result = Windows.Forms.DialogResult.OK Then
             'Refresh the province combobox
             RefreshProvince()
