@@ -191,7 +191,7 @@ Public Class frmCustomerOrderFormSend
                             ' The file name comes from column 2, e.g. "Acme" gives
                             ' "ExcelOrderFormForAcme.xlsm". Two ticked rows with the same column 2
                             ' text write the same file, and the later one replaces the earlier.
-                            sFile = sPath & "\ExcelOrderFormFor" & CStr(flxCustomers(i, 2)) & ".xlsm"
+                            sFile = sPath & "\ExcelOrderFormFor" & String.Join("_", CStr(flxCustomers(i, 2)).Split(IO.Path.GetInvalidFileNameChars())) & ".xlsm"
 
                             If Len(sFile) = 0 Then Exit For
 
@@ -240,33 +240,32 @@ Public Class frmCustomerOrderFormSend
                                 Dim cmdLogo As New SqlClient.SqlCommand("SELECT imgLogo FROM tblCompany (NOLOCK)", mSystemVariables.cn)
                                 cmdLogo.CommandTimeout = 600
 
-                                Dim RSLogo As SqlClient.SqlDataReader
-
                                 Dim buffer() As Byte
                                 Dim sCoLogoPath As String
 
                                 ' Only the first row of tblCompany is read.
-                                RSLogo = cmdLogo.ExecuteReader()
-                                If RSLogo.HasRows Then
-                                    RSLogo.Read()
+                                Using RSLogo As SqlClient.SqlDataReader = cmdLogo.ExecuteReader()
+                                    If RSLogo.HasRows Then
+                                        RSLogo.Read()
 
-                                    If IsDBNull(RSLogo.Item("imgLogo")) = False Then
+                                        If IsDBNull(RSLogo.Item("imgLogo")) = False Then
 
-                                        buffer = CType(RSLogo.Item("imgLogo"), Byte())
+                                            buffer = CType(RSLogo.Item("imgLogo"), Byte())
+                                            RSLogo.Close()
+
+                                            ' Every customer overwrites the same temporary file in the
+                                            ' roaming application data folder.
+                                            sCoLogoPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/Temp_001.jif"
+                                            File.WriteAllBytes(sCoLogoPath, buffer)
+
+                                            'Add logo
+                                            xlWorkSheet.Shapes.AddPicture(sCoLogoPath, Microsoft.Office.Core.MsoTriState.msoTrue, Microsoft.Office.Core.MsoTriState.msoTrue, 66, 71, 252, 80).Name = "LogoImage"
+
+                                        End If
+
                                         RSLogo.Close()
-
-                                        ' Every customer overwrites the same temporary file in the
-                                        ' roaming application data folder.
-                                        sCoLogoPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/Temp_001.jif"
-                                        File.WriteAllBytes(sCoLogoPath, buffer)
-
-                                        'Add logo
-                                        xlWorkSheet.Shapes.AddPicture(sCoLogoPath, Microsoft.Office.Core.MsoTriState.msoTrue, Microsoft.Office.Core.MsoTriState.msoTrue, 66, 71, 252, 80).Name = "LogoImage"
-
                                     End If
-
-                                    RSLogo.Close()
-                                End If
+                                End Using
 
                                 cmdLogo.Dispose()
 
@@ -398,11 +397,12 @@ Public Class frmCustomerOrderFormSend
                                 'COPY DELIVERY DETAILS
                                 iRowCount = 0
 
-                                ' This lists every active customer, not only the current one, into
+                                ' This lists the current customer's delivery details into
                                 ' columns H to J of sheet 3 from row 4.
                                 If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
-                                Dim cmdLoadDelDetails As New SqlClient.SqlCommand("SELECT strCustName, strCustDesc, ISNULL(strDelMethodCode,'') AS strDelMethodCode FROM tblCustomers (NOLOCK) WHERE bitInactive = 0", mSystemVariables.cn)
+                                Dim cmdLoadDelDetails As New SqlClient.SqlCommand("SELECT strCustName, strCustDesc, ISNULL(strDelMethodCode,'') AS strDelMethodCode FROM tblCustomers (NOLOCK) WHERE bitInactive = 0 AND strCustName = @SQstrCustName", mSystemVariables.cn)
                                 cmdLoadDelDetails.CommandTimeout = 600
+                                cmdLoadDelDetails.Parameters.AddWithValue("@SQstrCustName", iCustName)
 
                                 Using RSDelDetails As SqlClient.SqlDataReader = cmdLoadDelDetails.ExecuteReader()
                                     If RSDelDetails.HasRows Then
@@ -545,7 +545,7 @@ Public Class frmCustomerOrderFormSend
                                             xlWorkSheet.Range("C" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strDesc"))
                                             xlWorkSheet.Range("D" & CStr(rng + iRowCount)).Value = CDec(RSCMP.Item("decSelling"))
                                             xlWorkSheet.Range("E" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strCategory"))
-                                            xlWorkSheet.Range("F" & CStr(rng + iRowCount)).Value = CDec(RSCMP.Item("decDiscount"))
+                                            xlWorkSheet.Range("F" & CStr(rng + iRowCount)).Value = If(IsDBNull(RSCMP.Item("decDiscount")), Nothing, CObj(CDec(RSCMP.Item("decDiscount"))))
                                             xlWorkSheet.Range("G" & CStr(rng + iRowCount)).Value = CDate(RSCMP.Item("dteStartDate")).ToString("dd-MM-yyyy")
                                             xlWorkSheet.Range("H" & CStr(rng + iRowCount)).Value = CDate(RSCMP.Item("dteFinishDate")).ToString("dd-MM-yyyy")
                                             iRowCount = iRowCount + 1
@@ -578,7 +578,7 @@ Public Class frmCustomerOrderFormSend
                                                            "tplbd.dteFinishDate, " &
                                                             "ISNULL(tblTaxCodeExt.strTaxName,'') AS strTaxName, " &
                                                            "ISNULL(tblTaxCodeExt.strTaxCode,'') AS strTaxCode, " &
-                                                           "ISNULL(tblTaxCodeExt.decRate,'') AS decRate, " &
+                                                           "tblTaxCodeExt.decRate AS decRate, " &
                                                            "ISNULL(tblTaxCodeExt.bitIncluded,'') AS bitIncluded " &
                                                     "FROM tblTaxCodeExt (NOLOCK) INNER JOIN tblInvEx (NOLOCK) tie ON tblTaxCodeExt.strTaxName = tie.strTaxName " &
                                                     "RIGHT OUTER JOIN tblInv (NOLOCK) ti INNER JOIN " &
@@ -607,12 +607,12 @@ Public Class frmCustomerOrderFormSend
                                             xlWorkSheet.Range("C" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strDesc"))
                                             xlWorkSheet.Range("D" & CStr(rng + iRowCount)).Value = CDec(RSCMP.Item("decSelling"))
                                             xlWorkSheet.Range("E" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strCategory"))
-                                            xlWorkSheet.Range("F" & CStr(rng + iRowCount)).Value = CDec(RSCMP.Item("decDiscount"))
+                                            xlWorkSheet.Range("F" & CStr(rng + iRowCount)).Value = If(IsDBNull(RSCMP.Item("decDiscount")), Nothing, CObj(CDec(RSCMP.Item("decDiscount"))))
                                             xlWorkSheet.Range("G" & CStr(rng + iRowCount)).Value = CDate(RSCMP.Item("dteStartDate")).ToString("dd-MM-yyyy")
                                             xlWorkSheet.Range("H" & CStr(rng + iRowCount)).Value = CDate(RSCMP.Item("dteFinishDate")).ToString("dd-MM-yyyy")
                                             xlWorkSheet.Range("I" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strTaxName"))
                                             xlWorkSheet.Range("J" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("strTaxCode"))
-                                            xlWorkSheet.Range("K" & CStr(rng + iRowCount)).Value = CDec(RSCMP.Item("decRate"))
+                                            xlWorkSheet.Range("K" & CStr(rng + iRowCount)).Value = If(IsDBNull(RSCMP.Item("decRate")), Nothing, CObj(CDec(RSCMP.Item("decRate"))))
                                             xlWorkSheet.Range("L" & CStr(rng + iRowCount)).Value = CStr(RSCMP.Item("bitIncluded"))
                                             iRowCount = iRowCount + 1
 
@@ -759,9 +759,11 @@ Public Class frmCustomerOrderFormSend
 
             ' The UI thread keeps pumping messages while waiting, because SetText uses Invoke and
             ' would wait forever if this loop blocked, e.g. with Join.
+            Me.Enabled = False
             Do While t.IsAlive
                 Application.DoEvents()
             Loop
+            Me.Enabled = True
 
             ' Only the last failure is kept, and the success message is skipped whenever any row
             ' failed.
@@ -958,6 +960,7 @@ Public Class frmCustomerOrderFormSend
                 ' rows in the same order as the grid, i.e. the filters are unchanged since the
                 ' last refresh.
                 cmdFilter = GetCustomerListCommand()
+                If cmdFilter Is Nothing Then Return
                 cmdFilter.Connection = mSystemVariables.cn
 
                 Using objReader As SqlClient.SqlDataReader = cmdFilter.ExecuteReader
