@@ -477,9 +477,9 @@ Public Class frmCustomerPickerNew
         _params.Add(New SqlClient.SqlParameter("@Option", SqlDbType.Int) With {.Value = IIf(btnAll.Checked = True, 1, IIf(btnOrders.Checked = True, 2, 3))})
 
         _params.Add(New SqlClient.SqlParameter("@IsForeignCurrencyRevaluation", SqlDbType.Bit) With {.Value = IsForeignCurrencyRevaluation})
-        ' The time of day is replaced by 23:58:59, so the procedure receives the end of the
+        ' The time of day is replaced by 23:59:59, so the procedure receives the end of the
         ' revaluation day whatever time was passed in.
-        _params.Add(New SqlClient.SqlParameter("@dteRevaluationDate", SqlDbType.DateTime) With {.Value = Convert.ToDateTime(dteRevaluationDate.ToString()).ToString("yyyy-MM-dd 23:58:59")})
+        _params.Add(New SqlClient.SqlParameter("@dteRevaluationDate", SqlDbType.DateTime) With {.Value = Convert.ToDateTime(dteRevaluationDate.ToString()).ToString("yyyy-MM-dd 23:59:59")})
 
         Dim strGridAccount = ""
 
@@ -582,15 +582,15 @@ Public Class frmCustomerPickerNew
             End If
 
             GetCustomerRecordsCmdForeign(strSearchText)
+            If btnInactive.Visible = False Then
+                If dt_Customer IsNot Nothing AndAlso dt_Customer.Rows.Count > 0 Then
+                    dt_Customer = dt_Customer.Select("bitInActive <> " & 1.ToString).CopyToDataTable
+                End If
+            End If
             _pickercontrol.thisView.OptionsBehavior.AutoPopulateColumns = False
             _pickercontrol.CustomLoadControl(dt_Customer)
             _pickercontrol.CustomBindControl(dt_Customer, mSystemVariables.PL_HomeCurrencySymbol, txtSearch.Text, intRowCount)
             If intRowCount > 0 Then
-                If btnInactive.Visible = False Then
-                    If dt_Customer IsNot Nothing AndAlso dt_Customer.Rows.Count > 0 Then
-                        dt_Customer = dt_Customer.Select("bitInActive <> " & 1.ToString).CopyToDataTable
-                    End If
-                End If
 
                 lblPage.Text = " of " & Math.Ceiling(intRowCount / 12).ToString
                 numPageNumber.Value = iPageNum
@@ -980,7 +980,7 @@ Public Class frmCustomerPickerNew
                 Next
             End If
             For i As Integer = 0 To _pickercontrol.thisView.SelectedRowsCount - 1
-                If blnCheckBoxSelect Then
+                If Not blnCheckBoxSelect Then
                     If (_pickercontrol.thisView.GetSelectedRows)(i) >= 0 Then
                         listCustNamePicked.Add(_pickercontrol.thisView.GetDataRow(_pickercontrol.thisView.GetSelectedRows(i)).Field(Of String)("strCustDesc"), _pickercontrol.thisView.GetDataRow(_pickercontrol.thisView.GetSelectedRows(i)).Field(Of String)("strCustName"))
                     End If
@@ -989,11 +989,21 @@ Public Class frmCustomerPickerNew
             blnCheckBoxSelect = False
         ElseIf blnSelectAll Then
 
-            ' Select-all takes every row of dt_Customer, which holds only what the last load
-            ' returned.
-            For i As Integer = 0 To dt_Customer.Rows.Count - 1
-                listCustNamePicked.Add(dt_Customer.Rows(i)("strCustDesc"), dt_Customer.Rows(i)("strCustName"))
+            ' Select-all takes every row of every page of the last query, loading each page in
+            ' turn.
+            Dim dtShownPage As DataTable = dt_Customer
+            Dim intShownPage As Integer = iPageNum
+            Dim intPages As Integer = Math.Ceiling(intRowCount / 12)
+            For p As Integer = 1 To intPages
+                iPageNum = p
+                GetCustomerRecordsCmdForeign(txtSearch.Text)
+                Dim drPage As DataRow() = If(btnInactive.Visible, dt_Customer.Select(), dt_Customer.Select("bitInActive <> " & 1.ToString))
+                For Each dr As DataRow In drPage
+                    listCustNamePicked.Add(dr("strCustDesc"), dr("strCustName"))
+                Next
             Next
+            iPageNum = intShownPage
+            dt_Customer = dtShownPage
         Else
             ' The name field receives strCustDesc and the number field receives strCustName.
             strCustNamePicked = _pickercontrol.thisView.GetFocusedRowCellValue("strCustDesc")
@@ -1136,6 +1146,7 @@ Public Class frmCustomerPickerNew
 
     Private Sub btnInactive_Click(sender As Object, e As EventArgs) Handles btnInactive.Click
         WriteXml("IsInActive", IIf(btnInactive.Checked, "1", "0"))
+        iPageNum = 1
         If IsForeignCurrencyRevaluation Then
             RefreshFormCustomer(txtSearch.Text)
         Else
