@@ -381,6 +381,7 @@ Public Class frmDeliveryAdviceView
             txtTotalQty.Text = decTotalQty
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, parentForm, False)
             'Close the connection
             Try
                 ' The connection is closed here only when loading fails. Any fields filled before
