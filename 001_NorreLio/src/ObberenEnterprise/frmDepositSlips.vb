@@ -506,6 +506,7 @@ Partial Public Class frmDepositSlips
             ' until later and causes the client to cause an erroneous "stale record" error.
             ' The user must click the mouse for the setfocus to happen normally.
         End If
+        frmAcctPick.Dispose()
     End Sub
 
     Private Sub ValidateGridAddNewIfNeededAccounts()
