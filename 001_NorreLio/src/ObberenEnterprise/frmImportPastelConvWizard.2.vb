@@ -536,7 +536,8 @@ Partial Public Class frmImportPastelConvWizard
     End Function
 
     ''' <summary>
-    ''' Each ticked master-file box sets blnReturn from whether its table already holds rows.
+    ''' True only when every ticked master-file box has its table already holding rows; the first
+    ''' ticked table without rows returns False.
     ''' </summary>
     Private Function CheckMasterfilesImported() As Boolean
         Try
@@ -553,7 +554,7 @@ Partial Public Class frmImportPastelConvWizard
                 If CInt(New SqlCommand("SELECT COUNT(intGLNumber) FROM tblAccounts", cn).ExecuteScalar) > 0 Then
                     blnReturn = True
                 Else
-                    blnReturn = False
+                    Return False
                 End If
             End If
 
@@ -561,7 +562,7 @@ Partial Public Class frmImportPastelConvWizard
                 If CInt(New SqlCommand("SELECT COUNT(strCustName) FROM tblCustomers", cn).ExecuteScalar) > 0 Then
                     blnReturn = True
                 Else
-                    blnReturn = False
+                    Return False
                 End If
             End If
 
@@ -569,7 +570,7 @@ Partial Public Class frmImportPastelConvWizard
                 If CInt(New SqlCommand("SELECT COUNT(strVendName) FROM tblVendors", cn).ExecuteScalar) > 0 Then
                     blnReturn = True
                 Else
-                    blnReturn = False
+                    Return False
                 End If
             End If
 
@@ -579,7 +580,7 @@ Partial Public Class frmImportPastelConvWizard
                 If CInt(New SqlCommand("SELECT COUNT(strPartNumber) FROM tblInv WHERE intType <> 5 AND bitOtherCmp = 0", cn).ExecuteScalar) > 0 Then
                     blnReturn = True
                 Else
-                    blnReturn = False
+                    Return False
                 End If
             End If
 
