@@ -297,6 +297,7 @@ Partial Public Class frmImportPastelConvWizard
                         If blnPrevious Then
                             btnPrevious.PerformClick()
                         Else
+                            btnNext.Enabled = True
                             btnNext.PerformClick()
                         End If
                     Else
