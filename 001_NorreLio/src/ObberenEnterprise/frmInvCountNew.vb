@@ -113,6 +113,11 @@ Partial Public Class frmInvCountNew
 
         Catch ex As Exception
             ErrorDialog.ShowDialog(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -234,10 +239,10 @@ Partial Public Class frmInvCountNew
                 If blnDefDept = True Then
                     If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                         For i As Integer = 1 To cboDepartment.Items.Count - 1
-                            ' Reads the first four characters of each department entry as the
+                            ' Reads the text before the first space of each department entry as the
                             ' department number. If several entries match, the last one is
                             ' selected. With no match, "- None -" stays selected.
-                            If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                            If CInt(CStr(cboDepartment.Items(i)).Split(" "c)(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                                 cboDepartment.SelectedIndex = i
                             End If
                         Next
