@@ -101,10 +101,12 @@ Public Class frmInvVendorECom
                     flxItemVendors(Row, 2) = ""
                 Else
                     If cboAcctSet.SelectedIndex < 0 Then
+                        flxItemVendors(Row, Col) = False
                         MessageBox.Show("Please enter an Account Set to continue.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Function
                     End If
                     If cboCategory.SelectedIndex < 0 Then
+                        flxItemVendors(Row, Col) = False
                         MessageBox.Show("Please enter a Category to continue.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Function
                     End If
@@ -190,6 +192,7 @@ Public Class frmInvVendorECom
             ' selected.
             cboAcctSet.SelectedIndex = cboAcctSet.FindStringExact(LastItem)
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub cmdCategory_Click(sender As System.Object, e As System.EventArgs) Handles cmdCategory.Click
@@ -210,6 +213,7 @@ Public Class frmInvVendorECom
             ' Gives -1 when the old category is no longer listed, which leaves nothing selected.
             cboCategory.SelectedIndex = cboCategory.FindStringExact(LastItem)
         End If
+        Form.Dispose()
     End Sub
 End Class
 End Namespace
