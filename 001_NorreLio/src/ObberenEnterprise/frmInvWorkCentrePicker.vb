@@ -10,9 +10,9 @@ Public Class frmInvWorkCentrePicker
             Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT strInvWCCode, strDesc FROM tblInvWorkCentre WHERE bitInactive = 0 ORDER BY strInvWCCode", cn)
             Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 Do While dr.Read()
-                    ' CStr throws on a NULL code or description, which aborts the load and clears
-                    ' the whole list.
-                    lvwWorkCentre.Items.Add(CStr(dr.Item(0))).SubItems.Add(CStr(dr.Item(1)))
+                    ' CStr throws on a NULL code, which aborts the load and clears
+                    ' the whole list. A NULL description is shown as blank.
+                    lvwWorkCentre.Items.Add(CStr(dr.Item(0))).SubItems.Add(If(dr.IsDBNull(1), "", CStr(dr.Item(1))))
                 Loop
                 dr.Close()
             End Using
