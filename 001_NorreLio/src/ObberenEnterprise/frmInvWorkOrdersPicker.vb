@@ -133,6 +133,7 @@ Friend Class frmInvWorkOrdersPicker
         If Me.lvwDocs.SelectedItems.Count = 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -293,7 +294,7 @@ Friend Class frmInvWorkOrdersPicker
             ' The time of day on the pickers is discarded. The range starts at midnight on the
             ' start day and runs to late on the end day.
             cmd.Parameters.AddWithValue("@SQStart", Me.dtpStart.Value.ToString("yyyy-MM-dd 00:00:00"))
-            cmd.Parameters.AddWithValue("@SQEnd", Me.dtpEnd.Value.ToString("yyyy-MM-dd 23:58:59"))
+            cmd.Parameters.AddWithValue("@SQEnd", Me.dtpEnd.Value.ToString("yyyy-MM-dd 23:59:59"))
 
             ' The indexes depend on the order of the cboSort items. Index 4 is Reference or Item
             ' Number, and index 5 is Total Jobs or Required Qty. The sort lists built in Load and
@@ -375,11 +376,12 @@ Friend Class frmInvWorkOrdersPicker
             ' OK is disabled first. Selecting the first row raises SelectedIndexChanged, which
             ' re-enables OK and sets strPickedDocNumber. An empty result leaves OK disabled and
             ' the picked number unchanged.
+            Me.OK_Button.Visible = True
             Me.OK_Button.Enabled = False
             If Me.lvwDocs.Items.Count > 0 Then Me.lvwDocs.Items.Item(0).Selected = True
 
         Catch Excep As Exception
-            ' After a failed query OK stays hidden. Nothing in this form makes it visible again.
+            ' After a failed query OK stays hidden until a later refresh succeeds.
             Me.OK_Button.Visible = False
             ErrorDialog.Show(Excep, Me, False)
         Finally
