@@ -99,7 +99,7 @@ Namespace NorreLio.PalladiumEnterprise
         End Sub
 
         Private Sub NumericTextBoxInput(ByVal sender As Object, ByVal e As TextCompositionEventArgs)
-            If (New Regex("^[0-9]*(?:\.[0-9]*)?$").IsMatch(e.Text)) AndAlso ((e.Text <> ".") OrElse (Not CType(sender, GrapeCity.ActiveReports.SectionReportModel.TextBox).Text.Contains(e.Text))) Then
+            If (New Regex("^[0-9]*(?:\.[0-9]*)?$").IsMatch(e.Text)) AndAlso ((e.Text <> ".") OrElse (Not CType(sender, System.Windows.Controls.TextBox).Text.Contains(e.Text))) Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -151,6 +151,7 @@ Namespace NorreLio.PalladiumEnterprise
                 If dtpStartDate.DateTime <> Nothing And dtpEndDate.DateTime <> Nothing Then
                     dgJournalEnt.ItemsSource = Nothing
                     dtTable1 = GetGridData(txtSearch.Text, dtpStartDate.DateTime, dtpEndDate.DateTime, cboSort.SelectedValue)
+                    blnSelectAll = False
 
                     ' An empty result leaves ItemsSource as Nothing, and the tick column is added
                     ' only when there are rows. Every row starts unticked.
