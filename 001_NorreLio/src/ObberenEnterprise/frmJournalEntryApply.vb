@@ -597,13 +597,12 @@ Friend Class frmJournalEntryApply
                 End While
                 rdr.Close()
             End Using
-            ' A fresh list clears the selection state, so OK stays disabled until a document is
-            ' added.
-            OK_Button.Enabled = False
         Catch ex As Exception
-            OK_Button.Visible = False
             ErrorDialog.Show(ex, Me, False)
         Finally
+            ' A fresh or failed list keeps the applied rows, so OK stays enabled only while any
+            ' remain.
+            OK_Button.Enabled = flxAPARApplied.Rows.Count > 1
             lvwAPARDocs.EndUpdate()
             lvwAPARDocsCopy.EndUpdate()
             Try
