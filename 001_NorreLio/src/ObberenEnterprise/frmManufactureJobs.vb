@@ -50,25 +50,27 @@ Partial Public Class frmManufactureJobs
                     blnRecordInProgress = True
                     btnRecord.Tag = "Record"
                     Me.Cursor = Cursors.WaitCursor
-                    ' Any exception from FileRecord is swallowed by the empty Catch below, with no
-                    ' message. Finally still restores the cursor and clears both guards, and that
+                    ' Any exception from FileRecord is reported by the Catch below. Finally still
+                    ' restores the cursor and clears both guards, and that
                     ' includes the path where the user answers No and Exit Sub leaves the block.
                     FileRecord()
                 Else
                     Exit Sub
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
             Finally
                 Me.Cursor = Cursors.Default
                 blnRecordInProgress = False
                 btnRecord.Tag = ""
             End Try
             ' Recording counts as done only when FileRecord leaves btnRecord disabled. If the
-            ' button is still enabled, for example after a swallowed error, nothing is printed and
+            ' button is still enabled, for example after a reported error, nothing is printed and
             ' the user has to start again.
             If btnRecord.Enabled = True Then Exit Sub
         End If
 
+        Dim crManJob As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             ' This is set before the cost labels are read further down. On a combo with no items,
             ' this assignment throws ArgumentOutOfRangeException, and the outer Catch reports it.
@@ -83,7 +85,7 @@ Partial Public Class frmManufactureJobs
                 Throw New FileNotFoundException("Manufacture Job Form Not Found.")
             End If
 
-            Dim crManJob As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            crManJob = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             ' The report is loaded from a temporary copy, so the configured file on disk is only
             ' read and not held by this document.
             crManJob.Load(strReportPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
@@ -240,6 +242,10 @@ Partial Public Class frmManufactureJobs
             End Try
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            Try
+                If Not crManJob Is Nothing Then crManJob.Close()
+            Catch
+            End Try
         End Try
     End Sub
 
@@ -259,7 +265,8 @@ Partial Public Class frmManufactureJobs
                 Else
                     Exit Sub
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
             Finally
                 Me.Cursor = Cursors.Default
                 blnRecordInProgress = False
@@ -268,6 +275,7 @@ Partial Public Class frmManufactureJobs
             If btnRecord.Enabled = True Then Exit Sub
         End If
 
+        Dim crManJob As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             cboWorkCentreSummary.SelectedIndex = 0
 
@@ -279,7 +287,7 @@ Partial Public Class frmManufactureJobs
                 Throw New FileNotFoundException("Manufacture Job Form Not Found.")
             End If
 
-            Dim crManJob As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            crManJob = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             crManJob.Load(strReportPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
             Dim dsData As dsManufactureJob = uFillData()
@@ -413,6 +421,10 @@ Partial Public Class frmManufactureJobs
             End Try
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            Try
+                If Not crManJob Is Nothing Then crManJob.Close()
+            Catch
+            End Try
         End Try
     End Sub
 
@@ -422,6 +434,8 @@ Partial Public Class frmManufactureJobs
     ''' </summary>
     Private Sub bmnuPickList_Click(sender As Object, e As EventArgs) Handles bmnuPickList.Click
         If blnRecordInProgress Or btnRecord.Tag = "Record" Then Exit Sub
+        Dim crPickList As crManPickList = Nothing
+        Dim frmPickList As frmCrystalViewerCR = Nothing
         ' The record step sits inside the outer Try here, so every exit, including the user
         ' answering No, passes through the Finally that closes the connection.
         Try
@@ -435,7 +449,8 @@ Partial Public Class frmManufactureJobs
                     Else
                         Exit Sub
                     End If
-                Catch
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
                 Finally
                     Me.Cursor = Cursors.Default
                     blnRecordInProgress = False
@@ -449,7 +464,7 @@ Partial Public Class frmManufactureJobs
 
             ' This is a typed report class, so no report path setting is looked up and no
             ' file-not-found case applies.
-            Dim crPickList As New crManPickList
+            crPickList = New crManPickList
 
             Dim dsData As dsInvAssblyStockPick = uFillDataStockList()
             If dsData.Tables(0).Rows.Count = 0 Then
@@ -503,7 +518,7 @@ Partial Public Class frmManufactureJobs
                     sqlDR.Close()
                 End If
             End Using
-            Dim frmPickList As New frmCrystalViewerCR(crPickList, Nothing)
+            frmPickList = New frmCrystalViewerCR(crPickList, Nothing)
             ' The viewer title carries the document number so open pick lists can be told apart.
             frmPickList.Text = Me.Text & " " & txtDocNumber.Text
             frmPickList.cvrReportView.ReportSource = crPickList
@@ -511,6 +526,11 @@ Partial Public Class frmManufactureJobs
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
+            Try
+                If Not frmPickList Is Nothing Then frmPickList.Dispose()
+                If Not crPickList Is Nothing Then crPickList.Close()
+            Catch
+            End Try
             Try
                 ' The connection is closed whether or not this handler opened it. Close errors are
                 ' ignored so they cannot hide the error already shown.
