@@ -432,42 +432,43 @@ Partial Public Class frmManufacturePostWIP
     Private Sub ImageDisplay(ByVal strPart As String)
         Try
 
-            Dim ImageViewer As New frmInvImages
-            ImageViewer.imgNavigator.MultipleImageValue.Clear()
-            Dim imgData As ImageDataDetail
+            Using ImageViewer As New frmInvImages
+                ImageViewer.imgNavigator.MultipleImageValue.Clear()
+                Dim imgData As ImageDataDetail
 
-            If cn.State <> ConnectionState.Open Then cn.Open()
+                If cn.State <> ConnectionState.Open Then cn.Open()
 
-            ' Default images sort first. Columns are read by position below, so the column order
-            ' of tblInvImg matters.
-            Dim cmdParent As New SqlClient.SqlCommand(
-                "SELECT * FROM tblInvImg WHERE strPartNumber = @SQPart ORDER BY bitDefaultImage DESC", cn)
-            cmdParent.Parameters.AddWithValue("@SQPart", strPart)
+                ' Default images sort first. Columns are read by position below, so the column order
+                ' of tblInvImg matters.
+                Dim cmdParent As New SqlClient.SqlCommand(
+                    "SELECT * FROM tblInvImg WHERE strPartNumber = @SQPart ORDER BY bitDefaultImage DESC", cn)
+                cmdParent.Parameters.AddWithValue("@SQPart", strPart)
 
-            Using drdData As SqlClient.SqlDataReader = cmdParent.ExecuteReader
-                While drdData.Read
-                    imgData = New ImageDataDetail()
-                    imgData.ImageID = CInt(drdData(0)) ' ImageID
-                    ' GetBytes with a Nothing buffer returns the total length, so the array is
-                    ' sized first and filled by the second call. An empty value gives a
-                    ' zero-length array.
-                    Dim image(CInt(drdData.GetBytes(2, 0, Nothing, 0, Integer.MaxValue)) - 1) As Byte
-                    drdData.GetBytes(2, 0, image, 0, image.Length)
+                Using drdData As SqlClient.SqlDataReader = cmdParent.ExecuteReader
+                    While drdData.Read
+                        imgData = New ImageDataDetail()
+                        imgData.ImageID = CInt(drdData(0)) ' ImageID
+                        ' GetBytes with a Nothing buffer returns the total length, so the array is
+                        ' sized first and filled by the second call. An empty value gives a
+                        ' zero-length array.
+                        Dim image(CInt(drdData.GetBytes(2, 0, Nothing, 0, Integer.MaxValue)) - 1) As Byte
+                        drdData.GetBytes(2, 0, image, 0, image.Length)
 
-                    imgData.ImageByte = image 'ImageField
-                    imgData.IsDefaultImage = CBool(drdData(3))
-                    imgData.TempImageID = imgData.ImageID
+                        imgData.ImageByte = image 'ImageField
+                        imgData.IsDefaultImage = CBool(drdData(3))
+                        imgData.TempImageID = imgData.ImageID
 
-                    ImageViewer.imgNavigator.MultipleImageValue.Add(imgData)
-                End While
-                drdData.Close()
+                        ImageViewer.imgNavigator.MultipleImageValue.Add(imgData)
+                    End While
+                    drdData.Close()
+                End Using
+                ImageViewer.imgNavigator.IsShowDefaultImageCBox = False
+                ImageViewer.imgNavigator.IsShowOperation = False
+                ImageViewer.imgNavigator.SetImages()
+                ' Modal. The shared connection stays open until the dialog closes, because the Finally
+                ' runs only after ShowDialog returns.
+                ImageViewer.ShowDialog()
             End Using
-            ImageViewer.imgNavigator.IsShowDefaultImageCBox = False
-            ImageViewer.imgNavigator.IsShowOperation = False
-            ImageViewer.imgNavigator.SetImages()
-            ' Modal. The shared connection stays open until the dialog closes, because the Finally
-            ' runs only after ShowDialog returns.
-            ImageViewer.ShowDialog()
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
