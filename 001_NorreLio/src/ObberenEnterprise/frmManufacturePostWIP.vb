@@ -84,7 +84,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
                 flxLabour.Item(e.Row, e.Col) = 0D
             End Try
             ' Cost is the issued variable, setup and breakdown hours times their rates (columns 5,
@@ -116,7 +117,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
                 flxLabour.Item(e.Row, e.Col) = 0D
             End Try
             flxLabour.Item(e.Row, 18) = Math.Round(CDec((flxLabour.Item(e.Row, 13) * flxLabour.Item(e.Row, 5)) + (flxLabour.Item(e.Row, 14) * flxLabour.Item(e.Row, 7)) + (flxLabour.Item(e.Row, 15) * flxLabour.Item(e.Row, 9))), 2)
@@ -145,7 +147,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
                 flxLabour.Item(e.Row, e.Col) = 0D
             End Try
             flxLabour.Item(e.Row, 18) = Math.Round(CDec((flxLabour.Item(e.Row, 13) * flxLabour.Item(e.Row, 5)) + (flxLabour.Item(e.Row, 14) * flxLabour.Item(e.Row, 7)) + (flxLabour.Item(e.Row, 15) * flxLabour.Item(e.Row, 9))), 2)
