@@ -311,7 +311,8 @@ Partial Public Class frmPayments
 
             FileRecord()
 
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Me.Cursor = Cursors.Default
             blnRecordInProgress = False
