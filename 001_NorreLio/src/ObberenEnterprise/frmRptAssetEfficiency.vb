@@ -242,11 +242,11 @@ Public Class frmRptAssetEfficiency
                 " FROM ( SELECT tblAssetRepairs.strAssetCode,(SELECT  strAssetDesc " & _
                 "FROM  tblAssets WHERE (strAssetCode = tblAssetRepairs.strAssetCode)) AS strAssetDesc,tblAssetRepairs.strCostCode AS strCostType," & _
                 "sum(tblAssetRepairs.decCost) as decTotal,ISNULL((SELECT TOP 1 strUnit FROM tblAssetUsage WHERE tblAssetUsage.strAssetCode = tblAssetRepairs.strAssetCode " & _
-                "AND (intYear between CAST(DATEPART(YEAR, @SQStart) AS int) AND CAST(DATEPART(YEAR, @SQEnd) AS int) " & _
-                "AND (intMonth between CAST(DATEPART(MONTH, @SQStart)AS int) AND CAST(DATEPART(MONTH, @SQEnd) AS int)))),'') as strUnit," & _
+                "AND ((intYear * 12 + intMonth) between (DATEPART(YEAR, @SQStart) * 12 + DATEPART(MONTH, @SQStart)) " & _
+                "AND (DATEPART(YEAR, @SQEnd) * 12 + DATEPART(MONTH, @SQEnd)))),'') as strUnit," & _
                 "(SELECT SUM(decTotal) FROM tblAssetUsage WHERE tblAssetUsage.strAssetCode = tblAssetRepairs.strAssetCode " & _
-                "AND (intYear between CAST(DATEPART(YEAR, @SQStart) AS int) AND CAST(DATEPART(YEAR, @SQEnd) AS int) " & _
-                "AND (intMonth between CAST(DATEPART(MONTH, @SQStart)AS int) AND CAST(DATEPART(MONTH, @SQEnd) AS int)))) as decUsageUOM," & _
+                "AND ((intYear * 12 + intMonth) between (DATEPART(YEAR, @SQStart) * 12 + DATEPART(MONTH, @SQStart)) " & _
+                "AND (DATEPART(YEAR, @SQEnd) * 12 + DATEPART(MONTH, @SQEnd)))) as decUsageUOM," & _
                 "(SELECT  strUOM " & _
                 "FROM tblCostTypes WHERE (strCode = tblAssetRepairs.strCostCode)) AS strUOM " & _
                 "FROM tblAssetRepairs inner join tblAssets on tblAssetRepairs.strAssetCode = tblAssets.strAssetCode"
@@ -304,6 +304,9 @@ Public Class frmRptAssetEfficiency
                 End If
 
             End With
+            If OptionsForm.chkInactive.Checked = False Then
+                SQL &= " AND tblAssets.bitInactive = 0 "
+            End If
             ' Repairs are totalled per asset and cost type. The outer query then adds the usage
             ' figures and cost per unit to each total.
             SQL &= " GROUP BY tblAssetRepairs.strAssetCode, tblAssetRepairs.strCostCode) z"
