@@ -52,8 +52,11 @@ Public Class frmRptCashUpSet
                 dr.Close()
             End Using
         Catch ex As Exception
-            ' Any failure leaves the list empty.
+            ' Any failure is shown and leaves the list empty, so OK is disabled as with nothing
+            ' ticked.
             lvwTenderTypes.Items.Clear()
+            Me.OK_Button.Enabled = False
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
