@@ -212,13 +212,13 @@ Public Class frmRptCenterMisAlloc
                     With ds.tblCentDocs
                         Dim drMain As DataRow = .Rows.Add()
                         ' The reader columns are copied by position, so every SELECT must keep
-                        ' this five-column order, and a NULL in any of them throws here and ends
-                        ' in the Catch below.
+                        ' this five-column order, and a NULL in any of the first four throws here
+                        ' and ends in the Catch below.
                         drMain(0) = CType(dr(0), String)
                         drMain(1) = CType(dr(1), Long)
                         drMain(2) = CType(dr(2), Date)
                         drMain(3) = CType(dr(3), String)
-                        drMain(4) = CType(dr(4), String)
+                        drMain(4) = dr(4).ToString()
 
                     End With
                 End While
