@@ -105,7 +105,7 @@ Public Class frmRptCreditNoteReason
                     If .chkIncludeBlankCNReason.Checked = True Then
                         dSet = dSet & "tblInvoiceDoc.strCNReasonCode IS NULL OR "
                     Else
-                        dSet = dSet & "tblInvoiceDoc.strCNReasonCode IS NOT NULL OR "
+                        dSet = dSet & "1 = 0 OR "
                     End If
                     ' Cuts the trailing " OR " (4 characters) left by the last term. The
                     ' blank-reason term is always appended after the loop, so there is always one
