@@ -134,6 +134,10 @@ Public Class frmRptCustSalesTargetsSet
         If optCurrentYear.Checked Then
             ' The limits are widened before they are narrowed. A DateTimePicker throws if MinDate
             ' would exceed MaxDate, so the new range could fail depending on the old one.
+            dtpStartBudget.MinDate = PL_MinDate
+            dtpStartBudget.MaxDate = PL_MaxDate
+            dtpFinishBudget.MinDate = PL_MinDate
+            dtpFinishBudget.MaxDate = PL_MaxDate
             dtpStart.MinDate = PL_MinDate
             dtpStart.MaxDate = PL_MaxDate
             dtpFinish.MinDate = PL_MinDate
@@ -147,12 +151,6 @@ Public Class frmRptCustSalesTargetsSet
 
             dtpStart.Value = mSysVariables.dteCurrentYearBegan
             dtpFinish.Value = dteMaxJourDate
-
-
-            dtpStartBudget.MinDate = PL_MinDate
-            dtpStartBudget.MaxDate = PL_MaxDate
-            dtpFinishBudget.MinDate = PL_MinDate
-            dtpFinishBudget.MaxDate = PL_MaxDate
 
             dtpStartBudget.MinDate = mSysVariables.dteCurrentYearBegan
             dtpStartBudget.MaxDate = dteMaxJourDate
@@ -169,6 +167,10 @@ Public Class frmRptCustSalesTargetsSet
     Private Sub optPreviousYear_CheckedChanged(sender As Object, e As EventArgs) Handles optPreviousYear.CheckedChanged
         If optPreviousYear.Checked Then
 
+            dtpStartBudget.MinDate = PL_MinDate
+            dtpStartBudget.MaxDate = PL_MaxDate
+            dtpFinishBudget.MinDate = PL_MinDate
+            dtpFinishBudget.MaxDate = PL_MaxDate
             dtpStart.MinDate = PL_MinDate
             dtpStart.MaxDate = PL_MaxDate
             dtpFinish.MinDate = PL_MinDate
@@ -182,12 +184,6 @@ Public Class frmRptCustSalesTargetsSet
 
             dtpStart.Value = mSysVariables.dteLYStarted
             dtpFinish.Value = dteMaxJourDateLY
-
-
-            dtpStartBudget.MinDate = PL_MinDate
-            dtpStartBudget.MaxDate = PL_MaxDate
-            dtpFinishBudget.MinDate = PL_MinDate
-            dtpFinishBudget.MaxDate = PL_MaxDate
 
             dtpStartBudget.MinDate = mSysVariables.dteLYStarted
             dtpStartBudget.MaxDate = dteMaxJourDateLY
