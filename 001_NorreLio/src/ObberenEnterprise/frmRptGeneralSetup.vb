@@ -192,9 +192,9 @@ Public Class frmRptGeneralSetup
                     Cmd.Parameters.AddWithValue("@SQstrUserName", mSystemVariables.PL_oCurrentUser.UserName)
                 End If
                 ' The text is wrapped in % for a contains match, and an empty box gives "%%",
-                ' which matches every row. It is applied whichever filter option is chosen, and %,
+                ' which matches every row. It is applied only while Search is chosen, and %,
                 ' _ and [ typed by the user act as LIKE wildcards.
-                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & txtSearch.Text & "%")
+                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & IIf(optSearch.Checked, txtSearch.Text, "") & "%")
             ElseIf optPreviousYear.Checked Then
                 If clsSec.GLAccountAccess("", "") Then
                     If chkInactive.Checked = False Then
@@ -210,7 +210,7 @@ Public Class frmRptGeneralSetup
                     End If
                     Cmd.Parameters.AddWithValue("@SQstrUserName", mSystemVariables.PL_oCurrentUser.UserName)
                 End If
-                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & txtSearch.Text & "%")
+                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & IIf(optSearch.Checked, txtSearch.Text, "") & "%")
             ElseIf optHistoryYear.Checked Then
                 If clsSec.GLAccountAccess("", "") Then
                     If chkInactive.Checked = False Then
@@ -226,7 +226,7 @@ Public Class frmRptGeneralSetup
                     End If
                     Cmd.Parameters.AddWithValue("@SQstrUserName", mSystemVariables.PL_oCurrentUser.UserName)
                 End If
-                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & txtSearch.Text & "%")
+                Cmd.Parameters.AddWithValue("@SQSearchBy", "%" & IIf(optSearch.Checked, txtSearch.Text, "") & "%")
                 Cmd.Parameters.AddWithValue("@SQuidYearID", uidYearID)
             End If
 
@@ -263,7 +263,7 @@ Public Class frmRptGeneralSetup
             Exit Sub
         Else
             ' Every listed account is selected so SelectedItems holds them all. Only accounts
-            ' currently listed are included, so search text and the inactive filter still apply.
+            ' currently listed are included, so the inactive filter still applies.
             If optAll.Checked Then
                 lvwAccounts.Enabled = True
                 For Each lvwItem As ListViewItem In lvwAccounts.Items
@@ -393,6 +393,7 @@ Public Class frmRptGeneralSetup
                 Catch
                 End Try
             End Try
+            Call RefreshForm()
         End If
     End Sub
 
