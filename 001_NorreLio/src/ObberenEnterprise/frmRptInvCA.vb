@@ -544,20 +544,20 @@ Public Class frmRptInvCA
                         Dim decLastCost As Decimal = CDec(rdr.Item(6))
                         Dim decLastCostPer As Decimal = 0
 
-                        If decTotalQty <> 0 Then decLastCostPer = decLastCost / decTotalQty
+                        If decTotalQty <> 0 Then decLastCostPer = decLastCost * decTotalQty
                         decLastCostPer = Math.Round(decLastCostPer, 2)
 
-                        drCA.Item(5) = decLastCostPer
-                        drCA.Item(6) = CDec(rdr.Item(6))
+                        drCA.Item(5) = decLastCost
+                        drCA.Item(6) = decLastCostPer
 
 
                         Dim decStandCost As Decimal = CDec(rdr.Item(7))
                         Dim decStandCostPer As Decimal = 0
 
-                        If decTotalQty <> 0 Then decStandCostPer = decStandCost / decTotalQty
+                        If decTotalQty <> 0 Then decStandCostPer = decStandCost * decTotalQty
                         decStandCostPer = Math.Round(decStandCostPer, 2)
-                        drCA.Item(7) = decStandCostPer
-                        drCA.Item(8) = CDec(rdr.Item(7))
+                        drCA.Item(7) = decStandCost
+                        drCA.Item(8) = decStandCostPer
 
                         drCA.Item(9) = CStr(rdr.Item(4))
                         drCA.Item(10) = CStr(rdr.Item(5))
