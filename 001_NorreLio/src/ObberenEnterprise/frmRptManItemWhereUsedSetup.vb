@@ -385,9 +385,10 @@ Public Class frmRptManItemWhereUsedSetup
             Using oRead As SqlDataReader = oCmd.ExecuteReader
                 Do While oRead.Read
                     ' Only the first two columns are shown; intType is read but not displayed.
-                    ' CStr throws on a database null in either column. That ends the fill and
-                    ' shows the error dialog with only the rows added so far.
-                    lvwItems.Items.Add(CStr(oRead.Item(0))).SubItems.Add(CStr(oRead.Item(1)))
+                    ' CStr throws on a database null in the first column. That ends the fill and
+                    ' shows the error dialog with only the rows added so far. A null description
+                    ' is shown as an empty string.
+                    lvwItems.Items.Add(CStr(oRead.Item(0))).SubItems.Add(oRead.Item(1).ToString())
                 Loop
                 oRead.Close()
             End Using
