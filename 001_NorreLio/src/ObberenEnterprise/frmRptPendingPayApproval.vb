@@ -80,10 +80,15 @@ Public Class frmRptPendingPayApproval
     End Sub
 
     ''' <summary>
-    ''' Opening the window goes straight to the setup dialog through the redo button.
+    ''' Opening the window goes straight to the setup dialog through the redo button, except in
+    ''' drill-down mode, which loads the report for the given vendor directly.
     ''' </summary>
     Private Sub frmRptPendingPayApproval_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        btnRedo.PerformClick()
+        If Me.blnIsDrillDown Then
+            Call RefreshForm()
+        Else
+            btnRedo.PerformClick()
+        End If
     End Sub
 
     Sub RefreshForm()
