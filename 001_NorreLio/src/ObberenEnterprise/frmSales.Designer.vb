@@ -2843,7 +2843,7 @@ Partial Class frmSales
         Me.mnuFileEditChangeCust.Image = My.Resources.Resources.User_Home_Female_Find
         Me.mnuFileEditChangeCust.Name = "mnuFileEditChangeCust"
         Me.mnuFileEditChangeCust.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.U), System.Windows.Forms.Keys)
         Me.mnuFileEditChangeCust.Size = New System.Drawing.Size(234, 26)
         Me.mnuFileEditChangeCust.Text = "Change #Cust#"
         '
@@ -3032,7 +3032,7 @@ Partial Class frmSales
         Me.mnuSalesProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuSalesProjects.Name = "mnuSalesProjects"
         Me.mnuSalesProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuSalesProjects.Size = New System.Drawing.Size(283, 26)
         Me.mnuSalesProjects.Text = "Projects (Allocate / View)"
         '
@@ -3053,7 +3053,7 @@ Partial Class frmSales
         '
         Me.mnuSalesUseReserve.Image = My.Resources.Resources.Invoice_Check
         Me.mnuSalesUseReserve.Name = "mnuSalesUseReserve"
-        Me.mnuSalesUseReserve.ShortcutKeys = System.Windows.Forms.Keys.F12
+        Me.mnuSalesUseReserve.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F11), System.Windows.Forms.Keys)
         Me.mnuSalesUseReserve.Size = New System.Drawing.Size(283, 26)
         Me.mnuSalesUseReserve.Text = "&Use Reserved Number..."
         '
