@@ -193,25 +193,25 @@ Partial Public Class frmSales
                 For i As Integer = 1 To flxSales.Rows.Count - 1
                     If Not String.IsNullOrWhiteSpace(CStr(flxSales(i, 1))) Then
                         If Not listInvBinExt Is Nothing Then
-                            For Each invBinRecord As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId > row)
+                            For Each invBinRecord As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId > row And x.intRowId = i + 1)
                                 invBinRecord.intRowId = i
                             Next
                         End If
 
                         If Not listInvBinExtRowId Is Nothing Then
-                            For Each invBinRecord As InvBinExt In listInvBinExtRowId.Where(Function(x) x.intRowId > row)
+                            For Each invBinRecord As InvBinExt In listInvBinExtRowId.Where(Function(x) x.intRowId > row And x.intRowId = i + 1)
                                 invBinRecord.intRowId = i
                             Next
                         End If
 
                         If Not listInvBinExtRowIdBOM Is Nothing Then
-                            For Each invBinRecord As InvBinExt In listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId > row)
+                            For Each invBinRecord As InvBinExt In listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId > row And x.intMainRowId = i + 1)
                                 invBinRecord.intMainRowId = i
                             Next
                         End If
 
                         If Not lstBOM Is Nothing Then
-                            For Each invBOM As InvBOM In lstBOM.Where(Function(x) x.intMainLineNo > row)
+                            For Each invBOM As InvBOM In lstBOM.Where(Function(x) x.intMainLineNo > row And x.intMainLineNo = i + 1)
                                 invBOM.intMainLineNo = i
                             Next
                         End If
