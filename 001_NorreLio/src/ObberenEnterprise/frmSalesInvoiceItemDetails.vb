@@ -384,18 +384,25 @@ Public Class frmSalesInvoiceItemDetails
             Else
 
                 Dim parceltype As String = flxParcelDetails.Item(e.Row, e.Col).ToString
-                If cn.State <> ConnectionState.Open Then cn.Open()
-                Dim cm As New SqlClient.SqlCommand("SELECT decMass, decHeight, decLength, decWidth FROM tblParcelType WHERE strParcelType = @strParcelType", cn)
-                cm.Parameters.AddWithValue("@strParcelType", parceltype)
-                Using rst As SqlClient.SqlDataReader = cm.ExecuteReader
-                    Do While rst.Read
-                        flxParcelDetails.Item(e.Row, 3) = CType(rst("decMass"), Decimal)
-                        flxParcelDetails.Item(e.Row, 4) = CType(rst("decHeight"), Decimal)
-                        flxParcelDetails.Item(e.Row, 5) = CType(rst("decLength"), Decimal)
-                        flxParcelDetails.Item(e.Row, 6) = CType(rst("decWidth"), Decimal)
-                    Loop
-                    rst.Close()
-                End Using
+                Try
+                    If cn.State <> ConnectionState.Open Then cn.Open()
+                    Dim cm As New SqlClient.SqlCommand("SELECT decMass, decHeight, decLength, decWidth FROM tblParcelType WHERE strParcelType = @strParcelType", cn)
+                    cm.Parameters.AddWithValue("@strParcelType", parceltype)
+                    Using rst As SqlClient.SqlDataReader = cm.ExecuteReader
+                        Do While rst.Read
+                            flxParcelDetails.Item(e.Row, 3) = CType(rst("decMass"), Decimal)
+                            flxParcelDetails.Item(e.Row, 4) = CType(rst("decHeight"), Decimal)
+                            flxParcelDetails.Item(e.Row, 5) = CType(rst("decLength"), Decimal)
+                            flxParcelDetails.Item(e.Row, 6) = CType(rst("decWidth"), Decimal)
+                        Loop
+                        rst.Close()
+                    End Using
+                Finally
+                    Try
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch
+                    End Try
+                End Try
 
             End If
         End If
