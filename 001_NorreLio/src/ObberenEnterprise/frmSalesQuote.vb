@@ -27,17 +27,17 @@ Partial Public Class frmSalesQuote
         ' While this flag is set the method does nothing, including the button check.
         If blnUpsellItemLoad = True Then Exit Sub
 
+        Dim frmUpsellItems As frmUpsellAddMultiItems = Nothing
+
         Try
 
-            ' Only check-only mode opens the connection here. The per-row query below opens it
-            ' itself.
-            If blnCheckUpsellExistOnly = True Then
-                If cn.State <> ConnectionState.Open Then
-                    cn.Open()
-                End If
+            ' The connection is opened here for the count query. The per-row query below opens it
+            ' itself if needed.
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
             End If
 
-            Dim frmUpsellItems As New frmUpsellAddMultiItems
+            frmUpsellItems = New frmUpsellAddMultiItems
 
             'Clear the gridview
             Try
@@ -64,7 +64,7 @@ Partial Public Class frmSalesQuote
             dt.Columns.Add("uidGUID", GetType(System.Guid))
 
             ' The button is re-enabled only when the count query finds at least one upsell row.
-            ' Any failure leaves it disabled, because errors are swallowed.
+            ' Any failure leaves it disabled.
             btnUpsellItem.Enabled = False
 
             Dim SQL As SqlCommand
@@ -167,8 +167,9 @@ Partial Public Class frmSalesQuote
 
                         End Using
 
-                    Catch
-
+                    Catch ex As Exception
+                        mSystemVariables.ErrorDialog.Show(ex, Me, False)
+                        Exit Sub
                     Finally
 
                         ' The connection is closed after the per-row query whether or not it
@@ -354,8 +355,8 @@ Partial Public Class frmSalesQuote
 
                                         End If
 
-                                    Catch
-
+                                    Catch ex As Exception
+                                        mSystemVariables.ErrorDialog.Show(ex, Me, False)
                                     End Try
                                 End If
                             Next
@@ -367,12 +368,14 @@ Partial Public Class frmSalesQuote
                     End If
 
                 End If
-            Catch
-
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
             End Try
 
-        Catch
-
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            If frmUpsellItems IsNot Nothing Then frmUpsellItems.Dispose()
         End Try
     End Sub
 
