@@ -89,13 +89,13 @@ Public Class frmWHLabelQty
             For i As Integer = 0 To .oFormLabelDocSets.Count - 1
                 If .oFormLabelDocSets(i).GlobalDoc = 0 Then
                     .cboLabels.Items.Add(.oFormLabelDocSets(i).Name)
-                    .cboLabels.Text = CStr(IIf(.oFormLabelDocSets(i).DocDefault = True, .oFormLabelDocSets(i).Name, ""))
+                    If .oFormLabelDocSets(i).DocDefault = True Then .cboLabels.Text = .oFormLabelDocSets(i).Name
                     If NeedToAddInit = False Then NeedToAddInit = True
                 ' Global layouts are added only until the first user layout turns up; any global
                 ' layouts after that are skipped.
                 ElseIf .oFormLabelDocSets(i).GlobalDoc = -1 And NeedToAddInit = False Then
                     .cboLabels.Items.Add(.oFormLabelDocSets(i).Name)
-                    .cboLabels.Text = CStr(IIf(.oFormLabelDocSets(i).DocDefault = True, .oFormLabelDocSets(i).Name, ""))
+                    If .oFormLabelDocSets(i).DocDefault = True Then .cboLabels.Text = .oFormLabelDocSets(i).Name
                 End If
             Next
 
