@@ -245,6 +245,7 @@ Partial Public Class frmWHReceiving
                         Catch ex As Exception
                             mSystemVariables.ErrorDialog.Show(ex, Me, False)
                             Me.Close()
+                            Exit Sub
                         Finally
                             Try
                                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
