@@ -643,7 +643,7 @@ Partial Class frmWHReceiving
         Me.mnuReceivingProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuReceivingProjects.Name = "mnuReceivingProjects"
         Me.mnuReceivingProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuReceivingProjects.Size = New System.Drawing.Size(279, 22)
         Me.mnuReceivingProjects.Text = "Projects (Allocate / View)"
         '
