@@ -165,6 +165,7 @@ Public Class frmWHShipmentsPrint
             blnIncludeBatch = False
         End If
 
+        Dim RPCurrent As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
 
@@ -173,6 +174,7 @@ Public Class frmWHShipmentsPrint
             Dim SQLPt As String = Fset.SH
             For Each LVItm As ListViewItem In lvwPrintBatch.CheckedItems
                 Dim RPbyCmp As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPCurrent = RPbyCmp
                 ' Each document gets its own report object, opened from a temporary copy of the
                 ' file at Fset.SH, and its own dataset. No data carries over between slips.
                 RPbyCmp.Load(SQLPt, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
@@ -331,6 +333,10 @@ Public Class frmWHShipmentsPrint
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
+                If RPCurrent IsNot Nothing Then RPCurrent.Close()
+            Catch
+            End Try
+            Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
             End Try
@@ -355,6 +361,7 @@ Public Class frmWHShipmentsPrint
             blnIncludeBatch = False
         End If
 
+        Dim RPCurrent As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
 
@@ -364,6 +371,7 @@ Public Class frmWHShipmentsPrint
             Dim SQLPt As String = Fset.SH
             For Each LVItm As ListViewItem In lvwPrintBatch.CheckedItems
                 Dim RPbyCmp As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPCurrent = RPbyCmp
                 RPbyCmp.Load(SQLPt, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                 Dim RDS As New dsPackingSlip
                 Dim blnPrint As Boolean = False
@@ -481,6 +489,7 @@ Public Class frmWHShipmentsPrint
                         RPbyCmp.Close()
                     End If
                     cryRpt.cvrReportView.Dispose()
+                    cryRpt.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -506,6 +515,7 @@ Public Class frmWHShipmentsPrint
                         rpBatch.Close()
                     End If
                     rVbyBT.cvrReportView.Dispose()
+                    rVbyBT.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -518,6 +528,10 @@ Public Class frmWHShipmentsPrint
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
+            Try
+                If RPCurrent IsNot Nothing Then RPCurrent.Close()
+            Catch
+            End Try
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
@@ -542,6 +556,7 @@ Public Class frmWHShipmentsPrint
             blnIncludeBatch = False
         End If
 
+        Dim RPCurrent As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
 
@@ -553,6 +568,7 @@ Public Class frmWHShipmentsPrint
             Dim SQLPt As String = Fset.SH
             For Each LVItm As ListViewItem In lvwPrintBatch.CheckedItems
                 Dim RPbyCmp As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPCurrent = RPbyCmp
                 RPbyCmp.Load(SQLPt, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                 Dim RDS As New dsPackingSlip
                 Dim blnPrint As Boolean = False
@@ -693,6 +709,10 @@ Public Class frmWHShipmentsPrint
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
+            Try
+                If RPCurrent IsNot Nothing Then RPCurrent.Close()
+            Catch
+            End Try
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
