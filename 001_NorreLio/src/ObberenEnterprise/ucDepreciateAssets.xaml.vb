@@ -24,8 +24,7 @@ Partial Public Class ucDepreciateAssets
         Dim lstCalculationGL As New List(Of Depreciation)
 
         ' depreciationHistory is cleared before the Try. A failed run therefore leaves it empty,
-        ' while the grids still show the previous run's results because they are only rebound
-        ' after the loop finishes.
+        ' and the Catch clears the grids and disables Record so that the screen matches it.
         depreciationHistory.Clear()
 
         Dim prgBar As New frmProgressDialog
@@ -351,8 +350,9 @@ Partial Public Class ucDepreciateAssets
             dgCalculationMethod5.View.ShowTotalSummary = True
         Catch ex As Exception
             ' Any exception from any asset ends the whole run here. Rows already calculated for
-            ' earlier assets are never bound, so the screen shows either a complete run or the
-            ' previous one.
+            ' earlier assets are never bound, so the screen shows either a complete run or no
+            ' results, and Record cannot post the previous run's rows.
+            btnClear_Click(Me, Nothing)
             ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' This closes the dialog on both success and failure. It is created before the Try, so
