@@ -36,6 +36,8 @@ Public Class ucRptBalSheet
 
     Public Result As Boolean = False
 
+    Private blnQueryFailed As Boolean = False
+
     ' *******************************************************************
     '  Purpose: Constructs New form
     ' *******************************************************************
@@ -77,6 +79,7 @@ Public Class ucRptBalSheet
     End Sub
 
     Private Sub LoadQuery()
+        blnQueryFailed = False
         Try
             If dataAccess Is Nothing Then
                 dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
@@ -179,7 +182,7 @@ Public Class ucRptBalSheet
                 For Each tblRowDetail As DataRow In Me.myDataSet.tblBalSheet.Rows
                     ' A summed amount is added to its own account. Every other row for
                     ' strSelectedAcct is overwritten with the combined profit on each pass. If the
-                    ' sum query returns no rows, that account keeps its original balance.
+                    ' sum query returns no rows, the block below sets that account instead.
                     If CStr(tblRowDetail.Item(0)) = strGLNumberInSum Then 'Plus filtered amount of that account using sum function
                         tblRowDetail.Item(4) = CDec(tblRowDetail.Item(4)) + decAmountInSum
                     ElseIf CStr(tblRowDetail.Item(0)) = strSelectedAcct Then 'Fill amount of that Accumulated Earnings for the date range
@@ -188,6 +191,14 @@ Public Class ucRptBalSheet
                 Next
             Next
 
+
+            If dtSumQuery.Rows.Count = 0 Then
+                For Each tblRowDetail As DataRow In Me.myDataSet.tblBalSheet.Rows
+                    If CStr(tblRowDetail.Item(0)) = strSelectedAcct Then
+                        tblRowDetail.Item(4) = decAccumProfitTo
+                    End If
+                Next
+            End If
 
             ' Rows are removed from the end so RemoveAt does not shift rows that have not been
             ' checked yet. This runs after the sums are added, so an account kept alive only by
@@ -245,6 +256,7 @@ Public Class ucRptBalSheet
             End If
 
         Catch ex As Exception
+            blnQueryFailed = True
             Dim newError As DXChildErrorDialog = New DXChildErrorDialog
             newError.Show(ex)
             newError.ShowDialog()
@@ -397,6 +409,7 @@ Public Class ucRptBalSheet
             IsLoading = True
             '-----Load Query-----
             LoadQuery()
+            If blnQueryFailed Then Exit Sub
             ' This must come after LoadQuery, because it fills sub-account rows into the dataset
             ' LoadQuery has just created.
             LoadQuerySegmentsData()
@@ -570,7 +583,7 @@ Public Class ucRptBalSheet
 
             For i As Integer = 0 To (dsData.Rows.Count - 1)
                 ' The lookup uses the displayed fiscal year, and the last matching row wins.
-                ' uidYearID feeds every LoadQuery call for the history year. Errors are ignored
+                ' uidYearID feeds every LoadQuery call for the history year. Errors are shown
                 ' and leave the widened range in place.
                 uidYearID = dsData.Rows(i).Item(0)
                 dtpAsAt.MinValue = dsData.Rows(i).Item(1)
@@ -578,7 +591,10 @@ Public Class ucRptBalSheet
                 dtpAsAt.EditValue = CDate(dsData.Rows(i).Item(2))
             Next
         Catch ex As Exception
-
+            uidYearID = Guid.Empty
+            Dim newError As DXChildErrorDialog = New DXChildErrorDialog
+            newError.Show(ex)
+            newError.ShowDialog()
         Finally
             Try
                 If mSystemVariables.cn.State Then
@@ -621,7 +637,9 @@ Public Class ucRptBalSheet
 
             End If
         Catch ex As Exception
-
+            Dim newError As DXChildErrorDialog = New DXChildErrorDialog
+            newError.Show(ex)
+            newError.ShowDialog()
         Finally
             Try
                 If mSystemVariables.cn.State Then
