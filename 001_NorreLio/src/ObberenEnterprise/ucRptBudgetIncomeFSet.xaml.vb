@@ -17,6 +17,7 @@ Public Class ucRptBudgetIncomeFSet
     ''' </summary>
     Public aReport As arBudgetIncomeF
     Private myDataSet As New dsBudgetIncomeF
+    Private blnLoadFailed As Boolean = False
     ''' <summary>
     ''' When True, Loaded skips its setup and OK_Button_Click opens no new viewer.
     ''' </summary>
@@ -126,6 +127,7 @@ Public Class ucRptBudgetIncomeFSet
     ''' </summary>
     Private Sub LoadQuery()
         Try
+            blnLoadFailed = False
             If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Dim intRow As Integer
             ' A 29 February as-at date maps to 28 February of the prior year.
@@ -139,6 +141,7 @@ Public Class ucRptBudgetIncomeFSet
             ' period within 12 periods.
             If intPeriodYTD > 12 Then
                 MessageBox.Show("Budget Reports only allow 12 periods.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                blnLoadFailed = True
                 ' Exits before the reset below, so myDataSet and aReport keep whatever they held
                 ' before this call.
                 Exit Sub
@@ -146,6 +149,7 @@ Public Class ucRptBudgetIncomeFSet
 
             If intLYPeriodYTD > 12 Then
                 MessageBox.Show("Budget Reports only allow 12 periods.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                blnLoadFailed = True
                 Exit Sub
             End If
 
@@ -158,8 +162,8 @@ Public Class ucRptBudgetIncomeFSet
                 lngCount = objDTDBCheck.Rows(intRow).Item(0)
             Next
 
-            ' The throw lands in this method's own handler, which shows the error. The caller then
-            ' continues with myDataSet as it was before this call.
+            ' The throw lands in this method's own handler, which shows the error. OK_Button_Click
+            ' then stops; the filter handler continues with myDataSet as it was before this call.
             If lngCount = 0 Then
                 Throw New InvalidUserOperationException("Financial data for the previous fiscal year was not found.")
             Else
@@ -954,6 +958,7 @@ Public Class ucRptBudgetIncomeFSet
             End If
 
         Catch ex As Exception
+            blnLoadFailed = True
             Dim myError As New DXChildErrorDialog
             myError.Show(ex, False)
             myError.ShowDialog()
@@ -1046,6 +1051,7 @@ Public Class ucRptBudgetIncomeFSet
             IsLoading = True
 
             LoadQuery()
+            If blnLoadFailed Then Exit Sub
             LoadQuerySegmentsData()
             ucSegmentFilterCtrl.DataTableFilterData(myDataSet.Tables(0))
 
