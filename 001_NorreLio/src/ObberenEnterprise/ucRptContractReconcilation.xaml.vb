@@ -179,12 +179,12 @@ Namespace NorreLio.PalladiumEnterprise
                 Sales.Connection = mSystemVariables.cn
                 ' Totals billed per contract document whose journal date falls inside the first
                 ' range.
-                Sales.CommandText = "SELECT tblContractBillDT.strContDocID, SUM(tblContractBill.decTotal) " &
-                                    "FROM tblContractBillDT INNER JOIN tblContractBill ON tblContractBill.strContDocID = tblContractBillDT.strContDocID " &
+                Sales.CommandText = "SELECT tblContractBill.strContDocID, SUM(tblContractBill.decTotal) " &
+                                    "FROM tblContractBill " &
                                     "WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) " &
-                                    "GROUP BY tblContractBillDT.strContDocID"
-                Sales.Parameters.AddWithValue("@SQStart", dtpStart.Text)
-                Sales.Parameters.AddWithValue("@SQFinish", dtpFinish.Text)
+                                    "GROUP BY tblContractBill.strContDocID"
+                Sales.Parameters.AddWithValue("@SQStart", dtpStart.DateTime)
+                Sales.Parameters.AddWithValue("@SQFinish", dtpFinish.DateTime)
 
                 Using reader As SqlClient.SqlDataReader = Sales.ExecuteReader
                     Do While reader.Read
@@ -207,14 +207,14 @@ Namespace NorreLio.PalladiumEnterprise
                 ' Parameters are cleared before the same names are added again. Without this the
                 ' command would carry two @SQStart and two @SQFinish values and fail.
                 Sales.Parameters.Clear()
-                Sales.CommandText = "SELECT tblContractBillDT.strContDocID, SUM(tblContractBill.decTotal) " &
-                                    "FROM tblContractBillDT INNER JOIN tblContractBill ON tblContractBill.strContDocID = tblContractBillDT.strContDocID " &
+                Sales.CommandText = "SELECT tblContractBill.strContDocID, SUM(tblContractBill.decTotal) " &
+                                    "FROM tblContractBill " &
                                     "WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) " &
-                                    "GROUP BY tblContractBillDT.strContDocID"
+                                    "GROUP BY tblContractBill.strContDocID"
                 ' The same query runs for the reconciliation range and adds into column 7 instead
                 ' of column 6.
-                Sales.Parameters.AddWithValue("@SQStart", dtpStartConcilation.Text)
-                Sales.Parameters.AddWithValue("@SQFinish", dtpFinishConcilation.Text)
+                Sales.Parameters.AddWithValue("@SQStart", dtpStartConcilation.DateTime)
+                Sales.Parameters.AddWithValue("@SQFinish", dtpFinishConcilation.DateTime)
                 Using reader As SqlClient.SqlDataReader = Sales.ExecuteReader
                     Do While reader.Read
                         Dim strContDocID As String = CStr(reader.Item(0))
@@ -298,11 +298,13 @@ Namespace NorreLio.PalladiumEnterprise
                 frmContractReconcilationReportPreview.UcRptContractReconcilationSet1.vvReport.LoadDocument(aReport)
 
                 ' The preview form is shown only on a first run, with its Redo button visible. On
-                ' a redo it is built but not shown here.
+                ' a redo it is disposed without being shown.
                 If Not IsRedo Then
                     frmContractReconcilationReportPreview.UcRptContractReconcilationSet1.btnRedo.Visibility = Visibility.Visible
                     frmContractReconcilationReportPreview.UcRptContractReconcilationSet1.vvReport.LoadDocument(aReport)
                     frmContractReconcilationReportPreview.Show()
+                Else
+                    frmContractReconcilationReportPreview.Dispose()
                 End If
 
                 ' Show is modeless, so the preview stays open after the hosting dialog closes with
@@ -315,6 +317,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ' Any failure, including the blank report, lands here before the dialog is closed,
                 ' so the user can change the dates and retry.
                 mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+                frmContractReconcilationReportPreview.Dispose()
             Finally
                 Try
                     IsLoading = False
