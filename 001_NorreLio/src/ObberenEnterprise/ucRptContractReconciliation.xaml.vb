@@ -38,7 +38,7 @@ Partial Public Class ucRptContractReconciliation
                     Dim DataSetRow As DataRow
                     DataSetRow = myDataSet.tblContractReconciliation.Rows.Add() 'Add a new datarow to table
                     ' CStr on a NULL column throws, so one NULL in these fields ends the whole
-                    ' load in the Catch below.
+                    ' load, and the error goes to OK_Button_Click.
                     DataSetRow("ContractType") = CStr(rdr("ContractType"))
                     DataSetRow("ContractNumber") = CStr(rdr("ContractNumber"))
                     DataSetRow("CustomerNumber") = CStr(rdr("CustomerNumber"))
@@ -108,13 +108,9 @@ Partial Public Class ucRptContractReconciliation
                 End If
             Next I
 
-        Catch ex As Exception
-            Dim frm As New DXChildErrorDialog
-            frm.Show(ex, False)
-            frm.ShowDialog()
         Finally
             Try
-                ' Close errors are swallowed so they cannot hide the error already shown.
+                ' Close errors are swallowed so they cannot hide the error being raised.
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
@@ -123,6 +119,12 @@ Partial Public Class ucRptContractReconciliation
 
     Private Sub ucRptRecurringInvoiceSetup_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         Try
+            ' Both periods default to the three months up to the session date. DateAdd keeps the
+            ' day where it can and clamps it otherwise, so 31-May gives 28-Feb or 29-Feb.
+            dtpStartDatePeriod1.EditValue = DateAdd(DateInterval.Month, -3, mSysVariables.dteSessionDate)
+            dtpStartDatePeriod2.EditValue = dtpStartDatePeriod1.EditValue
+            dtpEndDatePeriod1.EditValue = mSysVariables.dteSessionDate
+            dtpEndDatePeriod2.EditValue = dtpEndDatePeriod1.EditValue
 
             '// Get parent form handle
             Dim source As System.Windows.Interop.HwndSource = TryCast(System.Windows.PresentationSource.FromVisual(Me), System.Windows.Interop.HwndSource)
@@ -133,14 +135,15 @@ Partial Public Class ucRptContractReconciliation
 
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim cmdComm As New SqlCommand("SELECT MAX(dteJournalDate) FROM tblJournal", cn)
-
-            ' Both periods default to the three months up to the session date. DateAdd keeps the
-            ' day where it can and clamps it otherwise, so 31-May gives 28-Feb or 29-Feb.
-            dtpStartDatePeriod1.EditValue = DateAdd(DateInterval.Month, -3, mSysVariables.dteSessionDate)
-            dtpStartDatePeriod2.EditValue = dtpStartDatePeriod1.EditValue
-            dtpEndDatePeriod1.EditValue = mSysVariables.dteSessionDate
-            dtpEndDatePeriod2.EditValue = dtpEndDatePeriod1.EditValue
         Catch ex As Exception
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex, False)
+            frm.ShowDialog()
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
     End Sub
 
