@@ -532,6 +532,7 @@ Public Class ucRptListIncomeDept
             End If
 
         Catch ex As Exception
+            myDataSet.tblBalSheet.Clear()
             Dim Errdlg As New DXChildErrorDialog()
             Errdlg.Show(ex, False)
             Errdlg.ShowDialog()
