@@ -55,11 +55,11 @@ Partial Public Class winContractBillingInvoices
         Dim dataConversionModel As New clDataConversionModel
         ' A row with a blank number gives back a model left at its defaults, not Nothing, so
         ' callers always receive an object.
-        If Not String.IsNullOrWhiteSpace(dgDocItems.GetCellValue(row, dgDocItems.Columns("strNumbers")).ToString()) Then
+        If Not String.IsNullOrWhiteSpace(Convert.ToString(dgDocItems.GetCellValue(row, dgDocItems.Columns("strNumbers")))) Then
             dataConversionModel.Number = dgDocItems.GetCellValue(row, dgDocItems.Columns("strNumbers")).ToString()
-            ' Text cells are read with ToString, so tax code, discount, description and IsUseMTV
+            ' Text cells are read with ToString, so discount, description and IsUseMTV
             ' must not be Nothing on a numbered row.
-            dataConversionModel.TaxCode = dgDocItems.GetCellValue(row, dgDocItems.Columns("strTaxCodes")).ToString()
+            dataConversionModel.TaxCode = Convert.ToString(dgDocItems.GetCellValue(row, dgDocItems.Columns("strTaxCodes")))
 
             ' An empty or missing amount is read as 0. The same rule applies below to tax,
             ' quantity, price and minimum tax amount, so a blank quantity gives Qty = 0.
@@ -116,14 +116,14 @@ Partial Public Class winContractBillingInvoices
                 Dim dataConversionModel As New clDataConversionModel
                 dataConversionModel.Number = collectionsDataConversion(intCount).strNumbers
                 dataConversionModel.TaxCode = collectionsDataConversion(intCount).strTaxCodes
-                ' Unlike CreateDataConversionModel, blank text is not turned into 0 here. CDec
-                ' needs numeric text in amount, tax, quantity and price.
-                dataConversionModel.Amount = CDec(collectionsDataConversion(intCount).strAmount)
+                ' As in CreateDataConversionModel, blank text is turned into 0 here. Other text
+                ' in amount, tax, quantity and price must be numeric for CDec.
+                dataConversionModel.Amount = If(String.IsNullOrWhiteSpace(collectionsDataConversion(intCount).strAmount), 0D, CDec(collectionsDataConversion(intCount).strAmount))
                 dataConversionModel.TaxObject = collectionsDataConversion(intCount).strTaxObject
-                dataConversionModel.Tax = CDec(collectionsDataConversion(intCount).strTaxs)
+                dataConversionModel.Tax = If(String.IsNullOrWhiteSpace(collectionsDataConversion(intCount).strTaxs), 0D, CDec(collectionsDataConversion(intCount).strTaxs))
                 dataConversionModel.Discount = collectionsDataConversion(intCount).strDiscount
-                dataConversionModel.Qty = CDec(collectionsDataConversion(intCount).strQty)
-                dataConversionModel.Price = CDec(collectionsDataConversion(intCount).strPrice)
+                dataConversionModel.Qty = If(String.IsNullOrWhiteSpace(collectionsDataConversion(intCount).strQty), 0D, CDec(collectionsDataConversion(intCount).strQty))
+                dataConversionModel.Price = If(String.IsNullOrWhiteSpace(collectionsDataConversion(intCount).strPrice), 0D, CDec(collectionsDataConversion(intCount).strPrice))
                 dataConversionModel.Description = collectionsDataConversion(intCount).strDescription
                 dataConversionModel.IsUseMTV = collectionsDataConversion(intCount).IsUseMTV
                 dataConversionModel.MinTaxAmount = collectionsDataConversion(intCount).MinTaxAmount
