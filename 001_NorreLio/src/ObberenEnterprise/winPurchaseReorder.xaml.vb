@@ -532,13 +532,11 @@ Partial Public Class winPurchaseReorder
                     End If
 
                 Next
-                Me.RefreshForm()
 
             End If
 
-        Else
-            Me.RefreshForm()
         End If
+        Me.RefreshForm()
 
         'Reset from process job varibales
         blnFromProcessJob = False
