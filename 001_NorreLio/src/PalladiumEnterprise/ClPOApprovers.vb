@@ -736,7 +736,7 @@ Public Class ClPOApprovers
             cmd.Connection = conn
             conn.Open()
 
-            Dim result As Integer = cmd.ExecuteScalar
+            Dim result As Integer = cmd.ExecuteNonQuery()
             conn.Close()
             Return result <> 0
         Catch ex As Exception
