@@ -47,8 +47,8 @@ Public Class ClPODocsForPOApproval
     End Sub
 
     ''' <summary>
-    ''' Errors are shown in a message box and swallowed, so the caller cannot tell whether the
-    ''' statement ran.
+    ''' Errors are shown in a message box and then rethrown, so the caller knows the statement
+    ''' did not run.
     ''' </summary>
     Private Sub executeNonSelectQuery(ByVal sqlstring As String, ByVal parameters As SqlParameter())
         Dim connectionString As String
@@ -67,6 +67,7 @@ Public Class ClPODocsForPOApproval
             connection.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
         Finally
             command.Dispose()
             connection.Dispose()
