@@ -541,7 +541,7 @@ Partial Public Class dsGRVDoc
         Public Property uID() As Global.System.Guid
             Get
                 Dim value As Object = Me(Me.tabletblVendors.uIDColumn)
-                If (value Is Nothing) Then
+                If (value Is Nothing) OrElse Global.System.Convert.IsDBNull(value) Then
                     Return New Global.System.Guid()
                 Else
                     Return CType(value,Global.System.Guid)
