@@ -45,6 +45,7 @@ Public Class FrmPODocsAwaitingApproval
             Me.Hide()
             FRMIV.ShowDialog()
             Me.Show()
+            FRMIV.Dispose()
 
         ElseIf docType.ToUpper = "CREDIT REQUEST" Then
             If SystemVariables.PL_IsCreditNoteApprovalsActivated Then
@@ -56,6 +57,7 @@ Public Class FrmPODocsAwaitingApproval
                 Me.Hide()
                 FRMIV.ShowDialog()
                 Me.Show()
+                FRMIV.Dispose()
             End If
 
         ElseIf docType.ToUpper = "JOURNAL ENTRY" Then
@@ -68,6 +70,7 @@ Public Class FrmPODocsAwaitingApproval
                 Me.Hide()
                 form.ShowDialog()
                 Me.Show()
+                form.Dispose()
 
             End If
 
@@ -84,6 +87,7 @@ Public Class FrmPODocsAwaitingApproval
                 Me.Hide()
                 frmPO.ShowDialog()
                 Me.Show()
+                frmPO.Dispose()
             End If
 
         End If
@@ -98,12 +102,14 @@ Public Class FrmPODocsAwaitingApproval
     End Sub
 
     Private Sub txtSearch_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSearch.KeyPress
-        ' KeyPress fires before the typed character reaches Text, so the filter runs on the text
-        ' without the latest key. For example, the fifth key press filters on the first four
+        ' KeyPress fires before the typed character reaches Text, so the filter is deferred until
+        ' the key has been applied. For example, the fourth key press filters on all four
         ' characters.
-        If Len(txtSearch.Text) > 3 Then
-            DocsView.ApplyFindFilter(txtSearch.Text)
-        End If
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             If Len(txtSearch.Text) > 3 Then
+                                                 DocsView.ApplyFindFilter(txtSearch.Text)
+                                             End If
+                                         End Sub))
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
