@@ -81,8 +81,9 @@ Public Class frmShipmentsAuditTrail
             End Using
         Catch ex As Exception
             ' On a query error the list is cleared, including the "<<All Delivery Methods>>"
-            ' entry. Setting index 0 in Load then throws into Load's Catch.
+            ' entry, and the error is passed on to Load's Catch.
             cboDelMethods.Items.Clear()
+            Throw
         Finally
             Try
                 If cn.State Then cn.Close()
@@ -802,7 +803,7 @@ Public Class frmShipmentsAuditTrail
                                 Throw New InvalidUserOperationException("Internet is not available, Please check Internet connection.")
                             ElseIf ex.Message.Contains("The request failed with HTTP status 404: Not Found.") Then
                                 Throw New InvalidUserOperationException("Invalid setWBD URl, Please set correct URl.")
-                            ElseIf ex.Message.Contains("Server did not recognize the value of HTTP Header SOAPAction: http://tempuri.org/submitWBH.") Then
+                            ElseIf ex.Message.Contains("Server did not recognize the value of HTTP Header SOAPAction: http://tempuri.org/submitWBD.") Then
                                 Throw New InvalidUserOperationException("Invalid setWBD URl, Please set correct URl.")
                             ElseIf ex.Message.Contains("Invalid URI: The format of the URI could not be determined.") Then
                                 Throw New InvalidUserOperationException("Invalid setWBD URl, Please set correct URl.")
@@ -860,8 +861,9 @@ Public Class frmShipmentsAuditTrail
     End Sub
 
     Private Sub bmnuPreview_Click(sender As Object, e As EventArgs) Handles bmnuPreview.Click
+        Dim cryRpt As crShipmentAuditTrail = Nothing
         Try
-            Dim cryRpt As New crShipmentAuditTrail
+            cryRpt = New crShipmentAuditTrail
             Dim datSet As dsShipmentsAuditTrail = uFillData()
             ' The typed dataset's first table must be the one filled as "tblShipmentAuditTrial".
             ' If the name differs, Fill adds a new table and this check sees no rows.
@@ -926,6 +928,7 @@ Public Class frmShipmentsAuditTrail
                 Try
                     If cryRpt IsNot Nothing Then cryRpt.Close()
                     .cvrReportView.Dispose()
+                    .Dispose()
 
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
@@ -933,6 +936,7 @@ Public Class frmShipmentsAuditTrail
                 End Try
             End With
         Catch ex As Exception
+            If cryRpt IsNot Nothing Then cryRpt.Close()
             ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -941,8 +945,9 @@ Public Class frmShipmentsAuditTrail
     ''' Handles both the split button face and its Print menu item.
     ''' </summary>
     Private Sub bmnuPrint_Click(sender As Object, e As EventArgs) Handles bmnuPrintMain.ButtonClick, bmnuPrint.Click
+        Dim cryRpt As crShipmentAuditTrail = Nothing
         Try
-            Dim cryRpt As New crShipmentAuditTrail
+            cryRpt = New crShipmentAuditTrail
             Dim datSet As dsShipmentsAuditTrail = uFillData()
             If datSet.Tables(0).Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             cryRpt.SetDataSource(datSet)
@@ -1002,6 +1007,7 @@ Public Class frmShipmentsAuditTrail
             Catch
             End Try
         Catch ex As Exception
+            If cryRpt IsNot Nothing Then cryRpt.Close()
             ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
