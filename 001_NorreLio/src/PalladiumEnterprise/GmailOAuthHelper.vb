@@ -31,14 +31,23 @@ Public Class GmailOAuthHelper
         If File.Exists(tokenFile) Then
             Dim refreshToken As String = File.ReadAllText(tokenFile)
             ' No access token is kept, so every send first requests a fresh one.
-            accessToken = RefreshAccessToken(refreshToken)
+            Try
+                accessToken = RefreshAccessToken(refreshToken)
+            Catch ex As WebException When ex.Response IsNot Nothing AndAlso
+                CType(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.BadRequest
+                ' A rejected refresh token is discarded so the next send asks for authorization again.
+                File.Delete(tokenFile)
+                Throw
+            End Try
         Else
             ' First-time authorization
             Dim authCode As String = PromptUserForAuthorizationCode()
             Dim tokenResponse As String = ExchangeCodeForToken(authCode)
             accessToken = ExtractJson(tokenResponse, "access_token")
             Dim refreshToken As String = ExtractJson(tokenResponse, "refresh_token")
-            File.WriteAllText(tokenFile, refreshToken)
+            If Not String.IsNullOrEmpty(refreshToken) Then
+                File.WriteAllText(tokenFile, refreshToken)
+            End If
         End If
 
         ' Send email via SMTP with OAuth2
