@@ -124,6 +124,7 @@ Public Class usItemCategoryFilter
             FilterText()
 
         Catch ex As Exception
+            System.Windows.MessageBox.Show(ex.Message)
         Finally
             ' The close has its own Try so that a failure here cannot escape the Finally.
             Try
@@ -139,18 +140,21 @@ Public Class usItemCategoryFilter
 #Region "Function"
 
     Private Sub listBoxEditSubCategory_SelectedIndexChanged(sender As Object, e As RoutedEventArgs)
+        If listBoxEditCategory.SelectedItem Is Nothing OrElse listBoxEditSubCategory.SelectedItem Is Nothing Then Exit Sub
         PopulateSubCategoryGroup()
         FilterText()
     End Sub
 
     Private Sub listBoxEditCategory_SelectedIndexChanged(sender As Object, e As RoutedEventArgs)
+        If listBoxEditCategory.SelectedItem Is Nothing Then Exit Sub
         PopulateSubCategory()
         FilterText()
     End Sub
 
     Sub PopulateSubCategory()
 
-        If cn.State <> ConnectionState.Open Then cn.Open()
+        Dim blnOpenedHere As Boolean = (cn.State <> ConnectionState.Open)
+        If blnOpenedHere Then cn.Open()
 
         listBoxEditSubCategory.Items.Clear()
         SubCategoryList.Clear()
@@ -174,6 +178,7 @@ Public Class usItemCategoryFilter
             Loop
             sqlDR.Close()
         End Using
+        If blnOpenedHere Then cn.Close()
 
         ' The same List instance is assigned again. A plain List raises no change notifications,
         ' so clearing the source first makes the control rebind.
@@ -186,7 +191,8 @@ Public Class usItemCategoryFilter
 
     Public Sub PopulateSubCategoryGroup()
 
-        If cn.State <> ConnectionState.Open Then cn.Open()
+        Dim blnOpenedHere As Boolean = (cn.State <> ConnectionState.Open)
+        If blnOpenedHere Then cn.Open()
 
         listBoxEditGroup.Items.Clear()
         GroupList.Clear()
@@ -213,6 +219,7 @@ Public Class usItemCategoryFilter
             Loop
             sqlDR.Close()
         End Using
+        If blnOpenedHere Then cn.Close()
 
         listBoxEditGroup.ItemsSource = Nothing
         listBoxEditGroup.ItemsSource = GroupList
@@ -273,6 +280,7 @@ Public Class usItemCategoryFilter
         Dim tmpItemProp1 As CategoryFilterEntity = listBoxEditCategory.SelectedItem
         Dim tmpItemProp2 As CategoryFilterEntity = listBoxEditSubCategory.SelectedItem
         Dim tmpItemProp3 As CategoryFilterEntity = listBoxEditGroup.SelectedItem
+        If tmpItemProp1 Is Nothing OrElse tmpItemProp2 Is Nothing OrElse tmpItemProp3 Is Nothing Then Exit Sub
 
         Me.indCurrentCategory = tmpItemProp1.ID
         Me.indCurrentSubCategory = tmpItemProp2.ID
