@@ -32,6 +32,9 @@ Public Class ResizeImage
     ''' including bytes that are not an image, returns Nothing.
     ''' </summary>
     Public Function Resize_Image(ByVal source() As Byte) As Byte()
+        Dim thumbnailImage As Bitmap = Nothing
+        Dim thumbnailGraph As Graphics = Nothing
+        Dim sourceImage As Bitmap = Nothing
         Try
             Dim portraitOrLandscape As String = Nothing
             Dim thumbnailWidth As Int32 = 0
@@ -39,9 +42,6 @@ Public Class ResizeImage
             Dim ratio As Decimal = 0.0
             ' Side length of the square output in pixels; every size below is derived from it.
             iPV = 100
-            Dim thumbnailImage As Bitmap = Nothing
-            Dim thumbnailGraph As Graphics = Nothing
-            Dim sourceImage As Bitmap = Nothing
             sourceImage = Image.FromStream(New IO.MemoryStream(source))
             ' Forced to True, so the canvas is always iPV square whatever the caller set.
             maintainAspectRatio = True
@@ -121,6 +121,10 @@ Public Class ResizeImage
             thumbnailImage.Save(imageStream, Imaging.ImageFormat.Jpeg)
             Return imageStream.ToArray()
         Catch ex As Exception
+        Finally
+            If thumbnailGraph IsNot Nothing Then thumbnailGraph.Dispose()
+            If thumbnailImage IsNot Nothing Then thumbnailImage.Dispose()
+            If sourceImage IsNot Nothing Then sourceImage.Dispose()
         End Try
     End Function
 End Class
