@@ -58,9 +58,7 @@ Partial Public Class ucRptCenterMisAllocSetup
             End If
 
         Catch ex As Exception
-            Dim wd As DXChildErrorDialog = New DXChildErrorDialog()
-            wd.Show(ex, False)
-            wd.ShowDialog()
+            Throw
         Finally
             Try
                 If cn.State Then cn.Close()
