@@ -59,10 +59,10 @@ Public Class winContractType
     ''' duplicate turns up; the rollback undoes them, and nothing is kept unless every row passes.
     ''' </summary>
     Private Sub btnSave_Click(sender As Object, e As RoutedEventArgs) Handles btnSave.Click
+        Dim sqlTrans As SqlTransaction = Nothing
         Try
             dt = dgDetails.ItemsSource
 
-            Dim sqlTrans As SqlTransaction = Nothing
             Dim iPos As Integer
             Dim bolProceed As Boolean
 
@@ -90,6 +90,13 @@ Public Class winContractType
             Me.DialogResult = True
             Me.Close()
         Catch ex As Exception
+            If sqlTrans IsNot Nothing Then
+                Try
+                    sqlTrans.Rollback()
+                Catch
+                End Try
+            End If
+            If cn.State = ConnectionState.Open Then cn.Close()
             ErrorDialog.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, New Form, False)
         End Try
@@ -125,6 +132,8 @@ Public Class winContractType
         Try
             Dim i As Integer
             Dim IsDuplicate As Integer = 0
+
+            If String.IsNullOrEmpty(dt.Rows(row)(1).ToString) Then Return True
 
             'validate code, check if duplicate such that current row code must not be existing to the previous to current row
             For i = 0 To row
