@@ -16,7 +16,7 @@ namespace Microsoft.Office.Interop.Excel
     public enum XlHAlign { xlHAlignCenter = -4108, xlHAlignGeneral = 1, xlHAlignLeft = -4131, xlHAlignRight = -4152 }
     public enum XlVAlign { xlVAlignBottom = -4107, xlVAlignCenter = -4108, xlVAlignTop = -4160 }
     public enum XlLineStyle { xlContinuous = 1, xlDash = -4115, xlDot = -4118, xlDouble = -4119, xlLineStyleNone = -4142 }
-    public enum XlFileFormat { xlOpenXMLWorkbook = 51 }
+    public enum XlFileFormat { xlExcel8 = 56, xlOpenXMLWorkbook = 51 }
     public enum XlSaveAsAccessMode { xlExclusive = 3 }
     public enum XlReferenceStyle { xlA1 = 1 }
 

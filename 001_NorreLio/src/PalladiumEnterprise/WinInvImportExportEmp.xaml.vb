@@ -234,7 +234,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                     ' The budget sheet comes from dtEmpBudget itself, not from dgDetails1. It
                     ' therefore holds every budget row, whatever the lower grid shows.
-                    ds.Tables.Add(dtEmpBudget)
+                    ds.Tables.Add(dtEmpBudget.Copy())
                     CreateWorkbook(filePath, ds)
                 End If
             Catch ex As Exception
@@ -247,89 +247,97 @@ Namespace NorreLio.PalladiumEnterprise
 
             'Create new Excel workbook
             Dim excel As New Microsoft.Office.Interop.Excel.ApplicationClass
-            Dim workbook As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Add()
-            'Create new Excel worksheet
+            Try
+                Dim workbook As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Add()
+                'Create new Excel worksheet
 
-            Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet
-            worksheet = workbook.ActiveSheet
+                Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet
+                worksheet = workbook.ActiveSheet
 
-            Dim table As DataTable = dataset.Tables(0)
-            Dim table1 As DataTable = dataset.Tables(1)
+                Dim table As DataTable = dataset.Tables(0)
+                Dim table1 As DataTable = dataset.Tables(1)
 
-            Dim column As DataColumn
-            Dim row As DataRow
-            Dim columnIndex As Integer = 0
-            Dim rowIndex As Integer = 0
+                Dim column As DataColumn
+                Dim row As DataRow
+                Dim columnIndex As Integer = 0
+                Dim rowIndex As Integer = 0
 
-            table = dataset.Tables(0)
-            'Add headers
-            For Each column In table.Columns
-                columnIndex += 1
-                ' Row 1 holds the column names, because Load File checks these exact names to
-                ' accept the file.
-                excel.Cells(1, columnIndex) = column.ColumnName
-            Next
-            'Add data
-            For Each row In table.Rows
-                rowIndex += 1
-                columnIndex = 0
+                table = dataset.Tables(0)
+                'Add headers
                 For Each column In table.Columns
                     columnIndex += 1
-                    ' Data row n is written to Excel row n + 1, below the header.
-                    excel.Cells(rowIndex + 1, columnIndex) = row(column.ColumnName)
+                    ' Row 1 holds the column names, because Load File checks these exact names to
+                    ' accept the file.
+                    excel.Cells(1, columnIndex) = column.ColumnName
                 Next
-            Next
-            'Resize columns to fit
-            worksheet.Columns.AutoFit()
+                'Add data
+                For Each row In table.Rows
+                    rowIndex += 1
+                    columnIndex = 0
+                    For Each column In table.Columns
+                        columnIndex += 1
+                        ' Data row n is written to Excel row n + 1, below the header.
+                        excel.Cells(rowIndex + 1, columnIndex) = row(column.ColumnName)
+                    Next
+                Next
+                'Resize columns to fit
+                worksheet.Columns.AutoFit()
 
-            Dim worksheet1 As Microsoft.Office.Interop.Excel.Worksheet
-            ' The budget sheet is added after the last existing sheet. Load File reads the budget
-            ' table as the second sheet (Tables(1)), so a round trip works only when the new
-            ' workbook starts with exactly one sheet.
-            worksheet1 = workbook.Worksheets.Add(, workbook.Worksheets(workbook.Worksheets.Count), , )
-            ' excel.Cells always addresses the active sheet. This sheet has to be activated before
-            ' the loops below, or the budget rows would overwrite the employee sheet.
-            worksheet1.Activate()
+                Dim worksheet1 As Microsoft.Office.Interop.Excel.Worksheet
+                ' The budget sheet is added directly after the employee sheet. Load File reads the
+                ' budget table as the second sheet (Tables(1)), whatever number of sheets the new
+                ' workbook starts with.
+                worksheet1 = workbook.Worksheets.Add(, worksheet, , )
+                ' excel.Cells always addresses the active sheet. This sheet has to be activated before
+                ' the loops below, or the budget rows would overwrite the employee sheet.
+                worksheet1.Activate()
 
-            'Reset indices
-            columnIndex = 0
-
-            'Add headers
-            For Each column In table1.Columns
-                columnIndex += 1
-                excel.Cells(1, columnIndex) = column.ColumnName
-            Next
-            'Add data
-            rowIndex = 0
-            For Each row In table1.Rows
-                rowIndex += 1
+                'Reset indices
                 columnIndex = 0
+
+                'Add headers
                 For Each column In table1.Columns
                     columnIndex += 1
-                    excel.Cells(rowIndex + 1, columnIndex) = row(column.ColumnName)
+                    excel.Cells(1, columnIndex) = column.ColumnName
                 Next
-            Next
+                'Add data
+                rowIndex = 0
+                For Each row In table1.Rows
+                    rowIndex += 1
+                    columnIndex = 0
+                    For Each column In table1.Columns
+                        columnIndex += 1
+                        excel.Cells(rowIndex + 1, columnIndex) = row(column.ColumnName)
+                    Next
+                Next
 
-            'Resize columns to fit
-            worksheet1.Columns.AutoFit()
+                'Resize columns to fit
+                worksheet1.Columns.AutoFit()
 
-            ' Sheet names are only labels. Load File finds sheets by position.
-            worksheet.Name = "Import & Export Employees"
-            worksheet1.Name = "Employee Item Budget"
+                ' Sheet names are only labels. Load File finds sheets by position.
+                worksheet.Name = "Import & Export Employees"
+                worksheet1.Name = "Employee Item Budget"
 
-            'Replace an existing file, then save and close
-            Dim strFilePath As String = filePath
-            Try
-                ' Opening for write and closing at once creates the file if it is missing. Any
-                ' failure here is swallowed, so a locked file shows up at Delete or SaveAs
-                ' instead.
-                IO.File.OpenWrite(strFilePath).Close()
-            Catch ex As Exception
+                'Replace an existing file, then save and close
+                Dim strFilePath As String = filePath
+                Try
+                    ' Opening for write and closing at once creates the file if it is missing. Any
+                    ' failure here is swallowed, so a locked file shows up at Delete or SaveAs
+                    ' instead.
+                    IO.File.OpenWrite(strFilePath).Close()
+                Catch ex As Exception
+                End Try
+                ' Removing any existing file means SaveAs never meets a file already at that path.
+                If IO.File.Exists(strFilePath) Then IO.File.Delete(strFilePath)
+                If IO.Path.GetExtension(strFilePath).Equals(".xls", StringComparison.OrdinalIgnoreCase) Then
+                    workbook.SaveAs(strFilePath, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
+                Else
+                    workbook.SaveAs(strFilePath)
+                End If
+            Finally
+                excel.DisplayAlerts = False
+                excel.Quit()
             End Try
-            ' Removing any existing file means SaveAs never meets a file already at that path.
-            If IO.File.Exists(strFilePath) Then IO.File.Delete(strFilePath)
-            workbook.SaveAs(strFilePath)
-            excel.Quit()
 
         End Sub
 
@@ -446,8 +454,9 @@ Namespace NorreLio.PalladiumEnterprise
                     ' The second sheet is taken as it stands, with every column as text. It must
                     ' carry strEmpNumber, strPartNumber, strBudgetFrequency and decQuantity
                     ' headers for Import. A one-sheet workbook fails here after the upper grid has
-                    ' already been replaced. dgDetails1 keeps its earlier ItemsSource.
+                    ' already been replaced, while dgDetails1 keeps its earlier ItemsSource.
                     dtEmpBudget = ds.Tables(1)
+                    dgDetails1.ItemsSource = dtEmpBudget
 
                 End If
 
@@ -470,64 +479,65 @@ Namespace NorreLio.PalladiumEnterprise
         Shared Function ImportExcelXLS(ByVal FileName As String, ByVal hasHeaders As Boolean) As DataSet
 
             Dim excel As New Microsoft.Office.Interop.Excel.ApplicationClass
-
-            Dim ds As New DataSet
-            Dim Wkbk As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(FileName)
-
-
-            'loop through all of the sheets
-            For Each Wksht As Microsoft.Office.Interop.Excel.Worksheet In Wkbk.Sheets
+            Try
+                Dim ds As New DataSet
+                Dim Wkbk As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(FileName)
 
 
-                'get all of the used cells in the worksheet
-                Dim RowCount As Integer = Wksht.UsedRange.Rows.Count
-                Dim ColCount As Integer = Wksht.UsedRange.Columns.Count
-
-                'Create a new DataTable.
-                Dim table As DataTable = New DataTable
-
-                'Add columns.
-                Dim x As Integer = 1
-                For c As Integer = 1 To ColCount
-                    Dim A1Val As String = CStr(Wksht.Cells(1, c).Text)
-                    ' An empty header gets a default column name, and a repeated header makes
-                    ' Columns.Add throw.
-                    table.Columns.Add(A1Val)
-
-                    ' x becomes 2 once any column exists, so the data rows start under the header
-                    ' row.
-                    x = 2
-
-                Next
+                'loop through all of the sheets
+                For Each Wksht As Microsoft.Office.Interop.Excel.Worksheet In Wkbk.Sheets
 
 
-                'loop through each row and add values to our sheet row
-                For rCnt As Integer = x To RowCount
-                    Dim newRow As DataRow = table.NewRow()
-                    For cCnt As Integer = 1 To ColCount
+                    'get all of the used cells in the worksheet
+                    Dim RowCount As Integer = Wksht.UsedRange.Rows.Count
+                    Dim ColCount As Integer = Wksht.UsedRange.Columns.Count
 
-                        ' Text is the value as Excel displays it, so dates and numbers arrive in
-                        ' their displayed format. A column too narrow to show a value yields its
-                        ' "####" placeholder.
-                        newRow(cCnt - 1) = Wksht.Cells(rCnt, cCnt).Text
+                    'Create a new DataTable.
+                    Dim table As DataTable = New DataTable
+
+                    'Add columns.
+                    Dim x As Integer = 1
+                    For c As Integer = 1 To ColCount
+                        Dim A1Val As String = CStr(Wksht.Cells(1, c).Text)
+                        ' An empty header gets a default column name, and a repeated header makes
+                        ' Columns.Add throw.
+                        table.Columns.Add(A1Val)
+
+                        ' x becomes 2 once any column exists, so the data rows start under the header
+                        ' row.
+                        x = 2
 
                     Next
-                    table.Rows.Add(newRow)
+
+
+                    'loop through each row and add values to our sheet row
+                    For rCnt As Integer = x To RowCount
+                        Dim newRow As DataRow = table.NewRow()
+                        For cCnt As Integer = 1 To ColCount
+
+                            ' Text is the value as Excel displays it, so dates and numbers arrive in
+                            ' their displayed format. A column too narrow to show a value yields its
+                            ' "####" placeholder.
+                            newRow(cCnt - 1) = Wksht.Cells(rCnt, cCnt).Text
+
+                        Next
+                        table.Rows.Add(newRow)
+
+                    Next
+
+
+                    'add the sheet to the dataset
+                    ds.Tables.Add(table)
+
 
                 Next
 
 
-                'add the sheet to the dataset
-                ds.Tables.Add(table)
-
-
-            Next
-
-
-            excel.Quit()
-
-            'return the dataset
-            Return ds
+                'return the dataset
+                Return ds
+            Finally
+                excel.Quit()
+            End Try
 
         End Function
 
@@ -705,10 +715,10 @@ Namespace NorreLio.PalladiumEnterprise
                         End If
 
                         If Not String.IsNullOrWhiteSpace(Convert.ToString(dgDetails.GetCellValue(intCnt, "intDept"))) Then
-                            ' Only the first four characters are converted. For example, "0105"
-                            ' gives 105. The check pass compared the full text against
+                            ' The full text is converted. For example, "0105" gives 105. The
+                            ' check pass compared the same text against
                             ' tblDepartments.
-                            SQCommand.Parameters.AddWithValue("@SQDept", CInt(Mid(CStr(dgDetails.GetCellValue(intCnt, "intDept")), 1, 4)))
+                            SQCommand.Parameters.AddWithValue("@SQDept", CInt(CStr(dgDetails.GetCellValue(intCnt, "intDept"))))
                         Else
                             SQCommand.Parameters.AddWithValue("@SQDept", DBNull.Value)
                         End If
@@ -786,7 +796,7 @@ Namespace NorreLio.PalladiumEnterprise
                             If String.IsNullOrWhiteSpace(Convert.ToString(dgDetails.GetCellValue(intCnt, "intDept"))) Then
                                 SQCmd.Parameters.AddWithValue("@SQintDeptID", DBNull.Value)
                             Else
-                                SQCmd.Parameters.AddWithValue("@SQintDeptID", CInt(Mid(CStr(dgDetails.GetCellValue(intCnt, "intDept")), 1, 4)))
+                                SQCmd.Parameters.AddWithValue("@SQintDeptID", CInt(CStr(dgDetails.GetCellValue(intCnt, "intDept"))))
                             End If
                             SQCmd.Parameters.AddWithValue("@SQDefaultApprover", dgDetails.GetCellValue(intCnt, "strDefaultApprover"))
                             SQCmd.Parameters.AddWithValue("@SQInactive", dgDetails.GetCellValue(intCnt, "bitInactive"))
