@@ -261,7 +261,9 @@ Namespace NorreLio.PalladiumEnterprise
                 If Not String.IsNullOrEmpty(strAccountNumber) Then
                     ' Without a type-2 segment, the manual codes alone form the item number.
                     If intAutogenerateCount > 0 Then
+                        strItemNumber = String.Empty
                         GeneratedCustNumber(strAccountNumber)
+                        If String.IsNullOrEmpty(strItemNumber) Then Return
                         txtAccountNo.Text = strItemNumber
                         ' Trim drops the trailing blanks left by the ten-slot description join
                         ' before the generated number is added.
@@ -516,7 +518,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ' Combinations equal to an existing part number are removed. Except also removes
                 ' duplicates.
                 For Each str As String In lstAllCombination.Except(lstAllItemIntItemNumber)
-                    If str.Contains(strTemp) Then
+                    If String.IsNullOrEmpty(strTemp) OrElse str.StartsWith(strTemp & "-", StringComparison.Ordinal) Then
                         ' The position in the combination matches the segment because combinations
                         ' join checked manual segments in segment order.
                         lstFromDatabase.Add(str.Split("-"c)(selectedSegmentId - 1))
