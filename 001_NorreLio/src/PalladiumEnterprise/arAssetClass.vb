@@ -49,12 +49,12 @@ Public Class arAssetClass
             End If
         End If
 
-        ' With decCost 100 and rCost 300, closing shows 400 and opening 300.
-        CostClosing1.Value = Me.Fields("decCost").Value + rCost
-        CostOpening1.Value = (Me.Fields("decCost").Value + rCost) - Me.Fields("decCost").Value
+        ' With decCost 100 and rCost 300, closing shows 300 and opening 200.
+        CostClosing1.Value = rCost
+        CostOpening1.Value = rCost - Me.Fields("decCost").Value
 
         DepreciationClosing1.Value = (Me.Fields("decDepreciableValue").Value) - rDec
-        DepreciationOpening1.Value = (Me.Fields("decDepreciableValue").Value) + ((Me.Fields("decDepreciableValue").Value) - rDec)
+        DepreciationOpening1.Value = Me.Fields("decDepreciation").Value + ((Me.Fields("decDepreciableValue").Value) - rDec)
 
         ' These dash checks read the values set above, so they must stay after them.
         If CostClosing1.Value = 0 Then
