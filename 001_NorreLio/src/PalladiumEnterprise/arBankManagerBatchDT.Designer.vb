@@ -378,8 +378,8 @@ Partial Public Class arBankManagerBatchDT
         Me.txtSumTotal.Style = "color: Black; font-size: 8.25pt; font-weight: bold; text-align: right; text-deco" & _
     "ration: none; white-space: inherit; ddo-char-set: 0; ddo-wrap-mode: inherit"
         Me.txtSumTotal.SummaryGroup = "GroupHeader1"
-        Me.txtSumTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.txtSumTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+        Me.txtSumTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
+        Me.txtSumTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.txtSumTotal.Text = "Sum Total"
         Me.txtSumTotal.Top = 0.028!
         Me.txtSumTotal.Width = 0.9599991!
