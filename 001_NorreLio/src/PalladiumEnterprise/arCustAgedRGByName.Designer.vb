@@ -1078,7 +1078,7 @@ Partial Public Class arCustAgedRGByName
       '
       Me.SumofAmount15.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
       Me.SumofAmount15.CanGrow = False
-      Me.SumofAmount15.DataField = "Amount1"
+      Me.SumofAmount15.DataField = "AmountTotal"
       Me.SumofAmount15.Height = 0.15!
       Me.SumofAmount15.Left = 3.225!
       Me.SumofAmount15.Name = "SumofAmount15"
