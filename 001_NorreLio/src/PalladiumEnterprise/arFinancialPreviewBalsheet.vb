@@ -90,7 +90,7 @@ Public Class arFinancialPreviewBalsheet
             txtFinalBal1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
         End If
         'descr: compute to get the sum of liabilty and equity balance
-        If Me.Fields("Type").Value <> 1 And Me.Fields("GroupCode").Value <> 3 And Me.Fields("GroupCode").Value <> 5 Then
+        If Me.Fields("Type").Value <> 1 And Me.Fields("GroupCode").Value <> 3 And Me.Fields("GroupCode").Value <> 5 And Not IsDBNull(Me.Fields("Balance").Value) Then
 
             ' Only rows that are not Type 1 and not GroupCode 3 or 5 add to the liabilities and
             ' equity totals.
