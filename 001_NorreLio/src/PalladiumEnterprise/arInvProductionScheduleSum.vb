@@ -22,11 +22,11 @@ Public Class arInvProductionScheduleSum
         ' The sign is dropped, so variances of -3 and 3 print alike.
         If Fields("intVariance").Value < 0 Then
 
-            Variance1.Text = Fields("intVariance").Value * -1
+            Variance1.Value = Fields("intVariance").Value * -1
 
         Else
 
-            Variance1.Text = Fields("intVariance").Value
+            Variance1.Value = Fields("intVariance").Value
 
         End If
 
