@@ -16,21 +16,21 @@ Partial Public Class arInvQtySum
     ''' Runs once when the report starts, which is after InitializeComponent. These formats
     ''' therefore replace the OutputFormat loaded from resources for MaxLevel1, EconomicOrderQty1,
     ''' MinimumOrderQuantity1 and MinLevel1. All eleven quantity columns end up with the same
-    ''' "#,##0" pattern.
+    ''' "#,##0.####" pattern.
     ''' </summary>
     Private Sub arInvQtySum_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart
 
-        TotalOnHand1.OutputFormat = "#,##0"
-        OnOrder1.OutputFormat = "#,##0"
-        OnSO1.OutputFormat = "#,##0"
-        Manufacture1.OutputFormat = "#,##0"
-        EconomicOrderQty1.OutputFormat = "#,##0"
-        MinimumOrderQuantity1.OutputFormat = "#,##0"
-        MinLevel1.OutputFormat = "#,##0"
-        MaxLevel1.OutputFormat = "#,##0"
-        ToOrder1.OutputFormat = "#,##0"
-        TransferOrder1.OutputFormat = "#,##0"
-        GoodsInTransit1.OutputFormat = "#,##0"
+        TotalOnHand1.OutputFormat = "#,##0.####"
+        OnOrder1.OutputFormat = "#,##0.####"
+        OnSO1.OutputFormat = "#,##0.####"
+        Manufacture1.OutputFormat = "#,##0.####"
+        EconomicOrderQty1.OutputFormat = "#,##0.####"
+        MinimumOrderQuantity1.OutputFormat = "#,##0.####"
+        MinLevel1.OutputFormat = "#,##0.####"
+        MaxLevel1.OutputFormat = "#,##0.####"
+        ToOrder1.OutputFormat = "#,##0.####"
+        TransferOrder1.OutputFormat = "#,##0.####"
+        GoodsInTransit1.OutputFormat = "#,##0.####"
 
     End Sub
 
@@ -121,7 +121,7 @@ Partial Public Class arInvQtySum
             MinLevel1.Value = Math.Round(Fields("MinLevel").Value)
         ElseIf Math.Round(Fields("MinLevel").Value, 1) = Fields("MinLevel").Value Then
             MinLevel1.Value = Math.Round(Fields("MinLevel").Value, 1)
-        ElseIf Math.Round(Fields("EconomicOrderQty").Value, 2) = Fields("MinLevel").Value Then
+        ElseIf Math.Round(Fields("MinLevel").Value, 2) = Fields("MinLevel").Value Then
             MinLevel1.Value = Math.Round(Fields("MinLevel").Value, 2)
         ElseIf Math.Round(Fields("MinLevel").Value, 3) = Fields("MinLevel").Value Then
             MinLevel1.Value = Math.Round(Fields("MinLevel").Value, 3)
