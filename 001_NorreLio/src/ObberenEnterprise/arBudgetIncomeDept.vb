@@ -1029,7 +1029,7 @@ Public Class arBudgetIncomeDept
     Private Sub Section3_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Section3.Format
 
         ' GroupCode picks the columns. Code 2 uses the left balance and the first budget column;
-        ' code 1 uses the right balance column.
+        ' codes 1, 3 and 5 use the right balance column.
         If Me.Fields("GroupCode").Value = 2 Then
             Balance2.Visible = True
 
@@ -1041,7 +1041,7 @@ Public Class arBudgetIncomeDept
 
         End If
 
-        If Me.Fields("GroupCode").Value = 1 Then
+        If Me.Fields("GroupCode").Value = 1 Or Me.Fields("GroupCode").Value = 3 Or Me.Fields("GroupCode").Value = 5 Then
             Balance1.Visible = True
         Else
             Balance1.Visible = False
