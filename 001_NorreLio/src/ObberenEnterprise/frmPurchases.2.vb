@@ -146,6 +146,7 @@ Partial Friend Class frmPurchases
             ' Rollback the transaction if there's a problem.
             If Not IsNothing(transaction) Then transaction.Rollback()
             oclient.Dispose()
+            Throw
         Finally
             ' The connection is closed only when no transaction was supplied.
             If IsNothing(transaction) Then
@@ -178,19 +179,22 @@ Partial Friend Class frmPurchases
             oPO.blnRecordInProgress = True
             oPO.btnRecord.Tag = "Record"
             oPO.FileRecord(True, strCurrentDocNumber, True)
-
-            '19102023 - Purchases Price Override
-            If oPO.blnApproverCancelled = True Then
-                Return False
-
-            End If
-
-        Catch
-            'Eat the exception
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             oPO.blnRecordInProgress = False
             oPO.btnRecord.Tag = ""
         End Try
+
+        '19102023 - Purchases Price Override
+        ' Nothing is approved unless the order was recorded. FileRecord shows its own refusals
+        ' and failures.
+        If oPO.blnApproverCancelled = True OrElse Not oPO.blnPosted Then
+            oPO.Close()
+            Me.Cursor = Cursors.Default
+            TempBool = False
+            Return False
+        End If
 
         oPO.btnConvert.Enabled = False
         oPO.Visible = True
@@ -198,11 +202,18 @@ Partial Friend Class frmPurchases
 
         ' When Approver is given, it is read as the group id and GroupId is ignored. It must be
         ' numeric or the conversion throws.
-        If Approver Is Nothing Then
-            UpdateApproverStatus(strCurrentDocNumber, GroupId, ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName)
-        Else
-            UpdateApproverStatus(strCurrentDocNumber, CType(Approver, Integer), ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName)
-        End If
+        Try
+            If Approver Is Nothing Then
+                UpdateApproverStatus(strCurrentDocNumber, GroupId, ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName)
+            Else
+                UpdateApproverStatus(strCurrentDocNumber, CType(Approver, Integer), ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName)
+            End If
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Me.Cursor = Cursors.Default
+            TempBool = False
+            Return False
+        End Try
 
 
         oPO.SetApproversGridData(strCurrentDocNumber)
@@ -428,12 +439,13 @@ Partial Friend Class frmPurchases
             End If
             Return True
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, Me, False)
+            Return False
         End Try
     End Function
     ''' <summary>
-    ''' Returns True only when the vendor's monthly limit would be exceeded. An empty view result or
-    ''' an already posted document gives False.
+    ''' Returns True when the vendor's monthly limit would be exceeded or cannot be checked (the
+    ''' error is shown). An empty view result or an already posted document gives False.
     ''' </summary>
     Private Function CheckPOVendorLimitReached() As Boolean
         Try
@@ -451,7 +463,7 @@ Partial Friend Class frmPurchases
                     Dim decVendLimit As Decimal = CDec(0)
                     ' A null or zero limit means there is no limit. Exit Function then returns
                     ' False.
-                    If IsDBNull(dt.Rows(0).Item("PO_Vendor_Limit")) Or dt.Rows(0).Item("PO_Vendor_Limit") = 0 Then Exit Function
+                    If IsDBNull(dt.Rows(0).Item("PO_Vendor_Limit")) OrElse dt.Rows(0).Item("PO_Vendor_Limit") = 0 Then Exit Function
                     decVendLimit = CDec(dt.Rows(0).Item("PO_Vendor_Limit"))
                     ' This projects the month's total with this document included, e.g. a limit of
                     ' 10000, 8000 already this month and a document of 2500 is 500 over.
@@ -466,8 +478,9 @@ Partial Friend Class frmPurchases
                 End If
             End If
             Return False
-        Catch
-
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Return True
         End Try
 
     End Function
