@@ -290,11 +290,7 @@ Public Class frmRptInvProductionSchedule
         ' The file is named "<company> - Production Schedule".
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If exportIsDetail = True Then
-            clExportReports.arSectionExportToPDF(strFileName, aReportDT.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        Else
-            clExportReports.arSectionExportToPDF(strFileName, aReport.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        End If
+        clExportReports.arSectionExportToPDF(strFileName, Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
@@ -313,21 +309,13 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmEmail_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Word.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If exportIsDetail = True Then
-            clExportReports.arSectionExportToWord(strFileName, aReportDT.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        Else
-            clExportReports.arSectionExportToWord(strFileName, aReport.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        End If
+        clExportReports.arSectionExportToWord(strFileName, Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmExport_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_PDF.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If exportIsDetail = True Then
-            clExportReports.arSectionExportToPDF(strFileName, aReportDT.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        Else
-            clExportReports.arSectionExportToPDF(strFileName, aReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        End If
+        clExportReports.arSectionExportToPDF(strFileName, Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
 
     End Sub
 
@@ -345,11 +333,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmExport_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Word.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If exportIsDetail = True Then
-            clExportReports.arSectionExportToWord(strFileName, aReportDT.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        Else
-            clExportReports.arSectionExportToWord(strFileName, aReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
-        End If
+        clExportReports.arSectionExportToWord(strFileName, Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
 
     End Sub
 
