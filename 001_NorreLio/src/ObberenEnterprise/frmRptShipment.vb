@@ -300,12 +300,12 @@ Public Class frmRptShipment
                 str &= "FROM tblShipments SHP INNER JOIN tblCustomers CUST On SHP.strCustName = CUST.strCustName "
 
                 If OptionsForm.optCustomer.Checked Then
-                    ' The name filter is added when not every list item is selected, or when the
-                    ' list has only one item. Selected names go in as one comma-joined string,
-                    ' e.g. A and B give "A,B".
+                    ' The date range always applies. The name filter is added to it when not every
+                    ' list item is selected, or when the list has only one item. Selected names go
+                    ' in as one comma-joined string, e.g. A and B give "A,B".
+                    str &= "WHERE (SHP.dteJournalDate BETWEEN @SQStart And @SQEnd) "
                     If OptionsForm.lvwFilter.Items.Count <> OptionsForm.lvwFilter.SelectedItems.Count Or OptionsForm.lvwFilter.Items.Count = 1 Then
-                        str &= "WHERE (SHP.dteJournalDate BETWEEN @SQStart And @SQEnd) " &
-                            "AND (CUST.strCustName In (Select * FROM fnSplitStringAsTable(@SQCustName, ','))) "
+                        str &= "AND (CUST.strCustName In (Select * FROM fnSplitStringAsTable(@SQCustName, ','))) "
 
                         Dim list As New List(Of String)
                         For Each lvw As ListViewItem In OptionsForm.lvwFilter.SelectedItems
@@ -435,9 +435,9 @@ Public Class frmRptShipment
                     "tblCustomers CUST ON DTL.strCustName = CUST.strCustName "
 
                 If OptionsForm.optCustomer.Checked Then
+                    str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
                     If OptionsForm.lvwFilter.Items.Count <> OptionsForm.lvwFilter.SelectedItems.Count Or OptionsForm.lvwFilter.Items.Count = 1 Then
-                        str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) " &
-                            "AND (CUST.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))) "
+                        str &= "AND (CUST.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))) "
 
                         Dim list As New List(Of String)
                         For Each lvw As ListViewItem In OptionsForm.lvwFilter.SelectedItems
@@ -447,11 +447,11 @@ Public Class frmRptShipment
                     End If
                     str &= "ORDER BY CUST.strCustName, HDR.strShpDocID, DTL.strInvDocID"
                 Else
-                    str &= "INNER JOIN tblDeliveryRoutes DEL ON DTL.strDelRouteCode = DEL.strDelRouteCode "
+                    str &= "INNER JOIN tblDeliveryRoutes DEL ON DTL.strDelRouteCode = DEL.strDelRouteCode " &
+                        "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
 
                     If OptionsForm.lvwFilter.Items.Count <> OptionsForm.lvwFilter.SelectedItems.Count Or OptionsForm.lvwFilter.Items.Count = 1 Then
-                        str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) " &
-                            "AND (DEL.strDelRouteCode IN (SELECT * FROM fnSplitStringAsTable(@SQDelRouteCode, ','))) "
+                        str &= "AND (DEL.strDelRouteCode IN (SELECT * FROM fnSplitStringAsTable(@SQDelRouteCode, ','))) "
 
                         Dim list As New List(Of String)
                         For Each lvw As ListViewItem In OptionsForm.lvwFilter.SelectedItems
@@ -506,9 +506,9 @@ Public Class frmRptShipment
                     "tblCustomers CUST ON DTL.strCustName = CUST.strCustName "
 
                 If OptionsForm.optCustomer.Checked Then
+                    str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
                     If OptionsForm.lvwFilter.Items.Count <> OptionsForm.lvwFilter.SelectedItems.Count Or OptionsForm.lvwFilter.Items.Count = 1 Then
-                        str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) " &
-                            "AND (CUST.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))) "
+                        str &= "AND (CUST.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))) "
 
                         Dim listSum As New List(Of String)
                         For Each lvw As ListViewItem In OptionsForm.lvwFilter.SelectedItems
@@ -517,10 +517,10 @@ Public Class frmRptShipment
                         cmdSummary.Parameters.AddWithValue("@SQCustName", String.Join(",", listSum.ToArray()))
                     End If
                 Else
-                    str &= "INNER JOIN tblDeliveryRoutes DEL ON DTL.strDelRouteCode = DEL.strDelRouteCode "
+                    str &= "INNER JOIN tblDeliveryRoutes DEL ON DTL.strDelRouteCode = DEL.strDelRouteCode " &
+                        "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
                     If OptionsForm.lvwFilter.Items.Count <> OptionsForm.lvwFilter.SelectedItems.Count Or OptionsForm.lvwFilter.Items.Count = 1 Then
-                        str &= "WHERE (HDR.dteJournalDate BETWEEN @SQStart AND @SQEnd) " &
-                            "AND (DEL.strDelRouteCode IN (SELECT * FROM fnSplitStringAsTable(@SQDelRouteCode, ','))) "
+                        str &= "AND (DEL.strDelRouteCode IN (SELECT * FROM fnSplitStringAsTable(@SQDelRouteCode, ','))) "
 
                         Dim listSum As New List(Of String)
                         For Each lvw As ListViewItem In OptionsForm.lvwFilter.SelectedItems
@@ -530,8 +530,8 @@ Public Class frmRptShipment
                     End If
                 End If
 
-                ' GROUP BY and ORDER BY follow the optional WHERE, so they must stay at the end of
-                ' the string.
+                ' GROUP BY and ORDER BY follow the WHERE, so they must stay at the end of the
+                ' string.
                 str &= "GROUP BY DTL.strPartNumber, DTL.strPartDesc ORDER BY DTL.strPartNumber"
 
                 cmdSummary.CommandText = str
