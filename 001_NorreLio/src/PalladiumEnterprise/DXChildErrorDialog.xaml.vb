@@ -755,6 +755,7 @@ Public Class DXChildErrorDialog
             End Try
 
         End If
+        oForm.Dispose()
     End Sub
 
     ''' <summary>
