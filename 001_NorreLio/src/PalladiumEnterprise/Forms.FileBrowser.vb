@@ -303,13 +303,13 @@ Public Class frmFileBrowser
             System.Windows.Forms.Application.DoEvents()
         Loop
 
-        ' When Save fails the exception is rethrown here, before the progress dialog and this form
-        ' are closed.
-        If Not IsNothing(ex) Then
-            Throw ex
-        End If
-
         strProgress.Close()
+
+        ' When Save fails the error is shown and this form stays open.
+        If Not IsNothing(ex) Then
+            ErrorDialog.Show(ex, Me, False)
+            Exit Sub
+        End If
 
         Me.Close()
     End Sub
@@ -471,7 +471,7 @@ Public Class frmFileBrowser
                     Dim m As New MemoryStream()
                     newImage.Save(m, Drawing.Imaging.ImageFormat.Jpeg)
 
-                    Return m.GetBuffer()
+                    Return m.ToArray()
                 End Using
             End Using
         End Using
