@@ -37,6 +37,8 @@ Partial Public Class ucDash_Warehouse
     ''' replaces it.
     ''' </summary>
     Private tgbEditSettings As New System.Windows.Controls.Primitives.ToggleButton
+    Private tgbOpenPickTicketsEditSettings As System.Windows.Controls.Primitives.ToggleButton
+    Private tgbClosedPickTicketsEditSettings As System.Windows.Controls.Primitives.ToggleButton
     Private btnRefresh As New System.Windows.Controls.Button
     Private btnRemove As New System.Windows.Controls.Button
     ''' <summary>
@@ -84,8 +86,11 @@ Partial Public Class ucDash_Warehouse
         flowLayoutHeight = flcDashboard.ActualHeight
 
         ' RefreshForm runs after layout has given the control a size, because the boxes take their
-        ' width from flcDashboard.ActualWidth.
-        RefreshForm()
+        ' width from flcDashboard.ActualWidth. The widgets are built only on the first Loaded;
+        ' their controls already sit in their panels when Loaded fires again.
+        If IsNothing(gbOpenPickTickets) Then
+            RefreshForm()
+        End If
 
     End Sub
 
@@ -551,16 +556,16 @@ Partial Public Class ucDash_Warehouse
 #Region " Eventhandlers "
     ''' <summary>
     ''' Refresh All reloads both widgets, including one that is not currently on the dashboard. Each
-    ''' reload uses that box's current filter dates.
+    ''' reload uses that box's current filter dates. A widget that is still loading is skipped.
     ''' </summary>
     Private Sub btnRefreshAllWidgets_Click(sender As Object, e As Windows.RoutedEventArgs)
         Try
 
             'Open Pick Tickets
-            SaveOpenPickTicketsSettings()
+            If gbOpenPickTickets.IsEnabled Then SaveOpenPickTicketsSettings()
 
             'Closed Pick Tickets
-            SaveClosedPickTicketsSettings()
+            If gbClosedPickTickets.IsEnabled Then SaveClosedPickTicketsSettings()
 
         Catch ex As Exception
 
@@ -604,6 +609,7 @@ Partial Public Class ucDash_Warehouse
         Dim tag As String = tgbEditSettings.Tag.ToString
 
         If StrComp(tag, OpenPickTickets_GroupBoxName_Tag, CompareMethod.Text) = 0 Then
+            tgbOpenPickTicketsEditSettings = tgbEditSettings
             If gridOpenPickTicketsFilter.Visibility = Windows.Visibility.Collapsed Then
                 gridOpenPickTicketsFilter.Visibility = Windows.Visibility.Visible
                 ' Opening the settings panel also reloads the grid with the dates currently in the
@@ -612,6 +618,7 @@ Partial Public Class ucDash_Warehouse
                 SaveOpenPickTicketsSettings()
             End If
         ElseIf StrComp(tag, ClosedPickTickets_GroupBoxName_Tag, CompareMethod.Text) = 0 Then
+            tgbClosedPickTicketsEditSettings = tgbEditSettings
             If spClosedPickTicketsChild.Visibility = Windows.Visibility.Collapsed Then
                 spClosedPickTicketsChild.Visibility = Windows.Visibility.Visible
                 SaveClosedPickTicketsSettings()
@@ -746,20 +753,20 @@ Partial Public Class ucDash_Warehouse
     Private Sub btnOpenPickTicketsSaveSettings_Click(ByVal sender As Object, ByVal e As Windows.RoutedEventArgs)
         SaveOpenPickTicketsSettings()
         gridOpenPickTicketsFilter.Visibility = Windows.Visibility.Collapsed
-        tgbEditSettings.Content = "Settings"
+        tgbOpenPickTicketsEditSettings.Content = "Settings"
         ' The filter is collapsed before the toggle is unchecked. The Unchecked handler then finds
-        ' it already collapsed and does not start a second reload. tgbEditSettings is whichever
-        ' Settings button was toggled last.
-        tgbEditSettings.IsChecked = False
+        ' it already collapsed and does not start a second reload. The toggle is this widget's
+        ' own Settings button.
+        tgbOpenPickTicketsEditSettings.IsChecked = False
     End Sub
 
     Private Sub btnClosedPickTicketsSaveSettings_Click(ByVal sender As Object, ByVal e As Windows.RoutedEventArgs)
         SaveClosedPickTicketsSettings()
         spClosedPickTicketsChild.Visibility = Windows.Visibility.Collapsed
-        tgbEditSettings.Content = "Settings"
+        tgbClosedPickTicketsEditSettings.Content = "Settings"
         ' Collapsing before unchecking keeps EditElement_Unchecked from starting a second reload
         ' on top of the one just started.
-        tgbEditSettings.IsChecked = False
+        tgbClosedPickTicketsEditSettings.IsChecked = False
     End Sub
 
     Private Sub cboClosedPickTicketsTimeFrame_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
