@@ -34,6 +34,8 @@ Public Class arPendingApprovalsPO
     Private Sub GroupHeader1_Format(ByVal sender As Object, ByVal e As EventArgs) Handles GroupHeader1.Format
         If IsNumeric(Fields("Total").Value) And Fields("DocNumber").Value <> "" Then
             Total1.HyperLink = Fields("DocNumber").Value
+        Else
+            Total1.HyperLink = ""
         End If
 
         ' Runs once per document group, not once per approval row, so a document with three

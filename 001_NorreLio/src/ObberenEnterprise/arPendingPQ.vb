@@ -42,6 +42,8 @@ Public Class arPendingPQ
         GrandTotal += Me.Fields("Total").Value
          If IsNumeric(Me.Fields("Total").Value) And Me.Fields("DocNumber").Value <> "" Then
             Total1.HyperLink = Me.Fields("DocNumber").Value
+        Else
+            Total1.HyperLink = ""
         End If
 
 
