@@ -277,10 +277,10 @@ Public Class arVendAgedRGF
     Private Sub GroupHeaderSection3_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupHeaderSection3.Format
         ' This runs for every terms group, after ReportStart. An empty GroupByTerms hides the
         ' terms header and footer. Any other value is turned into a Boolean, so it must read as
-        ' True or False. This line also sets the terms footer's visibility when NewPagePerVendor
-        ' has already hidden it.
+        ' True or False. A new page per supplier keeps the terms footer hidden.
         Me.GroupHeaderSection3.Visible = IIf(Me.GroupByTerms.Value <> "", Me.GroupByTerms.Value, False)
         Me.GroupFooterSection3.Visible = IIf(Me.GroupByTerms.Value <> "", Me.GroupByTerms.Value, False)
+        If Me.NewPagePerVendor.Value = True Then Me.GroupFooterSection3.Visible = False
     End Sub
 End Class
 End Namespace
