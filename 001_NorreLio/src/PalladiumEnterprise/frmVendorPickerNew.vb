@@ -641,6 +641,10 @@ Public Class frmVendorPickerNew
 
                 'Get the records
                 GetVendorRecordsCmdForeign(strSearchText)
+                'Condition change to show only in Active Venodrs based on option if not selected and if Active Venodrs present in database
+                If btnInactive.Visible = False AndAlso dt_Vendor IsNot Nothing AndAlso dt_Vendor.Rows.Count > 0 Then
+                    dt_Vendor = dt_Vendor.Select("bitInActive <> " & 1.ToString).CopyToDataTable()
+                End If
 
                 _pickercontrol.thisView.OptionsBehavior.AutoPopulateColumns = False 'to stop auto populate columns
 
@@ -648,13 +652,6 @@ Public Class frmVendorPickerNew
                 _pickercontrol.CustomBindControl(dt_Vendor, mSystemVariables.PL_HomeCurrencySymbol, txtSearch.Text, intRowCount)
 
                 If intRowCount > 0 Then
-                    'Perform the Search for the text typed in Val what returns from the stored procedure should be all
-                    'the matched results it avoids unnecesary code in here.
-                    'Condition change to show only in Active Venodrs based on option if not selected and if Active Venodrs present in database
-                    If btnInactive.Visible = False AndAlso dt_Vendor IsNot Nothing AndAlso dt_Vendor.Rows.Count > 0 Then
-                        dt_Vendor = dt_Vendor.Select("bitInActive <> " & 1.ToString).CopyToDataTable()
-                    End If
-
                     'Code to bind the data in Grid
                     lblPage.Text = " of " & Math.Ceiling(intRowCount / 12).ToString
                     numPageNumber.Value = iPageNum
@@ -1173,6 +1170,7 @@ Public Class frmVendorPickerNew
 
     Private Sub btnInactive_Click(sender As System.Object, e As System.EventArgs) Handles btnInactive.Click
         WriteXml("IsInActive", IIf(btnInactive.Checked = True, "1", "0"))
+        iPageNum = 1
         'Refresh the Form
         If Me.IsForeignCurrencyRevaluation Then
             RefreshFormForeign(txtSearch.Text)
