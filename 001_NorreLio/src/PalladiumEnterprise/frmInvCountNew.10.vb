@@ -192,13 +192,13 @@ Namespace NorreLio.PalladiumEnterprise
                 '*************
 
                 Dim intDepartment As Integer = 0
-                ' Department 0 means none. Otherwise the first four characters of the combo text
-                ' are parsed as the number, for example "0012 Sales" gives 12. The header stores
+                ' Department 0 means none. Otherwise the text before the first space of the combo
+                ' text is parsed as the number, for example "12 Sales" gives 12. The header stores
                 ' NULL under the same condition.
                 If cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                     intDepartment = 0
                 Else
-                    intDepartment = Mid$(cboDepartment.Text, 1, 4)
+                    intDepartment = cboDepartment.Text.Split(" "c)(0)
                 End If
 
                 '*************

@@ -207,11 +207,11 @@ Partial Public Class frmInvCountNew
 
                         If Not dgdReader.IsDBNull(8) Then
                             For iCount As Integer = 1 To cboDepartment.Items.Count - 1
-                                ' The first four characters of each department item are parsed as
-                                ' the department number, so "0012 - Sales" matches 12. An item
+                                ' The text before the first space of each department item is parsed
+                                ' as the department number, so "12 Sales" matches 12. An item
                                 ' that does not start with a number makes this cast throw. Index 0
                                 ' is skipped here and used when the document has no department.
-                                If CType(Mid(CStr(cboDepartment.Items(iCount)), 1, 4), Integer) = CType(dgdReader(8), Integer) Then cboDepartment.SelectedIndex = iCount
+                                If CType(CStr(cboDepartment.Items(iCount)).Split(" "c)(0), Integer) = CType(dgdReader(8), Integer) Then cboDepartment.SelectedIndex = iCount
                             Next
                         Else
                             cboDepartment.SelectedIndex = 0
