@@ -61,7 +61,7 @@ Friend Class frmInvWorkOrdersPicker
                     Dim cmdWCCodes As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT strInvWCCode, strDesc FROM tblInvWorkCentre WHERE bitInactive = 0 ORDER BY strInvWCCode", cn)
                     Using datWCCodeReader As SqlClient.SqlDataReader = cmdWCCodes.ExecuteReader
                         Do While datWCCodeReader.Read
-                            Me.cboWorkCentre.Items.Add(CType(datWCCodeReader.Item(1), String))
+                            Me.cboWorkCentre.Items.Add(If(datWCCodeReader.IsDBNull(1), "", CType(datWCCodeReader.Item(1), String)))
                             Me.cboWorkCentreSelected.Items.Add(CType(datWCCodeReader.Item(0), String))
                         Loop
                         datWCCodeReader.Close()

@@ -52,7 +52,7 @@ Public Class frmInvAssemblyBOM
             Dim cmdWorkCentres As New SqlClient.SqlCommand("SELECT strInvWCCode, strDesc FROM tblInvWorkCentre WHERE bitInactive = 0 ORDER BY strDesc", cn)
             Using drWorkCentres As SqlClient.SqlDataReader = cmdWorkCentres.ExecuteReader
                 While drWorkCentres.Read
-                    cboWorkCentre.Items.Add(CStr(drWorkCentres(1)))
+                    cboWorkCentre.Items.Add(If(drWorkCentres.IsDBNull(1), "", CStr(drWorkCentres(1))))
                     cboWorkCentreSelected.Items.Add(CStr(drWorkCentres(0)))
                 End While
             End Using

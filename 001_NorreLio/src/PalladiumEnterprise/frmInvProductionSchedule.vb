@@ -117,7 +117,7 @@ Public Class frmInvProductionSchedule
                     ' Both combos get the same two fixed entries and then one item per row in the
                     ' same order, so one index selects a description here and its code in
                     ' cboWorkCentreSelected.
-                    Me.cboWorkCentre.Items.Add(CStr(dr(1)))
+                    Me.cboWorkCentre.Items.Add(If(dr.IsDBNull(1), "", CStr(dr(1))))
                     Me.cboWorkCentreSelected.Items.Add(CStr(dr(0)))
 
                 End While
