@@ -585,9 +585,8 @@ Public Class frmForeignCurrencyRevaluationWizard
 
     Private Sub NumericTextBoxInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
         ' Accepts input made of digits with at most one decimal point. A second "." is refused
-        ' when the box already holds one. For example, "." typed into "12.5" is rejected. The
-        ' sender must be the GrapeCity TextBox type, or the cast throws.
-        If New Text.RegularExpressions.Regex("^[0-9]*(?:\.[0-9]*)?$").IsMatch(e.Text) AndAlso Not (e.Text = "." AndAlso CType(sender, GrapeCity.ActiveReports.SectionReportModel.TextBox).Text.Contains(e.Text)) Then
+        ' when the box already holds one. For example, "." typed into "12.5" is rejected.
+        If New Text.RegularExpressions.Regex("^[0-9]*(?:\.[0-9]*)?$").IsMatch(e.Text) AndAlso Not (e.Text = "." AndAlso CType(sender, System.Windows.Controls.TextBox).Text.Contains(e.Text)) Then
             e.Handled = False
         Else
             e.Handled = True
