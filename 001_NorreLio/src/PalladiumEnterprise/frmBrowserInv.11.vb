@@ -252,6 +252,7 @@ Partial Public Class frmBrowserInv
             xfrm.imgNavigator.IsShowOperation = False
             xfrm.imgNavigator.SetImages()
             xfrm.ShowDialog()
+            xfrm.Dispose()
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally

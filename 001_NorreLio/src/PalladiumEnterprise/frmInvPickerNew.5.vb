@@ -498,6 +498,7 @@ Partial Public Class frmInvPickerNew
          ImageForm.imgNavigator.IsShowOperation = False
          ImageForm.imgNavigator.SetImages()
          ImageForm.ShowDialog()
+         ImageForm.Dispose()
       Catch ex As Exception
          ErrorDialog.Show(ex, Me, False)
       Finally

@@ -228,6 +228,7 @@ Partial Public Class frmInvWorkOrders
             img.imgNavigator.SetImages()
 
             img.ShowDialog()
+            img.Dispose()
 
 
         Catch ex As Exception

@@ -430,6 +430,7 @@ Partial Public Class frmManufactureBOM
             frm.imgNavigator.IsShowOperation = False
             frm.imgNavigator.SetImages()
             frm.ShowDialog()
+            frm.Dispose()
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)

@@ -346,6 +346,7 @@ Partial Public Class frmManufactureJobs
             ' The dialog is modal. The connection is closed in Finally only after the dialog
             ' closes.
             frmDisplayImage.ShowDialog()
+            frmDisplayImage.Dispose()
 
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
