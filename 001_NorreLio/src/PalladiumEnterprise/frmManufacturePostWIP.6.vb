@@ -74,9 +74,10 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
                 ' Any failure, including the over- and under-issue exceptions thrown above, ends
-                ' here and sets the issue to zero without a message.
+                ' here: it is shown and the issue is set to zero.
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
                 flxMachinery.Item(e.Row, e.Col) = 0D
             End Try
 
@@ -111,7 +112,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
                 flxMachinery.Item(e.Row, e.Col) = 0D
             End Try
 
@@ -142,7 +144,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
                 flxMachinery.Item(e.Row, e.Col) = 0D
             End Try
 

@@ -186,8 +186,7 @@ Partial Public Class frmManufacturePostWIP
                     ' only exactly 70 is kept.
                     If CDec(flxOverheads.Item(e.Row, 5) - flxOverheads.Item(e.Row, 7)) < CDec(flxOverheads.Item(e.Row, e.Col)) Then
                         If blnOverUnder = False Then
-                            ' This exception is caught by the bare Catch below, so its text is
-                            ' never shown. The issue is simply reset to 0.
+                            ' The Catch below shows this message and resets the issue to 0.
                             Throw New InvalidUserOperationException("Over Issue Is Not Allowed. Contact Your System Administrator.")
                         Else
                             If MessageBox.Show("You are about to Over Issue." & vbNewLine & vbNewLine & PL_MessageDisplay, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
@@ -204,7 +203,8 @@ Partial Public Class frmManufacturePostWIP
                         End If
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
                 flxOverheads.Item(e.Row, e.Col) = CDec(0)
             End Try
             ' Column 10 holds the signed movement: an issue is positive, and a return is stored
