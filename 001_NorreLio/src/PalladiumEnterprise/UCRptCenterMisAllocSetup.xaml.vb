@@ -44,7 +44,8 @@ Partial Public Class ucRptCenterMisAllocSetup
                                                                                     intGLTo2, optCurrentYear.IsChecked.Value, optPreviousYear.IsChecked.Value)
 
             ' Rows are copied with typed conversions: columns 0, 3 and 4 as text, 1 as Long, 2 as
-            ' Date. A DBNull in any of them throws.
+            ' Date. A DBNull in any of the first four throws; a NULL name or comment in column 4
+            ' becomes empty text.
             If Not tblCentDocs Is Nothing AndAlso tblCentDocs.Rows.Count > 0 Then
                 For i As Integer = 0 To tblCentDocs.Rows.Count - 1
                     With myDataSet.tblCentDocs.Rows.Add
@@ -52,7 +53,7 @@ Partial Public Class ucRptCenterMisAllocSetup
                         .Item(1) = CLng(tblCentDocs.Rows(i).Item(1))
                         .Item(2) = CDate(tblCentDocs.Rows(i).Item(2))
                         .Item(3) = CStr(tblCentDocs.Rows(i).Item(3))
-                        .Item(4) = CStr(tblCentDocs.Rows(i).Item(4))
+                        .Item(4) = tblCentDocs.Rows(i).Item(4).ToString()
                     End With
                 Next
             End If
