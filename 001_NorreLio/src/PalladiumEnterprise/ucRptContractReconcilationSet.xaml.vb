@@ -205,10 +205,10 @@ Public Class ucRptContractReconcilationSet
                 ds1.Connection = mSystemVariables.cn
                 ' Sums bill totals per contract whose journal date lies in the first range, both
                 ' ends inclusive.
-                ds1.CommandText = "SELECT tblContractBillDT.strContDocID, SUM(tblContractBill.decTotal) FROM tblContractBillDT INNER JOIN tblContractBill ON tblContractBill.strContDocID = tblContractBillDT.strContDocID WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) GROUP BY tblContractBillDT.strContDocID"
+                ds1.CommandText = "SELECT tblContractBill.strContDocID, SUM(tblContractBill.decTotal) FROM tblContractBill WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) GROUP BY tblContractBill.strContDocID"
 
-                ds1.Parameters.AddWithValue("@SQStart", OptionsForm.UcRptContractReconcilation1.dtpStart.Text)
-                ds1.Parameters.AddWithValue("@SQFinish", OptionsForm.UcRptContractReconcilation1.dtpFinish.Text)
+                ds1.Parameters.AddWithValue("@SQStart", OptionsForm.UcRptContractReconcilation1.dtpStart.DateTime)
+                ds1.Parameters.AddWithValue("@SQFinish", OptionsForm.UcRptContractReconcilation1.dtpFinish.DateTime)
                 Using dr1 As SqlClient.SqlDataReader = ds1.ExecuteReader
                     While dr1.Read
 
@@ -238,10 +238,10 @@ Public Class ucRptContractReconcilationSet
 
                 ' Same query as above, but for the reconciliation range. Its totals go into column
                 ' 7 instead of column 6.
-                ds1.CommandText = "SELECT tblContractBillDT.strContDocID, SUM(tblContractBill.decTotal) FROM tblContractBillDT INNER JOIN tblContractBill ON tblContractBill.strContDocID = tblContractBillDT.strContDocID WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) GROUP BY tblContractBillDT.strContDocID"
+                ds1.CommandText = "SELECT tblContractBill.strContDocID, SUM(tblContractBill.decTotal) FROM tblContractBill WHERE (tblContractBill.dteJournalDate >= @SQStart) AND (tblContractBill.dteJournalDate <= @SQFinish) GROUP BY tblContractBill.strContDocID"
 
-                ds1.Parameters.AddWithValue("@SQStart", OptionsForm.UcRptContractReconcilation1.dtpStartConcilation.Text)
-                ds1.Parameters.AddWithValue("@SQFinish", OptionsForm.UcRptContractReconcilation1.dtpFinishConcilation.Text)
+                ds1.Parameters.AddWithValue("@SQStart", OptionsForm.UcRptContractReconcilation1.dtpStartConcilation.DateTime)
+                ds1.Parameters.AddWithValue("@SQFinish", OptionsForm.UcRptContractReconcilation1.dtpFinishConcilation.DateTime)
                 Using dr1 As SqlClient.SqlDataReader = ds1.ExecuteReader
                     While dr1.Read
 
