@@ -496,6 +496,8 @@ Partial Public Class frmInvItem
                 Me.txtDescription.Text = _numGen.txtAccountDescription.Text.Trim
             Else
                 _numGen.GeneratedCustNumber("")
+                ' A failed generation has already shown its error and leaves the number empty.
+                If String.IsNullOrEmpty(_numGen.strItemNumber) Then Exit Sub
                 Me.mskPartNumber.Text = _numGen.strItemNumber
                 Me.txtDescription.Text = _numGen.strItemNumberDescription.Trim
             End If
