@@ -61,36 +61,35 @@ Partial Public Class arInvQty
 	''' given at design time.
 	''' </summary>
 	Private Sub arInvQty_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart
-		' The pattern "#,##0" groups thousands with the current culture's separator and shows no
-		' decimals. It rounds only the displayed text, so 1234.6 shows as "1,235", 0 as "0" and
-		' -1500 as "-1,500".
-		TotalOnHand1.OutputFormat = "#,##0"
-		OnOrder1.OutputFormat = "#,##0"
-		OnSO1.OutputFormat = "#,##0"
-        Manufacture1.OutputFormat = "#,##0"
-		EconomicOrderQty1.OutputFormat = "#,##0"
-		MinimumOrderQuantity1.OutputFormat = "#,##0"
-		MinLevel1.OutputFormat = "#,##0"
-		MaxLevel1.OutputFormat = "#,##0"
-		ToOrder1.OutputFormat = "#,##0"
+		' The pattern "#,##0.####" groups thousands with the current culture's separator and shows
+		' up to four decimals, so the places kept by Section3_Format print: 1234.5 shows as
+		' "1,234.5", 0 as "0" and -1500 as "-1,500".
+		TotalOnHand1.OutputFormat = "#,##0.####"
+		OnOrder1.OutputFormat = "#,##0.####"
+		OnSO1.OutputFormat = "#,##0.####"
+        Manufacture1.OutputFormat = "#,##0.####"
+		EconomicOrderQty1.OutputFormat = "#,##0.####"
+		MinimumOrderQuantity1.OutputFormat = "#,##0.####"
+		MinLevel1.OutputFormat = "#,##0.####"
+		MaxLevel1.OutputFormat = "#,##0.####"
+		ToOrder1.OutputFormat = "#,##0.####"
 
-		' Totals use the same pattern so they line up with the detail figures. A total is rounded
-		' from the value it holds, so it need not match the sum of the rounded rows: two rows of
-		' 0.4 each show "0", while their total of 0.8 shows "1".
-		SumofTotalOnHand1.OutputFormat = "#,##0"
-		MaxofOnOrder1.OutputFormat = "#,##0"
-		SumofOnSO1.OutputFormat = "#,##0"
-        SumofManufacture1.OutputFormat = "#,##0"
-		SumofEconomicOrderQty1.OutputFormat = "#,##0"
-		SumofMinOrderQty1.OutputFormat = "#,##0"
-		SumofMinLevel1.OutputFormat = "#,##0"
-		SumofMaxLevel1.OutputFormat = "#,##0"
-		SumofToOrder1.OutputFormat = "#,##0"
+		' Totals use the same pattern so they line up with the detail figures and keep the places
+		' left by GroupFooterSection1_Format: two rows of 0.4 each total 0.8.
+		SumofTotalOnHand1.OutputFormat = "#,##0.####"
+		MaxofOnOrder1.OutputFormat = "#,##0.####"
+		SumofOnSO1.OutputFormat = "#,##0.####"
+        SumofManufacture1.OutputFormat = "#,##0.####"
+		SumofEconomicOrderQty1.OutputFormat = "#,##0.####"
+		SumofMinOrderQty1.OutputFormat = "#,##0.####"
+		SumofMinLevel1.OutputFormat = "#,##0.####"
+		SumofMaxLevel1.OutputFormat = "#,##0.####"
+		SumofToOrder1.OutputFormat = "#,##0.####"
 
-		' Transfer and in-transit quantities get the same whole-number display. Any box not set in
-		' this handler keeps the format it was given elsewhere.
-		TransferOrder1.OutputFormat = "#,##0"
-		GoodsInTransit1.OutputFormat = "#,##0"
+		' Transfer and in-transit quantities get the same display. Any box not set in this handler
+		' keeps the format it was given elsewhere.
+		TransferOrder1.OutputFormat = "#,##0.####"
+		GoodsInTransit1.OutputFormat = "#,##0.####"
 
 	End Sub
 
