@@ -1996,7 +1996,7 @@ Partial Class frmManufactureJobs
         Me.mnuProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuProjects.Name = "mnuProjects"
         Me.mnuProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-                        Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+                        Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuProjects.Size = New System.Drawing.Size(283, 26)
         Me.mnuProjects.Text = "Projects (Allocate / View)"
         '

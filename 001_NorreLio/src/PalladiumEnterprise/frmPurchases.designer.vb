@@ -2316,7 +2316,7 @@ Partial Class frmPurchases
         Me.mnuPurchasesProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuPurchasesProjects.Name = "mnuPurchasesProjects"
         Me.mnuPurchasesProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuPurchasesProjects.Size = New System.Drawing.Size(283, 26)
         Me.mnuPurchasesProjects.Text = "Projects (Allocate / View)"
         '
