@@ -17,13 +17,13 @@ Partial Public Class frmInvAdjustments
                 For rowIntBinExt = 1 To Me.flxAdjustment.Rows.Count - 1
                     If String.IsNullOrWhiteSpace(CStr(Me.flxAdjustment(rowIntBinExt, 1))) = False Then
                         If listInvBinExt IsNot Nothing Then
-                            For Each i As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId > row)
+                            For Each i As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId > row And x.intRowId = rowIntBinExt + 1)
                                 i.intRowId = rowIntBinExt
                             Next
                         End If
 
                         If listInvBinExtRowID IsNot Nothing Then
-                            For Each i As InvBinExt In listInvBinExtRowID.Where(Function(x) x.intRowId > row)
+                            For Each i As InvBinExt In listInvBinExtRowID.Where(Function(x) x.intRowId > row And x.intRowId = rowIntBinExt + 1)
                                 i.intRowId = rowIntBinExt
                             Next
                         End If
