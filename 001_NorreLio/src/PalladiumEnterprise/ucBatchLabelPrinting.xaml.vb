@@ -141,16 +141,15 @@ Partial Class ucBatchLabelPrinting
 
 
         ' Label layouts with GlobalDoc 0 are always listed. Those with GlobalDoc -1 are listed
-        ' only until the first 0 entry has been met. The selection is reassigned for each listed
-        ' entry.
+        ' only until the first 0 entry has been met. The default layout is the one selected.
         For intCount As Integer = 0 To oFormLabelDocSets.Count - 1
             If oFormLabelDocSets(intCount).GlobalDoc = 0 Then
                 cboLabels.Items.Add(oFormLabelDocSets(intCount).Name)
-                cboLabels.SelectedItem = IIf(oFormLabelDocSets(intCount).DocDefault, oFormLabelDocSets(intCount).Name, "")
+                If oFormLabelDocSets(intCount).DocDefault Then cboLabels.SelectedItem = oFormLabelDocSets(intCount).Name
                 If boolFound = False Then boolFound = True
             ElseIf oFormLabelDocSets(intCount).GlobalDoc = -1 And boolFound = False Then
                 cboLabels.Items.Add(oFormLabelDocSets(intCount).Name)
-                cboLabels.SelectedItem = IIf(oFormLabelDocSets(intCount).DocDefault, oFormLabelDocSets(intCount).Name, "")
+                If oFormLabelDocSets(intCount).DocDefault Then cboLabels.SelectedItem = oFormLabelDocSets(intCount).Name
             End If
         Next
 
