@@ -697,6 +697,7 @@ Public Class frmWHContainersPrint
                         rptNew.Close()
                     End If
                     ViewReport.cvrReportView.Dispose()
+                    ViewReport.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect() 'Fix strange .net issue
                 Catch
