@@ -229,6 +229,33 @@ Namespace Reports
         End Sub
 
         <Fact>
+        Public Sub CreditNoteReasonReportListsOnlyTheSelectedReasons()
+            ' CN-000000002, Ben's credit to the Cash Customer for a widget sent in error, has the
+            ' reason WRONG; only DAMAGED is picked, and credit notes without a reason are left out.
+            CreateSales(
+                "INSERT INTO tblCreditNoteReasons (strCNReasonCode, strCNReasonDesc, bitInactive) VALUES ('DAMAGED', 'Damaged in transit', 0), ('WRONG', 'Wrong item sent', 0)",
+                "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt, strCNReasonCode) VALUES " &
+                "('CN-000000002', 14, '2026-06-16', '2026-06-16', 'Administrator', 'Cash Customer', 'Wrong item', -20, -3, -23, 0, 'Ben', 0, 'WRONG')")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = Run(Of frmRptCreditNoteReason, frmRptCreditNoteReasonSetup)(
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            s.chkIncludeBlankCNReason.Checked = False
+                            s.optAllCS.Checked = True
+                            s.lvwCNReason.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "DAMAGED").Selected = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCreditNoteReasons)(frm, "aReport")
+                        Assert.Equal({"CN-000000001 DAMAGED Anna -23.00"}, Rows(rpt.DsCreditNoteReasons1.Tables("tblInvoiceDoc"), "{0} {1} {2} {3:0.00}", "strInvDocID", "strCNReasonCode", "strSalesName", "decTotal"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub SalesStatementListsTheCustomersInvoiceLinesAged()
             ' Blue Bay Traders' statement of sales for the year to 15 June: its three lines with tax,
             ' all within 30 days, 149.50 due.
