@@ -142,7 +142,7 @@ Namespace Forms
         End Sub
 
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
-        Private Shared Sub Edit(ByVal frm As frmInvAdjustments, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+        Friend Shared Sub Edit(ByVal frm As frmInvAdjustments, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
             Assert.True(flx.StartEditing(row, col))
             flx.Editor.Text = strValue

@@ -5,6 +5,7 @@
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Forms
 Imports Palladium.VB.Tests.Settings
 Imports Xunit
 
@@ -140,6 +141,75 @@ Namespace Reports
                     mSystemVariables.MainForm = Nothing
                 End Try
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub ShipmentsOfAllCustomersKeepToTheDateRange()
+            ' SH-000000001 (12 June) and SH-000000002 (3 July, outside the June range) for Blue Bay
+            ' Traders; every customer is selected, so no name filter narrows the report.
+            CreateStock("UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
+                "INSERT INTO tblShipments (strShpDocID, dteJournalDate, dteRequired, strCustName, strReference, strType, strTrackingNo, strWayBillNo) VALUES " &
+                "('SH-000000001', '2026-06-12', '2026-06-14', 'Blue Bay Traders', 'Order 77', 'Road', 'T1', 'W1'), ('SH-000000002', '2026-07-03', '2026-07-05', 'Blue Bay Traders', 'Order 78', 'Road', 'T2', 'W2')",
+                "INSERT INTO tblShipmentsDT (strShpDocID, strInvDocID, intLineNo, strPartNumber, strPartDesc, decInvRemQty, decShpQty, strCustName) VALUES " &
+                "('SH-000000001', 'INV-000000001', 1, 'WIDGET', 'Widget', 4, 3, 'Blue Bay Traders'), ('SH-000000001', 'INV-000000002', 1, 'GADGET', 'Gadget', 2, 2, 'Blue Bay Traders'), " &
+                "('SH-000000002', 'INV-000000001', 1, 'WIDGET', 'Widget', 1, 1, 'Blue Bay Traders')")
+            Using main As New frmMain, wh As New frmMain_Warehouse
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = ReceivablesPayablesReportsTests.OpenReport(Of frmRptShipment, frmRptShipmentSetup)(wh, "Shipments",
+                        Sub(s)
+                            s.optCustomer.Checked = True
+                            s.optDetail.Checked = True
+                            s.dtpStart.Value = #6/1/2026#
+                            s.dtpFinish.Value = #6/30/2026#
+                            s.cmdSelectAll.PerformClick()
+                        End Sub)
+                        Dim ds As DataSet = ReportSetupRun.Field(Of arShipment)(frm, "aReportDT").DsShipment1
+                        Assert.Equal({"SH-000000001 WIDGET 3.00", "SH-000000001 GADGET 2.00"}, Text(ds.Tables("tblShipments").Rows.Cast(Of DataRow)().ToArray(), "{0} {1} {2:0.00}", "strShpDocID", "strPartNumber", "decShpQty"))
+                        Assert.Equal({"GADGET 2.00", "WIDGET 3.00"}, Text(ds.Tables("tblSummary").Rows.Cast(Of DataRow)().ToArray(), "{0} {1:0.00}", "strPartNumber", "decShpQty"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub QuantitySummaryPrintsFractionalStockWithItsDecimals()
+            ' A stock adjustment writes off 4.5 of the 6 widgets in the main store, leaving 5.5 over both
+            ' stores. The widget has no reorder quantity, as the item card saves it.
+            CreateStock("UPDATE tblInv SET intReorderQty = 0 WHERE strPartNumber = 'WIDGET'")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = mSysVariables.dteCurrentYearEnds
+            Dim strDoc As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Adjustments").Tag))
+                                End Using
+                                Using adj As frmInvAdjustments = Application.OpenForms.OfType(Of frmInvAdjustments)().Single()
+                                    InvAdjustmentsTests.Edit(adj, 1, 1, "WIDGET")
+                                    InvAdjustmentsTests.Edit(adj, 1, 4, "-4.5")
+                                    adj.btnRecord.PerformClick()
+                                    strDoc = If(adj.btnRecord.Enabled, "", adj.lblDocNumber.Text)
+                                End Using
+                            End Sub, Function(dlg) False)
+            Assert.Equal("IAJ-000000001", strDoc)
+
+            Dim strOnHand As String = Nothing
+            Dim rows = Run(Of frmRptInvQty, frmRptInvQtySetup)(New frmRptInvQty,
+                Sub(s)
+                    s.optSummary.Checked = True
+                    s.optItems.Checked = True
+                    Pick(s.lvwItems, "WIDGET")
+                End Sub,
+                Function(f)
+                    Dim rpt = ReportSetupRun.Field(Of arInvQtySum)(f, "aReport")
+                    strOnHand = DirectCast(rpt.Sections("Section3").Controls("TotalOnHand1"), GrapeCity.ActiveReports.SectionReportModel.TextBox).Text
+                    Return rpt.DsInvQtySum1.Tables("tblInvQty")
+                End Function)
+            Assert.Equal({"WIDGET 5.50"}, Text(rows, "{0} {1:0.00}", "PartNumber", "TotalOnHand"))
+            Assert.Equal("5.5", strOnHand)
         End Sub
 
         <Fact>
