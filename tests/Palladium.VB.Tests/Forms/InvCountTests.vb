@@ -136,6 +136,35 @@ Namespace Forms
             Assert.Equal("-20.00|20.00", PurchasesTests.Scalar(strCompany, "SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '6200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
         End Sub
 
+        <Fact>
+        Public Sub CountIsRecordedUnderADepartmentWithAOneDigitNumber()
+            ' Department 1, listed as "1 Sales" (the start turns departments on once one exists), on
+            ' periodic stock as the company options save it: the count posts no journal, whose
+            ' departments run from 1000 to 9999.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblDepartments (intDept, strDesc, bitInactive) VALUES (1, 'Sales', 0)",
+                "UPDATE tblCoOpts SET bitNonIntegrated = 1, bitNonIntegratedChanged = 1")
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_Inventory")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Stock Count"), Function(dlg) False)
+                Using frm As frmInvCountNew = Application.OpenForms.OfType(Of frmInvCountNew)().Single()
+                    frm.cboDepartment.SelectedItem = "1 Sales"
+                    frm.optActual.Checked = True
+                    PurchasesTests.Edit(frm.flxAdjustment, 1, 6, "4")
+                    PurchasesTests.Edit(frm.flxAdjustment, 2, 6, "8")
+                    frm.txtComment.Text = "Sales floor count"
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                        Function(dlg)
+                            ' Yes to setting the blank entry line to zero, and to recording.
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                End Using
+            End Using
+            Assert.Equal("1", PurchasesTests.Scalar(strCompany, "SELECT intDept FROM tblInvAdjDoc"))
+        End Sub
+
     End Class
 
 End Namespace
