@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -55,6 +56,53 @@ Namespace Forms
                 cn.Open()
                 Assert.Equal("Harbour Foods", CStr(cmd.ExecuteScalar()))
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub ContactEditedOnANewCustomerIsSavedUnderTheCustomer()
+            ' A job title to give the contact (the card lists contacts with theirs).
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "INSERT INTO tblJobTitles (strJobTitle) VALUES ('Buyer')")
+            Dim lstListed As New List(Of String)
+            Dim strFailed As String = Nothing
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Customers"), Function(dlg) False)
+                Using frm As frmCustomers = Application.OpenForms.OfType(Of frmCustomers)().Single()
+                    DialogPlay.Play(AddressOf frm.btnNew.PerformClick,
+                        Function(dlg)
+                            Dim card As frmCustomer = TryCast(dlg, frmCustomer)
+                            If card Is Nothing OrElse card.txtCustNumber.Text = "HARBOUR" Then Return False
+                            card.txtCustNumber.Text = "HARBOUR"
+                            card.txtCustomerName.Text = "Harbour Foods"
+                            ' The contact added as Ann Lee, then its name corrected, each in its dialog once.
+                            Dim enter = Function(strName As String) As Func(Of Form, Boolean)
+                                            Dim blnTaken As Boolean = False
+                                            Return Function(contact)
+                                                       If blnTaken OrElse TypeOf contact IsNot frmContact Then Return False
+                                                       blnTaken = True
+                                                       DirectCast(contact, frmContact).txtName.Text = strName
+                                                       DirectCast(contact, frmContact).ddlJobTitle.Text = "Buyer"
+                                                       DirectCast(contact, frmContact).btnOK.PerformClick()
+                                                       Return True
+                                                   End Function
+                                        End Function
+                            Try
+                                DialogPlay.Play(AddressOf card.btnContactAdd.PerformClick, enter("Ann Lee"))
+                                Dim h As IntPtr = card.lvwContacts.Handle ' Mono selects a list's item once the list has its window
+                                card.lvwContacts.Items(0).Selected = True
+                                DialogPlay.Play(AddressOf card.btnContactEdit.PerformClick, enter("Anne Lee"))
+                            Catch ex As InvalidOperationException
+                                strFailed = ex.Message ' an unexpected dialog, read once the card is closed
+                            End Try
+                            lstListed.AddRange(card.lvwContacts.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
+                            card.cmdOk.PerformClick()
+                            Return True
+                        End Function)
+                End Using
+            End Using
+            Assert.True(strFailed Is Nothing, strFailed)
+            Assert.Equal({"Anne Lee"}, lstListed)
+            Assert.Equal("HARBOUR", PurchasesTests.Scalar(strCompany, "SELECT strCustName FROM tblCustomerContacts WHERE strName = 'Anne Lee'"))
         End Sub
 
     End Class
