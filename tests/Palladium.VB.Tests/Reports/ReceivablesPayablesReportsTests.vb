@@ -160,6 +160,52 @@ Namespace Reports
             End Using
         End Sub
 
+        <Fact>
+        Public Sub PendingSalesOrdersDetailTotalsWhatRemainsPerCustomer()
+            ' SO1's widgets: all 4 still to deliver (100.00), and 1 of 4 gadgets (25.00 of 100.00).
+            CreateSample(server,
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, decSubTotal, decTotal) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-02', '2026-06-30', 200, 228)",
+                "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strPartDesc, decQty, decQtyRemaining, decLineTotExc, decLineDiscAmt, decLineTaxAmt) VALUES " &
+                "('SO-000000001', 1, 'WIDGET', 'Widget', 4, 4, 100, 0, 15), ('SO-000000001', 2, 'GADGET', 'Gadget', 4, 1, 100, 0, 13)")
+            Using main As New frmMain, ar As New frmMain_AR
+                mSystemVariables.MainForm = main
+                Try
+                    ' The detail layout: Blue Bay Traders' footer (the only customer's) totals 125.00.
+                    Using frm = OpenReport(Of frmRptPendingSO, frmRptPendingSOSetup)(ar, "Pending", Sub(s) s.optDetail.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arPendingSO)(frm, "aReportDT")
+                        Dim box = DirectCast(rpt.Sections("GroupFooterSection1").Controls("SumofRemain1"), GrapeCity.ActiveReports.SectionReportModel.TextBox)
+                        Assert.Equal("125.00", String.Format("{0:0.00}", box.Value))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub AgedDetailByNameTotalsADocumentsOutstandingUnderTotal()
+            CreateSample(server)
+            Using main As New frmMain, ar As New frmMain_AR
+                mSystemVariables.MainForm = main
+                Try
+                    ' By name with its allocations: the April invoice's footer (the last document's:
+                    ' 200.00 less the 50.00 receipt, all of it 31 - 60 over) totals 150.00 under Total.
+                    Using frm = OpenReport(Of frmRptCustAgedR, frmRptCustAgedRSet)(ar, "Aged",
+                        Sub(s)
+                            s.optDetail.Checked = True
+                            s.optSortName.Checked = True
+                            s.optAllocation.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustAgedRGByName)(frm, "aReportDTGByName")
+                        Dim box = DirectCast(rpt.Sections("GroupFooterSection2").Controls("SumofAmount15"), GrapeCity.ActiveReports.SectionReportModel.TextBox)
+                        Assert.Equal("150.00", String.Format("{0:0.00}", box.Value))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
