@@ -273,7 +273,7 @@ Partial Public Class arInvTargets
         '
         'Text11
         '
-        Me.Text11.DataField = "= ""Target Period "" + param:BudgetStart + "" to"" + param:BudgetFinish"
+        Me.Text11.DataField = "= ""Target Period "" + param:BudgetStart + "" to "" + param:BudgetFinish"
         Me.Text11.Height = 0.1666667!
         Me.Text11.HyperLink = Nothing
         Me.Text11.Left = 0.083!
