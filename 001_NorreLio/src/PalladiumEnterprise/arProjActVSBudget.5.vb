@@ -21,7 +21,7 @@ Partial Public Class arProjActVSBudget
         If Me.SumofCostVarianceQty1.Value = 0 Then Me.SumofCostVarianceQty1.Text = "-"
         If Me.SumofCostVarianceValue1.Value = 0 Then Me.SumofCostVarianceValue1.Text = "-"
 
-        If Me.SumofRevenueQty1.Value = 0 Then Me.SumofRevenueQty1.Value = "-"
+        If Me.SumofRevenueQty1.Value = 0 Then Me.SumofRevenueQty1.Text = "-"
         If Me.SumofRevenueValue1.Value = 0 Then Me.SumofRevenueValue1.Text = "-"
 
         If Me.SumofRevenueBudgetQty1.Value = 0 Then Me.SumofRevenueBudgetQty1.Text = "-"
@@ -46,7 +46,7 @@ Partial Public Class arProjActVSBudget
         If Me.SumofCostVarianceQty2.Value = 0 Then Me.SumofCostVarianceQty2.Text = "-"
         If Me.SumofCostVarianceValue2.Value = 0 Then Me.SumofCostVarianceValue2.Text = "-"
 
-        If Me.SumofRevenueQty2.Value = 0 Then Me.SumofRevenueQty2.Value = "-"
+        If Me.SumofRevenueQty2.Value = 0 Then Me.SumofRevenueQty2.Text = "-"
         If Me.SumofRevenueValue2.Value = 0 Then Me.SumofRevenueValue2.Text = "-"
 
         If Me.SumofRevenueBudgetQty2.Value = 0 Then Me.SumofRevenueBudgetQty2.Text = "-"
