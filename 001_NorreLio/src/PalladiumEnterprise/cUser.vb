@@ -64,10 +64,10 @@ Class cUser
                 'get location
                 Dim cmd As New SqlCommand("SELECT strLocName FROM tblUsers WHERE strUserName = @SQUserName", cn)
                 cmd.Parameters.AddWithValue("@SQUserName", m_UserName)
-                Me.DefaultInvLocation = CStr(cmd.ExecuteScalar())
+                Me.DefaultInvLocation = Convert.ToString(cmd.ExecuteScalar())
             Else
                 Dim cmd As New SqlCommand("SELECT ISNULL(strLocName,'') FROM tblInvLoc WHERE bitDefault = 1", cn)
-                PL_oCurrentUser.DefaultInvLocation = CStr(cmd.ExecuteScalar())
+                Me.DefaultInvLocation = CStr(cmd.ExecuteScalar())
             End If
 
         Catch exc As Exception
