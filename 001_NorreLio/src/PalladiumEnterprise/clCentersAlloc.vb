@@ -43,19 +43,20 @@ Public Class clCentersAlloc
 			' Existing center rows for this journal skip the menu and open the allocations form
 			' straight away.
 			If CInt(comAlloc.ExecuteScalar) > 0 Then
-				Dim frmPop As frmCentersAllocations = New frmCentersAllocations(JournalEntry, bLY, FullCenterAllocation, SuppressNothingToDoMessages)
+				Using frmPop As frmCentersAllocations = New frmCentersAllocations(JournalEntry, bLY, FullCenterAllocation, SuppressNothingToDoMessages)
 
-				If SuppressNothingToDoMessages = True Then
-					' With messages suppressed, the form is only shown when this returns True;
-					' otherwise it is closed unseen.
-					If frmPop.CheckAllocatedFull_LoadAllocation = True Then
-						frmPop.ShowDialog(OwnerForm)
+					If SuppressNothingToDoMessages = True Then
+						' With messages suppressed, the form is only shown when this returns True;
+						' otherwise it is closed unseen.
+						If frmPop.CheckAllocatedFull_LoadAllocation = True Then
+							frmPop.ShowDialog(OwnerForm)
+						Else
+							frmPop.Close()
+						End If
 					Else
-						frmPop.Close()
+						frmPop.ShowDialog(OwnerForm)
 					End If
-				Else
-					frmPop.ShowDialog(OwnerForm)
-				End If
+				End Using
 
 				Exit Sub
 			End If
@@ -78,112 +79,114 @@ Public Class clCentersAlloc
 				Exit Sub
 			End If
 
-			Dim frmCentAlloc As frmCentersAllocMenu = New frmCentersAllocMenu(FullCenterAllocation, bLY, SuppressNothingToDoMessages, JournalEntry)
-			' Only active templates are offered, sorted by name.
-			Dim comTemplates As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT strTemplate FROM tblCentersT WHERE bitInactive = 0 ORDER BY strTemplate", cn)
+			Using frmCentAlloc As frmCentersAllocMenu = New frmCentersAllocMenu(FullCenterAllocation, bLY, SuppressNothingToDoMessages, JournalEntry)
+				' Only active templates are offered, sorted by name.
+				Dim comTemplates As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT strTemplate FROM tblCentersT WHERE bitInactive = 0 ORDER BY strTemplate", cn)
 
-			Using drTemplates As SqlClient.SqlDataReader = comTemplates.ExecuteReader
-				While drTemplates.Read
-					frmCentAlloc.cboTemplate.Items.Add(CStr(drTemplates.Item(0)))
-				End While
-				drTemplates.Close()
-			End Using
+				Using drTemplates As SqlClient.SqlDataReader = comTemplates.ExecuteReader
+					While drTemplates.Read
+						frmCentAlloc.cboTemplate.Items.Add(CStr(drTemplates.Item(0)))
+					End While
+					drTemplates.Close()
+				End Using
 
-			' Any result other than OK leaves without writing anything.
-			If frmCentAlloc.ShowDialog(OwnerForm) <> Windows.Forms.DialogResult.OK Then
-				Exit Sub
-			End If
-
-			If frmCentAlloc.optManually.Checked = True Then
-				Dim frmManAlloc As frmCentersAllocations = New frmCentersAllocations(JournalEntry, bLY, FullCenterAllocation, SuppressNothingToDoMessages)
-				If SuppressNothingToDoMessages = True Then
-					If frmManAlloc.CheckAllocatedFull_LoadAllocation = True Then
-						frmManAlloc.ShowDialog(OwnerForm)
-					Else
-						frmManAlloc.Close()
-					End If
-				Else
-					frmManAlloc.ShowDialog(OwnerForm)
+				' Any result other than OK leaves without writing anything.
+				If frmCentAlloc.ShowDialog(OwnerForm) <> Windows.Forms.DialogResult.OK Then
+					Exit Sub
 				End If
-			ElseIf frmCentAlloc.optTemplate.Checked = True Then
-				' Per-line template amounts must be calculated before the loop below reads them.
-				frmCentAlloc.oCenter.CalcAmountsInEachObject()
 
-				Dim cmdTrans As SqlClient.SqlTransaction = Nothing
-
-				Try
-					' All inserts share one transaction, so a zero amount or disallowed account
-					' type on any line rolls back every row for this journal.
-					cmdTrans = cn.BeginTransaction
-					Dim comTemplate As SqlClient.SqlCommand = New SqlClient.SqlCommand
-					comTemplate.Connection = cn
-					comTemplate.Transaction = cmdTrans
-					If bLY = False Then
-						comTemplate.CommandText = "INSERT INTO tblCenterEnt (uidCenterID,lngJourID,intLineNum,decAmount,decDebits,decCredits,strComment) " & _
-						                          "VALUES (@SQuidCenterID,@SQlngJourID,@SQintLineNum,@SQdecAmount,@SQdecDebits,@SQdecCredits,@SQstrComment)"
-					Else
-						comTemplate.CommandText = "INSERT INTO tblCenterEntLY (uidCenterID,lngJourID,intLineNum,decAmount,decDebits,decCredits,strComment) " & _
-						                          "VALUES (@SQuidCenterID,@SQlngJourID,@SQintLineNum,@SQdecAmount,@SQdecDebits,@SQdecCredits,@SQstrComment)"
-					End If
-					Dim oT As clCenterLines
-					For Each oT In frmCentAlloc.oCenter
-						Dim oTC As clCenterLine
-						For Each oTC In oT
-							comTemplate.Parameters.Clear()
-							comTemplate.Parameters.AddWithValue("@SQuidCenterID", oTC.CenterID)
-							comTemplate.Parameters.AddWithValue("@SQlngJourID", JournalEntry)
-							comTemplate.Parameters.AddWithValue("@SQintLineNum", oT.JournalLineNo)
-							comTemplate.Parameters.AddWithValue("@SQdecAmount", oTC.Amount)
-							' Expense and cost-of-sales lines: a positive amount goes to credits,
-							' a negative one to debits with its sign flipped, e.g. -150 gives
-							' debits 150, credits 0.
-							If oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.OperatingExpense Or oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.CostOfSales Then
-								Dim decAmount As Decimal = oTC.Amount
-								If decAmount > 0 Then
-									comTemplate.Parameters.AddWithValue("@SQdecDebits", 0D)
-									comTemplate.Parameters.AddWithValue("@SQdecCredits", decAmount)
-								ElseIf decAmount < 0 Then
-									decAmount = decAmount * -1
-									comTemplate.Parameters.AddWithValue("@SQdecDebits", decAmount)
-									comTemplate.Parameters.AddWithValue("@SQdecCredits", 0D)
-								Else
-									Throw New ArgumentException("Amount can't be zero in allocations.")
-								End If
-							ElseIf oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.Income Or oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.Liability Then
-								Dim decAmount As Decimal = oTC.Amount
-								If decAmount > 0 Then
-									comTemplate.Parameters.AddWithValue("@SQdecDebits", decAmount)
-									comTemplate.Parameters.AddWithValue("@SQdecCredits", 0D)
-								ElseIf decAmount < 0 Then
-									decAmount = decAmount * -1
-									comTemplate.Parameters.AddWithValue("@SQdecDebits", 0D)
-									comTemplate.Parameters.AddWithValue("@SQdecCredits", decAmount)
-								Else
-									Throw New ArgumentException("Amount can't be zero in allocations.")
-								End If
+				If frmCentAlloc.optManually.Checked = True Then
+					Using frmManAlloc As frmCentersAllocations = New frmCentersAllocations(JournalEntry, bLY, FullCenterAllocation, SuppressNothingToDoMessages)
+						If SuppressNothingToDoMessages = True Then
+							If frmManAlloc.CheckAllocatedFull_LoadAllocation = True Then
+								frmManAlloc.ShowDialog(OwnerForm)
 							Else
-								Throw New ArgumentException("Account Type cannot be Equity in Centers Allocations.")
+								frmManAlloc.Close()
 							End If
-							Dim strComment As String = ""
-							strComment = PL_oCurrentUser.UserName & " - "
-							strComment = strComment & Format(Date.Today, "SHORT DATE")
-							' The comment is cut to 50 characters.
-							strComment = Mid(strComment, 1, 50)
-							comTemplate.Parameters.AddWithValue("@SQstrComment", strComment)
-							comTemplate.ExecuteNonQuery()
-						Next
-					Next
-					cmdTrans.Commit()
-				Catch ex As Exception
+						Else
+							frmManAlloc.ShowDialog(OwnerForm)
+						End If
+					End Using
+				ElseIf frmCentAlloc.optTemplate.Checked = True Then
+					' Per-line template amounts must be calculated before the loop below reads them.
+					frmCentAlloc.oCenter.CalcAmountsInEachObject()
+
+					Dim cmdTrans As SqlClient.SqlTransaction = Nothing
+
 					Try
-						' A failing rollback is ignored so the original exception is the one
-						' rethrown.
-						If cmdTrans IsNot Nothing Then cmdTrans.Rollback()
-					Catch
+						' All inserts share one transaction, so a zero amount or disallowed account
+						' type on any line rolls back every row for this journal.
+						cmdTrans = cn.BeginTransaction
+						Dim comTemplate As SqlClient.SqlCommand = New SqlClient.SqlCommand
+						comTemplate.Connection = cn
+						comTemplate.Transaction = cmdTrans
+						If bLY = False Then
+							comTemplate.CommandText = "INSERT INTO tblCenterEnt (uidCenterID,lngJourID,intLineNum,decAmount,decDebits,decCredits,strComment) " & _
+							                          "VALUES (@SQuidCenterID,@SQlngJourID,@SQintLineNum,@SQdecAmount,@SQdecDebits,@SQdecCredits,@SQstrComment)"
+						Else
+							comTemplate.CommandText = "INSERT INTO tblCenterEntLY (uidCenterID,lngJourID,intLineNum,decAmount,decDebits,decCredits,strComment) " & _
+							                          "VALUES (@SQuidCenterID,@SQlngJourID,@SQintLineNum,@SQdecAmount,@SQdecDebits,@SQdecCredits,@SQstrComment)"
+						End If
+						Dim oT As clCenterLines
+						For Each oT In frmCentAlloc.oCenter
+							Dim oTC As clCenterLine
+							For Each oTC In oT
+								comTemplate.Parameters.Clear()
+								comTemplate.Parameters.AddWithValue("@SQuidCenterID", oTC.CenterID)
+								comTemplate.Parameters.AddWithValue("@SQlngJourID", JournalEntry)
+								comTemplate.Parameters.AddWithValue("@SQintLineNum", oT.JournalLineNo)
+								comTemplate.Parameters.AddWithValue("@SQdecAmount", oTC.Amount)
+								' Expense and cost-of-sales lines: a positive amount goes to credits,
+								' a negative one to debits with its sign flipped, e.g. -150 gives
+								' debits 150, credits 0.
+								If oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.OperatingExpense Or oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.CostOfSales Then
+									Dim decAmount As Decimal = oTC.Amount
+									If decAmount > 0 Then
+										comTemplate.Parameters.AddWithValue("@SQdecDebits", 0D)
+										comTemplate.Parameters.AddWithValue("@SQdecCredits", decAmount)
+									ElseIf decAmount < 0 Then
+										decAmount = decAmount * -1
+										comTemplate.Parameters.AddWithValue("@SQdecDebits", decAmount)
+										comTemplate.Parameters.AddWithValue("@SQdecCredits", 0D)
+									Else
+										Throw New ArgumentException("Amount can't be zero in allocations.")
+									End If
+								ElseIf oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.Income Or oT.AccountType = Palladium.Common.Settings.mEnums.PL_AccountType.Liability Then
+									Dim decAmount As Decimal = oTC.Amount
+									If decAmount > 0 Then
+										comTemplate.Parameters.AddWithValue("@SQdecDebits", decAmount)
+										comTemplate.Parameters.AddWithValue("@SQdecCredits", 0D)
+									ElseIf decAmount < 0 Then
+										decAmount = decAmount * -1
+										comTemplate.Parameters.AddWithValue("@SQdecDebits", 0D)
+										comTemplate.Parameters.AddWithValue("@SQdecCredits", decAmount)
+									Else
+										Throw New ArgumentException("Amount can't be zero in allocations.")
+									End If
+								Else
+									Throw New ArgumentException("Account Type cannot be Equity in Centers Allocations.")
+								End If
+								Dim strComment As String = ""
+								strComment = PL_oCurrentUser.UserName & " - "
+								strComment = strComment & Format(Date.Today, "SHORT DATE")
+								' The comment is cut to 50 characters.
+								strComment = Mid(strComment, 1, 50)
+								comTemplate.Parameters.AddWithValue("@SQstrComment", strComment)
+								comTemplate.ExecuteNonQuery()
+							Next
+						Next
+						cmdTrans.Commit()
+					Catch ex As Exception
+						Try
+							' A failing rollback is ignored so the original exception is the one
+							' rethrown.
+							If cmdTrans IsNot Nothing Then cmdTrans.Rollback()
+						Catch
+						End Try
+						Throw ex
 					End Try
-					Throw ex
-				End Try
-			End If
+				End If
+			End Using
 		Catch ex As Exception
 			Throw ex
 		Finally
