@@ -12,8 +12,12 @@ Public Class clContractPricing
 
     'This will load contract pricing by contract and date
     Public Sub New(ContractPricing As String, TransactionDate As Date)
+        Dim OpenedHere As Boolean = False
         Try
-            If cn.State <> System.Data.ConnectionState.Open Then cn.Open()
+            If cn.State <> System.Data.ConnectionState.Open Then
+                cn.Open()
+                OpenedHere = True
+            End If
             Dim cmd As SqlClient.SqlCommand
             cmd = New SqlClient.SqlCommand("SELECT Z.decValueFrom, Z.decValueTo, Z.decSpecialValue, Z.bitApplyItem, " & _
                                            "Z.bitApplyTax, strPartNumber FROM tblValueBasedPricingDT INNER JOIN " & _
@@ -50,8 +54,8 @@ Public Class clContractPricing
         Finally
             Try
                 ' ConnectionState.Closed is zero, so any other state closes the shared connection,
-                ' even one the caller had opened.
-                If cn.State Then
+                ' but only when this constructor opened it.
+                If OpenedHere AndAlso cn.State Then
                     cn.Close()
                 End If
             Catch
