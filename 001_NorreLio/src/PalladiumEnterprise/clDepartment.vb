@@ -76,6 +76,7 @@ Friend NotInheritable Class clDepartment
         Try
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
+                blnWeOpnedTheConnection = True
             End If
             Dim sqlcmd As New SqlClient.SqlCommand
             If strInvDocNumber.StartsWith("CR") _
@@ -106,6 +107,7 @@ Friend NotInheritable Class clDepartment
         Try
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
+                blnWeOpnedTheConnection = True
             End If
             Dim sqlcmd As New SqlClient.SqlCommand("SELECT ISNULL(intDept, 0) FROM tblInvoiceDocP WHERE strInvPDocID=@SqlInvDocNo", cn, Trans)
             sqlcmd.Parameters.AddWithValue("@SqlInvDocNo", strInvDocNumber)
