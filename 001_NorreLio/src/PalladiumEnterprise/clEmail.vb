@@ -190,6 +190,7 @@ Namespace NorreLio.PalladiumEnterprise
             strSubject = Subject
             strBody = Body
 
+            objAttachments.Clear()
             For Each attachmentBytes In Attachments
                 ' Each byte array becomes an octet-stream attachment named by a new GUID without
                 ' an extension.
@@ -422,88 +423,91 @@ Namespace NorreLio.PalladiumEnterprise
                     message.Body = bodyBuilderNew.ToMessageBody()
                     oAuth.SendEmail(message, strSMTPOAuth, If(blnSMTPRequiresSSL, 465, 587), blnSMTPRequiresSSL)
                 Else
-                    Dim objMailMessage As New System.Net.Mail.MailMessage
-                    objMailMessage.From = New MailAddress(strEmailFrom, Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName)
-                    Dim delimiter As String() = New String() {";"}
-                    Dim MailAddressTo As String()
-                    Dim MailAddressCc As String()
-                    Dim MailAddressBcc As String()
+                    Using objMailMessage As New System.Net.Mail.MailMessage
+                        objMailMessage.From = New MailAddress(strEmailFrom, Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName)
+                        Dim delimiter As String() = New String() {";"}
+                        Dim MailAddressTo As String()
+                        Dim MailAddressCc As String()
+                        Dim MailAddressBcc As String()
 
-                    MailAddressTo = strMailTo.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
-                    If MailAddressTo.Length > 0 Then
-                        For Each strMailAddress In MailAddressTo
-                            objMailMessage.To.Add(strMailAddress)
-                        Next
-                    End If
-
-                    MailAddressCc = strMailCc.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
-                    If MailAddressCc.Length > 0 Then
-                        For Each strMailAddress In MailAddressCc
-                            objMailMessage.CC.Add(strMailAddress)
-                        Next
-                    End If
-
-                    MailAddressBcc = strMailBcc.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
-                    If MailAddressBcc.Length > 0 Then
-                        For Each strMailAddress In MailAddressBcc
-                            objMailMessage.Bcc.Add(strMailAddress)
-                        Next
-                    End If
-
-                    ' The server paths always send plain text. The signature option is applied
-                    ' only through Outlook.
-                    objMailMessage.IsBodyHtml = False
-                    objMailMessage.Subject = strSubject
-                    objMailMessage.Body = strBody
-                    If blnHighPriority Then
-                        objMailMessage.Priority = MailPriority.High
-                    Else
-                        objMailMessage.Priority = MailPriority.Normal
-                    End If
-
-                    If blnReadReceipt Then
-                        objMailMessage.Headers.Add("Disposition-Notification-To", strEmailFrom)
-                    End If
-
-                    'Adding the Path
-                    If Len(strFilePath) > 0 Then
-                        Dim objAttach As System.Net.Mail.Attachment
-                        objAttach = New System.Net.Mail.Attachment(strFilePath)
-                        objMailMessage.Attachments.Add(objAttach)
-                    End If
-
-                    ' Adding the pathsToFiles
-                    For Each path In lstFilePaths
-                        Dim objAttach As System.Net.Mail.Attachment
-                        objAttach = New System.Net.Mail.Attachment(path)
-                        objMailMessage.Attachments.Add(objAttach)
-                    Next
-
-                    For Each objAtt In objAttachments
-                        objMailMessage.Attachments.Add(objAtt)
-                    Next
-
-                    ' The app-password route ignores strSMTP, intSMTPPort and the stored SMTP
-                    ' credentials. It logs in as the From address.
-                    If blnOAuthEnable AndAlso intAppPassword = 0 Then
-                        Dim sclient As New SmtpClient(strSMTPOAuth, If(blnSMTPRequiresSSL, 587, 465)) With {
-                            .EnableSsl = blnSMTPRequiresSSL,
-                            .UseDefaultCredentials = False,
-                            .Credentials = New System.Net.NetworkCredential(strEmailFrom, strAppPassword)
-                        }
-                        sclient.Send(objMailMessage)
-                    Else
-                        ' Otherwise send using the classic method
-                        Dim sclient As New SmtpClient(strSMTP, intSMTPPort)
-                        sclient.EnableSsl = blnSMTPRequiresSSL
-                        ' Without SMTP auth, no credentials are set and the server must accept
-                        ' unauthenticated mail.
-                        If blnSMTPAuth Then
-                            Dim credential As New System.Net.NetworkCredential(strSMTPUser, strSMTPPwd)
-                            sclient.Credentials = credential
+                        MailAddressTo = strMailTo.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
+                        If MailAddressTo.Length > 0 Then
+                            For Each strMailAddress In MailAddressTo
+                                objMailMessage.To.Add(strMailAddress)
+                            Next
                         End If
-                        sclient.Send(objMailMessage)
-                    End If
+
+                        MailAddressCc = strMailCc.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
+                        If MailAddressCc.Length > 0 Then
+                            For Each strMailAddress In MailAddressCc
+                                objMailMessage.CC.Add(strMailAddress)
+                            Next
+                        End If
+
+                        MailAddressBcc = strMailBcc.Split(delimiter, StringSplitOptions.RemoveEmptyEntries)
+                        If MailAddressBcc.Length > 0 Then
+                            For Each strMailAddress In MailAddressBcc
+                                objMailMessage.Bcc.Add(strMailAddress)
+                            Next
+                        End If
+
+                        ' The server paths always send plain text. The signature option is applied
+                        ' only through Outlook.
+                        objMailMessage.IsBodyHtml = False
+                        objMailMessage.Subject = strSubject
+                        objMailMessage.Body = strBody
+                        If blnHighPriority Then
+                            objMailMessage.Priority = MailPriority.High
+                        Else
+                            objMailMessage.Priority = MailPriority.Normal
+                        End If
+
+                        If blnReadReceipt Then
+                            objMailMessage.Headers.Add("Disposition-Notification-To", strEmailFrom)
+                        End If
+
+                        'Adding the Path
+                        If Len(strFilePath) > 0 Then
+                            Dim objAttach As System.Net.Mail.Attachment
+                            objAttach = New System.Net.Mail.Attachment(strFilePath)
+                            objMailMessage.Attachments.Add(objAttach)
+                        End If
+
+                        ' Adding the pathsToFiles
+                        For Each path In lstFilePaths
+                            Dim objAttach As System.Net.Mail.Attachment
+                            objAttach = New System.Net.Mail.Attachment(path)
+                            objMailMessage.Attachments.Add(objAttach)
+                        Next
+
+                        For Each objAtt In objAttachments
+                            objMailMessage.Attachments.Add(objAtt)
+                        Next
+
+                        ' The app-password route ignores strSMTP, intSMTPPort and the stored SMTP
+                        ' credentials. It logs in as the From address.
+                        If blnOAuthEnable AndAlso intAppPassword = 0 Then
+                            Using sclient As New SmtpClient(strSMTPOAuth, If(blnSMTPRequiresSSL, 587, 465)) With {
+                                .EnableSsl = blnSMTPRequiresSSL,
+                                .UseDefaultCredentials = False,
+                                .Credentials = New System.Net.NetworkCredential(strEmailFrom, strAppPassword)
+                            }
+                                sclient.Send(objMailMessage)
+                            End Using
+                        Else
+                            ' Otherwise send using the classic method
+                            Using sclient As New SmtpClient(strSMTP, intSMTPPort)
+                                sclient.EnableSsl = blnSMTPRequiresSSL
+                                ' Without SMTP auth, no credentials are set and the server must accept
+                                ' unauthenticated mail.
+                                If blnSMTPAuth Then
+                                    Dim credential As New System.Net.NetworkCredential(strSMTPUser, strSMTPPwd)
+                                    sclient.Credentials = credential
+                                End If
+                                sclient.Send(objMailMessage)
+                            End Using
+                        End If
+                    End Using
                 End If
             Catch ex As Exception
                 ' Every failure on this path, including address parse errors, reaches callers as
@@ -551,7 +555,16 @@ Namespace NorreLio.PalladiumEnterprise
                 Next
 
                 For Each objAtt In objAttachments
-                    objMail.Attachments.Add(objAtt)
+                    Dim strTempFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), objAtt.Name)
+                    Using fsTemp As New System.IO.FileStream(strTempFile, System.IO.FileMode.Create)
+                        objAtt.ContentStream.Position = 0
+                        objAtt.ContentStream.CopyTo(fsTemp)
+                    End Using
+                    Try
+                        objMail.Attachments.Add(strTempFile)
+                    Finally
+                        System.IO.File.Delete(strTempFile)
+                    End Try
                 Next
 
                 If blnHighPriority Then
