@@ -36,7 +36,7 @@ Public Class clEncryption
             ' First, pass the string off to get stripped of nulls
             vstrTextToBeEncrypted = StripNullCharacters(vstrTextToBeEncrypted)
             ' Get a byte array containing the text to be encrypted
-            bytTemp = System.Text.Encoding.ASCII.GetBytes(vstrTextToBeEncrypted.ToCharArray)
+            bytTemp = System.Text.Encoding.UTF8.GetBytes(vstrTextToBeEncrypted.ToCharArray)
             ' Get the size of the Encryption Key
             intEncryptionKeyLength = Len(vstrEncryptionKey)
             ' retrieve just what is needed of the Encryption Key
@@ -92,7 +92,7 @@ Public Class clEncryption
         RJ.Mode = CipherMode.CFB
         Using MS As New MemoryStream(System.Convert.FromBase64String(vstrTextToBeDecrypted)),
               CS As New CryptoStream(MS, RJ.CreateDecryptor(System.Text.Encoding.ASCII.GetBytes(vstrEncryptionKey), byteInitializationVector), CryptoStreamMode.Read),
-              SR As New StreamReader(CS, System.Text.Encoding.ASCII)
+              SR As New StreamReader(CS, System.Text.Encoding.UTF8)
             Return SR.ReadToEnd
         End Using
     End Function
