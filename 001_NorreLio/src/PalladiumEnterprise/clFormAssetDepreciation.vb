@@ -58,8 +58,10 @@ Public Class clFormAssetDepreciation
                 arAsset.Run(False)
                 PrintExtension.Print(arAsset.Document, False, False, False)
             End If
+            vw.Dispose()
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, OwnerForm, False)
         End Try
     End Sub
 End Class
