@@ -160,6 +160,7 @@ Public Class clFormJEReport
             Throw ex
 
         Finally
+            frmReportViewer.Dispose()
             ' Errors while closing are swallowed so that any exception already thrown above is the
             ' one the caller sees.
             Try
@@ -282,6 +283,7 @@ Public Class clFormJEReport
             Throw ex
 
         Finally
+            frmReportViewer.Dispose()
             Try
                 If cn.State <> ConnectionState.Closed Then _
                     cn.Close()
