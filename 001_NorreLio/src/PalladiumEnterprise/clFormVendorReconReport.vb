@@ -40,6 +40,7 @@ Public Class clFormVendorReconReport
         Try
 
             LoadQuery()
+            If myDataSet Is Nothing Then Exit Sub
 
             ' An empty result is thrown as an error so the Catch shows it in the error dialog and
             ' no report opens.
@@ -84,7 +85,7 @@ Public Class clFormVendorReconReport
             frmReportViewer.strReportFilterName = Common.strMultiPeriodIncomeStatement
             frmReportViewer.btnRedo.Visibility = Windows.Visibility.Hidden   'setting the reload button to be invisible
 
-            frmReportViewer.Title = "Vendor Recon Worksheet"
+            frmReportViewer.Title = rptView.Title
 
             frmReportViewer.vvGrapeCityReport.LoadDocument(aReport)
 
@@ -159,6 +160,7 @@ Public Class clFormVendorReconReport
             Next
 
         Catch oExp As Exception
+            myDataSet = Nothing
             Dim DXChildError = New DXChildErrorDialog
             DXChildError.Show(oExp, False)
             DXChildError.ShowDialog()
