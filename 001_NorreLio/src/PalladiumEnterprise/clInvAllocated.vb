@@ -471,7 +471,7 @@ Public Class clInvAllocated
                 End If
             End If
 
-            SQLSelectSum += ")) AND (tblWSProcessDoc.Cleared = 0) " & _
+            SQLSelectSum += ")) AND (tblWSProcessDoc.Cleared = 0) AND (tblWSProcessDoc.JobStatusType = 2) " & _
                     "GROUP BY tblWSProcessDocDT.PartNumber"
 
             SQLSelectSum += ") Z GROUP BY Z.strPartNumber"
