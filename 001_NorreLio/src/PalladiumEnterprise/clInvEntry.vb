@@ -95,7 +95,7 @@ Friend Class clInvEntry
         dteJournalDate = JournalDate
 
         ' ISNULL makes an empty table give 1.
-        Dim cmd As New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking", cn, TRANS)
+        Dim cmd As New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking WITH (UPDLOCK, HOLDLOCK)", cn, TRANS)
         m_InvTrackID = CLng(cmd.ExecuteScalar)
         m_lngTrackId = m_InvTrackID
 
@@ -517,6 +517,12 @@ Friend Class clInvEntry
                                             End If
                                             tmpCol.Add(tmpTran)
                                         Next
+                                    End If
+
+                                    ' If there is no BOM for the kit item, then include the kit item line
+                                    If tmpCol.Count = 0 Then
+                                        RemovingEntries.Add(newEntryLine)
+                                        Return
                                     End If
 
                                     ' Add the Kit Items
@@ -950,7 +956,7 @@ Friend Class clInvEntry
                 Case mEnums.PL_InvItemType.Journal And Not EntryType = InvEntryType.SalesDeliveryAdvice
                     SqlComGetExpenseAcct.Parameters("@SQPartNumber").Value = AddingEntries(i).PartNumber
                     Dim ExpAcct As String = CStr(SqlComGetExpenseAcct.ExecuteScalar)
-                    If String.IsNullOrWhiteSpace(ExpAcct) Then
+                    If String.IsNullOrWhiteSpace(ExpAcct) OrElse ExpAcct = "0" Then
                         Throw New Settings.InventoryNotFoundException("Expense Account not found for item: " & AddingEntries(i).PartNumber)
                     End If
                     AddingEntries(i).RevenueAccount = ExpAcct
@@ -1428,7 +1434,7 @@ Friend Class clInvEntry
                     SqlComGetExpenseAcct = New SqlClient.SqlCommand("SELECT ISNULL(intExpAcct,0) FROM tblInv WHERE strPartNumber = @SQPartNumber", cn, TRANS)
                     SqlComGetExpenseAcct.Parameters.AddWithValue("@SQPartNumber", RemovingEntries(i).PartNumber)
                     Dim ExpAcct As String = CStr(SqlComGetExpenseAcct.ExecuteScalar)
-                    If String.IsNullOrWhiteSpace(ExpAcct) Then
+                    If String.IsNullOrWhiteSpace(ExpAcct) OrElse ExpAcct = "0" Then
                         Throw New Settings.InventoryNotFoundException("Expense Account not found for item: " & RemovingEntries(i).PartNumber)
                     End If
                     RemovingEntries(i).RevenueAccount = ExpAcct
@@ -2158,8 +2164,7 @@ Friend Class clInvEntry
                         'do nothing
 
                     Else
-                        'do nothing
-
+                        Throw New InvalidOperationException("e-TIMS stock entry was not accepted. Result code: " & objKenyaTransaction.resultCd)
                     End If
                 End If
             End If
