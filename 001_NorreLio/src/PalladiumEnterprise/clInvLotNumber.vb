@@ -213,7 +213,7 @@ Friend NotInheritable Class clInvLotNumber
                                                    mSystemVariables.cn, trans)
                 End If
                 comGetSerialTypeByPartNumber.Parameters.AddWithValue("@SQPartNumber", strPartNumber)
-                strInvSerialType = comGetSerialTypeByPartNumber.ExecuteScalar
+                strInvSerialType = If(comGetSerialTypeByPartNumber.ExecuteScalar, String.Empty)
             End If
         Catch ex As Exception
         End Try
@@ -268,7 +268,7 @@ Friend NotInheritable Class clInvLotNumber
                                                    mSystemVariables.cn, trans)
                 End If
                 comGetSerialTypeByPartNumber.Parameters.AddWithValue("@SQPartNumber", strPartNumber)
-                strSerialLotType = comGetSerialTypeByPartNumber.ExecuteScalar
+                strSerialLotType = If(comGetSerialTypeByPartNumber.ExecuteScalar, String.Empty)
             End If
         Catch ex As Exception
         End Try
@@ -289,10 +289,14 @@ Friend NotInheritable Class clInvLotNumber
     End Function
 
 #Region "Private Function"
+    Private Shared ReadOnly rndLotNumber As New Random()
+
     Private Shared Function CreateNumber(intStartsFrom As Integer) As Integer
         Dim intMax As Integer = 999999999
         ' Random.Next excludes the upper bound.
-        Return New Random().Next(intStartsFrom, intMax)
+        SyncLock rndLotNumber
+            Return rndLotNumber.Next(intStartsFrom, intMax)
+        End SyncLock
     End Function
 
     Private Shared Function CreateUniqueNumber(strPartNumber As String, intStartsFrom As Integer, intMin As Integer, intMax As Integer, _
@@ -302,6 +306,9 @@ Friend NotInheritable Class clInvLotNumber
         If intStartsFrom = 0 Then
             ' The start value is zero here, so the result is a random number from 0 to 999999998.
             intNewLotNumber = CreateNumber(intStartsFrom)
+            While IsNothing(lstCreatedLotNumbers) = False AndAlso IsUniqueLotNumberInList(intNewLotNumber.ToString, lstCreatedLotNumbers) = False
+                intNewLotNumber = CreateNumber(intStartsFrom)
+            End While
         Else
             Dim lstLotNumbers As List(Of String) = GetLotNumbersForPartNumber(strPartNumber, intFormat, intStartsFrom)
             If lstLotNumbers.Count = 0 Then
