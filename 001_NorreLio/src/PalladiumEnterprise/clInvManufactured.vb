@@ -244,9 +244,8 @@ Public Class clInvManufactured
             If UseDataSet = True Then
 
                 strInit = "UPDATE tblInvExt SET decManuf = 0 "
-                ' In this path the reset, like the two Avail updates, matches parts that appear in
-                ' tblManJobCompInv or tblProductionScheduleDT. A part found only on WIP lines is
-                ' not matched here.
+                ' In this path the reset matches parts that appear in tblManJobCompInv or
+                ' tblProductionScheduleDT. A part found only on WIP lines is not matched here.
                 strInit += "WHERE strPartNumber IN (SELECT strPartNumber FROM tblManJobCompInv WHERE (tblManJobCompInv.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))) "
                 strInit += "UNION ALL SELECT strPartNumber FROM tblProductionScheduleDT WHERE (tblProductionScheduleDT.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))))"
 
@@ -299,7 +298,8 @@ Public Class clInvManufactured
                 ' stops the result going below zero.
                 strUpdateAvail = "UPDATE tblInvExt SET decAvail = (decOnHand - decAlloc) - decManuf WHERE strPartNumber IN ("
                 strUpdateAvail += "SELECT strPartNumber FROM tblManJobCompInv WHERE (tblManJobCompInv.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))) "
-                strUpdateAvail += "UNION ALL SELECT strPartNumber FROM tblProductionScheduleDT WHERE (tblProductionScheduleDT.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))))"
+                strUpdateAvail += "UNION ALL SELECT strPartNumber FROM tblProductionScheduleDT WHERE (tblProductionScheduleDT.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))) "
+                strUpdateAvail += "UNION ALL SELECT strPartNumber FROM tblManWIPCompInv WHERE (tblManWIPCompInv.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))))"
 
                 Cmd5.Parameters.AddWithValue("@SQCriteria", String.Join(",", SubstitutePartList.ToArray))
 
@@ -517,7 +517,8 @@ Public Class clInvManufactured
                 ' give 25.
                 strUpdateSumAvail = "UPDATE tblInv SET decSumAvail = (decSumOnHand - decSumAlloc) - decSumManuf, dteLastUpdated = GetDate() WHERE strPartNumber IN ("
                 strUpdateSumAvail += "SELECT strPartNumber FROM tblManJobCompInv WHERE (tblManJobCompInv.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))) "
-                strUpdateSumAvail += "UNION ALL SELECT strPartNumber FROM tblProductionScheduleDT WHERE (tblProductionScheduleDT.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))))"
+                strUpdateSumAvail += "UNION ALL SELECT strPartNumber FROM tblProductionScheduleDT WHERE (tblProductionScheduleDT.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))) "
+                strUpdateSumAvail += "UNION ALL SELECT strPartNumber FROM tblManWIPCompInv WHERE (tblManWIPCompInv.strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQCriteria, ','))))"
 
                 Cmd6.Parameters.AddWithValue("@SQCriteria", String.Join(",", SubstitutePartList.ToArray))
 
