@@ -118,7 +118,7 @@ Public Class clInvOpenBal
             ' The user name is set only when tblUsers has any row. Any exception in this block is
             ' ignored, which leaves the name unset and lets the adjustment go on.
             If mSystemVariables.cn.State = ConnectionState.Open Then Else mSystemVariables.cn.Open()
-            If CInt(New SqlClient.SqlCommand("SELECT COUNT(1) FROM tblUsers", mSystemVariables.cn).ExecuteScalar) > 0 Then
+            If CInt(New SqlClient.SqlCommand("SELECT COUNT(1) FROM tblUsers", mSystemVariables.cn, TRANS).ExecuteScalar) > 0 Then
                 strPartLocationBin.strUserName = mSystemVariables.PL_oCurrentUser.UserName
             End If
         Catch ex As Exception
@@ -217,31 +217,32 @@ Public Class clInvOpenBal
                         ds3.Close()
                     End Using
 
-                    ' The master row is overwritten, not incremented, with the opening-quantity
-                    ' sum across bins. This replaces the increments applied earlier in this
-                    ' method.
-                    Dim tblInvUpdate5A As New SqlCommand("UPDATE tblInv SET decSumAvail = @SQAvail, decSumOnHand = @SQOnH, decSumValue = @SQVal, decSumOpenQty = @SQOpenQty, " & vbCrLf &
-                        "decSumOpenValue = @SQOpenVal, dteLastUpdated = GetDate() " & vbCrLf &
+                    ' The master row moves by the gap between the bin opening sums and the
+                    ' location's opening figures set above, so the totals follow the bins.
+                    Dim qtyDiff2 As Decimal = CurrentOpenQty - Quantity
+                    Dim valDiff2 As Decimal = CurrentOpenValue - Value
+                    Dim tblInvUpdate5A As New SqlCommand("UPDATE tblInv SET decSumAvail = decSumAvail + @SQAvail, decSumOnHand = decSumOnHand + @SQOnH, decSumValue = decSumValue + @SQVal, decSumOpenQty = decSumOpenQty + @SQOpenQty, " & vbCrLf &
+                        "decSumOpenValue = decSumOpenValue + @SQOpenVal, dteLastUpdated = GetDate() " & vbCrLf &
                                          "                 FROM tblInv INNER JOIN tblInvExt ON tblInvExt.strPartNumber = tblInv.strPartNumber" & vbCrLf &
                                         "                WHERE tblInvExt.strPartNumber = @SQPartNumber AND tblInvExt.strLocName = @SQLocation", mSystemVariables.cn, TRANS)
-                    tblInvUpdate5A.Parameters.AddWithValue("@SQAvail", CurrentOpenQty)
-                    tblInvUpdate5A.Parameters.AddWithValue("@SQOnH", CurrentOpenQty)
-                    tblInvUpdate5A.Parameters.AddWithValue("@SQVal", ValDiff)
-                    tblInvUpdate5A.Parameters.AddWithValue("@SQOpenQty", CurrentOpenQty)
-                    tblInvUpdate5A.Parameters.AddWithValue("@SQOpenVal", ValDiff)
+                    tblInvUpdate5A.Parameters.AddWithValue("@SQAvail", qtyDiff2)
+                    tblInvUpdate5A.Parameters.AddWithValue("@SQOnH", qtyDiff2)
+                    tblInvUpdate5A.Parameters.AddWithValue("@SQVal", valDiff2)
+                    tblInvUpdate5A.Parameters.AddWithValue("@SQOpenQty", qtyDiff2)
+                    tblInvUpdate5A.Parameters.AddWithValue("@SQOpenVal", valDiff2)
                     tblInvUpdate5A.Parameters.AddWithValue("@SQPartNumber", PartNumber)
                     tblInvUpdate5A.Parameters.AddWithValue("@SQLocation", Location)
                     tblInvUpdate5A.ExecuteNonQuery()
-                    ' The location row is likewise overwritten, so its quantities equal the bin
-                    ' opening-quantity sum.
-                    Dim tblInvUpdate2B As New SqlCommand("UPDATE tblInvExt SET decAvail = @SQAvail, decOnHand = @SQOnH," & vbCrLf &
-                                                        "decValue = @SQVal, decOpenQty = @SQOpQty, decOpenValue = @SQOpVal" & vbCrLf &
+                    ' The location row moves by the same gaps, so its opening figures equal the
+                    ' bin opening sums.
+                    Dim tblInvUpdate2B As New SqlCommand("UPDATE tblInvExt SET decAvail = decAvail + @SQAvail, decOnHand = decOnHand + @SQOnH," & vbCrLf &
+                                                        "decValue = decValue + @SQVal, decOpenQty = decOpenQty + @SQOpQty, decOpenValue = decOpenValue + @SQOpVal" & vbCrLf &
                                                         "WHERE strPartNumber = @SQPartNo AND strLocName = @SQLocName", mSystemVariables.cn, TRANS)
-                    tblInvUpdate2B.Parameters.AddWithValue("@SQAvail", CurrentOpenQty)
-                    tblInvUpdate2B.Parameters.AddWithValue("@SQOnH", CurrentOpenQty)
-                    tblInvUpdate2B.Parameters.AddWithValue("@SQVal", ValDiff)
-                    tblInvUpdate2B.Parameters.AddWithValue("@SQOpQty", CurrentOpenQty)
-                    tblInvUpdate2B.Parameters.AddWithValue("@SQOpVal", ValDiff)
+                    tblInvUpdate2B.Parameters.AddWithValue("@SQAvail", qtyDiff2)
+                    tblInvUpdate2B.Parameters.AddWithValue("@SQOnH", qtyDiff2)
+                    tblInvUpdate2B.Parameters.AddWithValue("@SQVal", valDiff2)
+                    tblInvUpdate2B.Parameters.AddWithValue("@SQOpQty", qtyDiff2)
+                    tblInvUpdate2B.Parameters.AddWithValue("@SQOpVal", valDiff2)
                     tblInvUpdate2B.Parameters.AddWithValue("@SQPartNo", PartNumber)
                     tblInvUpdate2B.Parameters.AddWithValue("@SQLocName", Location)
 
