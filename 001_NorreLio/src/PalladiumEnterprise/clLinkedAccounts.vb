@@ -722,7 +722,7 @@ Friend Class clLinkedAccounts
             ' bitIsLinkedAccount. It must run before the per-role updates below, or it would wipe
             ' them. When this method owns the transaction, a failure later in the save rolls the
             ' old flags back.
-            Dim upd As New SqlClient.SqlCommand("UPDATE tblAccounts SET bitLinkREarnings = 0, bitLinkAP = 0, bitLinkCEarnings = 0, bitLinkPurDisc = 0, bitLinkAR = 0, bitLinkSalesDisc = 0, bitLinkAssCosts = 0, bitLinkAdjWriteOff = 0, bitDefBank = 0, bitLinkDeposit = 0, bitLinkPrePay = 0, bitLinkAddCost = 0, bitLinkDelAdvice = 0, bitLinkWIP = 0, bitLinkManStandardCost = 0, bitIsLinkedAccount = 0, bitLinkGoodsInTransit = 0", cn, Trans)
+            Dim upd As New SqlClient.SqlCommand("UPDATE tblAccounts SET bitLinkREarnings = 0, bitLinkAP = 0, bitLinkCEarnings = 0, bitLinkPurDisc = 0, bitLinkAR = 0, bitLinkSalesDisc = 0, bitLinkAssCosts = 0, bitLinkAdjWriteOff = 0, bitDefBank = 0, bitLinkDeposit = 0, bitLinkPrePay = 0, bitLinkExc = 0, bitLinkGRV = 0, bitLinkAddCost = 0, bitLinkDelAdvice = 0, bitLinkWIP = 0, bitLinkManStandardCost = 0, bitIsLinkedAccount = 0, bitLinkGoodsInTransit = 0", cn, Trans)
             'Retained Earnings
             Dim updREarn As New SqlClient.SqlCommand("UPDATE tblAccounts SET bitLinkREarnings = 1, bitIsLinkedAccount = 1 WHERE intGLNumber = @SQGLNumber", cn, Trans)
 
@@ -881,6 +881,7 @@ Friend Class clLinkedAccounts
         Finally
             ' Only a connection this method opened is closed. A caller's connection, and any
             ' transaction on it, is left open.
+            If blnStartedTrans Then Trans = Nothing
             Try
                 'disconnect
                 If Not blnAlreadyOpen Then
