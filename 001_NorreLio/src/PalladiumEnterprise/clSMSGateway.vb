@@ -363,21 +363,23 @@ Namespace NorreLio.PalladiumEnterprise
                 ' Timeout is in milliseconds, so this is 10 seconds.
                 HTTPREQ.Timeout = 10000
 
-                Dim HTTPRES As HttpWebResponse = DirectCast(HTTPREQ.GetResponse(), HttpWebResponse)
-                Dim backstream As StreamReader = New StreamReader(HTTPRES.GetResponseStream)
-                Dim ResultHTML As String = backstream.ReadToEnd
                 Dim strResp As String = ""
+                Using HTTPRES As HttpWebResponse = DirectCast(HTTPREQ.GetResponse(), HttpWebResponse)
+                    Using backstream As StreamReader = New StreamReader(HTTPRES.GetResponseStream)
+                        Dim ResultHTML As String = backstream.ReadToEnd
 
-                ' The flag is taken by offset. "ISSUCCESS" is 9 characters and the extra 2 skip
-                ' the closing quote and colon, so a body such as {"isSuccess":true,"message":""}
-                ' leaves true,"message":""} here.
-                strResp = ResultHTML.Substring(ResultHTML.ToUpper.IndexOf("ISSUCCESS") + 11)
-                ' Cutting 2 characters before "MESSAGE" drops the comma and opening quote, so the
-                ' example gives "true". A body without "MESSAGE" makes the length negative and
-                ' Substring throws.
-                strResp = strResp.Substring(0, strResp.ToUpper.IndexOf("MESSAGE") - 2)
-                backstream.Close()
-                HTTPRES.Close()
+                        ' The flag is taken by offset. "ISSUCCESS" is 9 characters and the extra 2 skip
+                        ' the closing quote and colon, so a body such as {"isSuccess":true,"message":""}
+                        ' leaves true,"message":""} here.
+                        strResp = ResultHTML.Substring(ResultHTML.ToUpper.IndexOf("ISSUCCESS") + 11)
+                        ' Cutting 2 characters before "MESSAGE" drops the comma and opening quote, so the
+                        ' example gives "true". A body without "MESSAGE" makes the length negative and
+                        ' Substring throws.
+                        strResp = strResp.Substring(0, strResp.ToUpper.IndexOf("MESSAGE") - 2)
+                        backstream.Close()
+                        HTTPRES.Close()
+                    End Using
+                End Using
 
                 If strResp.ToUpper = "TRUE" Then
 
