@@ -549,19 +549,19 @@ Public Class clSalesDocument
 
     Public Property StrField13() As Date
         Get
-            Return stringField13
+            Return If(stringField13 = "", Date.MinValue, CDate(stringField13))
         End Get
         Set(ByVal Value As Date)
-            stringField13 = Value
+            stringField13 = CStr(Value)
         End Set
     End Property
 
     Public Property StrField14() As Date
         Get
-            Return stringField14
+            Return If(stringField14 = "", Date.MinValue, CDate(stringField14))
         End Get
         Set(ByVal Value As Date)
-            stringField14 = Value
+            stringField14 = CStr(Value)
         End Set
     End Property
 
