@@ -119,9 +119,9 @@ Partial Friend Class clUsers
 
             'Prevent lockout last system administrator
             If User.IsAdmin Then
-                ' With fewer than two admin rows, this user is the last admin, so the lockout is
-                ' skipped without raising an error.
-                If CInt(New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblUsers WHERE blnIsAdmin = 1", cn).ExecuteScalar) < 2 Then
+                ' With fewer than two admins that are not locked out, this user is the last usable
+                ' admin, so the lockout is skipped without raising an error.
+                If CInt(New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblUsers WHERE blnIsAdmin = 1 AND ISNULL(blnIsLockedOut, 0) = 0", cn).ExecuteScalar) < 2 Then
                     Exit Sub
                 End If
             End If
