@@ -676,7 +676,7 @@ Partial Class clUsers
                If Not IsDBNull(rdr.Item("blnWSInvoiceAdjAllowed")) Then obj.WSInvoiceAdjAllowed = CType(rdr.Item("blnWSInvoiceAdjAllowed"), Boolean)
                If Not IsDBNull(rdr.Item("blnWSPrintPreview")) Then obj.WSPrintPreview = CType(rdr.Item("blnWSPrintPreview"), Boolean)
                If Not IsDBNull(rdr.Item("blnWSProcessJob")) Then obj.WSProcessJob = CType(rdr.Item("blnWSProcessJob"), Boolean)
-               If Not IsDBNull(rdr.Item("blnWSProcessJobRemove")) Then obj.WSProcessJobAdjAllowed = CType(rdr.Item("blnWSProcessJobRemove"), Boolean)
+               If Not IsDBNull(rdr.Item("blnWSProcessJobRemove")) Then obj.WSProcessJobRemove = CType(rdr.Item("blnWSProcessJobRemove"), Boolean)
                If Not IsDBNull(rdr.Item("blnWSProcessJobAdjAllowed")) Then obj.WSProcessJobAdjAllowed = CType(rdr.Item("blnWSProcessJobAdjAllowed"), Boolean)
                If Not IsDBNull(rdr.Item("blnWSQuote")) Then obj.WSQuote = CType(rdr.Item("blnWSQuote"), Boolean)
                If Not IsDBNull(rdr.Item("blnWSQuoteRemove")) Then obj.WSQuoteRemove = CType(rdr.Item("blnWSQuoteRemove"), Boolean)
