@@ -594,7 +594,7 @@ Partial Public Class dsPickTickets
         Public Property uID() As System.Guid
             Get
                 Dim propertyValue As Object = Me(Me.tabletblCustomers.uIDColumn)
-                If (propertyValue Is Nothing) Then
+                If (propertyValue Is Global.System.DBNull.Value) Then
                     Return CType(System.Guid.Empty,System.Guid)
                 Else
                     Return CType(propertyValue,System.Guid)
