@@ -73,6 +73,7 @@ Partial Public Class frmAccount
                     ctrls(0).Text = mand.ControlValue
                 Next
             End If
+            frmMand.Dispose()
         End If
     End Sub
 
