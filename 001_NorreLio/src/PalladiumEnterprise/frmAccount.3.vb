@@ -43,8 +43,8 @@ Partial Public Class frmAccount
             AddHandler Me.mskAccountNumber.TextChanged, AddressOf Me.mskAccountNumber_TextChanged
         End If
 
-        ' The empty Catch swallows any error from the caption read or the legend fill, including
-        ' CStr on a DBNull column. The form still opens with whatever was filled before the error.
+        ' The Catch shows any error from the caption read or the legend fill. The form still
+        ' opens with whatever was filled before the error.
         ' The Finally closes the shared connection either way.
         Try
             '*** May have to Deselect these items in the load sequence of the Search Form ***
@@ -66,9 +66,9 @@ Partial Public Class frmAccount
                 ' is filled.
                 While R.Read
                     ' A field gets its caption and a mandatory entry only when its caption is not
-                    ' empty. Fields with an empty caption keep the designer label and have no key
-                    ' in dicMandatoryFields.
-                    If Len(CStr(R.Item(0))) > 0 Then
+                    ' empty. Fields with an empty or NULL caption keep the designer label and have
+                    ' no key in dicMandatoryFields.
+                    If Len(Convert.ToString(R.Item(0))) > 0 Then
                         '*** Label on form ***
                         Me.lblField1.Text = CStr(R.Item(0)) & ":"
 
@@ -80,7 +80,7 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If Len(CStr(R.Item(1))) > 0 Then
+                    If Len(Convert.ToString(R.Item(1))) > 0 Then
                         Me.lblField2.Text = CStr(R.Item(1)) & ":"
 
                         'a required field -- mandatory entry
@@ -91,7 +91,7 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If Len(CStr(R.Item(2))) > 0 Then
+                    If Len(Convert.ToString(R.Item(2))) > 0 Then
                         Me.lblField3.Text = CStr(R.Item(2)) & ":"
 
                         'a required field -- mandatory entry
@@ -102,7 +102,7 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If Len(CStr(R.Item(3))) > 0 Then
+                    If Len(Convert.ToString(R.Item(3))) > 0 Then
                         Me.lblField4.Text = CStr(R.Item(3)) & ":"
 
                         'a required field -- mandatory entry
@@ -113,7 +113,7 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If Len(CStr(R.Item(4))) > 0 Then
+                    If Len(Convert.ToString(R.Item(4))) > 0 Then
                         Me.lblField5.Text = CStr(R.Item(4)) & ":"
 
                         'a required field -- mandatory entry
@@ -124,7 +124,7 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If Len(CStr(R.Item(5))) > 0 Then
+                    If Len(Convert.ToString(R.Item(5))) > 0 Then
                         Me.lblField6.Text = CStr(R.Item(5)) & ":"
 
                         'a required field -- mandatory entry
@@ -156,8 +156,8 @@ Partial Public Class frmAccount
                 li.SubItems.Add(mSysFunctions.AccountLegend(objAcctLegend.Item(iCount).AccType)) 'Account description
             Next
 
-        Catch
-
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me.ParentForm, False)
         Finally
 
             Try
