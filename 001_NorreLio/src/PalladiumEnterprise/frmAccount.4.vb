@@ -79,7 +79,7 @@ Partial Public Class frmAccount
         End If
         ' Class checks run only when the first segment has content. Kinds 1 to 5 pair in order
         ' with the asset, liability, equity, revenue and expense class combos. The marker clears
-        ' only when no checked kind is missing its class.
+        ' when no checked kind is missing its class, or when no class check runs.
         If blnNumCheck = True Then
             If objCheckAcct.IsCorrectAccount(Me.mskAccountNumber.Text, 1) = True And Me.cboClassAsset.SelectedIndex < 0 Then
                 If blnReqAdded = False Then
@@ -125,6 +125,8 @@ Partial Public Class frmAccount
                 Me.lblAccClassReq.Visible = False
 
             End If
+        Else
+            Me.lblAccClassReq.Visible = False
         End If
 
 
