@@ -22,7 +22,7 @@ Partial Public Class frmAccount
                 Dim enc As New clEncryption2
                 oFileToOpen = enc.EncryptOrDecrypt(oFileToOpen, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
             End If
-            Dim tmpLen As Long = UBound(oFileToOpen)
+            Dim tmpLen As Long = oFileToOpen.Length
             Dim outputPathAndFile As String = fbdFolders.SelectedPath & "\" & FileName
 
             Dim FS As New System.IO.FileStream(outputPathAndFile, IO.FileMode.Create, IO.FileAccess.Write)
@@ -544,9 +544,9 @@ Partial Public Class frmAccount
                                 End If
                             End If
                             For Each _objAccount As Global.Palladium.DAL.Account In lstAllAccount
-                                ' The group, type and class must all have values here, because
-                                ' .Value is read for each of them.
-                                dal.Accounts_UpdateGroupCodeTypeClass(_objAccount.intGLNumber, _GLSegmentSetup.intGroupCode.Value, _GLSegmentSetup.intAccType.Value, _GLSegmentSetup.intAccClass.Value, cn, objTrans)
+                                ' Empty group, type and class values are passed as 0, as in the
+                                ' first pass.
+                                dal.Accounts_UpdateGroupCodeTypeClass(_objAccount.intGLNumber, _GLSegmentSetup.intGroupCode.GetValueOrDefault(), _GLSegmentSetup.intAccType.GetValueOrDefault(), _GLSegmentSetup.intAccClass.GetValueOrDefault(), cn, objTrans)
                             Next
                         End If
                     End If
