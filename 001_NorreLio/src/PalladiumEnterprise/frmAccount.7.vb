@@ -174,7 +174,6 @@ Partial Public Class frmAccount
                                 chkRecon.Checked = False
                                 blnRecon = False
                                 drRec.Close()
-                                Exit Try
                             Else
                                 drRec.Read()
                                 ' SELECT * is read by position here. Columns 1 and 2 are taken as
@@ -196,7 +195,7 @@ Partial Public Class frmAccount
                                 cmdRec2.Parameters.Clear()
                             End If
                         End Using
-                        chkRecon.Checked = True
+                        chkRecon.Checked = blnRecon
                     End If
                     If blnBudget = True Then
                         Dim cmdBud As New SqlCommand("SELECT * FROM tblAcctBudgets WHERE intGLNumber = @SQNumber", cn)
@@ -206,7 +205,6 @@ Partial Public Class frmAccount
                                 chkBudget.Checked = False
                                 blnBudget = False
                                 drBud.Close()
-                                Exit Try
                             Else
                                 drBud.Read()
                                 ' Raised while values come from the database, so any handler that
@@ -232,7 +230,7 @@ Partial Public Class frmAccount
                                 drBud.Close()
                             End If
                         End Using
-                        chkBudget.Checked = True
+                        chkBudget.Checked = blnBudget
                     End If
                     If PL_DepartmentsEnabled = True Then
                         lvwDepartments.Items.Clear()
@@ -313,7 +311,7 @@ Partial Public Class frmAccount
                                 cmdRec2.Parameters.Clear()
                             End If
                         End Using
-                        chkRecon.Checked = True
+                        chkRecon.Checked = blnRecon
                     End If
                     If blnBudget = True Then
                         If cn.State <> ConnectionState.Open Then cn.Open()
@@ -343,7 +341,7 @@ Partial Public Class frmAccount
                                 drBud.Close()
                             End If
                         End Using
-                        chkBudget.Checked = True
+                        chkBudget.Checked = blnBudget
                     End If
                     If PL_DepartmentsEnabled = True Then
                         lvwDepartments.Items.Clear()
