@@ -60,6 +60,7 @@ Partial Public Class frmAccounts
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            frmOP.Dispose()
             ' Exit Sub still runs the Finally below, so the connection is closed before leaving.
             Exit Sub
         Finally
@@ -101,6 +102,7 @@ Partial Public Class frmAccounts
                 End Try
 
                 ErrorDialog.Show(ex, Me)
+                frmOP.Dispose()
                 Exit Sub
             Finally
                 Try
@@ -118,6 +120,7 @@ Partial Public Class frmAccounts
             DoSearch("")
 
         End If
+        frmOP.Dispose()
 
     End Sub
 
