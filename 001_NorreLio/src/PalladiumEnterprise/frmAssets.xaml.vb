@@ -34,7 +34,9 @@ Namespace NorreLio.PalladiumEnterprise
                 ' directly on a Form. Without it, the close buttons do nothing and errors are
                 ' shown without an owner.
                 Dim host = TryCast(Forms.Control.FromChildHandle(windowSource.Handle), Forms.Integration.ElementHost)
-                parentForm = TryCast(host.Parent, Forms.Form)
+                If host IsNot Nothing Then
+                    parentForm = TryCast(host.Parent, Forms.Form)
+                End If
             End If
 
             'Get Company options
