@@ -85,7 +85,7 @@ Partial Class frmBackOrders
         '
         Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.OK_Button.BackColor = System.Drawing.SystemColors.Control
-        Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.None
         Me.OK_Button.Enabled = False
         Me.OK_Button.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.OK_Button.Location = New System.Drawing.Point(2, 2)
