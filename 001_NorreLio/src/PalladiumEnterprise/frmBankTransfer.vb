@@ -193,10 +193,12 @@ Public Class frmBankTransfer
         If blnDontClearFromOnNew = False Then
             txtAcctFrom.Clear()
             txtDescFrom.Clear()
+            strFromCurrency = ""
         End If
 
         txtAcctTo.Clear()
         txtDescTo.Clear()
+        strToCurrency = ""
 
         btnRecord.Enabled = True
         nudAmount.ReadOnly = False
@@ -216,6 +218,11 @@ Public Class frmBankTransfer
         cmdToExchange.Enabled = False
 
         lblCurrency.Visible = False
+
+        If blnDontClearFromOnNew Then
+            nudFromExchange.Value = LoadExchangeRate(strFromCurrency)
+            DoExchangeRates()
+        End If
 
         dtpDate.Focus()
 
@@ -408,7 +415,7 @@ Public Class frmBankTransfer
 
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
-            Exit Function
+            Return 1
         Finally
             Try
                 If Not cn.State = ConnectionState.Closed Then cn.Close()
