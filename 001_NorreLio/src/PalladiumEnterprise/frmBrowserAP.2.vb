@@ -183,32 +183,34 @@ Partial Public Class frmBrowserAP
 
     Private Sub cmdVendLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdVendLookup.Click
         Try
-            Dim oPicker As New frmVendorPickerNew(True, "", "", DateTime.MinValue, False, "", Nothing)
-            oPicker.btnInactive.Visible = (True)
-            oPicker.tsInactiveSep.Visible = True
-            If oPicker.ShowDialog(Me) <> DialogResult.OK Then
-                ' While blnFirstTime is True, cancelling the picker closes the whole form instead
-                ' of keeping the previous supplier.
-                If blnFirstTime Then
-                    Me.Close()
+            Using oPicker As New frmVendorPickerNew(True, "", "", DateTime.MinValue, False, "", Nothing)
+                oPicker.btnInactive.Visible = (True)
+                oPicker.tsInactiveSep.Visible = True
+                If oPicker.ShowDialog(Me) <> DialogResult.OK Then
+                    ' While blnFirstTime is True, cancelling the picker closes the whole form instead
+                    ' of keeping the previous supplier.
+                    If blnFirstTime Then
+                        Me.Close()
+                    End If
+                    ' This leaves the sub, so LoadColumnSettings below is skipped when the picker is
+                    ' cancelled.
+                    Exit Sub
                 End If
-                ' This leaves the sub, so LoadColumnSettings below is skipped when the picker is
-                ' cancelled.
-                Exit Sub
-            End If
-            txtVendNumber.Text = oPicker.strVendNumberPicked
-            txtVendName.Text = oPicker.strVendNamePicked
-            'Added for System Change Request Changes made in Payments must refelect in this form 2010-07-21
-            'Start
-            cboShowOrders.SelectedIndex = 0
-            cboShowQuotes.SelectedIndex = 0
-            'End
+                txtVendNumber.Text = oPicker.strVendNumberPicked
+                txtVendName.Text = oPicker.strVendNamePicked
+                'Added for System Change Request Changes made in Payments must refelect in this form 2010-07-21
+                'Start
+                cboShowOrders.SelectedIndex = 0
+                cboShowQuotes.SelectedIndex = 0
+                'End
 
-            RefreshData(False)
-        Catch
+                RefreshData(False)
+            End Using
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         End Try
 
-        ' This is reached after a successful pick or after an error swallowed by the empty Catch
+        ' This is reached after a successful pick or after an error reported by the Catch
         ' above.
         LoadColumnSettings()
 
