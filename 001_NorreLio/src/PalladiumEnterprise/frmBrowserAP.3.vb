@@ -141,6 +141,7 @@ Partial Public Class frmBrowserAP
                         ' Exit Sub still runs the Finally, so the connection is closed, but no
                         ' mail is sent.
                         MessageBox.Show("Trends cannot be Emailed (Adobe).", "Email", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        fgContacts.Tag = Nothing
                         Exit Sub
                     Case tcVendorBrowser.TabPages.IndexOf(tpNotes)
                         sReportTile = sReportTile & "(" & tcVendorBrowser.TabPages(tcVendorBrowser.TabPages.IndexOf(tpNotes)).Text & ")"
