@@ -25,6 +25,7 @@ Partial Public Class frmBrowserAR
     Private Sub AddISContractToGrid(ByVal contract As String)
         ' Keeps only the header row, so grid row n below is period n.
         fgHPEnq.Rows.Count = 1
+        paymentPlan = New clPaymentPlan
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim dal As New SqlCommand
@@ -32,8 +33,8 @@ Partial Public Class frmBrowserAR
             dal.Connection = cn
             dal.Parameters.AddWithValue("@SQstrInvDocID", contract)
             Using dar As SqlDataReader = dal.ExecuteReader
-                ' If several plan rows match, the last one wins. If none match, paymentPlan keeps
-                ' the previous contract's values.
+                ' If several plan rows match, the last one wins. If none match, paymentPlan stays
+                ' cleared.
                 While dar.Read
                     ' Column 14 chooses between two sets of amount columns (1-10 or 16-22). These
                     ' ordinals follow the column order of SELECT *, so changing the table shifts
@@ -105,11 +106,12 @@ Partial Public Class frmBrowserAR
         txtAmountDue.Text = Format(CDec(HPGetAmountDue()), "#,##0.00")
     End Sub
     Private Sub btnPrintContract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintContract.Click
+        Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Dim rpt As String = ""
             Dim rptx As New clFormsSets
             rpt = rptx.HP
-            Dim Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             ' Loads from a temporary copy, so the report file on disk is not held open.
             Report.Load(rpt, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
@@ -267,6 +269,9 @@ Partial Public Class frmBrowserAR
             Catch : End Try
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            Try
+                If Not Report Is Nothing Then Report.Close()
+            Catch : End Try
         Finally
             Try
                 If Not cn.State = ConnectionState.Closed Then cn.Close()
@@ -324,12 +329,9 @@ Partial Public Class frmBrowserAR
                 End While
                 dr.Close()
             End Using
-            ' The last line read is always dropped, so a single-line invoice leaves the table
-            ' empty and printing is cancelled as blank. With no lines at all, RemoveAt(-1) throws
-            ' and the error dialog is shown.
-            pp.Rows.RemoveAt(pp.Rows.Count - 1)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            pp.Rows.Clear()
         Finally
             Try
                 If Not cn.State = ConnectionState.Closed Then cn.Close()
