@@ -17,6 +17,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmBrowserAR
     Inherits System.Windows.Forms.Form
 
+    Private blnSettingsLoaded As Boolean = False
+
 #Region " Form Load "
     Private Sub frmBrowserAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' blnFormLoading stays True until the settings read succeeds. An error there exits at the
@@ -111,6 +113,7 @@ Partial Public Class frmBrowserAR
         ' defaults set above.
         Call frmBrowserAR_LoadXmlSettings()
         If blnFormClosing = False Then
+            blnSettingsLoaded = True
             'grid customer items
             Call SetCustomerItemColumns()
 
@@ -238,8 +241,10 @@ Partial Public Class frmBrowserAR
         blnFormClosing = True
         ' The day count is stored before the column and XML settings are written.
         mSysVariables.PL_UserSettings.DaysARBRS = nudDays.Value
-        SaveColumnSettings()
-        Call frmBrowserAR_WriteXmlSettings()
+        If blnSettingsLoaded Then
+            SaveColumnSettings()
+            Call frmBrowserAR_WriteXmlSettings()
+        End If
     End Sub
 #End Region
 #Region "Customer Lookup"
@@ -247,22 +252,23 @@ Partial Public Class frmBrowserAR
     Private Sub cmdCustLookup_Click(sender As Object, e As EventArgs) Handles cmdCustLookup.Click
         Try
             'bring up the customer picker
-            Dim objCustPick As New frmCustomerPickerNew(True, "", False, "", "", DateTime.MinValue, False, Nothing)
-            objCustPick.btnInactive.Visible = True
-            objCustPick.tsInactiveSep.Visible = True
-            ' Any result other than OK leaves the current customer and grids unchanged. On the
-            ' first pick it closes the browser instead.
-            If objCustPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
-                If blnFirstTime Then
-                    Me.Close()
+            Using objCustPick As New frmCustomerPickerNew(True, "", False, "", "", DateTime.MinValue, False, Nothing)
+                objCustPick.btnInactive.Visible = True
+                objCustPick.tsInactiveSep.Visible = True
+                ' Any result other than OK leaves the current customer and grids unchanged. On the
+                ' first pick it closes the browser instead.
+                If objCustPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                    If blnFirstTime Then
+                        Me.Close()
 
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
 
-            'customer obtained
-            txtCustNumber.Text = objCustPick.strCustNumberPicked
-            txtCustName.Text = objCustPick.strCustNamePicked
+                'customer obtained
+                txtCustNumber.Text = objCustPick.strCustNumberPicked
+                txtCustName.Text = objCustPick.strCustNamePicked
+            End Using
 
             'set these drop downs to most effective selection
             cboShowOrders.SelectedIndex = 0
@@ -270,9 +276,10 @@ Partial Public Class frmBrowserAR
 
             RefreshData()
 
-        Catch
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me)
         End Try
-        ' This sits outside the Try. It runs after a successful pick or after any swallowed error,
+        ' This sits outside the Try. It runs after a successful pick or after an error shown above,
         ' but Exit Sub on a cancel skips it.
         LoadColumnSettings()
     End Sub
