@@ -313,6 +313,7 @@ Partial Public Class frmBrowserAR
             End Using
             Me.fgCustomerItems.Redraw = True
         Catch ex As Exception
+            Me.fgCustomerItems.Redraw = True
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
