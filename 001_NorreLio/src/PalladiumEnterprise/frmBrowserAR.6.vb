@@ -90,7 +90,7 @@ Partial Public Class frmBrowserAR
             cmdSource.Parameters.AddWithValue("@SQCustNumber", txtCustNumber.Text.Trim)
             ' Both date parameters are added even when the uncleared filter leaves them unused.
             cmdSource.Parameters.AddWithValue("@SQDateFrom", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
-            cmdSource.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+            cmdSource.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59.997"))
 
             Dim daSource As New SqlDataAdapter(cmdSource)
             Dim dtSource As New DataTable
@@ -267,7 +267,7 @@ Partial Public Class frmBrowserAR
             ' The dates are sent as text with fixed times, so the time part of the pickers does
             ' not narrow the range.
             cmdSource.Parameters.AddWithValue("@SQDateFrom", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
-            cmdSource.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+            cmdSource.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59.997"))
 
             Dim daSource As New SqlDataAdapter(cmdSource)
             daSource.Fill(dtSource)
