@@ -63,7 +63,7 @@ Partial Public Class frmBrowserAR
         ' The From value is set to midnight so the whole first day is included; BETWEEN is
         ' inclusive at both ends.
         cmdSales.Parameters.AddWithValue("@SQFromDate", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
-        cmdSales.Parameters.AddWithValue("@SQToDate", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+        cmdSales.Parameters.AddWithValue("@SQToDate", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
         Dim daSales As New SqlDataAdapter(cmdSales)
         daSales.Fill(oSalesDT)
@@ -186,7 +186,7 @@ Partial Public Class frmBrowserAR
         cmd.Connection = cn
         cmd.Parameters.AddWithValue("@SQCustNumber", txtCustNumber.Text.Trim)
         cmd.Parameters.AddWithValue("@SQFromDate", strFromDate)
-        cmd.Parameters.AddWithValue("@SQToDate", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+        cmd.Parameters.AddWithValue("@SQToDate", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
         Dim da As New SqlDataAdapter(cmd)
         da.Fill(oSalesDT)
@@ -213,6 +213,7 @@ Partial Public Class frmBrowserAR
         Dim axX As C1.Win.C1Chart.Axis = C1Chart1.ChartArea.AxisX
         axX.AnnoMethod = C1.Win.C1Chart.AnnotationMethodEnum.ValueLabels
         axX.Text = ""
+        axX.ValueLabels.Clear()
 
         'setup the y axis 
         With C1Chart1.ChartArea.AxisY
