@@ -130,8 +130,8 @@ Partial Public Class frmBrowserAR
                     frmCredit.Show()
                     frmCredit.LoadDocument(strDoc)
             End Select
-        Catch
-
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
 
