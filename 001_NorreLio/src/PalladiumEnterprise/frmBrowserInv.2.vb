@@ -103,20 +103,28 @@ Namespace NorreLio.PalladiumEnterprise
                 ' check to see if we're closing once autorefresh is complete (ctl/alt/shift/down)
                 If blnFormClosing Then Exit Sub
 
-                ' default to ON HAND and Last 3 MO, atts not on file
-                cboShowOrders.SelectedIndex = 0
-                cboTimeFrame.SelectedIndex = 2
-                cboDocTypes.SelectedIndex = 0
-
-                ' Tabs are removed after the first refresh has run. If a tab is already gone,
-                ' IndexOf returns -1 and RemoveAt throws, which the empty Catch swallows.
-                If Not mSystemVariables.PL_oCurrentUser.InvShowItemCost Then
-                    tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpTransactions))
-                    tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpProfitability))
-                    tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpVendors))
-                End If
-
             Catch
+            Finally
+                If Not blnFormClosing Then
+                    Try
+                        ' default to ON HAND and Last 3 MO, atts not on file
+                        cboShowOrders.SelectedIndex = 0
+                        cboTimeFrame.SelectedIndex = 2
+                        cboDocTypes.SelectedIndex = 0
+                    Catch
+                    End Try
+
+                    Try
+                        ' Tabs are removed after the first refresh has run. If a tab is already gone,
+                        ' IndexOf returns -1 and RemoveAt throws, which the empty Catch swallows.
+                        If Not mSystemVariables.PL_oCurrentUser.InvShowItemCost Then
+                            tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpTransactions))
+                            tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpProfitability))
+                            tcBrowser.TabPages.RemoveAt(tcBrowser.TabPages.IndexOf(tpVendors))
+                        End If
+                    Catch
+                    End Try
+                End If
             End Try
 
             ' Clearing this lets column setting changes take effect again.
@@ -229,12 +237,12 @@ Namespace NorreLio.PalladiumEnterprise
                     Do While read.Read
 
                         'Inventory
-                        If CStr(read(0)).Length > 0 Then strOptField1 = CStr(read(0))
-                        If CStr(read(1)).Length > 0 Then strOptField2 = CStr(read(1))
-                        If CStr(read(2)).Length > 0 Then strOptField3 = CStr(read(2))
-                        If CStr(read(3)).Length > 0 Then strOptField4 = CStr(read(3))
-                        If CStr(read(4)).Length > 0 Then strOptField5 = CStr(read(4))
-                        If CStr(read(5)).Length > 0 Then strOptField6 = CStr(read(5))
+                        If Not read.IsDBNull(0) AndAlso CStr(read(0)).Length > 0 Then strOptField1 = CStr(read(0))
+                        If Not read.IsDBNull(1) AndAlso CStr(read(1)).Length > 0 Then strOptField2 = CStr(read(1))
+                        If Not read.IsDBNull(2) AndAlso CStr(read(2)).Length > 0 Then strOptField3 = CStr(read(2))
+                        If Not read.IsDBNull(3) AndAlso CStr(read(3)).Length > 0 Then strOptField4 = CStr(read(3))
+                        If Not read.IsDBNull(4) AndAlso CStr(read(4)).Length > 0 Then strOptField5 = CStr(read(4))
+                        If Not read.IsDBNull(5) AndAlso CStr(read(5)).Length > 0 Then strOptField6 = CStr(read(5))
                     Loop
 
                     read.Close()
