@@ -339,9 +339,10 @@ Partial Public Class frmBrowserInv
                 ' null column leaves the grid cell empty.
                 Row = dtExtendedDesc.NewRow
                 If Not IsDBNull(objTempData.Rows(0)("strExtendedDesc")) Then
-                    Dim rtb As New RichEditControl
-                    rtb.HtmlText = CStr(objTempData.Rows(0)("strExtendedDesc"))
-                    Row("ExtendedDesc") = rtb.Text
+                    Using rtb As New RichEditControl
+                        rtb.HtmlText = CStr(objTempData.Rows(0)("strExtendedDesc"))
+                        Row("ExtendedDesc") = rtb.Text
+                    End Using
                 End If
                 dtExtendedDesc.Rows.Add(Row)
                 ' DBNull.ToString returns an empty string, so a null description clears the editor
@@ -349,6 +350,10 @@ Partial Public Class frmBrowserInv
                 txtExtendedDesc.HtmlText = objTempData.Rows(0)("strExtendedDesc").ToString.Trim
 
             Else
+                lblBOMBuildQty.Text = String.Empty
+                txtNotes.Text = String.Empty
+                txtExtendedDesc.HtmlText = String.Empty
+
                 Dim Row As DataRow = dtInf.NewRow
                 Row(0) = "Item"
                 dtInf.Rows.Add(Row)
