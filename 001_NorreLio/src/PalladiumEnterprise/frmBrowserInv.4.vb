@@ -183,7 +183,7 @@ Partial Public Class frmBrowserInv
                 dr("Document") = tb1.Rows(i)("strInvIntReqDocID").ToString
                 dr("Requisition Date") = Format(tb1.Rows(i)("dteJournalDate"), "SHORT DATE")
                 dr("Item") = tb1.Rows(i)("strPartNumber")
-                dr("Location") = CStr(tb1.Rows(i)("strLocName"))
+                dr("Location") = tb1.Rows(i)("strLocName").ToString
                 dr("Comment") = tb1.Rows(i)("strComment")
                 If CBool(tb1.Rows(i)("bitCleared")) Then
                     tstatus = "Issued"
