@@ -68,8 +68,8 @@ Partial Public Class frmBrowserInv
          SqlCmd.Parameters.AddWithValue("@SQPartNumber", txtNumber.Text.Trim)
          SqlCmd.Parameters.AddWithValue("@SQDateFrom", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
          ' BETWEEN includes both ends, so the range runs from midnight on the start day to
-         ' 23:58:59 on the end day.
-         SqlCmd.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+         ' 23:59:59 on the end day.
+         SqlCmd.Parameters.AddWithValue("@SQDateTo", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
          If txtCustNumber.Text.Length > 0 Then SqlCmd.Parameters.AddWithValue("@SQstrCustName", txtCustNumber.Text.Trim)
 
          ' This only warns and the query still runs. With the start after the end, BETWEEN matches
@@ -124,7 +124,7 @@ Partial Public Class frmBrowserInv
                ' The query returns margin as a percentage, but the "#.00 %" format multiplies by
                ' 100, so it is scaled back to a fraction here. Revenue 200.00 and cost 150.00 give
                ' profit 50.00 and margin 25.00, which is stored as 0.25 and shown as 25.00 %.
-               myNewRow("Margin %") = sSqlDt.Rows(i%)("Margin") / 100
+               If IsDBNull(sSqlDt.Rows(i%)("Margin")) = False Then myNewRow("Margin %") = sSqlDt.Rows(i%)("Margin") / 100
             End If
             sDtTemp.Rows.Add(myNewRow)
             sDtTemp.AcceptChanges()
