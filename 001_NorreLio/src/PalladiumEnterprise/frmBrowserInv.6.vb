@@ -45,8 +45,15 @@ Partial Public Class frmBrowserInv
             End If
 
             '### Add Opening Balance ###
-            Dim cmdOB As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenQty), 0) AS [OpenQty], ISNULL(SUM(decOpenValue), 0) AS [OpenValue] FROM tblInvExt WHERE strPartNumber = @strPartNumber", cn)
+            Dim cmdOB As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenQty), 0) + " &
+            "(SELECT ISNULL(SUM(tblInvTrackingDT.decQty), 0) FROM tblInvTrackingDT INNER JOIN tblInvTracking ON tblInvTracking.lngInvTrackID = tblInvTrackingDT.lngInvTrackID " &
+            "WHERE tblInvTrackingDT.strPartNumber = @strPartNumber AND intModule IN (1, 2, 3, 4, 6) AND tblInvTracking.dteJournalDate < @SQStartDate) AS [OpenQty], " &
+            "ISNULL(SUM(decOpenValue), 0) + " &
+            "(SELECT ISNULL(SUM(tblInvTrackingDT.decValue), 0) FROM tblInvTrackingDT INNER JOIN tblInvTracking ON tblInvTracking.lngInvTrackID = tblInvTrackingDT.lngInvTrackID " &
+            "WHERE tblInvTrackingDT.strPartNumber = @strPartNumber AND intModule IN (1, 2, 3, 4, 6) AND tblInvTracking.dteJournalDate < @SQStartDate) AS [OpenValue] " &
+            "FROM tblInvExt WHERE strPartNumber = @strPartNumber", cn)
             cmdOB.Parameters.AddWithValue("@strPartNumber", txtNumber.Text)
+            cmdOB.Parameters.AddWithValue("@SQStartDate", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
             Dim daOB As New SqlClient.SqlDataAdapter(cmdOB)
             Dim dtOB As New DataTable
             daOB.Fill(dtOB)
