@@ -25,9 +25,13 @@ Partial Public Class frmBrowserInv
 			Dim sqlManBOMCmd As New SqlCommand(sqlManBOM, cn)
 			' The part number is trimmed so stray spaces in the text box still match.
 			sqlManBOMCmd.Parameters.AddWithValue("@SQPartNumber", txtNumber.Text.Trim)
+			txtManDesc.Text = ""
+			txtManLoc.Text = ""
+			dtpManRevDate.Value = Date.Today
+			nudManQty.Value = nudManQty.Minimum
 			Using mReader As SqlDataReader = sqlManBOMCmd.ExecuteReader
 				' TOP 1 means this loop runs at most once. If no BOM matches, the header controls
-				' keep their previous values and mManBOMID stays 0.
+				' stay cleared and mManBOMID stays 0.
 				While mReader.Read
 					mManBOMID = CLng(mReader.Item(0))
 					' CStr on a DBNull column throws, which jumps to the Catch and leaves all four
