@@ -37,29 +37,25 @@ Partial Public Class frmBrowserInv
 
     Private Sub RefreshSalesOrdersTotal()
         If blDoneLoading = True Then
+            Dim totals() As String
             If PL_oCurrentUser.InvShowItemCost = True Then
-                Dim totals() As String
-                If PL_oCurrentUser.InvShowItemCost = True Then
-                    totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty", "Total Incl Vat"}
-                Else
-                    totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty"}
-                End If
-                RefreshGroupTotal(fgcSalesOrders, totals)
+                totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty", "Total Incl Vat"}
+            Else
+                totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty"}
             End If
+            RefreshGroupTotal(fgcSalesOrders, totals)
         End If
     End Sub
 
     Private Sub RefreshBranchTransferOrdersTotal()
         If blDoneLoading = True Then
+            Dim totals() As String
             If PL_oCurrentUser.InvShowItemCost = True Then
-                Dim totals() As String
-                If PL_oCurrentUser.InvShowItemCost = True Then
-                    totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty", "Total"}
-                Else
-                    totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty"}
-                End If
-                RefreshGroupTotal(fgcBranchTransferOrders, totals)
+                totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty", "Total"}
+            Else
+                totals = New String() {"Order Qty", "Remaining Qty", "Shipped Qty"}
             End If
+            RefreshGroupTotal(fgcBranchTransferOrders, totals)
         End If
     End Sub
 
