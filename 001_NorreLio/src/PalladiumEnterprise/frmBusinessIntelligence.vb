@@ -733,7 +733,7 @@ Public Class frmBusinessIntelligence
             If (Len(rbcboDateFilterColumn.Text) <= 0) Or (rbcboDateFilterColumn.Text = "No Date Column Selected") Or (rbcboFilterCriteria.Text = "All") Then
                 commandText = String.Format("select * from {0}", selectedView)
             Else
-                commandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+                commandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
             End If
 
             sqlCmd.CommandText = commandText
@@ -746,9 +746,9 @@ Public Class frmBusinessIntelligence
                 End If
             Else
                 If selectColumns.Count = 0 Then
-                    commandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+                    commandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
                 Else
-                    commandText = String.Format("select " & String.Join(",", selectColumns.ToArray) & " from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+                    commandText = String.Format("select " & String.Join(",", selectColumns.ToArray) & " from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
                 End If
 
             End If
@@ -855,7 +855,7 @@ Public Class frmBusinessIntelligence
         If (Len(rbcboDateFilterColumn.Text) <= 0) Or (rbcboDateFilterColumn.Text = "No Date Column Selected") Or (rbcboFilterCriteria.Text = "All") Then
             cmd = String.Format("select #MAXDATECOLUMN# from {0}", selectedView)
         Else
-            cmd = String.Format("select #MAXDATECOLUMN# from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+            cmd = String.Format("select #MAXDATECOLUMN# from {0} where [{1}] between '{2}' and '{3}'", selectedView, rbcboDateFilterColumn.Text.Replace("]", "]]"), dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"), dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
         End If
 
         Dim strDateColumn As String
@@ -1258,7 +1258,8 @@ Public Class frmBusinessIntelligence
 
             ' Runs in Finally, so the view list reloads after an OK dialog even when saving
             ' failed.
-            If (result = Windows.Forms.DialogResult.OK) Then LoadSavedCube(frm.txtCubeName.Text)
+            If (result = Windows.Forms.DialogResult.OK) Then LoadSavedCube(StrConv(frm.txtCubeName.Text, VbStrConv.ProperCase))
+            frm.Dispose()
         End Try
     End Sub
 
