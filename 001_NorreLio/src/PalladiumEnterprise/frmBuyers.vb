@@ -81,425 +81,427 @@ Public Class frmBuyers
         End Try
     End Sub
     Friend Sub btnNew_Click(sender As System.Object, e As System.EventArgs) Handles btnNew.Click
-        Dim frmBuyer As New frmBuyer
-        ' A new buyer has no row yet, so there is no update time to show. The since date defaults
-        ' to the session date.
-        frmBuyer.lblLastUpdated.Text = "Never"
-        frmBuyer.dtpSince.Value = mSysVariables.dteSessionDate
-        Try
-            If cn.State <> ConnectionState.Open Then cn.Open()
-
-
-            '=========Build the list of countries.
-            Dim cmdGetCountries As New SqlCommand("SELECT strDisplayName FROM tblCountries ORDER BY strDisplayName", cn)
-            Using drGetCountries = cmdGetCountries.ExecuteReader
-                Do While drGetCountries.Read
-                    frmBuyer.cboCountry.Items.Add(drGetCountries.Item(0))
-                Loop
-                drGetCountries.Close()
-            End Using
-
-        Catch ex As Exception
-            ErrorDialog.Show(ex, Me, False)
-            ' If the country list cannot be loaded, the dialog is never shown.
-            Exit Sub
-        Finally
+        Using frmBuyer As New frmBuyer
+            ' A new buyer has no row yet, so there is no update time to show. The since date defaults
+            ' to the session date.
+            frmBuyer.lblLastUpdated.Text = "Never"
+            frmBuyer.dtpSince.Value = mSysVariables.dteSessionDate
             Try
-                If cn.State <> ConnectionState.Closed Then cn.Close()
-            Catch
+                If cn.State <> ConnectionState.Open Then cn.Open()
+
+
+                '=========Build the list of countries.
+                Dim cmdGetCountries As New SqlCommand("SELECT strDisplayName FROM tblCountries ORDER BY strDisplayName", cn)
+                Using drGetCountries = cmdGetCountries.ExecuteReader
+                    Do While drGetCountries.Read
+                        frmBuyer.cboCountry.Items.Add(drGetCountries.Item(0))
+                    Loop
+                    drGetCountries.Close()
+                End Using
+
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
+                ' If the country list cannot be loaded, the dialog is never shown.
+                Exit Sub
+            Finally
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+
+                End Try
 
             End Try
-
-        End Try
-        frmBuyer.oFileList = New List(Of clFile)
-        ' After a failed save the dialog reopens with the user's entries still in it. Only a
-        ' commit (Exit Do) or Cancel leaves the loop.
-        Do
+            frmBuyer.oFileList = New List(Of clFile)
+            ' After a failed save the dialog reopens with the user's entries still in it. Only a
+            ' commit (Exit Do) or Cancel leaves the loop.
+            Do
 NewLoop:
 100:
-            If frmBuyer.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                If frmBuyer.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
 VendStep1:
-                '=========While user dialog is showing, drop through for further processing.
-                Dim tx As SqlTransaction = Nothing
-                Try
-                    If cn.State <> ConnectionState.Open Then cn.Open()
-                    tx = cn.BeginTransaction
-                    '=========Get the country names,
-                    Dim countryName As String = ""
+                    '=========While user dialog is showing, drop through for further processing.
+                    Dim tx As SqlTransaction = Nothing
+                    Try
+                        If cn.State <> ConnectionState.Open Then cn.Open()
+                        tx = cn.BeginTransaction
+                        '=========Get the country names,
+                        Dim countryName As String = ""
 
-                    ' Turns the chosen display name into a country code. Text that matches no
-                    ' display name still goes into strCountry, while strCountryCode is stored as
-                    ' NULL.
-                    If frmBuyer.cboCountry.Text.Length > 0 Then
-                        Dim cmdCountryCode = New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE strDisplayName = @SQstrDisplayName", cn, tx)
-                        cmdCountryCode.Parameters.AddWithValue("@SQstrDisplayName", frmBuyer.cboCountry.Text)
-                        Using drCountryCode = cmdCountryCode.ExecuteReader
-                            If drCountryCode.HasRows Then
-                                drCountryCode.Read()
-                                countryName = drCountryCode.Item(0)
-                            End If
-                            drCountryCode.Close()
-                        End Using
-                    End If
-
-                    ' Positional INSERT with no column list, so the parameter order must follow
-                    ' tblBuyers' column order exactly. btnEdit_Click reads the same layout back by
-                    ' ordinal (0 name, 10 YTD, 11 inactive, 12 updated, 13 since, 14 notes, 15
-                    ' NEWID, 16 country, 17 code, 18-20 social, 21 picture). Adding or moving a
-                    ' column in tblBuyers breaks both.
-                    Dim cmdNewBuyer As New SqlCommand("INSERT INTO tblBuyers VALUES " & _
-                                                      "(@SQstrBuyerName,@SQstrStreet1,@SQstrStreet2,@SQstrCity,@SQstrProvince,@SQstrPostal,@SQstrPhone,@SQstrCellPhone,@SQstrFax,@SQstrEmail," & _
-                                                      "@SQdecYTDSales,@SQbitInactive,GetDate(),@SQdteSince,@SQstrNotes,NEWID(),@SQstrCountry,@SQstrCountryCode,@SQstrFacebook,@SQstrLinkedIn,@SQstrSkype,@SQimgPicture)", cn, tx)
-                    With frmBuyer
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrBuyerName", .txtBuyerName.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrStreet1", .TextBox2.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrStreet2", .TextBox3.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrCity", .TextBox4.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrProvince", .cboProvince.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrPostal", .txtPostal.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrPhone", .txtPhone.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrCellPhone", .txtCell.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrFax", .txtFax.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrEmail", .TextBox9.Text)
-                        ' New buyers start with zero year-to-date purchases.
-                        cmdNewBuyer.Parameters.AddWithValue("@SQdecYTDSales", 0D)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQbitInactive", .chkInactive.Checked)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQdteSince", .dtpSince.Value)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrNotes", .txtNotes.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrCountry", .cboCountry.Text)
-                        If countryName <> "" Then
-                            cmdNewBuyer.Parameters.AddWithValue("@SQstrCountryCode", countryName)
-                        Else
-                            cmdNewBuyer.Parameters.AddWithValue("@SQstrCountryCode", DBNull.Value)
-                        End If
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrFacebook", .txtFacebook.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrLinkedIn", .txtLinkedIn.Text)
-                        cmdNewBuyer.Parameters.AddWithValue("@SQstrSkype", .txtSkype.Text)
-                        ' The picture is re-encoded as JPEG. Without a custom image the column is
+                        ' Turns the chosen display name into a country code. Text that matches no
+                        ' display name still goes into strCountry, while strCountryCode is stored as
                         ' NULL.
-                        If .chkCustomImage.Checked = True Then
-                            Dim ms As New MemoryStream
-                            .pbImage.Image.Save(ms, Drawing.Imaging.ImageFormat.Jpeg)
-                            cmdNewBuyer.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = ms.ToArray
-                        Else
-                            cmdNewBuyer.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = DBNull.Value
+                        If frmBuyer.cboCountry.Text.Length > 0 Then
+                            Dim cmdCountryCode = New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE strDisplayName = @SQstrDisplayName", cn, tx)
+                            cmdCountryCode.Parameters.AddWithValue("@SQstrDisplayName", frmBuyer.cboCountry.Text)
+                            Using drCountryCode = cmdCountryCode.ExecuteReader
+                                If drCountryCode.HasRows Then
+                                    drCountryCode.Read()
+                                    countryName = drCountryCode.Item(0)
+                                End If
+                                drCountryCode.Close()
+                            End Using
                         End If
-                    End With
-                    cmdNewBuyer.ExecuteNonQuery()
 
-                    ' Each attached file is stamped with the buyer name, which is the key that
-                    ' links tblBuyersF rows to the buyer.
-                    For Each xFile As clFile In frmBuyer.oFileList
-                        If Not frmBuyer.txtBuyerName.Text = "" Then
-                            xFile.strVendName = frmBuyer.txtBuyerName.Text
-                        Else
-                            xFile.strVendName = frmBuyer.txtBuyerName.Text
-                        End If
-                    Next
+                        ' Positional INSERT with no column list, so the parameter order must follow
+                        ' tblBuyers' column order exactly. btnEdit_Click reads the same layout back by
+                        ' ordinal (0 name, 10 YTD, 11 inactive, 12 updated, 13 since, 14 notes, 15
+                        ' NEWID, 16 country, 17 code, 18-20 social, 21 picture). Adding or moving a
+                        ' column in tblBuyers breaks both.
+                        Dim cmdNewBuyer As New SqlCommand("INSERT INTO tblBuyers VALUES " & _
+                                                          "(@SQstrBuyerName,@SQstrStreet1,@SQstrStreet2,@SQstrCity,@SQstrProvince,@SQstrPostal,@SQstrPhone,@SQstrCellPhone,@SQstrFax,@SQstrEmail," & _
+                                                          "@SQdecYTDSales,@SQbitInactive,GetDate(),@SQdteSince,@SQstrNotes,NEWID(),@SQstrCountry,@SQstrCountryCode,@SQstrFacebook,@SQstrLinkedIn,@SQstrSkype,@SQimgPicture)", cn, tx)
+                        With frmBuyer
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrBuyerName", .txtBuyerName.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrStreet1", .TextBox2.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrStreet2", .TextBox3.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrCity", .TextBox4.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrProvince", .cboProvince.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrPostal", .txtPostal.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrPhone", .txtPhone.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrCellPhone", .txtCell.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrFax", .txtFax.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrEmail", .TextBox9.Text)
+                            ' New buyers start with zero year-to-date purchases.
+                            cmdNewBuyer.Parameters.AddWithValue("@SQdecYTDSales", 0D)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQbitInactive", .chkInactive.Checked)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQdteSince", .dtpSince.Value)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrNotes", .txtNotes.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrCountry", .cboCountry.Text)
+                            If countryName <> "" Then
+                                cmdNewBuyer.Parameters.AddWithValue("@SQstrCountryCode", countryName)
+                            Else
+                                cmdNewBuyer.Parameters.AddWithValue("@SQstrCountryCode", DBNull.Value)
+                            End If
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrFacebook", .txtFacebook.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrLinkedIn", .txtLinkedIn.Text)
+                            cmdNewBuyer.Parameters.AddWithValue("@SQstrSkype", .txtSkype.Text)
+                            ' The picture is re-encoded as JPEG. Without a custom image the column is
+                            ' NULL.
+                            If .chkCustomImage.Checked = True Then
+                                Dim ms As New MemoryStream
+                                .pbImage.Image.Save(ms, Drawing.Imaging.ImageFormat.Jpeg)
+                                cmdNewBuyer.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = ms.ToArray
+                            Else
+                                cmdNewBuyer.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = DBNull.Value
+                            End If
+                        End With
+                        cmdNewBuyer.ExecuteNonQuery()
 
-                    Dim dt As DataTable = ConvertToDataTable(frmBuyer.oFileList)
-                    ' Uses the same tx as the INSERT, so a failed file copy also rolls back the
-                    ' new buyer. FireTriggers makes tblBuyersF triggers run, which SqlBulkCopy
-                    ' skips by default. An empty file list writes no rows.
-                    Using bulkCopy As SqlBulkCopy = New SqlBulkCopy(cn, SqlBulkCopyOptions.Default Or SqlBulkCopyOptions.FireTriggers, tx)
-                        bulkCopy.DestinationTableName = "tblBuyersF"
-                        ' Source names are clFile property names, because ConvertToDataTable names
-                        ' its columns after them. Renaming a property breaks this mapping.
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strVendName", "strBuyerName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strFileName", "strFileName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("dteModified", "dteModified"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strType", "strType"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("intSize", "intSize"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strUserName", "strUserName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("bitEnc", "bitEnc"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("imgFile", "imgFile"))
-                        bulkCopy.WriteToServer(dt)
-                    End Using
+                        ' Each attached file is stamped with the buyer name, which is the key that
+                        ' links tblBuyersF rows to the buyer.
+                        For Each xFile As clFile In frmBuyer.oFileList
+                            If Not frmBuyer.txtBuyerName.Text = "" Then
+                                xFile.strVendName = frmBuyer.txtBuyerName.Text
+                            Else
+                                xFile.strVendName = frmBuyer.txtBuyerName.Text
+                            End If
+                        Next
 
-                    tx.Commit()
-                    MainForm.RefreshAllForms()
-                    ' In VPN mode this list is also reloaded directly. DoSearch then reselects the
-                    ' saved buyer by name prefix.
-                    If mSysVariables.PL_VPNModeOn = True Then RefreshForm()
-                    DoSearch(frmBuyer.txtBuyerName.Text)
+                        Dim dt As DataTable = ConvertToDataTable(frmBuyer.oFileList)
+                        ' Uses the same tx as the INSERT, so a failed file copy also rolls back the
+                        ' new buyer. FireTriggers makes tblBuyersF triggers run, which SqlBulkCopy
+                        ' skips by default. An empty file list writes no rows.
+                        Using bulkCopy As SqlBulkCopy = New SqlBulkCopy(cn, SqlBulkCopyOptions.Default Or SqlBulkCopyOptions.FireTriggers, tx)
+                            bulkCopy.DestinationTableName = "tblBuyersF"
+                            ' Source names are clFile property names, because ConvertToDataTable names
+                            ' its columns after them. Renaming a property breaks this mapping.
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strVendName", "strBuyerName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strFileName", "strFileName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("dteModified", "dteModified"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strType", "strType"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("intSize", "intSize"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strUserName", "strUserName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("bitEnc", "bitEnc"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("imgFile", "imgFile"))
+                            bulkCopy.WriteToServer(dt)
+                        End Using
 
-                    Exit Do
-                Catch ex As Exception
-                    Try
-                        If tx IsNot Nothing Then tx.Rollback()
-                    Catch
+                        tx.Commit()
+                        MainForm.RefreshAllForms()
+                        ' In VPN mode this list is also reloaded directly. DoSearch then reselects the
+                        ' saved buyer by name prefix.
+                        If mSysVariables.PL_VPNModeOn = True Then RefreshForm()
+                        DoSearch(frmBuyer.txtBuyerName.Text)
 
+                        Exit Do
+                    Catch ex As Exception
+                        Try
+                            If tx IsNot Nothing Then tx.Rollback()
+                        Catch
+
+                        End Try
+                        ErrorDialog.Show(ex, Me, False)
+                    Finally
+                        Try
+                            If cn.State <> ConnectionState.Closed Then cn.Close()
+                        Catch
+
+                        End Try
                     End Try
-                    ErrorDialog.Show(ex, Me, False)
-                Finally
-                    Try
-                        If cn.State <> ConnectionState.Closed Then cn.Close()
-                    Catch
-
-                    End Try
-                End Try
-            Else
-                Exit Sub
-            End If
-        Loop
+                Else
+                    Exit Sub
+                End If
+            Loop
+        End Using
     End Sub
     Private Sub btnEdit_Click(sender As System.Object, e As System.EventArgs) Handles btnEdit.Click
         If Me.lvwBuyers.SelectedItems.Count = 0 Then Exit Sub
         ' The buyer name is the row key. It locates the record and its files, and after a rename
         ' it also locates the order and invoice rows.
         Dim OldStr As String = Me.lvwBuyers.SelectedItems(0).Text
-        Dim frmBuyer As New frmBuyer
-        Try
-            If cn.State <> ConnectionState.Open Then cn.Open()
-            '=========Build the list of countries.
-            Dim cmdGetCountries As New SqlCommand("SELECT strDisplayName FROM tblCountries ORDER BY strDisplayName", cn)
-            Using drGetCountries = cmdGetCountries.ExecuteReader
-                Do While drGetCountries.Read
-                    frmBuyer.cboCountry.Items.Add(drGetCountries.Item(0))
-                Loop
-                drGetCountries.Close()
-            End Using
-            Dim oldCountryName As String = ""
-            Dim oldCountryCode As String = ""
-            Dim cmdGetForm As New SqlCommand("SELECT * FROM tblBuyers WHERE strBuyerName = @SQCustID", cn)
-            cmdGetForm.Parameters.AddWithValue("@SQCustID", OldStr)
-            Using drGetForm = cmdGetForm.ExecuteReader
-                drGetForm.Read()
-
-
-                ' Text and date columns are assigned without DBNull checks. A NULL in any of them
-                ' throws here, the error is shown and the dialog never opens.
-                With frmBuyer
-                    .txtBuyerName.Text = drGetForm.Item(0)
-                    .TextBox2.Text = drGetForm.Item(1)
-                    .TextBox3.Text = drGetForm.Item(2)
-                    .TextBox4.Text = drGetForm.Item(3)
-
-                    ' FindStringExact returns -1 when the stored province is not in the list,
-                    ' which clears the selection.
-                    .cboProvince.SelectedIndex = .cboProvince.FindStringExact(drGetForm.Item(4))
-                    .txtPostal.Text = drGetForm.Item(5)
-                    .txtPhone.Text = drGetForm.Item(6)
-                    .txtCell.Text = drGetForm.Item(7)
-                    .txtFax.Text = drGetForm.Item(8)
-                    .TextBox9.Text = drGetForm.Item(9)
-                    .chkInactive.Checked = drGetForm.Item(11)
-                    .lblLastUpdated.Text = Format(CDate(drGetForm.Item(12)), "GENERAL DATE")
-                    .dtpSince.Value = drGetForm.Item(13)
-                    .txtNotes.Text = drGetForm.Item(14)
-                    If Not drGetForm.IsDBNull(16) Then
-                        oldCountryName = drGetForm.Item(16)
-                    End If
-                    If Not drGetForm.IsDBNull(17) Then
-                        oldCountryCode = drGetForm.Item(17)
-                    End If
-                    .txtFacebook.Text = drGetForm.Item(18)
-                    .txtLinkedIn.Text = drGetForm.Item(19)
-                    .txtSkype.Text = drGetForm.Item(20)
-                    Dim imageData As Byte()
-                    If Not drGetForm.IsDBNull(21) Then
-                        imageData = drGetForm.Item(21)
-                        Dim ms As New MemoryStream(imageData)
-                        .pbImage.Image = System.Drawing.Image.FromStream(ms)
-                        .chkCustomImage.Checked = True
-                    End If
-                End With
-
-                drGetForm.Close()
-            End Using
-
-            '=========If countrycode isn't set, can we retrieve it by name?
-
-            If oldCountryCode = "" Then
-                ' For rows with no stored code, the stored country text is matched against code,
-                ' name or display name. The first row returned wins.
-                Dim cmdGetCountryCode As New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE (strCountryCode = @SQstrCountryName) OR (strCountryName = @SQstrCountryName) OR (strDisplayName = @SQstrCountryName)", cn)
-                cmdGetCountryCode.Parameters.AddWithValue("@SQstrCountryName", oldCountryName)
-                Using drGetCountryCode = cmdGetCountryCode.ExecuteReader
-                    If drGetCountryCode.HasRows Then
-                        drGetCountryCode.Read()
-                        oldCountryCode = drGetCountryCode.Item(0)
-                    End If
-                    drGetCountryCode.Close()
-                End Using
-            End If
-
-            If Not oldCountryCode = "" Then
-
-                Dim cmdGetCountry As New SqlCommand("SELECT strDisplayName FROM tblCountries WHERE strCountryCode = @SQstrCountryCode", cn)
-                cmdGetCountry.Parameters.AddWithValue("@SQstrCountryCode", oldCountryCode)
-                Using drGetCountry = cmdGetCountry.ExecuteReader
-                    If drGetCountry.HasRows Then
-                        drGetCountry.Read()
-                        Dim i As Integer
-                        ' Case-insensitive match against the loaded list. If several items match,
-                        ' the last one stays selected; no match leaves the combo unselected.
-                        For i = 0 To frmBuyer.cboCountry.Items.Count - 1
-                            If StrComp(frmBuyer.cboCountry.Items.Item(i), drGetCountry.Item(0), CompareMethod.Text) = 0 Then
-                                frmBuyer.cboCountry.SelectedIndex = i
-                            End If
-                        Next
-                    End If
-                    drGetCountry.Close()
-                End Using
-            End If
-            '=========Build the list of files associated with this buyer.
-            frmBuyer.oFileList = New List(Of clFile)
-            Dim cmdGetFiles As New SqlCommand("SELECT * FROM tblBuyersF WHERE strBuyerName = @SQstrBuyerName", cn)
-            cmdGetFiles.Parameters.AddWithValue("@SQstrBuyerName", OldStr)
-            Using drGetFiles = cmdGetFiles.ExecuteReader
-                Do While drGetFiles.Read
-
-                    Dim xFile As New clFile
-                    xFile.strVendName = drGetFiles.Item(0)
-                    xFile.strFileName = drGetFiles.Item(1)
-                    xFile.dteModified = drGetFiles.Item(2)
-                    xFile.strType = drGetFiles.Item(3)
-                    xFile.intSize = drGetFiles.Item(4)
-                    xFile.strUserName = drGetFiles.Item(5)
-                    xFile.bitEnc = CStr(drGetFiles.Item(6))
-                    xFile.imgFile = drGetFiles.Item(7)
-
-                    frmBuyer.oFileList.Add(xFile)
-
-                Loop
-            End Using
-
-        Catch ex As Exception
-            ErrorDialog.Show(ex, Me, False)
-            Exit Sub
-        Finally
+        Using frmBuyer As New frmBuyer
             Try
-                If cn.State <> ConnectionState.Closed Then cn.Close()
-            Catch
+                If cn.State <> ConnectionState.Open Then cn.Open()
+                '=========Build the list of countries.
+                Dim cmdGetCountries As New SqlCommand("SELECT strDisplayName FROM tblCountries ORDER BY strDisplayName", cn)
+                Using drGetCountries = cmdGetCountries.ExecuteReader
+                    Do While drGetCountries.Read
+                        frmBuyer.cboCountry.Items.Add(drGetCountries.Item(0))
+                    Loop
+                    drGetCountries.Close()
+                End Using
+                Dim oldCountryName As String = ""
+                Dim oldCountryCode As String = ""
+                Dim cmdGetForm As New SqlCommand("SELECT * FROM tblBuyers WHERE strBuyerName = @SQCustID", cn)
+                cmdGetForm.Parameters.AddWithValue("@SQCustID", OldStr)
+                Using drGetForm = cmdGetForm.ExecuteReader
+                    drGetForm.Read()
+
+
+                    ' Text and date columns are assigned without DBNull checks. A NULL in any of them
+                    ' throws here, the error is shown and the dialog never opens.
+                    With frmBuyer
+                        .txtBuyerName.Text = drGetForm.Item(0)
+                        .TextBox2.Text = drGetForm.Item(1)
+                        .TextBox3.Text = drGetForm.Item(2)
+                        .TextBox4.Text = drGetForm.Item(3)
+
+                        ' FindStringExact returns -1 when the stored province is not in the list,
+                        ' which clears the selection.
+                        .cboProvince.SelectedIndex = .cboProvince.FindStringExact(drGetForm.Item(4))
+                        .txtPostal.Text = drGetForm.Item(5)
+                        .txtPhone.Text = drGetForm.Item(6)
+                        .txtCell.Text = drGetForm.Item(7)
+                        .txtFax.Text = drGetForm.Item(8)
+                        .TextBox9.Text = drGetForm.Item(9)
+                        .chkInactive.Checked = drGetForm.Item(11)
+                        .lblLastUpdated.Text = Format(CDate(drGetForm.Item(12)), "GENERAL DATE")
+                        .dtpSince.Value = drGetForm.Item(13)
+                        .txtNotes.Text = drGetForm.Item(14)
+                        If Not drGetForm.IsDBNull(16) Then
+                            oldCountryName = drGetForm.Item(16)
+                        End If
+                        If Not drGetForm.IsDBNull(17) Then
+                            oldCountryCode = drGetForm.Item(17)
+                        End If
+                        .txtFacebook.Text = drGetForm.Item(18)
+                        .txtLinkedIn.Text = drGetForm.Item(19)
+                        .txtSkype.Text = drGetForm.Item(20)
+                        Dim imageData As Byte()
+                        If Not drGetForm.IsDBNull(21) Then
+                            imageData = drGetForm.Item(21)
+                            Dim ms As New MemoryStream(imageData)
+                            .pbImage.Image = System.Drawing.Image.FromStream(ms)
+                            .chkCustomImage.Checked = True
+                        End If
+                    End With
+
+                    drGetForm.Close()
+                End Using
+
+                '=========If countrycode isn't set, can we retrieve it by name?
+
+                If oldCountryCode = "" Then
+                    ' For rows with no stored code, the stored country text is matched against code,
+                    ' name or display name. The first row returned wins.
+                    Dim cmdGetCountryCode As New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE (strCountryCode = @SQstrCountryName) OR (strCountryName = @SQstrCountryName) OR (strDisplayName = @SQstrCountryName)", cn)
+                    cmdGetCountryCode.Parameters.AddWithValue("@SQstrCountryName", oldCountryName)
+                    Using drGetCountryCode = cmdGetCountryCode.ExecuteReader
+                        If drGetCountryCode.HasRows Then
+                            drGetCountryCode.Read()
+                            oldCountryCode = drGetCountryCode.Item(0)
+                        End If
+                        drGetCountryCode.Close()
+                    End Using
+                End If
+
+                If Not oldCountryCode = "" Then
+
+                    Dim cmdGetCountry As New SqlCommand("SELECT strDisplayName FROM tblCountries WHERE strCountryCode = @SQstrCountryCode", cn)
+                    cmdGetCountry.Parameters.AddWithValue("@SQstrCountryCode", oldCountryCode)
+                    Using drGetCountry = cmdGetCountry.ExecuteReader
+                        If drGetCountry.HasRows Then
+                            drGetCountry.Read()
+                            Dim i As Integer
+                            ' Case-insensitive match against the loaded list. If several items match,
+                            ' the last one stays selected; no match leaves the combo unselected.
+                            For i = 0 To frmBuyer.cboCountry.Items.Count - 1
+                                If StrComp(frmBuyer.cboCountry.Items.Item(i), drGetCountry.Item(0), CompareMethod.Text) = 0 Then
+                                    frmBuyer.cboCountry.SelectedIndex = i
+                                End If
+                            Next
+                        End If
+                        drGetCountry.Close()
+                    End Using
+                End If
+                '=========Build the list of files associated with this buyer.
+                frmBuyer.oFileList = New List(Of clFile)
+                Dim cmdGetFiles As New SqlCommand("SELECT * FROM tblBuyersF WHERE strBuyerName = @SQstrBuyerName", cn)
+                cmdGetFiles.Parameters.AddWithValue("@SQstrBuyerName", OldStr)
+                Using drGetFiles = cmdGetFiles.ExecuteReader
+                    Do While drGetFiles.Read
+
+                        Dim xFile As New clFile
+                        xFile.strVendName = drGetFiles.Item(0)
+                        xFile.strFileName = drGetFiles.Item(1)
+                        xFile.dteModified = drGetFiles.Item(2)
+                        xFile.strType = drGetFiles.Item(3)
+                        xFile.intSize = drGetFiles.Item(4)
+                        xFile.strUserName = drGetFiles.Item(5)
+                        xFile.bitEnc = CStr(drGetFiles.Item(6))
+                        xFile.imgFile = drGetFiles.Item(7)
+
+                        frmBuyer.oFileList.Add(xFile)
+
+                    Loop
+                End Using
+
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
+                Exit Sub
+            Finally
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+
+                End Try
 
             End Try
-
-        End Try
-        ' As in btnNew_Click, a failed save reopens the dialog with its entries kept. Only a
-        ' commit or Cancel ends the loop.
-        Do
+            ' As in btnNew_Click, a failed save reopens the dialog with its entries kept. Only a
+            ' commit or Cancel ends the loop.
+            Do
 NewLoop:
 200:
-            If frmBuyer.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                If frmBuyer.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
 VendStep1:
-                Dim tx As SqlTransaction = Nothing
-                Try
-                    If cn.State <> ConnectionState.Open Then cn.Open()
-                    tx = cn.BeginTransaction
-                    '=========Get the country names,
-                    Dim countryName As String = ""
+                    Dim tx As SqlTransaction = Nothing
+                    Try
+                        If cn.State <> ConnectionState.Open Then cn.Open()
+                        tx = cn.BeginTransaction
+                        '=========Get the country names,
+                        Dim countryName As String = ""
 
-                    If frmBuyer.cboCountry.Text.Length > 0 Then
-                        Dim cmdCountryCode = New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE strDisplayName = @SQstrDisplayName", cn, tx)
-                        cmdCountryCode.Parameters.AddWithValue("@SQstrDisplayName", frmBuyer.cboCountry.Text)
-                        Using drCountryCode = cmdCountryCode.ExecuteReader
-                            If drCountryCode.HasRows Then
-                                drCountryCode.Read()
-                                countryName = drCountryCode.Item(0)
+                        If frmBuyer.cboCountry.Text.Length > 0 Then
+                            Dim cmdCountryCode = New SqlCommand("SELECT strCountryCode FROM tblCountries WHERE strDisplayName = @SQstrDisplayName", cn, tx)
+                            cmdCountryCode.Parameters.AddWithValue("@SQstrDisplayName", frmBuyer.cboCountry.Text)
+                            Using drCountryCode = cmdCountryCode.ExecuteReader
+                                If drCountryCode.HasRows Then
+                                    drCountryCode.Read()
+                                    countryName = drCountryCode.Item(0)
+                                End If
+                                drCountryCode.Close()
+                            End Using
+                        End If
+
+                        ' Matched on the name as it was when the dialog opened, so a rename still
+                        ' finds the row.
+                        Dim cmdEdit As New SqlCommand("UPDATE tblBuyers SET strBuyerName = @SQstrBuyerName,strStreet1 = @SQstrStreet1,strStreet2 = @SQstrStreet2,strCity = @SQstrCity,strProvince = @SQstrProvince," & _
+                                                      "strPostal = @SQstrPostal,strPhone = @SQstrPhone,strCellPhone = @SQstrCellPhone,strFax = @SQstrFax,strEmail = @SQstrEmail,bitInactive = @SQbitInactive,dteUpdated = GetDate()," & _
+                                                      "dteSince = @SQdteSince,strNotes = @SQstrNotes, strCountry = @SQstrCountry, strCountryCode = @SQstrCountryCode, strFacebook = @SQstrFacebook, strLinkedIn = @SQstrLinkedIn, strSkype = @SQstrSkype, imgPicture = @SQimgPicture WHERE strBuyerName = @SQOldName", cn, tx)
+                        With frmBuyer
+                            cmdEdit.Parameters.AddWithValue("@SQstrBuyerName", .txtBuyerName.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrStreet1", .TextBox2.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrStreet2", .TextBox3.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrCity", .TextBox4.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrProvince", .cboProvince.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrPostal", .txtPostal.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrPhone", .txtPhone.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrCellPhone", .txtCell.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrFax", .txtFax.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrEmail", .TextBox9.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQbitInactive", .chkInactive.Checked)
+                            cmdEdit.Parameters.AddWithValue("@SQdteSince", .dtpSince.Value)
+                            cmdEdit.Parameters.AddWithValue("@SQstrNotes", .txtNotes.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrCountry", frmBuyer.cboCountry.Text)
+                            If countryName <> "" Then
+                                cmdEdit.Parameters.AddWithValue("@SQstrCountryCode", countryName)
+                            Else
+                                cmdEdit.Parameters.AddWithValue("@SQstrCountryCode", DBNull.Value)
                             End If
-                            drCountryCode.Close()
+                            cmdEdit.Parameters.AddWithValue("@SQstrFacebook", .txtFacebook.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrLinkedIn", .txtLinkedIn.Text)
+                            cmdEdit.Parameters.AddWithValue("@SQstrSkype", .txtSkype.Text)
+                            If .chkCustomImage.Checked = True Then
+                                Dim ms As New MemoryStream
+                                .pbImage.Image.Save(ms, Drawing.Imaging.ImageFormat.Jpeg)
+                                cmdEdit.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = ms.ToArray
+                            Else
+                                cmdEdit.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = DBNull.Value
+                            End If
+                            cmdEdit.Parameters.AddWithValue("@SQOldName", OldStr)
+                        End With
+                        cmdEdit.ExecuteNonQuery()
+                        '=========Update name in Order+ and Invoice+ tables, if the name has changed.
+                        Dim cmdUpdateOrder As New SqlCommand("UPDATE tblOrderDocP SET strBuyerName = @SQstrBuyerName WHERE strBuyerName = @SQOldName", cn, tx)
+                        cmdUpdateOrder.Parameters.AddWithValue("@SQstrBuyerName", frmBuyer.txtBuyerName.Text)
+                        cmdUpdateOrder.Parameters.AddWithValue("@SQOldName", OldStr)
+                        cmdUpdateOrder.ExecuteNonQuery()
+
+                        Dim cmdUpdateInvoice As New SqlCommand("UPDATE tblInvoiceDocP SET strBuyerName = @SQstrBuyerName WHERE strBuyerName = @SQOldName", cn, tx)
+                        cmdUpdateInvoice.Parameters.AddWithValue("@SQstrBuyerName", frmBuyer.txtBuyerName.Text)
+                        cmdUpdateInvoice.Parameters.AddWithValue("@SQOldName", OldStr)
+                        cmdUpdateInvoice.ExecuteNonQuery()
+
+                        '=========Delete old files.
+                        Dim cmdDeleteFiles As New SqlCommand("DELETE FROM tblBuyersF WHERE strBuyerName = @SQstrBuyerName", cn, tx)
+                        cmdDeleteFiles.Parameters.AddWithValue("@SQstrBuyerName", OldStr)
+                        cmdDeleteFiles.ExecuteNonQuery()
+
+                        '=========Insert new files .
+                        For Each xFile As clFile In frmBuyer.oFileList
+                            xFile.strVendName = frmBuyer.txtBuyerName.Text
+                        Next
+
+                        Dim dt As DataTable = ConvertToDataTable(frmBuyer.oFileList)
+                        Using bulkCopy As SqlBulkCopy = New SqlBulkCopy(cn, SqlBulkCopyOptions.Default Or SqlBulkCopyOptions.FireTriggers, tx)
+                            bulkCopy.DestinationTableName = "tblBuyersF"
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strVendName", "strBuyerName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strFileName", "strFileName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("dteModified", "dteModified"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strType", "strType"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("intSize", "intSize"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strUserName", "strUserName"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("bitEnc", "bitEnc"))
+                            bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("imgFile", "imgFile"))
+                            bulkCopy.WriteToServer(dt)
                         End Using
-                    End If
 
-                    ' Matched on the name as it was when the dialog opened, so a rename still
-                    ' finds the row.
-                    Dim cmdEdit As New SqlCommand("UPDATE tblBuyers SET strBuyerName = @SQstrBuyerName,strStreet1 = @SQstrStreet1,strStreet2 = @SQstrStreet2,strCity = @SQstrCity,strProvince = @SQstrProvince," & _
-                                                  "strPostal = @SQstrPostal,strPhone = @SQstrPhone,strCellPhone = @SQstrCellPhone,strFax = @SQstrFax,strEmail = @SQstrEmail,bitInactive = @SQbitInactive,dteUpdated = GetDate()," & _
-                                                  "dteSince = @SQdteSince,strNotes = @SQstrNotes, strCountry = @SQstrCountry, strCountryCode = @SQstrCountryCode, strFacebook = @SQstrFacebook, strLinkedIn = @SQstrLinkedIn, strSkype = @SQstrSkype, imgPicture = @SQimgPicture WHERE strBuyerName = @SQOldName", cn, tx)
-                    With frmBuyer
-                        cmdEdit.Parameters.AddWithValue("@SQstrBuyerName", .txtBuyerName.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrStreet1", .TextBox2.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrStreet2", .TextBox3.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrCity", .TextBox4.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrProvince", .cboProvince.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrPostal", .txtPostal.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrPhone", .txtPhone.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrCellPhone", .txtCell.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrFax", .txtFax.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrEmail", .TextBox9.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQbitInactive", .chkInactive.Checked)
-                        cmdEdit.Parameters.AddWithValue("@SQdteSince", .dtpSince.Value)
-                        cmdEdit.Parameters.AddWithValue("@SQstrNotes", .txtNotes.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrCountry", frmBuyer.cboCountry.Text)
-                        If countryName <> "" Then
-                            cmdEdit.Parameters.AddWithValue("@SQstrCountryCode", countryName)
-                        Else
-                            cmdEdit.Parameters.AddWithValue("@SQstrCountryCode", DBNull.Value)
-                        End If
-                        cmdEdit.Parameters.AddWithValue("@SQstrFacebook", .txtFacebook.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrLinkedIn", .txtLinkedIn.Text)
-                        cmdEdit.Parameters.AddWithValue("@SQstrSkype", .txtSkype.Text)
-                        If .chkCustomImage.Checked = True Then
-                            Dim ms As New MemoryStream
-                            .pbImage.Image.Save(ms, Drawing.Imaging.ImageFormat.Jpeg)
-                            cmdEdit.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = ms.ToArray
-                        Else
-                            cmdEdit.Parameters.Add("@SQimgPicture", SqlDbType.Image).Value = DBNull.Value
-                        End If
-                        cmdEdit.Parameters.AddWithValue("@SQOldName", OldStr)
-                    End With
-                    cmdEdit.ExecuteNonQuery()
-                    '=========Update name in Order+ and Invoice+ tables, if the name has changed.
-                    Dim cmdUpdateOrder As New SqlCommand("UPDATE tblOrderDocP SET strBuyerName = @SQstrBuyerName WHERE strBuyerName = @SQOldName", cn, tx)
-                    cmdUpdateOrder.Parameters.AddWithValue("@SQstrBuyerName", frmBuyer.txtBuyerName.Text)
-                    cmdUpdateOrder.Parameters.AddWithValue("@SQOldName", OldStr)
-                    cmdUpdateOrder.ExecuteNonQuery()
+                        tx.Commit()
+                        MainForm.RefreshAllForms()
+                        If mSysVariables.PL_VPNModeOn = True Then RefreshForm()
+                        DoSearch(frmBuyer.txtBuyerName.Text)
+                        Exit Do
+                    Catch ex As Exception
+                        Try
+                            If tx IsNot Nothing Then tx.Rollback()
+                        Catch
 
-                    Dim cmdUpdateInvoice As New SqlCommand("UPDATE tblInvoiceDocP SET strBuyerName = @SQstrBuyerName WHERE strBuyerName = @SQOldName", cn, tx)
-                    cmdUpdateInvoice.Parameters.AddWithValue("@SQstrBuyerName", frmBuyer.txtBuyerName.Text)
-                    cmdUpdateInvoice.Parameters.AddWithValue("@SQOldName", OldStr)
-                    cmdUpdateInvoice.ExecuteNonQuery()
+                        End Try
+                        ErrorDialog.Show(ex, Me, False)
+                    Finally
+                        Try
+                            If cn.State <> ConnectionState.Closed Then cn.Close()
+                        Catch
 
-                    '=========Delete old files.
-                    Dim cmdDeleteFiles As New SqlCommand("DELETE FROM tblBuyersF WHERE strBuyerName = @SQstrBuyerName", cn, tx)
-                    cmdDeleteFiles.Parameters.AddWithValue("@SQstrBuyerName", OldStr)
-                    cmdDeleteFiles.ExecuteNonQuery()
-
-                    '=========Insert new files .
-                    For Each xFile As clFile In frmBuyer.oFileList
-                        xFile.strVendName = frmBuyer.txtBuyerName.Text
-                    Next
-
-                    Dim dt As DataTable = ConvertToDataTable(frmBuyer.oFileList)
-                    Using bulkCopy As SqlBulkCopy = New SqlBulkCopy(cn, SqlBulkCopyOptions.Default Or SqlBulkCopyOptions.FireTriggers, tx)
-                        bulkCopy.DestinationTableName = "tblBuyersF"
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strVendName", "strBuyerName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strFileName", "strFileName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("dteModified", "dteModified"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strType", "strType"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("intSize", "intSize"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("strUserName", "strUserName"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("bitEnc", "bitEnc"))
-                        bulkCopy.ColumnMappings.Add(New SqlBulkCopyColumnMapping("imgFile", "imgFile"))
-                        bulkCopy.WriteToServer(dt)
-                    End Using
-
-                    tx.Commit()
-                    MainForm.RefreshAllForms()
-                    If mSysVariables.PL_VPNModeOn = True Then RefreshForm()
-                    DoSearch(frmBuyer.txtBuyerName.Text)
-                    Exit Do
-                Catch ex As Exception
-                    Try
-                        If tx IsNot Nothing Then tx.Rollback()
-                    Catch
-
+                        End Try
                     End Try
-                    ErrorDialog.Show(ex, Me, False)
-                Finally
-                    Try
-                        If cn.State <> ConnectionState.Closed Then cn.Close()
-                    Catch
-
-                    End Try
-                End Try
-            Else
-                Exit Sub
-            End If
-        Loop
+                Else
+                    Exit Sub
+                End If
+            Loop
+        End Using
     End Sub
     ''' <summary>
     ''' Deletes by name without asking. The Delete-key path in lvwSalesPersons_KeyDown asks for
