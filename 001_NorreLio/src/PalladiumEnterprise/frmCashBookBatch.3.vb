@@ -185,7 +185,7 @@ Partial Public Class frmCashBookBatch
             ElseIf type = PL_ReceiptPaymentType.prPayment Then
                 If oTaxCodesPayments.TaxNotSetup = False Then
 
-                    oTaxLine = New clTaxLine(oTaxCodesPayments, oCustomerExemptions, Nothing)
+                    oTaxLine = New clTaxLine(oTaxCodesPayments, oVendorExemptions, Nothing)
 
                     oTaxLine.InputTaxCode = CStr(flxPayments(row, colTaxCode))
 
@@ -251,141 +251,142 @@ Partial Public Class frmCashBookBatch
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click, mnuFileSave.Click
         If lngJournalID = 0 Then Exit Sub
 
-        Dim oRE As New frmJournalEntryREPicker(True)
-        oRE.blnReceiptPaymentJournal = True
+        Using oRE As New frmJournalEntryREPicker(True)
+            oRE.blnReceiptPaymentJournal = True
 
-        If oRE.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ' An empty name ends the save before the database is touched.
-            If Len(oRE.txtName.Text) = 0 Then Exit Sub
+            If oRE.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ' An empty name ends the save before the database is touched.
+                If Len(oRE.txtName.Text) = 0 Then Exit Sub
 
-            Dim sptn As SqlClient.SqlTransaction = Nothing
-            Dim i As Integer
-            Dim cmd As SqlClient.SqlCommand
+                Dim sptn As SqlClient.SqlTransaction = Nothing
+                Dim i As Integer
+                Dim cmd As SqlClient.SqlCommand
 
-            Dim oTaxLine As clTaxLine
+                Dim oTaxLine As clTaxLine
 
-            Try
+                Try
 
-                If cn.State <> ConnectionState.Open Then cn.Open()
+                    If cn.State <> ConnectionState.Open Then cn.Open()
 
-                sptn = cn.BeginTransaction()
+                    sptn = cn.BeginTransaction()
 
-                'Delete RE - delete cascade will delete receipt payment tax and dept information
-                cmd = New SqlClient.SqlCommand("DELETE FROM tblJournalEntryDocCBRE WHERE strREName = @SQstrREName", cn, sptn)
-                cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
-                cmd.ExecuteNonQuery()
-
-                'Store the main information about the RE
-                cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBRE " & _
-                                                "VALUES (@SQstrREName,@SQintGLNumber,NULL,@SQstrDesc,@SQstrComment,@SQdecDebits,@SQdecCredits,@SQintUpdateBank,@SQstrCurrency)", cn, sptn)
-                cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
-                cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(txtAcct1.Text))
-                cmd.Parameters.AddWithValue("@SQstrDesc", txtDesc1.Text)
-                cmd.Parameters.AddWithValue("@SQstrComment", txtComment.Text)
-                cmd.Parameters.AddWithValue("@SQdecDebits", nudDebits.Value)
-                cmd.Parameters.AddWithValue("@SQdecCredits", nudCredits.Value)
-                ' This stores the combo's position, not its text, so reordering the combo items
-                ' changes what saved entries mean.
-                cmd.Parameters.AddWithValue("@SQintUpdateBank", cboUpdateBank.SelectedIndex)
-                ' Without multicurrency the home currency is stored, whatever the combo shows.
-                If Not PL_MulticurrencyEnabled Then
-                    cmd.Parameters.AddWithValue("@SQstrCurrency", PL_HomeCurrencyCode)
-                Else
-                    cmd.Parameters.AddWithValue("@SQstrCurrency", cboCurrencyCodes.Text)
-                End If
-                cmd.ExecuteNonQuery()
-
-                'Store receipts information
-                For i = 1 To flxReceipts.Rows.Count - 1
-                    cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBREDT " & _
-                                                "VALUES (@SQstrREName,@SQintGLNumber,@SQstrDesc,@SQstrLineComment,@SQdecLineTotExc,@SQdecLineTaxAmt,@SQdecLineTotInc,@SQstrTaxCode,@SQimgTaxObj,@SQintType,@SQintDept,@SQstrLineReference)", cn, sptn)
+                    'Delete RE - delete cascade will delete receipt payment tax and dept information
+                    cmd = New SqlClient.SqlCommand("DELETE FROM tblJournalEntryDocCBRE WHERE strREName = @SQstrREName", cn, sptn)
                     cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
-                    cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(flxReceipts(i, 1)))
-                    cmd.Parameters.AddWithValue("@SQstrDesc", CStr(flxReceipts(i, 2)))
-                    Dim sComment As String = ""
-                    ' A missing line comment is saved as an empty string.
-                    If flxReceipts(i, 4) IsNot Nothing Then sComment = CStr(flxReceipts(i, 4))
-                    cmd.Parameters.AddWithValue("@SQstrLineComment", sComment)
-                    cmd.Parameters.AddWithValue("@SQdecLineTotExc", CDec(flxReceipts(i, 5)))
-                    cmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxReceipts(i, 7)))
-                    cmd.Parameters.AddWithValue("@SQdecLineTotInc", CDec(flxReceipts(i, 8)))
-                    cmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxReceipts(i, 6)))
-                    If flxReceipts(i, 9) IsNot Nothing And oTaxCodesReceipts.TaxNotSetup = False Then
-                        oTaxLine = flxReceipts(i, 9)
-                        cmd.Parameters.AddWithValue("@SQimgTaxObj", TaxObjectSerialize(oTaxLine))
-                    Else
-                        ' A null tax object or unset tax stores NULL. The type is set explicitly
-                        ' because DBNull alone gives no column type.
-                        cmd.Parameters.AddWithValue("@SQimgTaxObj", DBNull.Value).SqlDbType = SqlDbType.Image
-                    End If
-                    ' Receipt and payment lines share one detail table. This type value is what
-                    ' tells them apart.
-                    cmd.Parameters.AddWithValue("@SQintType", PL_ReceiptPaymentType.prReceipt)
-                    ' A department number of 0 means the account has no department, and it is
-                    ' stored as NULL.
-                    If GetDepartmentNumber(flxReceipts(i, 1)) = 0 Then
-                        cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
-                    Else
-                        cmd.Parameters.AddWithValue("@SQintDept", GetDepartmentNumber(flxReceipts(i, 1)))
-                    End If
-                    cmd.Parameters.AddWithValue("@SQstrLineReference", CStr(flxReceipts(i, 3)))
                     cmd.ExecuteNonQuery()
-                Next
 
-                'Store payments information
-                For i = 1 To flxPayments.Rows.Count - 1
-                    cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBREDT " & _
+                    'Store the main information about the RE
+                    cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBRE " & _
+                                                    "VALUES (@SQstrREName,@SQintGLNumber,NULL,@SQstrDesc,@SQstrComment,@SQdecDebits,@SQdecCredits,@SQintUpdateBank,@SQstrCurrency)", cn, sptn)
+                    cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
+                    cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(txtAcct1.Text))
+                    cmd.Parameters.AddWithValue("@SQstrDesc", txtDesc1.Text)
+                    cmd.Parameters.AddWithValue("@SQstrComment", txtComment.Text)
+                    cmd.Parameters.AddWithValue("@SQdecDebits", nudDebits.Value)
+                    cmd.Parameters.AddWithValue("@SQdecCredits", nudCredits.Value)
+                    ' This stores the combo's position, not its text, so reordering the combo items
+                    ' changes what saved entries mean.
+                    cmd.Parameters.AddWithValue("@SQintUpdateBank", cboUpdateBank.SelectedIndex)
+                    ' Without multicurrency the home currency is stored, whatever the combo shows.
+                    If Not PL_MulticurrencyEnabled Then
+                        cmd.Parameters.AddWithValue("@SQstrCurrency", PL_HomeCurrencyCode)
+                    Else
+                        cmd.Parameters.AddWithValue("@SQstrCurrency", cboCurrencyCodes.Text)
+                    End If
+                    cmd.ExecuteNonQuery()
+
+                    'Store receipts information
+                    For i = 1 To flxReceipts.Rows.Count - 1
+                        cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBREDT " & _
                                                     "VALUES (@SQstrREName,@SQintGLNumber,@SQstrDesc,@SQstrLineComment,@SQdecLineTotExc,@SQdecLineTaxAmt,@SQdecLineTotInc,@SQstrTaxCode,@SQimgTaxObj,@SQintType,@SQintDept,@SQstrLineReference)", cn, sptn)
-                    cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
-                    cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(flxPayments(i, 1)))
-                    cmd.Parameters.AddWithValue("@SQstrDesc", CStr(flxPayments(i, 2)))
-                    Dim sComment As String = ""
-                    If flxPayments(i, 4) IsNot Nothing Then sComment = CStr(flxPayments(i, 4))
-                    cmd.Parameters.AddWithValue("@SQstrLineComment", sComment)
-                    cmd.Parameters.AddWithValue("@SQdecLineTotExc", CDec(flxPayments(i, 5)))
-                    cmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxPayments(i, 7)))
-                    cmd.Parameters.AddWithValue("@SQdecLineTotInc", CDec(flxPayments(i, 8)))
-                    cmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxPayments(i, 6)))
-                    If flxPayments(i, 9) IsNot Nothing And oTaxCodesPayments.TaxNotSetup = False Then
-                        oTaxLine = flxPayments(i, 9)
-                        cmd.Parameters.AddWithValue("@SQimgTaxObj", TaxObjectSerialize(oTaxLine))
-                    Else
-                        cmd.Parameters.AddWithValue("@SQimgTaxObj", DBNull.Value).SqlDbType = SqlDbType.Image
-                    End If
-                    cmd.Parameters.AddWithValue("@SQintType", PL_ReceiptPaymentType.prPayment)
-                    If GetDepartmentNumber(flxPayments(i, 1)) = 0 Then
-                        cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
-                    Else
-                        cmd.Parameters.AddWithValue("@SQintDept", GetDepartmentNumber(flxPayments(i, 1)))
-                    End If
-                    cmd.Parameters.AddWithValue("@SQstrLineReference", CStr(flxPayments(i, 3)))
-                    cmd.ExecuteNonQuery()
-                Next
+                        cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
+                        cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(flxReceipts(i, 1)))
+                        cmd.Parameters.AddWithValue("@SQstrDesc", CStr(flxReceipts(i, 2)))
+                        Dim sComment As String = ""
+                        ' A missing line comment is saved as an empty string.
+                        If flxReceipts(i, 4) IsNot Nothing Then sComment = CStr(flxReceipts(i, 4))
+                        cmd.Parameters.AddWithValue("@SQstrLineComment", sComment)
+                        cmd.Parameters.AddWithValue("@SQdecLineTotExc", CDec(flxReceipts(i, 5)))
+                        cmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxReceipts(i, 7)))
+                        cmd.Parameters.AddWithValue("@SQdecLineTotInc", CDec(flxReceipts(i, 8)))
+                        cmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxReceipts(i, 6)))
+                        If flxReceipts(i, 9) IsNot Nothing And oTaxCodesReceipts.TaxNotSetup = False Then
+                            oTaxLine = flxReceipts(i, 9)
+                            cmd.Parameters.AddWithValue("@SQimgTaxObj", TaxObjectSerialize(oTaxLine))
+                        Else
+                            ' A null tax object or unset tax stores NULL. The type is set explicitly
+                            ' because DBNull alone gives no column type.
+                            cmd.Parameters.AddWithValue("@SQimgTaxObj", DBNull.Value).SqlDbType = SqlDbType.Image
+                        End If
+                        ' Receipt and payment lines share one detail table. This type value is what
+                        ' tells them apart.
+                        cmd.Parameters.AddWithValue("@SQintType", PL_ReceiptPaymentType.prReceipt)
+                        ' A department number of 0 means the account has no department, and it is
+                        ' stored as NULL.
+                        If GetDepartmentNumber(flxReceipts(i, 1)) = 0 Then
+                            cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
+                        Else
+                            cmd.Parameters.AddWithValue("@SQintDept", GetDepartmentNumber(flxReceipts(i, 1)))
+                        End If
+                        cmd.Parameters.AddWithValue("@SQstrLineReference", CStr(flxReceipts(i, 3)))
+                        cmd.ExecuteNonQuery()
+                    Next
 
-                ' This commit runs only after the header and every receipt and payment row are
-                ' written. Any failure before it rolls back the whole batch.
-                sptn.Commit()
+                    'Store payments information
+                    For i = 1 To flxPayments.Rows.Count - 1
+                        cmd = New SqlClient.SqlCommand("INSERT INTO tblJournalEntryDocCBREDT " & _
+                                                        "VALUES (@SQstrREName,@SQintGLNumber,@SQstrDesc,@SQstrLineComment,@SQdecLineTotExc,@SQdecLineTaxAmt,@SQdecLineTotInc,@SQstrTaxCode,@SQimgTaxObj,@SQintType,@SQintDept,@SQstrLineReference)", cn, sptn)
+                        cmd.Parameters.AddWithValue("@SQstrREName", oRE.txtName.Text)
+                        cmd.Parameters.AddWithValue("@SQintGLNumber", GetAccountNumber(flxPayments(i, 1)))
+                        cmd.Parameters.AddWithValue("@SQstrDesc", CStr(flxPayments(i, 2)))
+                        Dim sComment As String = ""
+                        If flxPayments(i, 4) IsNot Nothing Then sComment = CStr(flxPayments(i, 4))
+                        cmd.Parameters.AddWithValue("@SQstrLineComment", sComment)
+                        cmd.Parameters.AddWithValue("@SQdecLineTotExc", CDec(flxPayments(i, 5)))
+                        cmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxPayments(i, 7)))
+                        cmd.Parameters.AddWithValue("@SQdecLineTotInc", CDec(flxPayments(i, 8)))
+                        cmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxPayments(i, 6)))
+                        If flxPayments(i, 9) IsNot Nothing And oTaxCodesPayments.TaxNotSetup = False Then
+                            oTaxLine = flxPayments(i, 9)
+                            cmd.Parameters.AddWithValue("@SQimgTaxObj", TaxObjectSerialize(oTaxLine))
+                        Else
+                            cmd.Parameters.AddWithValue("@SQimgTaxObj", DBNull.Value).SqlDbType = SqlDbType.Image
+                        End If
+                        cmd.Parameters.AddWithValue("@SQintType", PL_ReceiptPaymentType.prPayment)
+                        If GetDepartmentNumber(flxPayments(i, 1)) = 0 Then
+                            cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
+                        Else
+                            cmd.Parameters.AddWithValue("@SQintDept", GetDepartmentNumber(flxPayments(i, 1)))
+                        End If
+                        cmd.Parameters.AddWithValue("@SQstrLineReference", CStr(flxPayments(i, 3)))
+                        cmd.ExecuteNonQuery()
+                    Next
 
-            Catch ex As Exception
+                    ' This commit runs only after the header and every receipt and payment row are
+                    ' written. Any failure before it rolls back the whole batch.
+                    sptn.Commit()
 
-                ' A rollback failure is swallowed so the original error is the one shown.
-                Try
-                    If sptn IsNot Nothing Then
-                        sptn.Rollback()
-                    End If
-                Catch
+                Catch ex As Exception
+
+                    ' A rollback failure is swallowed so the original error is the one shown.
+                    Try
+                        If sptn IsNot Nothing Then
+                            sptn.Rollback()
+                        End If
+                    Catch
+                    End Try
+
+                    ErrorDialog.Show(ex, Me, False)
+
+                Finally
+                    Try
+                        ' The connection is closed whether the save committed or rolled back.
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch
+                    End Try
                 End Try
-
-                ErrorDialog.Show(ex, Me, False)
-
-            Finally
-                Try
-                    ' The connection is closed whether the save committed or rolled back.
-                    If cn.State <> ConnectionState.Closed Then cn.Close()
-                Catch
-                End Try
-            End Try
-        End If
+            End If
+        End Using
 
     End Sub
 
