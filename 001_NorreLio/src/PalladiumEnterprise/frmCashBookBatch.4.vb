@@ -42,6 +42,7 @@ Partial Public Class frmCashBookBatch
     ''' </summary>
     Private Sub flxPayments_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxPayments.CellButtonClick
 
+        Dim dlgOpened As System.Windows.Forms.Form = Nothing
         Try
             'open Account picker
             If e.Col = 1 Then
@@ -63,6 +64,7 @@ Partial Public Class frmCashBookBatch
                 End If
                 ' The typed search text seeds only this one picker opening.
                 strAutoSearch = ""
+                dlgOpened = frm
                 If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     'load acctdeptstring not strpickedacct
                     flxPayments.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
@@ -77,6 +79,7 @@ Partial Public Class frmCashBookBatch
                 End If
             ElseIf e.Col = 6 Then
                 Dim objInputTax As New frmTaxCodePicker
+                dlgOpened = objInputTax
                 For intCT As Integer = 0 To oTaxCodesPayments.Count - 1
                     With objInputTax.lvwTaxCode.Items.Add(oTaxCodesPayments.Code(intCT).Code)
                         .SubItems.Add(oTaxCodesPayments.Code(intCT).Description)
@@ -120,6 +123,7 @@ Partial Public Class frmCashBookBatch
                 End If
             ElseIf e.Col = 7 Then
                 Dim objInputTaxLines As New frmTaxLine(1D)
+                dlgOpened = objInputTaxLines
                 Dim lTL As clTaxLine
                 lTL = flxPayments.Item(e.Row, 9)
                 For intCT As Integer = 0 To lTL.Count - 1
@@ -157,6 +161,7 @@ Partial Public Class frmCashBookBatch
             flxPayments.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
             flxPayments.Select(e.Row, 1, True)
         Finally
+            If dlgOpened IsNot Nothing Then dlgOpened.Dispose()
             CalcTotal()
             ValidateGridAddNewIfNeededPayments()
         End Try
