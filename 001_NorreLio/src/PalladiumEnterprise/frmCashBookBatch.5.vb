@@ -82,7 +82,7 @@ Partial Public Class frmCashBookBatch
 
           ' Format & Validate GL Number Entry 
           If intGLNum <= 0 Then
-            If Len(CStr(flxReceipts(e.Row, 1))) > 0 Then
+            If Len(strAcctEntered) > 0 Then
               Beep()
               flxReceipts.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
               flxReceipts.Select(e.Row, 1, True)
@@ -292,7 +292,7 @@ DefaultID:
                 flxReceipts(e.Row, 3) = strNewDocNumber
                 flxReceipts.Rows(e.Row).UserData = strNewDocNumber
 
-              ElseIf Not IsNothing(flxReceipts.Rows(e.Row).UserData) And e.Row = 1 Then
+              ElseIf Not IsNothing(flxReceipts.Rows(e.Row).UserData) Then
                 flxReceipts(e.Row, 3) = CType(flxReceipts.Rows(e.Row).UserData, String)
               Else
                 flxReceipts(e.Row, 3) = txtDocNumber.Text
