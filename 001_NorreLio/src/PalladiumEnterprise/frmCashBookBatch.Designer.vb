@@ -253,7 +253,7 @@ Partial Class frmCashBookBatch
         Me.mnuEntry.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCenters, Me.mnuProjectsPmt, Me.mnuProjectsRec})
         Me.mnuEntry.Name = "mnuEntry"
         Me.mnuEntry.Size = New System.Drawing.Size(39, 20)
-        Me.mnuEntry.Text = "&Edit"
+        Me.mnuEntry.Text = "En&try"
         '
         'mnuCenters
         '
