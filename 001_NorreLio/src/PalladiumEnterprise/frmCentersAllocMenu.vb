@@ -62,6 +62,7 @@ Public Class frmCentersAllocMenu
 						If SuppressNothingToDoMessages = False Then
 							Throw New CentersAllocationException("No amounts that are able to be allocated to a center were generated from this transaction and therefore it cannot be allocated to a profit center.")
 						End If
+						DialogResult = Windows.Forms.DialogResult.No
 						Exit Sub
 					End If
 					Do While sqlDR.Read
