@@ -59,6 +59,13 @@ Friend Class frmCentersAllocations
         End If
     End Sub
 
+    Private Sub frmCentersAllocations_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If myForm IsNot Nothing Then
+            myForm.Dispose()
+            myForm = Nothing
+        End If
+    End Sub
+
 #Region "Regular Input Form Functions"
 
     Private Sub LoadTheForm()
@@ -559,6 +566,7 @@ Friend Class frmCentersAllocations
 
         ' Dropped so the picker is rebuilt for the newly selected account, which is passed to its
         ' constructor.
+        If myForm IsNot Nothing Then myForm.Dispose()
         myForm = Nothing
 
         flxAllocations.Rows.Count = 1
