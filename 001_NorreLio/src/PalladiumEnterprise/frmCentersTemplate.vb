@@ -100,7 +100,7 @@ Public Class frmCentersTemplate
                 If myCount > 0 Then
                     Dim myTotalPer As Decimal = 0
                     Dim myBalPer As Decimal
-                    For i = 1 To flxAllocations.Rows.Count - 1
+                    For i = 1 To myCount - 1
                         myTotalPer += CDec(flxAllocations(i, 2))
                     Next i
                     myBalPer = 0
