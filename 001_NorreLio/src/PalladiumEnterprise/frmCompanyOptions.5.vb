@@ -236,7 +236,7 @@ Partial Public Class frmCompanyOptions
                     If optDocOptAPDate.Checked Then
                         Dim ldtmValue As Date
                         ' TryParse uses the current culture's date formats.
-                        lblnValidToChangeType = Date.TryParse(dr(0), ldtmValue)
+                        If Not Date.TryParse(dr(0), ldtmValue) Then lblnValidToChangeType = False
                     End If
                 End While
             End Using
@@ -347,6 +347,7 @@ Partial Public Class frmCompanyOptions
     Private Sub btnDocOptAPListDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDocOptAPListDelete.Click
         ' Deletion goes through the grid's own Delete key handling, so BeforeDeleteRow below does
         ' the confirming and removing.
+        flxDocOptFieldsAPList.Focus()
         SendKeys.Send("{DEL}")
     End Sub
 
