@@ -125,7 +125,7 @@ Partial Public Class frmCompanyOptions
 
             For c As Integer = 1 To flxDocOptFieldsAR.Rows.Count - 1
                 If StrComp(cboDocOptARField.Text, flxDocOptFieldsAR.Item(c, 0), CompareMethod.Text) = 0 Then
-                    mPreviousType = CType(flxDocOptFieldsAR.Item(flxDocOptFieldsAR.Row, 4), PL_DocLineOptType)
+                    mPreviousType = CType(flxDocOptFieldsAR.Item(c, 4), PL_DocLineOptType)
                 End If
             Next
 
