@@ -247,17 +247,22 @@ And (cboPosPricelist.SelectedIndex = -1) Then
                         ' parameters are cleared and re-added for each asset, so each UPDATE
                         ' matches exactly one strAssetCode.
                         Dim cmd2 As New SqlClient.SqlCommand("UPDATE tblAssets SET dteDepreciateFrom = @SQdteDepreciateFrom WHERE strAssetCode = @SQstrAssetCode", mSystemVariables.cn, trs)
-                        For Each itm1 In lstAssets
-                            cmd2.Parameters.Clear()
-                            ' The year and month are kept and the day is forced to 1. For example,
-                            ' a date of 17 March of any year becomes 1 March of the same year.
-                            ' dteDepreciateFrom is read through .Value, so an asset with no date
-                            ' throws here. The outer catch then shows the error and returns False
-                            ' without reaching the commit.
-                            cmd2.Parameters.AddWithValue("@SQdteDepreciateFrom", New Date(itm1.dteDepreciateFrom.Value.Year, itm1.dteDepreciateFrom.Value.Month, 1))
-                            cmd2.Parameters.AddWithValue("@SQstrAssetCode", itm1.strAssetCode)
-                            cmd2.ExecuteNonQuery()
-                        Next
+                        Try
+                            For Each itm1 In lstAssets
+                                cmd2.Parameters.Clear()
+                                ' The year and month are kept and the day is forced to 1. For example,
+                                ' a date of 17 March of any year becomes 1 March of the same year.
+                                ' dteDepreciateFrom is read through .Value, so an asset with no date
+                                ' throws here. The transaction is rolled back below, and the outer
+                                ' catch then shows the error and returns False without committing.
+                                cmd2.Parameters.AddWithValue("@SQdteDepreciateFrom", New Date(itm1.dteDepreciateFrom.Value.Year, itm1.dteDepreciateFrom.Value.Month, 1))
+                                cmd2.Parameters.AddWithValue("@SQstrAssetCode", itm1.strAssetCode)
+                                cmd2.ExecuteNonQuery()
+                            Next
+                        Catch
+                            trs.Rollback()
+                            Throw
+                        End Try
                         ' This commit is separate from, and earlier than, the main settings
                         ' transaction. If the save below fails and rolls back, the asset dates
                         ' stay moved while tblCoOpts keeps the old Daily method.
@@ -608,13 +613,12 @@ And (cboPosPricelist.SelectedIndex = -1) Then
                 cm2.Parameters.AddWithValue("@SQintRecCodeConvention", mEntEnums.PL_AccountNumberCodeCon.SystemGenerated)  'mlngRecCodeConvention
             End If
             cm2.Parameters.AddWithValue("@SQintRecCodeConSeg1CharCount", nudRecCodeConSeg1CharCount.Value)                  'mlngRecCodeConSeg1CharCount
-            ' IIf is a function, so both of its arguments are evaluated before the Enabled test is
-            ' applied. Substring(0, 1) therefore runs even when the combo is disabled, and it
-            ' throws on empty text. Only the first character of the type text is stored. The check
+            ' If evaluates Substring(0, 1) only when the combo is enabled, so a disabled combo
+            ' stores an empty string. Only the first character of the type text is stored. The check
             ' above makes the text non-empty only when the convention is not free format.
-            cm2.Parameters.AddWithValue("@SQstrRecCodeConSeg1CharType", IIf(cboRecCodeConSeg1CharType.Enabled = True, cboRecCodeConSeg1CharType.Text.Substring(0, 1), ""))                 'mstrRecCodeConSeg1CharType
+            cm2.Parameters.AddWithValue("@SQstrRecCodeConSeg1CharType", If(cboRecCodeConSeg1CharType.Enabled = True, cboRecCodeConSeg1CharType.Text.Substring(0, 1), ""))                 'mstrRecCodeConSeg1CharType
             cm2.Parameters.AddWithValue("@SQintRecCodeConSeg2CharCount", nudRecCodeConSeg2CharCount.Value)                  'mlngRecCodeConSeg2CharCount
-            cm2.Parameters.AddWithValue("@SQstrRecCodeConSeg2CharType", IIf(cboRecCodeConSeg2CharType.Enabled = True, cboRecCodeConSeg2CharType.Text.Substring(0, 1), ""))                 'mstrRecCodeConSeg2CharType
+            cm2.Parameters.AddWithValue("@SQstrRecCodeConSeg2CharType", If(cboRecCodeConSeg2CharType.Enabled = True, cboRecCodeConSeg2CharType.Text.Substring(0, 1), ""))                 'mstrRecCodeConSeg2CharType
 
             If optPayCodeConFreeFormat.Checked = True Then
                 cm2.Parameters.AddWithValue("@SQintPayCodeConvention", mEntEnums.PL_AccountNumberCodeCon.FreeForm)         'mlngPayCodeConvention
@@ -624,9 +628,9 @@ And (cboPosPricelist.SelectedIndex = -1) Then
                 cm2.Parameters.AddWithValue("@SQintPayCodeConvention", mEntEnums.PL_AccountNumberCodeCon.SystemGenerated)  'mlngPayCodeConvention
             End If
             cm2.Parameters.AddWithValue("@SQintPayCodeConSeg1CharCount", nudPayCodeConSeg1CharCount.Value)                  'mlngPayCodeConSeg1CharCount
-            cm2.Parameters.AddWithValue("@SQstrPayCodeConSeg1CharType", IIf(cboPayCodeConSeg1CharType.Enabled = True, cboPayCodeConSeg1CharType.Text.Substring(0, 1), ""))                 'mstrPayCodeConSeg1CharType
+            cm2.Parameters.AddWithValue("@SQstrPayCodeConSeg1CharType", If(cboPayCodeConSeg1CharType.Enabled = True AndAlso cboPayCodeConSeg1CharType.Text <> "", cboPayCodeConSeg1CharType.Text.Substring(0, 1), ""))                 'mstrPayCodeConSeg1CharType
             cm2.Parameters.AddWithValue("@SQintPayCodeConSeg2CharCount", nudPayCodeConSeg2CharCount.Value)                  'mlngPayCodeConSeg2CharCount
-            cm2.Parameters.AddWithValue("@SQstrPayCodeConSeg2CharType", IIf(cboPayCodeConSeg2CharType.Enabled = True, cboPayCodeConSeg2CharType.Text.Substring(0, 1), ""))                 'mstrPayCodeConSeg2CharType
+            cm2.Parameters.AddWithValue("@SQstrPayCodeConSeg2CharType", If(cboPayCodeConSeg2CharType.Enabled = True AndAlso cboPayCodeConSeg2CharType.Text <> "", cboPayCodeConSeg2CharType.Text.Substring(0, 1), ""))                 'mstrPayCodeConSeg2CharType
 
             cm2.Parameters.AddWithValue("@SQstrFHQPricelist", cboPricelist.Text)                                             'mstrFHQPricelist
 
@@ -907,7 +911,7 @@ And (cboPosPricelist.SelectedIndex = -1) Then
 
             If optCBItemExclusion.Checked = True Then
                 cm2.Parameters.AddWithValue("@SQintCBDefaultItem", mEntEnums.PL_ValueBased.Item_Exclusion)
-            ElseIf optAPVendorInvoiceAccrual.Checked = True Then
+            Else
                 cm2.Parameters.AddWithValue("@SQintCBDefaultItem", mEntEnums.PL_ValueBased.Value_Based)
             End If
 
