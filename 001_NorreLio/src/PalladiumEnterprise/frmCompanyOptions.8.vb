@@ -20,9 +20,9 @@ Partial Public Class frmCompanyOptions
             Try
                 ' Row 0 is the fixed header and -1 means no selection, so neither prompts nor
                 ' removes anything.
-                If flxPrjChkList.Row < 1 Then Exit Sub
+                If flxPrjChkFields.Row < 1 Then Exit Sub
                 If MessageBox.Show("Are you sure you want to remove this item?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                    flxPrjChkList.Rows.Remove(flxPrjChkList.Row)
+                    flxPrjChkFields.Rows.Remove(flxPrjChkFields.Row)
                 Else
                     e.Cancel = True
                 End If
