@@ -118,51 +118,52 @@ Public Class frmCurrencyPicker
     End Sub
 
     Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click
-        Dim frm As New frmCurrency
-        frm.cboPosition.SelectedIndex = 0 'Leading symbol first. 
-100:    While frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK
-            Try
-                If cn.State <> ConnectionState.Open Then cn.Open()
-                ' No column list is given, so the eight values must match the column order of
-                ' tblCurrencyDict.
-                Dim cmd As New SqlClient.SqlCommand("INSERT INTO tblCurrencyDict VALUES (@SQstrCurrency,@SQstrCurrName,@SQstrCurrSymbol,@SQbitTrailingSymb," & _
-                                                "@SQstrThousSymb,@SQstrDecSymb,@SQintDecimals,@SQstrCentsName)", cn)
-                With frm
-                    cmd.Parameters.AddWithValue("@SQstrCurrency", .txtCode.Text)
-                    cmd.Parameters.AddWithValue("@SQstrCurrName", .txtName.Text)
-                    cmd.Parameters.AddWithValue("@SQstrCurrSymbol", .txtSymbol.Text)
-                    Dim bit As Boolean
-                    ' Index 0 means a leading symbol, so any other index stores a trailing symbol.
-                    If .cboPosition.SelectedIndex = 0 Then
-                        bit = False
-                    Else
-                        bit = True
-                    End If
-                    cmd.Parameters.AddWithValue("@SQbitTrailingSymb", bit)
-                    cmd.Parameters.AddWithValue("@SQstrThousSymb", .txtThousSep.Text)
-                    cmd.Parameters.AddWithValue("@SQstrDecSymb", .txtDecimalSep.Text)
-                    cmd.Parameters.AddWithValue("@SQintDecimals", CInt(.nudDecimalPlaces.Value))
-                    cmd.Parameters.AddWithValue("@SQstrCentsName", .txtCentsName.Text)
-                End With
-                cmd.ExecuteNonQuery()
-                RefreshForm()
-                ' This is a substring match, so adding "US" would also show "USD", and the first
-                ' match in code order is the one selected.
-                Me.DoSearch(frm.txtCode.Text)
-                Exit While
-            Catch ex As Exception
-                ErrorDialog.Show(ex, Me, False)
-            Finally
-                frm.Close()
-
+        Using frm As New frmCurrency
+            frm.cboPosition.SelectedIndex = 0 'Leading symbol first. 
+100:        While frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK
                 Try
-                    If cn.State <> ConnectionState.Closed Then
-                        cn.Close()
-                    End If
-                Catch
+                    If cn.State <> ConnectionState.Open Then cn.Open()
+                    ' No column list is given, so the eight values must match the column order of
+                    ' tblCurrencyDict.
+                    Dim cmd As New SqlClient.SqlCommand("INSERT INTO tblCurrencyDict VALUES (@SQstrCurrency,@SQstrCurrName,@SQstrCurrSymbol,@SQbitTrailingSymb," & _
+                                                    "@SQstrThousSymb,@SQstrDecSymb,@SQintDecimals,@SQstrCentsName)", cn)
+                    With frm
+                        cmd.Parameters.AddWithValue("@SQstrCurrency", .txtCode.Text)
+                        cmd.Parameters.AddWithValue("@SQstrCurrName", .txtName.Text)
+                        cmd.Parameters.AddWithValue("@SQstrCurrSymbol", .txtSymbol.Text)
+                        Dim bit As Boolean
+                        ' Index 0 means a leading symbol, so any other index stores a trailing symbol.
+                        If .cboPosition.SelectedIndex = 0 Then
+                            bit = False
+                        Else
+                            bit = True
+                        End If
+                        cmd.Parameters.AddWithValue("@SQbitTrailingSymb", bit)
+                        cmd.Parameters.AddWithValue("@SQstrThousSymb", .txtThousSep.Text)
+                        cmd.Parameters.AddWithValue("@SQstrDecSymb", .txtDecimalSep.Text)
+                        cmd.Parameters.AddWithValue("@SQintDecimals", CInt(.nudDecimalPlaces.Value))
+                        cmd.Parameters.AddWithValue("@SQstrCentsName", .txtCentsName.Text)
+                    End With
+                    cmd.ExecuteNonQuery()
+                    RefreshForm()
+                    ' This is a substring match, so adding "US" would also show "USD", and the first
+                    ' match in code order is the one selected.
+                    Me.DoSearch(frm.txtCode.Text)
+                    Exit While
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
+                Finally
+                    frm.Close()
+
+                    Try
+                        If cn.State <> ConnectionState.Closed Then
+                            cn.Close()
+                        End If
+                    Catch
+                    End Try
                 End Try
-            End Try
-        End While
+            End While
+        End Using
     End Sub
 
     Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
