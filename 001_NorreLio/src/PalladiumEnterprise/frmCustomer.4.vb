@@ -16,14 +16,21 @@ Partial Public Class frmCustomer
             .FilterIndex = 4
         End With
         If Me.OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            'Reset image
-            Dim CustImage As Image = System.Drawing.Image.FromFile(Me.OpenFileDialog1.FileName) 'SAVED AS VARIABLE TO MAKE SURE IMAGES ARE COMMITED
-            ' The full-size image is kept in CustomerImage, while the picture box shows only the
-            ' scaled copy. Image.FromFile keeps the file locked while that image is alive.
-            Dim rect As Rectangle = GetScaledRectangle(CustImage, Me.PictureBox1.ClientRectangle)
-            PictureBox1.Image = GetResizedImage(CustImage, rect)
-            CustomerImage = CustImage
-            chkCustomImage.Checked = True
+            Try
+                'Reset image
+                Dim CustImage As Image = System.Drawing.Image.FromFile(Me.OpenFileDialog1.FileName) 'SAVED AS VARIABLE TO MAKE SURE IMAGES ARE COMMITED
+                ' The full-size image is kept in CustomerImage, while the picture box shows only the
+                ' scaled copy. Image.FromFile keeps the file locked while that image is alive.
+                Dim rect As Rectangle = GetScaledRectangle(CustImage, Me.PictureBox1.ClientRectangle)
+                Dim oldThumb As Image = PictureBox1.Image
+                PictureBox1.Image = GetResizedImage(CustImage, rect)
+                If oldThumb IsNot Nothing Then oldThumb.Dispose()
+                If CustomerImage IsNot Nothing Then CustomerImage.Dispose()
+                CustomerImage = CustImage
+                chkCustomImage.Checked = True
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
+            End Try
         End If
     End Sub
 
