@@ -119,9 +119,9 @@ Public Class frmCustomerECom
             If mSystemVariables.PL_DepartmentsEnabled And DDef Then
                 If mSystemVariables.PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                     For cl As Integer = 1 To cboDepartment.Items.Count - 1
-                        ' The department number is taken from the first four characters of the
-                        ' entry text, the same parse used when column 4 is filled.
-                        If CInt(Mid(CStr(cboDepartment.Items.Item(cl)), 1, 4)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then
+                        ' The department number is taken from the entry text up to the first
+                        ' space, the same parse used when column 4 is filled.
+                        If CInt(Split(CStr(cboDepartment.Items.Item(cl)), " ")(0)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then
                             cboDepartment.SelectedIndex = cl
                         End If
                     Next
@@ -243,7 +243,7 @@ Public Class frmCustomerECom
                         If cboDepartment.SelectedIndex = 0 Or Not cboDepartment.Enabled Then
                             flxLinkedCustomers.Item(Row, 4) = ""
                         Else
-                            flxLinkedCustomers.Item(Row, 4) = CInt(Mid(cboDepartment.Text, 1, 4))
+                            flxLinkedCustomers.Item(Row, 4) = CInt(Split(cboDepartment.Text, " ")(0))
                         End If
                         If cboTaxCode.SelectedIndex < 0 Then
                             flxLinkedCustomers.Item(Row, 5) = ""
@@ -319,7 +319,7 @@ Public Class frmCustomerECom
                     If cboDepartment.SelectedIndex = 0 Or Not cboDepartment.Enabled Then
                         flxLinkedCustomers.Item(lvlLCv1, 4) = ""
                     Else
-                        flxLinkedCustomers.Item(lvlLCv1, 4) = CInt(Mid(cboDepartment.Text, 1, 4))
+                        flxLinkedCustomers.Item(lvlLCv1, 4) = CInt(Split(cboDepartment.Text, " ")(0))
                     End If
                     If cboTaxCode.SelectedIndex < 0 Then
                         flxLinkedCustomers.Item(lvlLCv1, 5) = ""
@@ -373,6 +373,8 @@ Public Class frmCustomerECom
             ' selection is cleared.
             cboCategory.SelectedIndex = cboCategory.FindStringExact(strCurrentCategory)
         End If
+
+        frmCustCategory.Dispose()
 
     End Sub
 
