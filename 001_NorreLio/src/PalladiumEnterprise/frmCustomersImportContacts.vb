@@ -233,7 +233,7 @@ Public Class frmCustomersImportContacts
         ' Make sure any NULLS are changed to empty strings so that SQL does not complain
         For nCol As Integer = 1 To flxImportExport.Cols.Count - 1
             For nCheckRow As Integer = 1 To flxImportExport.Rows.Count - 1
-                If IsNothing(flxImportExport(nCheckRow, nCol)) Then flxImportExport(nCheckRow, nCol) = ""
+                If IsNothing(flxImportExport(nCheckRow, nCol)) OrElse IsDBNull(flxImportExport(nCheckRow, nCol)) Then flxImportExport(nCheckRow, nCol) = ""
             Next
         Next
         nUpdatedRows = 0
@@ -249,6 +249,8 @@ Public Class frmCustomersImportContacts
             ProgressDialog.proStatusBar.Value = 0
             ' One progress step for each data row, skipped rows included.
             ProgressDialog.proStatusBar.Maximum = flxImportExport.Rows.Count - 1
+            btnLoadFile.Enabled = False
+            btnGetData.Enabled = False
             ProgressDialog.Show()
 
             ' Process every row and show a progress dialog
@@ -389,6 +391,8 @@ Public Class frmCustomersImportContacts
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
+            btnLoadFile.Enabled = True
+            btnGetData.Enabled = True
             ProgressDialog.Close()
             Try
                 If cn.State Then cn.Close()
