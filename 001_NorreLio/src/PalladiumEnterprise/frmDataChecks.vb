@@ -212,8 +212,9 @@ Partial Public Class frmDataCheck
                 reader.Close()
             End Using
         Catch ex As Exception
-            ' On any error the grid is left empty and no message is shown.
+            ' On any error the grid is left empty and the error is shown.
             fgTransactions.Rows.Count = 1
+            ErrorDialog.ShowDialog(ex, Me, False)
         Finally
             Try
                 If cn.State Then cn.Close()
@@ -272,6 +273,7 @@ Partial Public Class frmDataCheck
                 End Select
             End If
         Catch ex As Exception
+            ErrorDialog.ShowDialog(ex, Me, False)
         End Try
     End Sub
 
