@@ -61,6 +61,7 @@ Partial Class frmDealerFind
         '
         Me.stsCompany.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
         Me.stsCompany.ImageScalingSize = New System.Drawing.Size(20, 20)
+        Me.stsCompany.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tslStatus, Me.tslCoName})
         Me.stsCompany.Location = New System.Drawing.Point(0, 439)
         Me.stsCompany.Name = "stsCompany"
         Me.stsCompany.Size = New System.Drawing.Size(754, 22)
