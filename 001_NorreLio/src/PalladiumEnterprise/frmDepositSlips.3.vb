@@ -34,10 +34,10 @@ Partial Public Class frmDepositSlips
                 decQtyAmount = flxCash(e.Row, 3)
                 If decQtyAmount > 0 Then
                     ' The amount must be an exact multiple of the denomination; the remainder is
-                    ' taken on Double values. For example, 15 against a denomination of 5 gives a
+                    ' taken on Decimal values. For example, 15 against a denomination of 5 gives a
                     ' quantity of 3. But 12.50 against 5 leaves a remainder, so the quantity and
                     ' amount are both reset to 0.
-                    If Math.IEEERemainder(CDec(flxCash(e.Row, 2)), CDec(decQtyAmount)) <> 0 Then
+                    If CDec(flxCash(e.Row, 2)) Mod decQtyAmount <> 0 Then
                         flxCash(e.Row, 0) = 0D
                         flxCash(e.Row, 2) = 0D
                         ' Exit Try jumps past the Catch, so CalcIT below still runs and the zeroed
@@ -380,25 +380,26 @@ Partial Public Class frmDepositSlips
 
         Try
             RptRoute = New arDeposits
-            Dim vwrMain As New frmCrystalViewer With {.Text = Me.Text}
-            Dim data As dsDeposits = uFillData()
-            ' A slip with no account, cheque or cash lines is reported as blank instead of opening
-            ' an empty preview.
-            If data.Tables(0).Rows.Count = 0 Then
-                Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
-            Else
-                RptRoute.DsDeposits1.Merge(data)
-                RptRoute.CoName.Value = mSysVariables.PL_CurrentCompanyName
-                RptRoute.DocDate.Value = Me.dtpDate.Value
-                RptRoute.DocNumber.Value = txtDocNumber.Text
-                RptRoute.Comments.Value = txtComment.Text
-                RptRoute.Account.Value = txtAcct1.Text & " " & txtDesc1.Text
-                RptRoute.DepositTotal.Value = CStr(nudSlipTotal.Value)
-                RptRoute.DecimalPlaces.Value = mSystemVariables.PL_CurrencyDecimal
-                RptRoute.Footer.Value = mSystemVariables.PL_ReportFooter
-                vwrMain.Viewer1.LoadDocument(RptRoute)
-                vwrMain.ShowDialog(Me)
-            End If
+            Using vwrMain As New frmCrystalViewer With {.Text = Me.Text}
+                Dim data As dsDeposits = uFillData()
+                ' A slip with no account, cheque or cash lines is reported as blank instead of opening
+                ' an empty preview.
+                If data.Tables(0).Rows.Count = 0 Then
+                    Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
+                Else
+                    RptRoute.DsDeposits1.Merge(data)
+                    RptRoute.CoName.Value = mSysVariables.PL_CurrentCompanyName
+                    RptRoute.DocDate.Value = Me.dtpDate.Value
+                    RptRoute.DocNumber.Value = txtDocNumber.Text
+                    RptRoute.Comments.Value = txtComment.Text
+                    RptRoute.Account.Value = txtAcct1.Text & " " & txtDesc1.Text
+                    RptRoute.DepositTotal.Value = CStr(nudSlipTotal.Value)
+                    RptRoute.DecimalPlaces.Value = mSystemVariables.PL_CurrencyDecimal
+                    RptRoute.Footer.Value = mSystemVariables.PL_ReportFooter
+                    vwrMain.Viewer1.LoadDocument(RptRoute)
+                    vwrMain.ShowDialog(Me)
+                End If
+            End Using
 
         Catch exp As Exception
             ErrorDialog.Show(exp, Me, False)
