@@ -26,8 +26,10 @@ Partial Public Class frmDepositSlips
             If ClearForm(False) = False Then Exit Sub
 
             LoadDocument(strDocNumber)
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -51,8 +53,10 @@ Partial Public Class frmDepositSlips
             If ClearForm(False) = False Then Exit Sub
 
             LoadDocument(strDocNumber)
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -188,37 +192,43 @@ Partial Public Class frmDepositSlips
 
             intRefNo = 0
 
-            Using sqlReader As SqlDataReader = cmdSQL.ExecuteReader
+            Try
+                Using sqlReader As SqlDataReader = cmdSQL.ExecuteReader
 
-                Do While sqlReader.Read
+                    Do While sqlReader.Read
 
-                    frmProgress.proStatusBar.Value += 1
-                    intRefNo += 1
-                    Application.DoEvents()
+                        frmProgress.proStatusBar.Value += 1
+                        intRefNo += 1
+                        Application.DoEvents()
 
-                    XDoc.WriteStartElement("line")
-                    XDoc.WriteStartElement("bankno")
-                    XDoc.WriteValue(CStr(sqlReader.Item(4)))
-                    XDoc.WriteEndElement()
-                    XDoc.WriteStartElement("refno")
-                    XDoc.WriteValue(String.Format("{0}_{1}", txtDocNumber.Text.Substring(4), intRefNo))
-                    XDoc.WriteEndElement()
-                    XDoc.WriteStartElement("description")
-                    XDoc.WriteValue(CStr(sqlReader.Item(1)))
-                    XDoc.WriteEndElement()
-                    XDoc.WriteStartElement("amount")
-                    XDoc.WriteValue(CDec(sqlReader.Item(2)))
-                    XDoc.WriteEndElement()
-                    XDoc.WriteStartElement("date")
-                    XDoc.WriteValue(dtpDate.Value)
-                    XDoc.WriteEndElement()
-                    XDoc.WriteEndElement()
+                        XDoc.WriteStartElement("line")
+                        XDoc.WriteStartElement("bankno")
+                        XDoc.WriteValue(CStr(sqlReader.Item(4)))
+                        XDoc.WriteEndElement()
+                        XDoc.WriteStartElement("refno")
+                        XDoc.WriteValue(String.Format("{0}_{1}", txtDocNumber.Text.Substring(4), intRefNo))
+                        XDoc.WriteEndElement()
+                        XDoc.WriteStartElement("description")
+                        XDoc.WriteValue(CStr(sqlReader.Item(1)))
+                        XDoc.WriteEndElement()
+                        XDoc.WriteStartElement("amount")
+                        XDoc.WriteValue(CDec(sqlReader.Item(2)))
+                        XDoc.WriteEndElement()
+                        XDoc.WriteStartElement("date")
+                        XDoc.WriteValue(dtpDate.Value)
+                        XDoc.WriteEndElement()
+                        XDoc.WriteEndElement()
 
-                Loop
+                    Loop
 
-                sqlReader.Close()
+                    sqlReader.Close()
 
-            End Using
+                End Using
+            Catch
+                XDoc.Close()
+                IO.File.Delete(strXMLFileName)
+                Throw
+            End Try
 
             XDoc.WriteEndElement()
 
@@ -277,6 +287,8 @@ Partial Public Class frmDepositSlips
 
                 objReader = New IO.StreamReader(objWebResp.GetResponseStream())
                 strReply = objReader.ReadToEnd()
+                objReader.Close()
+                objWebResp.Close()
 
                 If Not strReply.Contains("UPDATED") Then
                     Select Case Microsoft.VisualBasic.Mid(strReply, 1, 3)
