@@ -409,10 +409,10 @@ Public Class frmDocumentAdvSearch
 
             ' Column 0 becomes the item text and columns 1 to 17 become sub-items, matching the 18
             ' list columns in order. Column 18 (strCurrency) is read only to format the amount and
-            ' is not shown. A NULL in any column fails CStr, and the catch block clears the list.
+            ' is not shown. A NULL text column is shown as an empty string.
             Using sdrSearchResults As SqlClient.SqlDataReader = cmdSearch.ExecuteReader
                 While sdrSearchResults.Read
-                    Dim lviTemp As ListViewItem = lvwMaster.Items.Add(CStr(sdrSearchResults.Item(0)))
+                    Dim lviTemp As ListViewItem = lvwMaster.Items.Add(sdrSearchResults.Item(0).ToString())
                     ' This loop assumes the SELECT returns exactly 19 columns in the order listed.
                     For intLoop As Integer = 1 To 17
                         ' Column 5 is the total, already switched to decTotalF for foreign
@@ -421,7 +421,7 @@ Public Class frmDocumentAdvSearch
                         If intLoop = 5 Then
                             lviTemp.SubItems.Add(oCurrencyFormat.FormatNumberToCurrency(CDec(sdrSearchResults.Item(intLoop)), CStr(sdrSearchResults.Item(18))))
                         Else
-                            lviTemp.SubItems.Add(CStr(sdrSearchResults.Item(intLoop)))
+                            lviTemp.SubItems.Add(sdrSearchResults.Item(intLoop).ToString())
                         End If
                     Next
                 End While
@@ -496,9 +496,17 @@ Public Class frmDocumentAdvSearch
     End Sub
 
     ''' <summary>
+    ''' Enter in the search box goes to the box itself, not to the form's AcceptButton (Select), so
+    ''' that KeyDown below sees it.
+    ''' </summary>
+    Private Sub txtSearch_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtSearch.PreviewKeyDown
+        If e.KeyCode = Keys.Enter Then e.IsInputKey = True
+    End Sub
+
+    ''' <summary>
     ''' Enter in the search box runs the search and is marked as handled.
     ''' </summary>
-    Private Sub txtSearch_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyUp
+    Private Sub txtSearch_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             e.Handled = True
