@@ -482,6 +482,7 @@ Public Class frmEmailBatchesREC
   ''' machine, then the first default type 5 form in clFormDocSets, then FormSet.INV.
   ''' </summary>
   Private Function GenerateInvoice(DocumentNumber As String, Customer As String) As String
+    Dim crrRptDoc As ReportDocument = Nothing
     Try
       If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
       Dim FileName As String = String.Empty
@@ -543,14 +544,15 @@ Public Class frmEmailBatchesREC
         If blnFound = False Then InvFile = FormSet.INV
       End If
 
-      Dim crrRptDoc = New ReportDocument
+      crrRptDoc = New ReportDocument
       ' OpenReportByTempCopy loads a temporary copy of the report file rather than the file
       ' itself.
       crrRptDoc.Load(InvFile, OpenReportMethod.OpenReportByTempCopy)
 
       Dim dsInv = uFillDataInvoice(Settings.mSysVariables.PL_LogoARInvoices, DocumentNumber, Customer)
 
-      ' Thrown inside the Try, so this function's own handler shows it.
+      ' Thrown inside the Try, so the handler below closes the report and passes the error to
+      ' the caller, which shows it and stops the batch.
       If dsInv.Tables(0).Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
 
       crrRptDoc.SetDataSource(dsInv)
@@ -616,7 +618,8 @@ Public Class frmEmailBatchesREC
       Return FileName
 
     Catch ex As Exception
-      mSystemVariables.ErrorDialog.Show(ex, Me, False)
+      If crrRptDoc IsNot Nothing Then crrRptDoc.Close()
+      Throw
     Finally
       If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
     End Try
@@ -627,6 +630,7 @@ Public Class frmEmailBatchesREC
   ''' form type 1 for sales orders and 2 for quotes, and falls back to FormSet.SO or FormSet.QU.
   ''' </summary>
   Private Function GenerateDocument(DocumentNumber As String, Customer As String) As String
+    Dim crrRptDoc As ReportDocument = Nothing
     Try
       If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
       Dim FileName As String = String.Empty
@@ -724,7 +728,7 @@ Public Class frmEmailBatchesREC
 
       End If
 
-      Dim crrRptDoc As New ReportDocument
+      crrRptDoc = New ReportDocument
       crrRptDoc.Load(ODFile, OpenReportMethod.OpenReportByTempCopy)
 
 
@@ -789,7 +793,8 @@ Public Class frmEmailBatchesREC
 
       Return FileName
     Catch ex As Exception
-      mSystemVariables.ErrorDialog.Show(ex, Me, False)
+      If crrRptDoc IsNot Nothing Then crrRptDoc.Close()
+      Throw
     Finally
       If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
     End Try
@@ -894,31 +899,36 @@ Public Class frmEmailBatchesREC
         ' Line images are scaled to PL_ReportImageWidth by PL_ReportImageHeight, and only when the
         ' company option is on.
         If crrRow("bitShowImage") = True And Not IsDBNull(crrRow("imgImage")) Then
-          Dim ms As New IO.MemoryStream(CType(crrRow("imgImage"), Byte()))
-          Dim bmap As Bitmap = New Bitmap(ms)
-          crrRow("imgImage") = ImageHelper.ConvertImage(bmap, PL_ReportImageWidth, PL_ReportImageHeight, 100, "")
+          Using ms As New IO.MemoryStream(CType(crrRow("imgImage"), Byte()))
+            Using bmap As Bitmap = New Bitmap(ms)
+              crrRow("imgImage") = ImageHelper.ConvertImage(bmap, PL_ReportImageWidth, PL_ReportImageHeight, 100, "")
+            End Using
+          End Using
         End If
 
         ' Stored descriptions are HTML. Loading them into a rich edit control and reading Text
         ' gives plain text for the report.
         If Not IsDBNull(crrRow("strPartExtendedDesc")) Then
-          Dim oRichControl As New DevExpress.XtraRichEdit.RichEditControl
-          oRichControl.HtmlText = CStr(crrRow("strPartExtendedDesc"))
-          crrRow("strPartExtendedDesc") = oRichControl.Text
+          Using oRichControl As New DevExpress.XtraRichEdit.RichEditControl
+            oRichControl.HtmlText = CStr(crrRow("strPartExtendedDesc"))
+            crrRow("strPartExtendedDesc") = oRichControl.Text
+          End Using
         End If
 
         If Not IsDBNull(crrRow("strExtendedDesc")) Then
-          Dim oRich As New DevExpress.XtraRichEdit.RichEditControl
-          oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
-          crrRow("strExtendedDesc") = oRich.Text
+          Using oRich As New DevExpress.XtraRichEdit.RichEditControl
+            oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
+            crrRow("strExtendedDesc") = oRich.Text
+          End Using
         End If
       Next
 
       For Each crrRow As DataRow In dsResult.tblInv
         If Not IsDBNull(crrRow("strExtendedDesc")) Then
-          Dim oRich As New DevExpress.XtraRichEdit.RichEditControl
-          oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
-          crrRow("strExtendedDesc") = oRich.Text
+          Using oRich As New DevExpress.XtraRichEdit.RichEditControl
+            oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
+            crrRow("strExtendedDesc") = oRich.Text
+          End Using
         End If
       Next
 
