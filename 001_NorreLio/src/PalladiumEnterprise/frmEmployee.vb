@@ -95,7 +95,7 @@ Public Class frmEmployee
         End If
 
         ' This runs before tgpSecurity1.Enabled is set from tblCoOpts below, so the PIN checks
-        ' here use the tab's designer state. Nothing in Load calls GoodToGo again after that.
+        ' here use the tab's designer state. GoodToGo runs again once the setting is applied.
         GoodToGo()
         If Not blnIsOld Then
             If blnIsNew Then
@@ -147,6 +147,7 @@ Public Class frmEmployee
             tgpSecurity1.Enabled = False
 
         End If
+        GoodToGo()
 
 
         blnLoadingForm = False
@@ -383,6 +384,9 @@ Public Class frmEmployee
             ' which reloads the grid once loading has finished.
             cboProfile.SelectedIndex = 0
         End If
+        If blnLoadingForm = False Then
+            PopulateEmpItemBudget()
+        End If
     End Sub
 
     Private Sub cboProfile_SelectedValueChanged(sender As Object, e As EventArgs) Handles cboProfile.SelectedValueChanged
@@ -410,6 +414,7 @@ Public Class frmEmployee
                     PopulateResultsToGrid(e.Row, e.Col, NewfrmInvPickNew)
 
                 End If
+                NewfrmInvPickNew.Dispose()
         End Select
 
     End Sub
@@ -471,9 +476,9 @@ Public Class frmEmployee
                     cn.Open()
                 End If
                 ' Partial match on part number or either barcode, limited to intType 1. Only the
-                ' first row read is used, and there is no ORDER BY, so an ambiguous entry resolves
-                ' to whichever match comes first.
-                Dim cmdSearch As New SqlCommand("Select tblInv.strDesc, tblInv.strPartNumber, strUnitOfMeasure,strCategory FROM tblInv WHERE (tblInv.strPartNumber Like '%' +  @SQPart + '%' OR tblInv.strBarCode  LIKE '%' +  @SQPart + '%' OR tblInv.strBarCode2 LIKE '%' +  @SQPart + '%') AND (tblInv.intType = 1)", cn)
+                ' first row read is used, and exact part number or barcode matches are ordered
+                ' ahead of partial matches.
+                Dim cmdSearch As New SqlCommand("Select tblInv.strDesc, tblInv.strPartNumber, strUnitOfMeasure,strCategory FROM tblInv WHERE (tblInv.strPartNumber Like '%' +  @SQPart + '%' OR tblInv.strBarCode  LIKE '%' +  @SQPart + '%' OR tblInv.strBarCode2 LIKE '%' +  @SQPart + '%') AND (tblInv.intType = 1) ORDER BY CASE WHEN tblInv.strPartNumber = @SQPart THEN 0 WHEN tblInv.strBarCode = @SQPart OR tblInv.strBarCode2 = @SQPart THEN 1 ELSE 2 END", cn)
                 cmdSearch.Parameters.AddWithValue("@SQPart", flxItems.Item(Row, 2))
                 Using objData As SqlDataReader = cmdSearch.ExecuteReader()
                     If objData.HasRows Then
@@ -556,7 +561,7 @@ Public Class frmEmployee
     Private Sub txtPinNo_Leave(sender As Object, e As EventArgs) Handles txtPinNo.Leave
         ' This only warns and does not keep focus. Saving a short PIN is blocked only by the
         ' GoodToGo rule above.
-        If Len(txtPinNo.Text) < 4 Then
+        If tgpSecurity1.Enabled = True And Len(txtPinNo.Text) < 4 And (Len(txtPinNo.Text) > 0 Or imgFingerprintNavigator.MultipleImageValue.Count <= 0) Then
             MessageBox.Show("Pin Number Requires 4 Characters", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         If Not String.IsNullOrWhiteSpace(txtRePinNo.Text) Then
