@@ -76,17 +76,23 @@ Public Class frmEmployeePicker
 		' A blank or whitespace search sends no parameter to SPGetEmployees.
 		If String.IsNullOrWhiteSpace(strSearch) = False Then thislist.Add(New SqlClient.SqlParameter("@SQstrSearchText", SqlDbType.NVarChar) With {.Value = strSearch})
 
-		If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+		Try
+			If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
-		dt = dal.GetDataTableFromStoredProcedure("SPGetEmployees", thislist.ToArray)
+			dt = dal.GetDataTableFromStoredProcedure("SPGetEmployees", thislist.ToArray)
 
-		dt_Vendor = dt
-		iWorking = False
+			dt_Vendor = dt
+		Catch ex As Exception
+			exWorker = ex
+		Finally
+			iWorking = False
+		End Try
 		Return Nothing
 
 	End Function
 
 	Dim iWorking As Boolean = False
+	Dim exWorker As Exception = Nothing
 
 	Private Sub SetPaging()
 		' Pages hold 12 rows. For example, 25 rows gives Ceiling(25/12) = 3 pages, and page 3
@@ -111,6 +117,7 @@ Public Class frmEmployeePicker
 			'load the data from the database
 			Try
 				iWorking = True
+				exWorker = Nothing
 				Application.DoEvents()
 				Dim srchtext As String = txtSearch.Text
 
@@ -126,7 +133,9 @@ Public Class frmEmployeePicker
 				Do While iWorking = True
 					Threading.Thread.Sleep(20)
 				Loop
+				If exWorker IsNot Nothing Then Throw exWorker
 
+				iPageNum = 1
 				SetPickerControl()
 				SetPaging()
 
@@ -250,7 +259,8 @@ Public Class frmEmployeePicker
 			newdialog.Hide()
 			newdialog.btnNew.PerformClick()
 			RefreshForm()
-		Catch
+		Catch ex As Exception
+			mSystemVariables.ErrorDialog.Show(ex, Me, False)
 		Finally
 			newdialog.Close()
 		End Try
