@@ -275,14 +275,17 @@ Public Class frmEmployees
                         If myNewForm.cboDepartment.SelectedIndex = 0 Then
                             cmdInfo.Parameters.AddWithValue("@SQintDeptID", DBNull.Value)
                         Else
-                            ' The department id is read back from the first four characters of the
-                            ' "id description" text built when the list was filled. For example,
-                            ' "1001 Stores" gives 1001, so the id has to fill those four
-                            ' characters up to the space.
-                            cmdInfo.Parameters.AddWithValue("@SQintDeptID", CInt(Mid(myNewForm.cboDepartment.Text, 1, 4)))
+                            ' The department id is read back from the text before the first space
+                            ' of the "id description" text built when the list was filled. For
+                            ' example, "1001 Stores" gives 1001 and "12 Stores" gives 12.
+                            cmdInfo.Parameters.AddWithValue("@SQintDeptID", CInt(Split(myNewForm.cboDepartment.Text, " ")(0)))
                         End If
 
-                        cmdInfo.Parameters.AddWithValue("@SQDefaultApprover", .cboApprover.Text)
+                        If .cboApprover.SelectedIndex > 0 Then
+                            cmdInfo.Parameters.AddWithValue("@SQDefaultApprover", .cboApprover.Text)
+                        Else
+                            cmdInfo.Parameters.AddWithValue("@SQDefaultApprover", DBNull.Value)
+                        End If
                         cmdInfo.Parameters.AddWithValue("@SQInactive", .chkInactive.Checked)
                         cmdInfo.Parameters.AddWithValue("@SQSince", .dtpSince.Value)
                         cmdInfo.Parameters.AddWithValue("@SQField1", .txtField1.Text)
@@ -299,8 +302,8 @@ Public Class frmEmployees
                         cmdInfo.Parameters.AddWithValue("@SQField12", .txtField12.Text)
 
                         If .chkInactive.Checked = True Then
-                            ' Every save with Inactive ticked stamps today's date. On edit this
-                            ' replaces any earlier inactive date.
+                            ' Every save with Inactive ticked stamps today's date. On edit an
+                            ' employee already inactive keeps the earlier inactive date.
                             cmdInfo.Parameters.AddWithValue("@SQInactiveDate", DateTime.Today)
                         Else
                             cmdInfo.Parameters.AddWithValue("@SQInactiveDate", DBNull.Value)
@@ -444,6 +447,8 @@ Public Class frmEmployees
 99:
             Dim myEmpID As String = lvwEmployees.SelectedItems(0).Text
             Dim myForm As New frmEmployee(False)
+            ' The stored inactive date of an employee who was already inactive when opened.
+            Dim objInactiveDate As Object = DBNull.Value
 
             'Allow Scroll Next/Prev
             myForm.cmdPrevious.Visible = True
@@ -536,15 +541,16 @@ Public Class frmEmployees
                         If dt.Item("strTelNo") IsNot DBNull.Value Then .txtPhone.Text = CStr(dt.Item("strTelNo"))
                         If dt.Item("strEmail") IsNot DBNull.Value Then .txtEmail.Text = CStr(dt.Item("strEmail"))
                         .chkInactive.Checked = CBool(dt.Item("bitInactive"))
+                        If CBool(dt.Item("bitInactive")) Then objInactiveDate = dt.Item("dteInactiveDate")
                         .lblLastUpdated.Text = Format(CDate(dt.Item("dteLastUpdated")), "GENERAL Date")
                         .dtpSince.Value = CDate(dt.Item("dteSince"))
                         If dt.Item("strDefaultApprover") IsNot DBNull.Value Then .cboApprover.Text = CStr(dt.Item("strDefaultApprover"))
 
                         If dt.Item("intDept") IsNot DBNull.Value Then
                             For I = 1 To .cboDepartment.Items.Count - 1
-                                ' The same four-character parse matches the stored intDept against
-                                ' each entry. Index 0 is "- None -" and is skipped.
-                                If CInt(Mid(.cboDepartment.Items(I), 1, 4)) = CInt(dt.Item("intDept")) Then .cboDepartment.SelectedIndex = I
+                                ' The same parse of the text before the first space matches the
+                                ' stored intDept against each entry. Index 0 is "- None -" and is skipped.
+                                If CInt(Split(CStr(.cboDepartment.Items(I)), " ")(0)) = CInt(dt.Item("intDept")) Then .cboDepartment.SelectedIndex = I
                             Next
                         Else
                             ' -1 rather than 0 when no department is stored. The update treats any
@@ -727,14 +733,14 @@ Public Class frmEmployees
                         cmdInfo.Parameters.AddWithValue("@SQInactive", .chkInactive.Checked)
 
                         If .chkInactive.Checked = True Then
-                            cmdInfo.Parameters.AddWithValue("@SQInactiveDate", DateTime.Today)
+                            cmdInfo.Parameters.AddWithValue("@SQInactiveDate", If(objInactiveDate Is DBNull.Value, DateTime.Today, objInactiveDate))
                         Else
                             cmdInfo.Parameters.AddWithValue("@SQInactiveDate", DBNull.Value)
                         End If
 
                         cmdInfo.Parameters.AddWithValue("@SQSince", .dtpSince.Value)
                         If myForm.cboDepartment.SelectedIndex > 0 Then
-                            cmdInfo.Parameters.AddWithValue("@SQDept", CInt(Mid(myForm.cboDepartment.Text, 1, 4)))
+                            cmdInfo.Parameters.AddWithValue("@SQDept", CInt(Split(myForm.cboDepartment.Text, " ")(0)))
                         Else
                             cmdInfo.Parameters.AddWithValue("@SQDept", DBNull.Value)
                         End If
