@@ -244,9 +244,9 @@ Public Class frmForeignCurrencyRevaluationWizard
                                     dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strAccountDescription"), f.listCustNamePicked.Keys.ElementAtOrDefault(i))
                                     If i <> f.listCustNamePicked.Count - 1 Then
                                         tableView1.AddNewRow()
-                                        ' Assumes the added row takes the handle directly after
-                                        ' intFR. intFR follows the last filled row.
-                                        tableView1.FocusedRowHandle = intFR + 1
+                                        ' The added row is appended as the last row of the grid.
+                                        ' intFR follows the last filled row.
+                                        tableView1.FocusedRowHandle = dgForeignCurrencyRevaluation.VisibleRowCount - 1
                                         intFR = tableView1.FocusedRowHandle
                                         dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "AR")
                                     End If
@@ -267,13 +267,13 @@ Public Class frmForeignCurrencyRevaluationWizard
                             blnSelectAll = f.blnSelectAll
                             blnMultiSelect = f.IsMultiSelect
                             blnCheckBoxSelect = f.blnCheckBoxSelect
-                            If f.blnSelectAll = True Or f.IsMultiSelect = True Then
+                            If f.blnSelectAll = True Or f.IsMultiSelect = True Or blnCheckBoxSelect = True Then
                                 For i = 0 To f.listVendNamePicked.Count - 1
                                     dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strAccountNumber"), f.listVendNamePicked.Values.ElementAtOrDefault(i))
                                     dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strAccountDescription"), f.listVendNamePicked.Keys.ElementAtOrDefault(i))
                                     If i <> f.listVendNamePicked.Count - 1 Then
                                         tableView1.AddNewRow()
-                                        tableView1.FocusedRowHandle = intFR + 1
+                                        tableView1.FocusedRowHandle = dgForeignCurrencyRevaluation.VisibleRowCount - 1
                                         intFR = tableView1.FocusedRowHandle
                                         dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "AP")
                                     End If
@@ -322,7 +322,7 @@ Public Class frmForeignCurrencyRevaluationWizard
                                     dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strAccountDescription"), f.listAccountsNamePicked.Keys.ElementAtOrDefault(i))
                                     If i <> f.listAccountsNamePicked.Count - 1 Then
                                         tableView1.AddNewRow()
-                                        tableView1.FocusedRowHandle = intFR + 1
+                                        tableView1.FocusedRowHandle = dgForeignCurrencyRevaluation.VisibleRowCount - 1
                                         intFR = tableView1.FocusedRowHandle
                                         dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "GL")
                                     End If
@@ -348,8 +348,8 @@ Public Class frmForeignCurrencyRevaluationWizard
                                     ' after the scan, so the row indexes used during the scan stay
                                     ' in place. The list is cleared for the next lookup.
                                     If lstDeleteRows.Count > 0 Then
-                                        For i = 0 To lstDeleteRows.Count - 1
-                                            tableView1.DeleteRow(lstDeleteRows.Item(i))
+                                        For Each intDelRow As Integer In lstDeleteRows.Distinct().OrderByDescending(Function(x) x).ToList()
+                                            tableView1.DeleteRow(intDelRow)
                                         Next
                                         lstDeleteRows.Clear()
                                     End If
@@ -366,8 +366,8 @@ Public Class frmForeignCurrencyRevaluationWizard
                                         End If
                                     Next
                                     If lstDeleteRows.Count > 0 Then
-                                        For i = 0 To lstDeleteRows.Count - 1
-                                            tableView1.DeleteRow(lstDeleteRows.Item(i))
+                                        For Each intDelRow As Integer In lstDeleteRows.Distinct().OrderByDescending(Function(x) x).ToList()
+                                            tableView1.DeleteRow(intDelRow)
                                         Next
                                         lstDeleteRows.Clear()
                                     End If
@@ -384,8 +384,8 @@ Public Class frmForeignCurrencyRevaluationWizard
                                         End If
                                     Next
                                     If lstDeleteRows.Count > 0 Then
-                                        For i = 0 To lstDeleteRows.Count - 1
-                                            tableView1.DeleteRow(lstDeleteRows.Item(i))
+                                        For Each intDelRow As Integer In lstDeleteRows.Distinct().OrderByDescending(Function(x) x).ToList()
+                                            tableView1.DeleteRow(intDelRow)
                                         Next
                                         lstDeleteRows.Clear()
                                     End If
@@ -507,8 +507,14 @@ Public Class frmForeignCurrencyRevaluationWizard
             ' The grid is never left without a row. An empty grid gets a fresh entry row.
             If dgForeignCurrencyRevaluation.VisibleRowCount = 0 Then
                 tableView1.AddNewRow()
-                tableView1.FocusedRowHandle = info.Row.RowHandle.Value + 1
-                dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "AR")
+                tableView1.FocusedRowHandle = dgForeignCurrencyRevaluation.VisibleRowCount - 1
+                If chkCustomerAccounts.IsChecked.GetValueOrDefault Then
+                    dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "AR")
+                ElseIf chkVendorAccounts.IsChecked.GetValueOrDefault Then
+                    dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "AP")
+                ElseIf chkBankAccounts.IsChecked.GetValueOrDefault Then
+                    dgForeignCurrencyRevaluation.SetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strModule"), "GL")
+                End If
             End If
 
         End If
@@ -637,7 +643,7 @@ Public Class frmForeignCurrencyRevaluationWizard
 
             ' blnSetDefaultRevaluationDate, set by ClearForm, forces the default to be applied
             ' again.
-            If dtpRevaluationDate Is Nothing Or String.IsNullOrEmpty(CStr(dtpRevaluationDate.DateTime)) Or blnSetDefaultRevaluationDate Then
+            If dtpRevaluationDate Is Nothing OrElse dtpRevaluationDate.EditValue Is Nothing OrElse dtpRevaluationDate.DateTime = Date.MinValue Or blnSetDefaultRevaluationDate Then
                 ' The default is the session date, but never later than the end of the current
                 ' year. For example, a session date after the year end gives the year end date.
                 If NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate < NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds Then
@@ -665,9 +671,9 @@ Public Class frmForeignCurrencyRevaluationWizard
     Private Function GetGridData(strinvToFind As String, strAccountFor As String, strRevaluationDate As Date, strHomeCurrency As String, Optional FinancialYearCurrent As Boolean = False) As DataTable
         Try
             Dim dt As New DataTable
-            ' The time of day is replaced with 23:58:59, so entries posted earlier on the
+            ' The time of day is replaced with 23:59:59, so entries posted earlier on the
             ' revaluation date fall inside the range.
-            dt = dal.GetForeignRevaluationDetails(strinvToFind, strAccountFor, CDate(Convert.ToDateTime(strRevaluationDate.ToString).ToString("yyyy-MM-dd 23:58:59")), strHomeCurrency, FinancialYearCurrent)
+            dt = dal.GetForeignRevaluationDetails(strinvToFind, strAccountFor, CDate(Convert.ToDateTime(strRevaluationDate.ToString).ToString("yyyy-MM-dd 23:59:59")), strHomeCurrency, FinancialYearCurrent)
             Return dt
         Catch ex As Exception
             Dim par As New Form
@@ -678,7 +684,7 @@ Public Class frmForeignCurrencyRevaluationWizard
 
     Private Sub RevaluationDateValidation()
         Try
-            If CStr(dtpRevaluationDate.DateTime) Is Nothing Then
+            If dtpRevaluationDate.EditValue Is Nothing OrElse dtpRevaluationDate.DateTime = Date.MinValue Then
                 IsDateSelected = False
                 System.Windows.MessageBox.Show("Please select Revaluation Date ", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Exclamation)
                 dtpRevaluationDate.Focus()
@@ -851,6 +857,9 @@ Public Class frmForeignCurrencyRevaluationWizard
                 lstDeleteRows.Add(FocusedRow)
             End If
         Catch ex As Exception
+            Dim par As New Form
+            mSystemVariables.ErrorDialog.StartPosition = FormStartPosition.CenterScreen
+            mSystemVariables.ErrorDialog.Show(ex, par, False)
         End Try
     End Sub
 
@@ -1225,6 +1234,7 @@ Public Class frmForeignCurrencyRevaluationWizard
                     ' single row, by replacing that row with a blank one. With more rows nothing
                     ' is deleted.
                     If dgForeignCurrencyRevaluation.VisibleRowCount = 1 Then
+                        lstGridAccount.Remove(CStr(dgForeignCurrencyRevaluation.GetCellValue(tableView1.FocusedRowHandle, dgForeignCurrencyRevaluation.Columns("strAccountNumber"))))
                         tableView1.DeleteRow(tableView1.FocusedRowHandle)
                         tableView1.AddNewRow()
                     Else
