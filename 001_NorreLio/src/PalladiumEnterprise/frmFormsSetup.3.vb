@@ -14,11 +14,14 @@ Partial Public Class frmFormsSetup
             ' The choice made in this dialog decides, for the whole form, whether global or local
             ' settings are loaded. Any other option than optGlobal is treated as local.
             Dim OpeningSet As New frmFormsSetupSet
+            Dim OpeningResult As DialogResult = OpeningSet.ShowDialog(Me)
+            Dim blnOpenGlobal As Boolean = OpeningSet.optGlobal.Checked
+            OpeningSet.Dispose()
 
             ' Any result other than OK, including closing the dialog, ends setup. Exit Sub is
             ' needed because Close does not stop this method. The Finally block still runs on that
             ' path.
-            If OpeningSet.ShowDialog(Me) <> DialogResult.OK Then
+            If OpeningResult <> DialogResult.OK Then
 
                 Me.Close()
 
@@ -26,7 +29,7 @@ Partial Public Class frmFormsSetup
 
             End If
 
-            If OpeningSet.optGlobal.Checked Then
+            If blnOpenGlobal Then
 
                 blnGlobalSetsLoaded = True
                 Me.Text += " (Global)"
