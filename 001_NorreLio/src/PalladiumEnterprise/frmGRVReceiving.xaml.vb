@@ -141,7 +141,7 @@ Public Class frmGRVReceiving
             Dim dtDetailData As DataTable
             Using rdrSQL As SqlDataReader = oCmdMain.ExecuteReader
                 ' The result of Read is not checked. If no revision row matches, the first Item
-                ' read throws, and the outer Catch only closes the connection.
+                ' read throws, and the outer Catch reports the error.
                 rdrSQL.Read()
                 If IsDBNull(rdrSQL.Item("strOrdPDocID")) = False Then
                     txtPONumber.Text = rdrSQL.Item("strOrdPDocID")
@@ -267,6 +267,8 @@ Public Class frmGRVReceiving
             flxGRV.ItemsSource = dtDocData
             txtReceivedQtyTotal.Text = Receqty
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+        Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
@@ -285,56 +287,56 @@ Public Class frmGRVReceiving
             Dim oCmd As New SqlCommand("SELECT strRecDoc1, strRecDoc2, strRecDoc3, strRecDoc4, strRecDoc5, strRecDoc6, strRecDoc7, strRecDoc8, strRecDoc9, strRecDoc10, strRecDoc11, strRecDoc12, strRecDoc13, strRecDoc14, bitRecDoc1, bitRecDoc2, bitRecDoc3, bitRecDoc4, bitRecDoc5, bitRecDoc6, bitRecDoc7, bitRecDoc8, bitRecDoc9, bitRecDoc10, bitRecDoc11, bitRecDoc12, bitRecDoc13, bitRecDoc14 FROM tblOptFields", cn)
             Using rdrSQL As SqlDataReader = oCmd.ExecuteReader()
                 While rdrSQL.Read()
-                    ' An empty caption leaves the XAML default label "Field n:". CStr of a null
-                    ' caption throws and ends the loop.
-                    If Len(CStr(rdrSQL.Item(0))) > 0 Then
+                    ' An empty caption leaves the XAML default label "Field n:". A null caption
+                    ' is treated the same way.
+                    If rdrSQL.IsDBNull(0) = False AndAlso Len(CStr(rdrSQL.Item(0))) > 0 Then
                         lblField1.Content = CStr(rdrSQL.Item(0)) & ":"
                         ' The bit columns start at ordinal 14, so caption n pairs with flag n +
                         ' 13. If tblOptFields returns a second row with the same caption set, Add
                         ' throws on the duplicate key, and the empty Catch ends the loop.
                         dicMandatoryFields.Add("txtField1", rdrSQL.Item(14))
                     End If
-                    If Len(CStr(rdrSQL.Item(1))) > 0 Then
+                    If rdrSQL.IsDBNull(1) = False AndAlso Len(CStr(rdrSQL.Item(1))) > 0 Then
                         lblField2.Content = CStr(rdrSQL.Item(1)) & ":"
                         dicMandatoryFields.Add("cboField2", rdrSQL.Item(15))
                     End If
-                    If Len(CStr(rdrSQL.Item(2))) > 0 Then
+                    If rdrSQL.IsDBNull(2) = False AndAlso Len(CStr(rdrSQL.Item(2))) > 0 Then
                         lblField3.Content = CStr(rdrSQL.Item(2)) & ":"
                         dicMandatoryFields.Add("cboField3", rdrSQL.Item(16))
                     End If
-                    If Len(CStr(rdrSQL.Item(3))) > 0 Then
+                    If rdrSQL.IsDBNull(3) = False AndAlso Len(CStr(rdrSQL.Item(3))) > 0 Then
                         lblField4.Content = CStr(rdrSQL.Item(3)) & ":"
                         dicMandatoryFields.Add("cboField4", rdrSQL.Item(17))
                     End If
-                    If Len(CStr(rdrSQL.Item(4))) > 0 Then
+                    If rdrSQL.IsDBNull(4) = False AndAlso Len(CStr(rdrSQL.Item(4))) > 0 Then
                         lblField5.Content = CStr(rdrSQL.Item(4)) & ":"
                         dicMandatoryFields.Add("txtField5", rdrSQL.Item(18))
                     End If
-                    If Len(CStr(rdrSQL.Item(5))) > 0 Then
+                    If rdrSQL.IsDBNull(5) = False AndAlso Len(CStr(rdrSQL.Item(5))) > 0 Then
                         lblField6.Content = CStr(rdrSQL.Item(5)) & ":"
                         dicMandatoryFields.Add("txtField6", rdrSQL.Item(19))
                     End If
-                    If Len(CStr(rdrSQL.Item(6))) > 0 Then
+                    If rdrSQL.IsDBNull(6) = False AndAlso Len(CStr(rdrSQL.Item(6))) > 0 Then
                         lblField7.Content = CStr(rdrSQL.Item(6)) & ":"
                         dicMandatoryFields.Add("txtField7", rdrSQL.Item(20))
                     End If
-                    If Len(CStr(rdrSQL.Item(7))) > 0 Then
+                    If rdrSQL.IsDBNull(7) = False AndAlso Len(CStr(rdrSQL.Item(7))) > 0 Then
                         lblField8.Content = CStr(rdrSQL.Item(7)) & ":"
                         dicMandatoryFields.Add("txtField8", rdrSQL.Item(21))
                     End If
-                    If Len(CStr(rdrSQL.Item(8))) > 0 Then
+                    If rdrSQL.IsDBNull(8) = False AndAlso Len(CStr(rdrSQL.Item(8))) > 0 Then
                         lblField9.Content = CStr(rdrSQL.Item(8)) & ":"
                         dicMandatoryFields.Add("txtField9", rdrSQL.Item(22))
                     End If
-                    If Len(CStr(rdrSQL.Item(9))) > 0 Then
+                    If rdrSQL.IsDBNull(9) = False AndAlso Len(CStr(rdrSQL.Item(9))) > 0 Then
                         lblField10.Content = CStr(rdrSQL.Item(9)) & ":"
                         dicMandatoryFields.Add("txtField10", rdrSQL.Item(23))
                     End If
-                    If Len(CStr(rdrSQL.Item(10))) > 0 Then
+                    If rdrSQL.IsDBNull(10) = False AndAlso Len(CStr(rdrSQL.Item(10))) > 0 Then
                         lblField11.Content = CStr(rdrSQL.Item(10)) & ":"
                         dicMandatoryFields.Add("txtField11", rdrSQL.Item(24))
                     End If
-                    If Len(CStr(rdrSQL.Item(11))) > 0 Then
+                    If rdrSQL.IsDBNull(11) = False AndAlso Len(CStr(rdrSQL.Item(11))) > 0 Then
                         lblField12.Content = CStr(rdrSQL.Item(11)) & ":"
                         dicMandatoryFields.Add("txtField12", rdrSQL.Item(25))
                     End If
