@@ -162,8 +162,15 @@ Partial Public Class frmImportPastelConvWizard
 
                             r.Item(1) = CStr(sdr(0))
                             r.Item(2) = CStr(sdr(1))
-                            ' This source gets no account-set lookup, so column 3 starts blank.
+                            ' The stored account set is matched against the account-set grid as
+                            ' for the utility tables. With no match, column 3 stays blank.
                             r.Item(3) = ""
+                            For i As Integer = 1 To flxAccountSetInv.Rows.Count - 1
+                                If StrComp(CStr(flxAccountSetInv(i, 1)), CStr(sdr(3)), CompareMethod.Text) = 0 Then
+                                    r.Item(3) = CStr(flxAccountSetInv(i, 1)) & Chr(9) & CStr(flxAccountSetInv(i, 2))
+                                    Exit For
+                                End If
+                            Next i
                             r.Item(4) = CStr(sdr(4))
                             r.Item(5) = CStr(sdr(5))
                             r.Item(6) = CStr(sdr(6))
@@ -183,6 +190,12 @@ Partial Public Class frmImportPastelConvWizard
                             r.Item(1) = CStr(sdr(0))
                             r.Item(2) = CStr(sdr(1))
                             r.Item(3) = ""
+                            For i As Integer = 1 To flxAccountSetServ.Rows.Count - 1
+                                If StrComp(CStr(flxAccountSetServ(i, 1)), CStr(sdr(3)), CompareMethod.Text) = 0 Then
+                                    r.Item(3) = CStr(flxAccountSetServ(i, 1)) & Chr(9) & CStr(flxAccountSetServ(i, 2))
+                                    Exit For
+                                End If
+                            Next i
                             r.Item(4) = CStr(sdr(4))
                             r.Item(5) = CStr(sdr(5))
                             r.Item(6) = CStr(sdr(6))
