@@ -7,6 +7,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 
+    Private bitStepFailed As Boolean
+
 #Region ": Load Procedure and Subroutines :"
 
     Private Sub LoadWizardImportSalesPersons()
@@ -115,6 +117,8 @@ Partial Public Class frmImportPastelConvWizard
     Private Sub btnImportMasterfiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportMasterfiles.Click
 
         Dim Trans As SqlTransaction = Nothing
+        Dim bitCurrencyImported As Boolean = chkWizCurrencyImported.Checked
+        bitStepFailed = False
 
         ' These buttons are disabled because the DoEvents calls below process clicks mid-import.
         ' Only Cancel is re-enabled in Finally; this button comes back only on failure.
@@ -212,8 +216,16 @@ Partial Public Class frmImportPastelConvWizard
             lblStatus.Text = "Importing Process Ended"
             Application.DoEvents()
 
-            ' The import steps show their own errors and do not rethrow them, so reaching this
-            ' line does not mean every step succeeded.
+            ' The import steps show their own errors and do not rethrow them; a failed step sets
+            ' bitStepFailed, and the whole import is then rolled back instead of committed.
+            If bitStepFailed Then
+                Trans.Rollback()
+                chkWizCurrencyImported.Checked = bitCurrencyImported
+                btnImportMasterfiles.Enabled = True
+                lblStatus.Text = ""
+                proStatusBar.Value = 0
+                Exit Sub
+            End If
             Trans.Commit()
 
             ' Next is enabled only when a later step (invoices, ledger transactions or open items)
@@ -242,6 +254,7 @@ Partial Public Class frmImportPastelConvWizard
                 End If
             Catch
             End Try
+            chkWizCurrencyImported.Checked = bitCurrencyImported
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Cancel_Button.Enabled = True
@@ -317,6 +330,7 @@ Partial Public Class frmImportPastelConvWizard
             End If
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
@@ -359,6 +373,7 @@ Partial Public Class frmImportPastelConvWizard
             chkWizCurrencyImported.Checked = True
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
@@ -396,6 +411,7 @@ Partial Public Class frmImportPastelConvWizard
             End If
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -435,6 +451,7 @@ Partial Public Class frmImportPastelConvWizard
             End Try
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
@@ -478,6 +495,7 @@ Partial Public Class frmImportPastelConvWizard
             End If
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -516,6 +534,7 @@ Partial Public Class frmImportPastelConvWizard
             End Try
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
@@ -550,6 +569,7 @@ Partial Public Class frmImportPastelConvWizard
                 Application.DoEvents()
             End If
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
