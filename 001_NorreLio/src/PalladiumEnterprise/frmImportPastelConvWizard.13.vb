@@ -96,7 +96,7 @@ Partial Public Class frmImportPastelConvWizard
                 lblMsgImportOpenItems.Text += strMessage
 
             Else
-                proStatusBar.Value += 1
+                proStatusBar.Value += 2
                 Application.DoEvents()
             End If
 
