@@ -151,7 +151,7 @@ Partial Public Class frmImportPastelConvWizard
                     ' The rows are sorted by Palladium number, so duplicates sit next to each
                     ' other. The comparison ignores case, and a duplicate throws, which disables
                     ' Next in the handler below.
-                    If StrComp(strPriorGLNumber, CStr(flxImportGLAccounts.Item(counter, 6)), CompareMethod.Text) = 0 Then
+                    If CStr(flxImportGLAccounts.Item(counter, 6)) <> "" AndAlso StrComp(strPriorGLNumber, CStr(flxImportGLAccounts.Item(counter, 6)), CompareMethod.Text) = 0 Then
                         Throw New InvalidUserOperationException("Duplicate Palladium Account Number Found: " & CStr(flxImportGLAccounts.Item(counter, 6)))
                     Else
                         strPriorGLNumber = CStr(flxImportGLAccounts.Item(counter, 6))
