@@ -149,8 +149,9 @@ Partial Public Class frmImportPastelConvWizard
 
     Private Sub InsertRowBelowToolStripMenuItemTC_Click(sender As Object, e As EventArgs) Handles InsertRowBelowToolStripMenuItemTC.Click
         If flxTaxCodes.AllowEditing = True Then
-            flxTaxCodes.Rows.Insert(flxTaxCodes.Row + 1)
-            flxTaxCodes.Select(flxTaxCodes.Row + 1, 1, True)
+            Dim intNewRow As Integer = Math.Max(flxTaxCodes.Row + 1, 1)
+            flxTaxCodes.Rows.Insert(intNewRow)
+            flxTaxCodes.Select(intNewRow, 1, True)
 
             CheckWizardTaxCodesCompleted()
         End If
@@ -166,7 +167,7 @@ Partial Public Class frmImportPastelConvWizard
         For i As Integer = 1 To flxTaxCodes.Rows.Count - 1
             ' The first letter of the journal type picks the list. A goes to both lists, S to
             ' customers, P to vendors, and a blank type to neither.
-            strType = Mid(flxTaxCodes(i, 3), 1, 1)
+            strType = UCase(Mid(flxTaxCodes(i, 3), 1, 1))
             Select Case strType
                 Case "A"
                     strCustomerComboData = strCustomerComboData & CStr(flxTaxCodes(i, 1)) & vbTab & CStr(flxTaxCodes(i, 2)) & "|"
