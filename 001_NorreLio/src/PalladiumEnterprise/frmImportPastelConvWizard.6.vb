@@ -549,7 +549,7 @@ Partial Public Class frmImportPastelConvWizard
 
                                         End Select
 
-                                        .Item(4) = CType(drdCustomer(2), Boolean)
+                                        .Item(4) = Not drdCustomer.IsDBNull(2) AndAlso CType(drdCustomer(2), Boolean)
 
                                         ' This lookup gives the same result for every new tax
                                         ' type, because it always reads the first parameters row.
