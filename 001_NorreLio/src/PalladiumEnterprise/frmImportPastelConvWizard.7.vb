@@ -352,7 +352,7 @@ Partial Public Class frmImportPastelConvWizard
                         'Loop through the invGroups
                         Dim strGroup As String = Mid(Trim(CStr(reader(0))), 1, 10)
                         'Using inventory (1) or service item (0) record the set
-                        If StrComp(strGroup, strGroupHold, CompareMethod.Text) = 1 And intGroupCount > 0 Then
+                        If StrComp(strGroup, strGroupHold, CompareMethod.Text) <> 0 And intGroupCount > 0 Then
                             'Check the previous groups for when we have multiple categories
                             For d As Integer = 1 To (flxUnassignedAS.Rows.Count - 1)
                                 ' Reached only when the category changes. Rows arrive sorted by
