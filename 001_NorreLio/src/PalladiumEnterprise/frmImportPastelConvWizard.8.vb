@@ -107,7 +107,7 @@ Partial Public Class frmImportPastelConvWizard
                             .Item(15) = CStr(drCustData.Item(14))
                             .Item(16) = CStr(drCustData.Item(15))
                             ' CDec, CBool and CDate raise an error on NULL. A single bad row
-                            ' aborts the whole load and leaves the rows added so far.
+                            ' aborts the whole load.
                             .Item(17) = CDec(drCustData.Item(16))
                             .Item(18) = CBool(drCustData.Item(17))
                             .Item(19) = CStr(drCustData.Item(18))
@@ -237,14 +237,14 @@ Partial Public Class frmImportPastelConvWizard
 
                 ' Column order matters: 21 is the tax code, 22 the create date, 23 the terms, 24
                 ' the currency and 25 the category. Phone, cell, fax, email and contact come only
-                ' from the delivery row whose code is an empty string. Customers without that row
+                ' from the delivery row whose code is empty or NULL. Customers without that row
                 ' still appear, with empty values.
                 Dim cmdCust As New SqlClient.SqlCommand("SELECT CM.CustomerCode, CM.CustomerDesc, ISNULL(CM.PostAddress01,''), ISNULL(CM.PostAddress02,''), ISNULL(CM.PostAddress03,''), ISNULL(CM.PostAddress04,''), " &
                                                         "LEFT(ISNULL(CM.PostAddress05,''), 20) AS PostAddress05, ISNULL(DA.Telephone,''), ISNULL(DA.Cell,''), ISNULL(DA.Fax,''), ISNULL(DA.Email,''), ISNULL(CM.ExemptRef,''), " &
                                                         "ISNULL(CM.CreditLimit,0), ISNULL(CM.Blocked,0), CM.UpdatedOn, ISNULL(DA.Contact,''), " &
                                                         "ISNULL(CM.UserDefined01,''), ISNULL(CM.UserDefined02,''), ISNULL(CM.UserDefined03,''), ISNULL(CM.UserDefined04,''), ISNULL(CM.UserDefined05,''), " &
                                                         "ISNULL(CM.TaxCode,''), CM.CreateDate, CASE WHEN CM.bitEvo = 1 THEN ISNULL(CM.TermsCode,'') ELSE CAST(ISNULL(CM.PaymentTerms,'') AS varchar(20)) END AS PaymentTerms, ISNULL(CM.CurrencyCode,0), ISNULL(CM.Category,0) " &
-                                                        "FROM tblUtilityPervCustomerMaster CM LEFT JOIN tblUtilityPervDeliveryAddresses DA ON CM.CustomerCode = DA.CustomerCode AND DA.CustDelivCode = '' " &
+                                                        "FROM tblUtilityPervCustomerMaster CM LEFT JOIN tblUtilityPervDeliveryAddresses DA ON CM.CustomerCode = DA.CustomerCode AND ISNULL(DA.CustDelivCode,'') = '' " &
                                                         "ORDER BY CM.CustomerCode", cn)
                 cmdCust.CommandTimeout = 900
 
@@ -284,10 +284,9 @@ Partial Public Class frmImportPastelConvWizard
                                 If StrComp(CStr(flxMapTaxCodes.Item(i, 1)), CStr(drCustData.Item(21)), CompareMethod.Text) = 0 Then
                                     ' Column 5 of the tax map holds "code<Tab>description", and
                                     ' only the part before the tab is kept. For example,
-                                    ' "A<Tab>Standard" gives "A". Without a tab, InStr returns 0,
-                                    ' Mid gets a length of -1 and raises an error, and the whole
-                                    ' load drops into the Catch block.
-                                    strTaxCode = Mid(CStr(flxMapTaxCodes.Item(i, 5)), 1, InStr(CStr(flxMapTaxCodes.Item(i, 5)), vbTab) - 1)
+                                    ' "A<Tab>Standard" gives "A". Without a tab, the whole value
+                                    ' is kept.
+                                    strTaxCode = Split(CStr(flxMapTaxCodes.Item(i, 5)), vbTab)(0)
                                     Exit For
                                 End If
                             Next
@@ -398,9 +397,10 @@ Partial Public Class frmImportPastelConvWizard
             End If
 
         Catch exError As Exception
-            ' Only the lists are cleared. Grid rows added before the failure stay in place.
+            ' The lists and the grid rows added before the failure are cleared.
             lvwCustCategories.Items.Clear()
             lvwCustLocations.Items.Clear()
+            flxImportCustomers.Rows.Count = 1
 
             ErrorDialog.Show(exError, Me, False)
 
