@@ -309,8 +309,9 @@ Partial Public Class frmImportPastelConvWizard
                                     If StrComp(CStr(Me.flxMapTaxCodes.Item(intRow, 1)), CStr(dr(19)), CompareMethod.Text) = 0 Then
                                         ' Column 6 of flxMapTaxCodes is expected to hold
                                         ' "code<Tab>description"; only the part before the tab is
-                                        ' kept and then looked up in flxTaxCodes.
-                                        strTaxCode = Mid(CStr(Me.flxMapTaxCodes.Item(intRow, 6)), 1, InStr(CStr(Me.flxMapTaxCodes.Item(intRow, 6)), vbTab) - 1)
+                                        ' kept (a value without a tab is kept whole) and then
+                                        ' looked up in flxTaxCodes.
+                                        strTaxCode = Split(CStr(Me.flxMapTaxCodes.Item(intRow, 6)), vbTab)(0)
                                         Exit For
                                     End If
                                 Next
