@@ -410,6 +410,9 @@ Partial Public Class frmInvAdjustments
                         Else
                             flxAdjustment.Item(Row, 4) = TotalQT
                         End If
+                        If AdjustmentType = mEnums.PL_AdjustmentDocType.INVOICE Or AdjustmentType = mEnums.PL_AdjustmentDocType.INV_ADJ_IN_OUT Then
+                            flxAdjustment.Item(Row, 18) = flxAdjustment.Item(Row, 4)
+                        End If
                         Call FlxAfterEdit(4, Row, False, False, False)
                     End If
                 End If
