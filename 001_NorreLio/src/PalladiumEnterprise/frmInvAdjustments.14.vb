@@ -295,7 +295,7 @@ Partial Public Class frmInvAdjustments
             CType(flxAdjustment.Cols(8), C1.Win.C1FlexGrid.RowCol).Visible = False
             CType(flxAdjustment.Cols(11), C1.Win.C1FlexGrid.RowCol).Visible = False
             CType(flxAdjustment.Cols(12), C1.Win.C1FlexGrid.RowCol).Visible = False
-            flxAdjustment.Item(1, 13) = "Amount"
+            flxAdjustment.Item(0, 13) = "Amount"
             CType(flxAdjustment.Cols(13), C1.Win.C1FlexGrid.RowCol).Visible = PL_oCurrentUser.InvShowItemCost
         End If
 
@@ -513,24 +513,30 @@ Partial Public Class frmInvAdjustments
 
         Dim intTransfer As Integer
 
-        If AdjustmentType = PL_AdjustmentDocType.BackToOrder And blnAdjustment = True Then
+        Try
+            If AdjustmentType = PL_AdjustmentDocType.BackToOrder And blnAdjustment = True Then
 
-            ' Counts the transfers generated from this order, matched by the document number shown
-            ' in the label.
-            Dim cmd As New SqlCommand("SELECT COUNT(strInvTrfOrdDocID) FROM tblInvTrfDoc WHERE strInvTrfOrdDocID = @SQstrInvTrfOrdDocID", cn)
-            cmd.Parameters.AddWithValue("@SQstrInvTrfOrdDocID", lblDocNumber.Text)
-            intTransfer = CInt(cmd.ExecuteScalar())
+                ' Counts the transfers generated from this order, matched by the document number
+                ' shown in the label.
+                Dim cmd As New SqlCommand("SELECT COUNT(strInvTrfOrdDocID) FROM tblInvTrfDoc WHERE strInvTrfOrdDocID = @SQstrInvTrfOrdDocID", cn)
+                cmd.Parameters.AddWithValue("@SQstrInvTrfOrdDocID", lblDocNumber.Text)
+                intTransfer = CInt(cmd.ExecuteScalar())
 
-            If intTransfer > 0 Then
-                '//Ask Message
-                If MessageBox.Show("Warning: This IBT Order has " & intTransfer & " Transfer(s) generated from it. The IBT Order quantity may be adjusted, as long as the quantity does not get changed to below the Transferred quantity." & vbNewLine & vbNewLine & mSystemVariables.PL_MessageDisplay, Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> Windows.Forms.DialogResult.OK Then
-                    ' Cancel discards the reopened order without a further prompt, because the
-                    ' reset is forced.
-                    ClearForm(True)
+                If intTransfer > 0 Then
+                    '//Ask Message
+                    If MessageBox.Show("Warning: This IBT Order has " & intTransfer & " Transfer(s) generated from it. The IBT Order quantity may be adjusted, as long as the quantity does not get changed to below the Transferred quantity." & vbNewLine & vbNewLine & mSystemVariables.PL_MessageDisplay, Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> Windows.Forms.DialogResult.OK Then
+                        ' Cancel discards the reopened order without a further prompt, because the
+                        ' reset is forced.
+                        ClearForm(True)
+                    End If
                 End If
-            End If
 
-        End If
+            End If
+        Finally
+            If cn.State <> ConnectionState.Closed Then
+                cn.Close()
+            End If
+        End Try
 
     End Sub
 
