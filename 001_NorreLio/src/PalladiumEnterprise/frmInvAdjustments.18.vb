@@ -56,12 +56,12 @@ Partial Public Class frmInvAdjustments
 
                 Dim lQrt As Long = 0
                 Dim dteBudgetExpiry1 As Date = dteBudgetDate.AddMonths(3)
-                Dim dteBudgetNext1 As Date = dteBudgetExpiry1.AddDays(1)
-                Dim dteBudgetExpiry2 As Date = dteBudgetNext1.AddMonths(3)
-                Dim dteBudgetNext2 As Date = dteBudgetExpiry2.AddDays(1)
-                Dim dteBudgetExpiry3 As Date = dteBudgetNext2.AddMonths(3)
-                Dim dteBudgetNext3 As Date = dteBudgetExpiry3.AddDays(1)
-                Dim dteBudgetExpiry4 As Date = dteBudgetNext3.AddMonths(3)
+                Dim dteBudgetNext1 As Date = dteBudgetExpiry1
+                Dim dteBudgetExpiry2 As Date = dteBudgetDate.AddMonths(6)
+                Dim dteBudgetNext2 As Date = dteBudgetExpiry2
+                Dim dteBudgetExpiry3 As Date = dteBudgetDate.AddMonths(9)
+                Dim dteBudgetNext3 As Date = dteBudgetExpiry3
+                Dim dteBudgetExpiry4 As Date = dteBudgetDate.AddMonths(12)
                 ' A build date outside all four ranges leaves lQrt at 0, so the first quarter is
                 ' used.
                 If dtpBuildDate.Value >= dteBudgetDate And dtpBuildDate.Value <= dteBudgetExpiry1 Then
@@ -78,13 +78,15 @@ Partial Public Class frmInvAdjustments
                 dteEndDate = dteStartDate.AddMonths(3)
 
             ElseIf iFormula = 3 Then
-                dteStartDate = New Date(dtpBuildDate.Value.Year, dtpBuildDate.Value.Month, dteBudgetDate.Day)
-                dteEndDate = dteStartDate.AddMonths(1)
+                Dim iMonth As Integer = CInt(DateDiff(DateInterval.Month, dteBudgetDate, dtpBuildDate.Value))
+                If dteBudgetDate.AddMonths(iMonth).Date > dtpBuildDate.Value.Date Then iMonth -= 1
+                dteStartDate = dteBudgetDate.AddMonths(iMonth)
+                dteEndDate = dteBudgetDate.AddMonths(iMonth + 1)
             ElseIf iFormula = 4 Then
-                ' This counts the Sunday-based week boundaries crossed. When the inclusive day
+                ' This counts the whole weeks in the inclusive day count. When the inclusive day
                 ' count is a whole number of weeks, one week is taken back.
-                Dim lWeek As Long = DateDiff(DateInterval.WeekOfYear, dteBudgetDate, dtpBuildDate.Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
-                Dim lRemainder As Long = DateDiff(DateInterval.Day, dteBudgetDate, dtpBuildDate.Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
+                Dim lWeek As Long = (DateDiff(DateInterval.Day, dteBudgetDate.Date, dtpBuildDate.Value.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1) \ 7
+                Dim lRemainder As Long = DateDiff(DateInterval.Day, dteBudgetDate.Date, dtpBuildDate.Value.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
                 If lRemainder Mod 7 = 0 Then
                     lWeek -= 1
                 End If
