@@ -36,7 +36,7 @@ Partial Public Class frmInvAdjustments
                     If intIndex > -1 Then
                         ' Takes off the column 18 quantity from this row's entry for the chosen
                         ' bin before the new quantity is credited below.
-                        listInvBinExt.Item(intIndex).decAvail -= CInt(flxAdjustment(row, 18))
+                        listInvBinExt.Item(intIndex).decAvail -= CDec(flxAdjustment(row, 18))
                     End If
                     flxAdjustment(row, 22) = listInvBinExt.Item(intSelectedIndex).strBinCode
                     flxAdjustment(row, 6) = listInvBinExt.Item(intSelectedIndex).strBinCode
@@ -102,9 +102,8 @@ Partial Public Class frmInvAdjustments
             Dim previousBinId As String = flxAdjustment(row, 20)
             If String.IsNullOrEmpty(strPreviousBinCode) Then
                 If mSystemVariables.PL_BinAllow Then
-                    ' Compares against column 18, the last accepted quantity, not the new quantity
-                    ' in column 4.
-                    intSelectedIndex = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail >= decprevqty AndAlso x.strLocName = slocationname)
+                    ' Compares against the new quantity in column 4.
+                    intSelectedIndex = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail >= decQty AndAlso x.strLocName = slocationname)
                     If intSelectedIndex < 0 Then
                         intSelectedIndex = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.strLocName = slocationname)
                         If intSelectedIndex < 0 Then
