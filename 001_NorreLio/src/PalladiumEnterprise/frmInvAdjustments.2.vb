@@ -60,15 +60,20 @@ Partial Public Class frmInvAdjustments
                         dal.Documents_Delete(file.lngDocumentID.Value)
                     Next
                 End If
-
-                ' The fingerprint process is stopped whether or not the transaction was recorded.
-                If prosFingerPrint IsNot Nothing Then
-                    prosFingerPrint.Kill()
-                End If
             End With
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
+            ' Unless the close was cancelled, the fingerprint process is stopped whether or not
+            ' the transaction was recorded, and after a failed clean-up as well. Kill throws when
+            ' the process is not running, which is ignored.
+            If Not e.Cancel AndAlso prosFingerPrint IsNot Nothing Then
+                Try
+                    prosFingerPrint.Kill()
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 
@@ -81,6 +86,7 @@ Partial Public Class frmInvAdjustments
             blnUsingIRApprovals = False
         End If
         Me.LoadTheForm()
+        If Me.IsDisposed OrElse CStr(Me.Tag) = "Closing" Then Exit Sub
         If Me.AdjustmentType = mEnums.PL_AdjustmentDocType.InventoryTransferFrom Then
             Me.ToolStripLabel1.Visible = False
             Me.txtAcctNumber.Visible = False
@@ -538,6 +544,7 @@ Partial Public Class frmInvAdjustments
             ' After a load failure the error is shown and the form closes.
             ErrorDialog.Show(ex, Me, False)
             Me.Close()
+            Exit Sub
         Finally
             Try
                 ' ConnectionState.Closed is zero, so any other state converts to True and the
