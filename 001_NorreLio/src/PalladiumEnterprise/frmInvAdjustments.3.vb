@@ -257,11 +257,13 @@ Partial Public Class frmInvAdjustments
                 Me.dtePickerStartDate = frm.dtpStart.Value
                 Me.dtePickerEndDate = frm.dtpEnd.Value
                 blnIsConversion = False
+                frm.Dispose()
                 Exit Sub
             End If
             Me.dtePickerStartDate = frm.dtpStart.Value
             Me.dtePickerEndDate = frm.dtpEnd.Value
             LoadDocument(frm.strPickedDocNumber)
+            frm.Dispose()
             Call Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         End If
     End Sub
@@ -289,17 +291,21 @@ Partial Public Class frmInvAdjustments
                     cmd.CommandText = "SELECT MAX(strAdjDocID) FROM tblInvAdjDoc WHERE strAdjDocID < @SQDocNumber AND ISNULL(bitStockCount,0) <> 1"
             End Select
             cmd.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
-            Dim strPrevNumber As String = cmd.ExecuteScalar
-            ' An empty result is turned into an exception so it shares the "No further" message.
-            ' Any other error, such as a failed connection, shows that same message.
-            If String.IsNullOrEmpty(strPrevNumber) Then Throw New Exception
+            Dim strPrevNumber As String = Convert.ToString(cmd.ExecuteScalar)
+            ' With no earlier document MAX returns NULL, read here as an empty string, and the
+            ' "No further" message is shown. Any other error, such as a failed connection, goes to
+            ' the error dialog.
+            If String.IsNullOrEmpty(strPrevNumber) Then
+                MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
             ' The lookup runs before clearing, so the current document stays on screen when there
             ' is nothing further.
             If Not ClearForm(False, False, True) Then Exit Sub
             LoadDocument(strPrevNumber)
             Call Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
-        Catch
-            MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -329,13 +335,16 @@ Partial Public Class frmInvAdjustments
                     cmd.CommandText = "SELECT MIN(strAdjDocID) FROM tblInvAdjDoc WHERE strAdjDocID > @SQDocNumber AND ISNULL(bitStockCount,0) <> 1"
             End Select
             cmd.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
-            Dim strNextNumber As String = cmd.ExecuteScalar
-            If String.IsNullOrEmpty(strNextNumber) Then Throw New Exception
+            Dim strNextNumber As String = Convert.ToString(cmd.ExecuteScalar)
+            If String.IsNullOrEmpty(strNextNumber) Then
+                MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
             If Not ClearForm(False, False, True) Then Exit Sub
             LoadDocument(strNextNumber)
             Call Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
-        Catch
-            MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
