@@ -67,6 +67,8 @@ Public Class clCommonFunctions
 
 
             objProcess.Start()
+            objProcess.BeginOutputReadLine()
+            objProcess.BeginErrorReadLine()
 
             ' WaitForExit blocks the calling thread until the deserializer ends. Exit code 2
             ' counts as success. Any other code skips the serializer, and the function falls
@@ -82,13 +84,15 @@ Public Class clCommonFunctions
                 objSerializerProcess.StartInfo.UseShellExecute = False
                 objSerializerProcess.StartInfo.FileName = Application.StartupPath + "\GLSerialization\Serialization\SerializationApp.exe"
                 objSerializerProcess.StartInfo.CreateNoWindow = True
-                objProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                objSerializerProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 objSerializerProcess.StartInfo.RedirectStandardOutput = True
                 objSerializerProcess.StartInfo.RedirectStandardError = True
 
                 objSerializerProcess.StartInfo.Arguments = arguments
 
                 objSerializerProcess.Start()
+                objSerializerProcess.BeginOutputReadLine()
+                objSerializerProcess.BeginErrorReadLine()
 
                 objSerializerProcess.WaitForExit()
 
@@ -690,27 +694,25 @@ Public Class clCommonFunctions
                 Dim objFileInfo As New IO.FileInfo(xmlFullFileNameWithPath)
 
                 'put the FileStream into reading mode
-                Dim objFileStream As IO.FileStream = objFileInfo.OpenRead()
+                Using objFileStream As IO.FileStream = objFileInfo.OpenRead()
 
-                'Break up in 2 K chunks
-                Dim objIntBufferLength As Integer = 2048 'your overall file buffer length
-                ' Read returns 0 only at end of file. Each chunk, including the shorter last one,
-                ' is written with the count actually read.
-                Dim objByteBuffer(objIntBufferLength - 1) As Byte
+                    'Break up in 2 K chunks
+                    Dim objIntBufferLength As Integer = 2048 'your overall file buffer length
+                    ' Read returns 0 only at end of file. Each chunk, including the shorter last one,
+                    ' is written with the count actually read.
+                    Dim objByteBuffer(objIntBufferLength - 1) As Byte
 
-                'prepare to write into the request stream
-                Dim objReqStream As IO.Stream = objFTPRequest.GetRequestStream()
+                    'prepare to write into the request stream
+                    Using objReqStream As IO.Stream = objFTPRequest.GetRequestStream()
 
-                'read and loop through using the Read method
-                Dim intContentLength As Integer = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
-                While Not intContentLength = 0
-                    objReqStream.Write(objByteBuffer, 0, intContentLength)
-                    intContentLength = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
-                End While
-
-                'cleanup
-                objReqStream.Close()
-                objFileStream.Close()
+                        'read and loop through using the Read method
+                        Dim intContentLength As Integer = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
+                        While Not intContentLength = 0
+                            objReqStream.Write(objByteBuffer, 0, intContentLength)
+                            intContentLength = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
+                        End While
+                    End Using
+                End Using
                 ' File.Move throws if the name already exists in Uploaded. The inner Catch then
                 ' moves the file to Error and "" is returned, even though the upload finished.
                 IO.File.Move(xmlFullFileNameWithPath, UploadedFolder + "\" + strFileNameXML)
@@ -760,25 +762,23 @@ Public Class clCommonFunctions
                 Dim objFileInfo As New IO.FileInfo(strCopyFileNameXML)
 
                 'put the FileStream into reading mode
-                Dim objFileStream As IO.FileStream = objFileInfo.OpenRead()
+                Using objFileStream As IO.FileStream = objFileInfo.OpenRead()
 
-                'Break up in 2 K chunks
-                Dim objIntBufferLength As Integer = 2048 'your overall file buffer length
-                Dim objByteBuffer(objIntBufferLength - 1) As Byte
+                    'Break up in 2 K chunks
+                    Dim objIntBufferLength As Integer = 2048 'your overall file buffer length
+                    Dim objByteBuffer(objIntBufferLength - 1) As Byte
 
-                'prepare to write into the request stream
-                Dim objReqStream As IO.Stream = objFTPRequest.GetRequestStream()
+                    'prepare to write into the request stream
+                    Using objReqStream As IO.Stream = objFTPRequest.GetRequestStream()
 
-                'read and loop through using the Read method
-                Dim intContentLength As Integer = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
-                While Not intContentLength = 0
-                    objReqStream.Write(objByteBuffer, 0, intContentLength)
-                    intContentLength = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
-                End While
-
-                'cleanup
-                objReqStream.Close()
-                objFileStream.Close()
+                        'read and loop through using the Read method
+                        Dim intContentLength As Integer = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
+                        While Not intContentLength = 0
+                            objReqStream.Write(objByteBuffer, 0, intContentLength)
+                            intContentLength = objFileStream.Read(objByteBuffer, 0, objIntBufferLength)
+                        End While
+                    End Using
+                End Using
 
             Catch ex As Exception
                 ' Upload errors are only shown, and the caller gets no return value to check.
@@ -799,8 +799,8 @@ Public Class clCommonFunctions
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Public Shared Sub FileDragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs, strTempGuid As String, ByRef btnFiles As ToolStripButton)
-        ' Any failure ends the drop through the empty Catch with no message. Documents saved
-        ' before the failure stay saved.
+        ' Any failure ends the drop and its message is shown. Documents saved before the failure
+        ' stay saved.
         Try
             Dim lstDocuments As New List(Of Global.Palladium.Controls.DocumentFile)
             If e.Data.GetDataPresent(DataFormats.FileDrop, False) Then
@@ -894,7 +894,7 @@ Public Class clCommonFunctions
             ' Runs after every drop, including when no document was saved.
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap(), My.Resources.PaperclipHot.ToBitmap())
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
