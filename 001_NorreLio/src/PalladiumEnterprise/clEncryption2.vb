@@ -117,7 +117,7 @@ Class clEncryption2
         Dim bytDataToHash(intLength) As Byte
         ' Use For Next to convert and store chrData into bytDataToHash.
         For i = 0 To chrData.GetUpperBound(0)
-            bytDataToHash(i) = CByte(Asc(chrData(i)))
+            bytDataToHash(i) = CByte(Asc(chrData(i)) And &HFF)
         Next
         ' Declare what hash to use.
         Dim SHA512 As New System.Security.Cryptography.SHA512Managed
@@ -149,7 +149,7 @@ Class clEncryption2
         Dim bytDataToHash(intLength) As Byte
         ' Use For Next to convert and store chrData into bytDataToHash.
         For i = 0 To chrData.GetUpperBound(0)
-            bytDataToHash(i) = CByte(Asc(chrData(i)))
+            bytDataToHash(i) = CByte(Asc(chrData(i)) And &HFF)
         Next
         ' Declare what hash to use.
         Dim SHA512 As New System.Security.Cryptography.SHA512Managed
