@@ -56,7 +56,7 @@ Public Class frmAssetsImportExport
             '
             If cn.State <> ConnectionState.Open Then cn.Open()
             frm.proStatusBar.Value = 0
-            Dim maxRows As Integer = CInt(New SqlCommand("SELECT COUNT(strAssetCode) FROM tblAssets", cn).ExecuteScalar)
+            Dim maxRows As Integer = CInt(New SqlCommand("SELECT COUNT(strAssetCode) FROM tblAssets WHERE bitInactive = 0", cn).ExecuteScalar)
             frm.proStatusBar.Maximum = maxRows
             frm.Show()
             Dim cmd As New SqlCommand("SELECT strAssetCode, strAssetDesc, strAssetTypeCode, uidCenterID, strProjNumber, " & _
@@ -415,6 +415,8 @@ Public Class frmAssetsImportExport
         Dim r As Integer
 
         Try
+            btnGetData.Enabled = False
+            btnLoadFile.Enabled = False
             If cn.State <> ConnectionState.Open Then cn.Open()
             ' All rows run in one transaction, so either every update and insert commits at the
             ' end or any failure rolls all of them back. Every command is created with cn and tr,
@@ -509,7 +511,7 @@ Public Class frmAssetsImportExport
                     End If
                     '
                     cmdU.Parameters.AddWithValue("@SQstrProjNumber", CStr(flxImportExport(r, 5)))
-                    cmdU.Parameters.AddWithValue("@SQdecQuantity", CStr(flxImportExport(r, 6)))
+                    cmdU.Parameters.AddWithValue("@SQdecQuantity", CDec(flxImportExport(r, 6)))
                     cmdU.Parameters.AddWithValue("@SQdteDepreciateFrom", CDate(flxImportExport(r, 7)))
                     cmdU.Parameters.AddWithValue("@SQstrSerialNumber", CStr(flxImportExport(r, 8)))
                     cmdU.Parameters.AddWithValue("@SQstrTagNumber", CStr(flxImportExport(r, 9)))
@@ -638,7 +640,7 @@ Public Class frmAssetsImportExport
                         cmdI.Parameters.AddWithValue("@SQstrAssetDesc", CStr(flxImportExport(r, 2)))
                         cmdI.Parameters.AddWithValue("@SQstrAssetTypeCode", CStr(flxImportExport(r, 3)))
                         cmdI.Parameters.AddWithValue("@SQstrProjNumber", CStr(flxImportExport(r, 5)))
-                        cmdI.Parameters.AddWithValue("@SQdecQuantity", CStr(flxImportExport(r, 6)))
+                        cmdI.Parameters.AddWithValue("@SQdecQuantity", CDec(flxImportExport(r, 6)))
                         cmdI.Parameters.AddWithValue("@SQdteDepreciateFrom", CDate(flxImportExport(r, 7)))
                         cmdI.Parameters.AddWithValue("@SQstrSerialNumber", CStr(flxImportExport(r, 8)))
                         cmdI.Parameters.AddWithValue("@SQstrTagNumber", CStr(flxImportExport(r, 9)))
@@ -738,6 +740,8 @@ Public Class frmAssetsImportExport
         Finally
 
             frm.Close()
+            btnGetData.Enabled = True
+            btnLoadFile.Enabled = True
 
             Try
                 If cn.State Then cn.Close()
