@@ -42,9 +42,9 @@ Partial Public Class frmCustomer
             ' An empty array has upper bound -1, which gives 0 bytes and an empty file.
             Dim intSize As Long = UBound(arrFile) + 1
             Dim PathAndFileName As String = Me.fbdFolders.SelectedPath & "\" & FileName
-            Dim tx As New FileStream(PathAndFileName, FileMode.Create, FileAccess.Write)
-            tx.Write(arrFile, 0, intSize)
-            tx.Close()
+            Using tx As New FileStream(PathAndFileName, FileMode.Create, FileAccess.Write)
+                tx.Write(arrFile, 0, intSize)
+            End Using
             If WithEject Then Call DeleteFile(FileName)
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
