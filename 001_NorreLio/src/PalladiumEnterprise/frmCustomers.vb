@@ -1618,43 +1618,43 @@ AgainTop:
                 ' summed.
                 sqlCMDCustomers.Parameters.AddWithValue("@SQCurrentYrStarts", CType(mSysVariables.dteCurrentYearBegan, Date))
                 sqlCMDCustomers.ExecuteNonQuery()
-
-                'write any item customers here....
-                Dim sqlCMDInvCust As SqlClient.SqlCommand = New SqlClient.SqlCommand("INSERT INTO tblInvCustomer VALUES (@SQstrPartNumber,@SQstrCustName,@SQstrItemCode,@SQstrItemDesc)", cn, trnTransaction)
-
-                For intCount = 1 To frmCust.flxItemCustomers.Rows.Count - 1
-                    'if the id is 0 we execute the insert, if it is > 0 we execute an update...
-                    If CType(frmCust.flxItemCustomers.Item(intCount, 1), Integer) = 0 Then
-                        'execute insert here
-                        sqlCMDInvCust = New SqlClient.SqlCommand("INSERT INTO tblInvCustomer VALUES (@SQstrPartNumber,@SQstrCustName,@SQstrItemCode,@SQstrItemDesc)", cn, trnTransaction)
-                    Else
-                        'execute update here
-                        'here run update, getting id to update from row point 1, 1
-                        sqlCMDInvCust = New SqlClient.SqlCommand("UPDATE tblInvCustomer SET strPartNumber = @SQstrPartNumber, strCustName = @SQstrCustName, strItemCode = @SQstrItemCode, strItemDesc = @SQstrItemDesc WHERE lngID = @SQlngID", cn, trnTransaction)
-                        ' Grid column 1 holds the lngID. 0 means a new link and takes the insert;
-                        ' anything else updates that row. Column 2 is the part number, 4 the item
-                        ' code and 5 the description.
-                        sqlCMDInvCust.Parameters.AddWithValue("@SQlngID", CType(frmCust.flxItemCustomers.Item(intCount, 1), Integer))
-                    End If
-                    'then fill the parameters and execute
-                    sqlCMDInvCust.Parameters.AddWithValue("@SQstrPartNumber", CType(frmCust.flxItemCustomers.Item(intCount, 2), String))
-                    If frmCust.txtCustNumber.Text <> "" Then
-                        sqlCMDInvCust.Parameters.AddWithValue("@SQstrCustName", CType(frmCust.txtCustNumber.Text, String))
-                    Else
-                        sqlCMDInvCust.Parameters.AddWithValue("@SQstrCustName", CType(frmCust.mtbCustNumber.Text, String))
-                    End If
-
-                    sqlCMDInvCust.Parameters.AddWithValue("@SQstrItemCode", CType(frmCust.flxItemCustomers.Item(intCount, 4), String))
-                    sqlCMDInvCust.Parameters.AddWithValue("@SQstrItemDesc", CType(frmCust.flxItemCustomers.Item(intCount, 5), String))
-                    sqlCMDInvCust.ExecuteNonQuery()
-                    'set entries date
-                    Dim sqlCMDUpdtInvIEM As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblInv SET dteLastUpdated = GetDate() WHERE strPartNumber = @SQstrPartNumber", cn, trnTransaction)
-                    ' Every linked part, new or updated, gets its dteLastUpdated set to the server
-                    ' time.
-                    sqlCMDUpdtInvIEM.Parameters.AddWithValue("@SQstrPartNumber", CType(frmCust.flxItemCustomers.Item(intCount, 2), String))
-                    sqlCMDUpdtInvIEM.ExecuteNonQuery()
-                Next
             End If
+
+            'write any item customers here....
+            Dim sqlCMDInvCust As SqlClient.SqlCommand = New SqlClient.SqlCommand("INSERT INTO tblInvCustomer VALUES (@SQstrPartNumber,@SQstrCustName,@SQstrItemCode,@SQstrItemDesc)", cn, trnTransaction)
+
+            For intCount = 1 To frmCust.flxItemCustomers.Rows.Count - 1
+                'if the id is 0 we execute the insert, if it is > 0 we execute an update...
+                If CType(frmCust.flxItemCustomers.Item(intCount, 1), Integer) = 0 Then
+                    'execute insert here
+                    sqlCMDInvCust = New SqlClient.SqlCommand("INSERT INTO tblInvCustomer VALUES (@SQstrPartNumber,@SQstrCustName,@SQstrItemCode,@SQstrItemDesc)", cn, trnTransaction)
+                Else
+                    'execute update here
+                    'here run update, getting id to update from row point 1, 1
+                    sqlCMDInvCust = New SqlClient.SqlCommand("UPDATE tblInvCustomer SET strPartNumber = @SQstrPartNumber, strCustName = @SQstrCustName, strItemCode = @SQstrItemCode, strItemDesc = @SQstrItemDesc WHERE lngID = @SQlngID", cn, trnTransaction)
+                    ' Grid column 1 holds the lngID. 0 means a new link and takes the insert;
+                    ' anything else updates that row. Column 2 is the part number, 4 the item
+                    ' code and 5 the description.
+                    sqlCMDInvCust.Parameters.AddWithValue("@SQlngID", CType(frmCust.flxItemCustomers.Item(intCount, 1), Integer))
+                End If
+                'then fill the parameters and execute
+                sqlCMDInvCust.Parameters.AddWithValue("@SQstrPartNumber", CType(frmCust.flxItemCustomers.Item(intCount, 2), String))
+                If frmCust.txtCustNumber.Text <> "" Then
+                    sqlCMDInvCust.Parameters.AddWithValue("@SQstrCustName", CType(frmCust.txtCustNumber.Text, String))
+                Else
+                    sqlCMDInvCust.Parameters.AddWithValue("@SQstrCustName", CType(frmCust.mtbCustNumber.Text, String))
+                End If
+
+                sqlCMDInvCust.Parameters.AddWithValue("@SQstrItemCode", CType(frmCust.flxItemCustomers.Item(intCount, 4), String))
+                sqlCMDInvCust.Parameters.AddWithValue("@SQstrItemDesc", CType(frmCust.flxItemCustomers.Item(intCount, 5), String))
+                sqlCMDInvCust.ExecuteNonQuery()
+                'set entries date
+                Dim sqlCMDUpdtInvIEM As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblInv SET dteLastUpdated = GetDate() WHERE strPartNumber = @SQstrPartNumber", cn, trnTransaction)
+                ' Every linked part, new or updated, gets its dteLastUpdated set to the server
+                ' time.
+                sqlCMDUpdtInvIEM.Parameters.AddWithValue("@SQstrPartNumber", CType(frmCust.flxItemCustomers.Item(intCount, 2), String))
+                sqlCMDUpdtInvIEM.ExecuteNonQuery()
+            Next
 
             '     --------------------------------------
             'BALANCE POSTING 
@@ -1805,7 +1805,11 @@ AgainTop:
                     ' Registration is sent only when ESD is enabled, the ESD country is Kenya and
                     ' the Kenya configuration type is 2.
                     Dim SendCustomerKRASend As New KenyaSendCustomerRequestEntity
-                    SendCustomerKRASend.custNo = frmCust.txtCustNumber.Text
+                    If frmCust.txtCustNumber.Text <> "" Then
+                        SendCustomerKRASend.custNo = frmCust.txtCustNumber.Text
+                    Else
+                        SendCustomerKRASend.custNo = frmCust.mtbCustNumber.Text
+                    End If
                     SendCustomerKRASend.custNm = frmCust.txtCustomerName.Text
                     SendCustomerKRASend.custTin = frmCust.txtCustPin.Text 'PIN or ID numbers must be given
                     SendCustomerKRASend.adrs = frmCust.txtStreet1.Text & " " & frmCust.txtStreet2.Text & " " & frmCust.txtCity.Text
@@ -1832,7 +1836,9 @@ AgainTop:
 
                         ' "000" is the only result code treated as accepted; any other code
                         ' becomes an exception that aborts the save.
-                        If _kenyaSendCustomerResponse Is Nothing OrElse Not _kenyaSendCustomerResponse.resultCd = "000" Then
+                        If _kenyaSendCustomerResponse Is Nothing Then
+                            Throw New Exception("No response was received from the tax authority.")
+                        ElseIf Not _kenyaSendCustomerResponse.resultCd = "000" Then
                             Throw New Exception(_kenyaSendCustomerResponse.resultCd & ": " & _kenyaSendCustomerResponse.resultMsg)
                         End If
                     Catch ex As Exception
