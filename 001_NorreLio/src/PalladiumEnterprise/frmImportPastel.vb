@@ -11,6 +11,7 @@ Partial Public Class frmImportPastel
                                                               ByRef pcbDSN As Int16, ByVal szDescription As String,
                                                               ByVal cbDescriptionMax As Int16, ByRef pcbDescription As Int16) As Int16
     Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Int32) As Int16
+    Private Declare Function SQLFreeEnv Lib "ODBC32.DLL" (ByVal env As Int32) As Int16
     Private Const SQL_SUCCESS As Integer = 0
     Private Const SQL_FETCH_NEXT As Integer = 1
 #End Region
@@ -69,6 +70,7 @@ Partial Public Class frmImportPastel
                         End If
                     End If
                 Loop
+                SQLFreeEnv(intEnvHandle)
             End If
 
             If cboDataSourceName.Items.Count = 0 Then
