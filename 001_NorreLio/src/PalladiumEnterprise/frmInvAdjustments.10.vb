@@ -35,17 +35,18 @@ Partial Public Class frmInvAdjustments
                     End If
                 Next rowIntBinExt
             Else
-                ' Walks from the bottom up when a row has been added.
+                ' Walks from the bottom up when a row has been added, moving the bin entries of
+                ' every row from the inserted one on down by one row.
                 For rowIntBinExt = Me.flxAdjustment.Rows.Count - 1 To 1 Step -1
                     If String.IsNullOrWhiteSpace(CStr(Me.flxAdjustment(rowIntBinExt, 1))) = False Then
                         If listInvBinExt IsNot Nothing Then
-                            For Each i As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId = rowIntBinExt)
+                            For Each i As InvBinExt In listInvBinExt.Where(Function(x) x.intRowId >= row And x.intRowId = rowIntBinExt - 1)
                                 i.intRowId = rowIntBinExt
                             Next
                         End If
 
                         If listInvBinExtRowID IsNot Nothing Then
-                            For Each i As InvBinExt In listInvBinExtRowID.Where(Function(x) x.intRowId = rowIntBinExt)
+                            For Each i As InvBinExt In listInvBinExtRowID.Where(Function(x) x.intRowId >= row And x.intRowId = rowIntBinExt - 1)
                                 i.intRowId = rowIntBinExt
                             Next
                         End If
@@ -95,13 +96,16 @@ Partial Public Class frmInvAdjustments
                                 cm.Parameters.AddWithValue("@SQPart", Me.flxAdjustment(i, 1)).SqlDbType = SqlDbType.NVarChar
                                 cm.Parameters.AddWithValue("@SQLoc", Me.cboLocation.Text).SqlDbType = SqlDbType.NVarChar
 
+                                ' An item with no stock record at the new location keeps its
+                                ' current cost; a null on-hand counts as nothing on hand.
                                 Using dr As SqlClient.SqlDataReader = cm.ExecuteReader(CommandBehavior.SingleRow)
-                                    dr.Read()
-                                    Dim ext As Decimal = CDec(dr(1))
-                                    If ext = 0 Then
-                                        Me.flxAdjustment(i, 7) = Math.Round(CDec(dr(2)) / CDec(dr(3)), 4)
-                                    Else
-                                        Me.flxAdjustment(i, 7) = Math.Round(CDec(dr(0)) / ext, 4)
+                                    If dr.Read() Then
+                                        Dim ext As Decimal = If(IsDBNull(dr(1)), 0D, CDec(dr(1)))
+                                        If ext = 0 Then
+                                            Me.flxAdjustment(i, 7) = Math.Round(CDec(dr(2)) / CDec(dr(3)), 4)
+                                        Else
+                                            Me.flxAdjustment(i, 7) = Math.Round(CDec(dr(0)) / ext, 4)
+                                        End If
                                     End If
                                     dr.Close()
                                 End Using
@@ -110,8 +114,8 @@ Partial Public Class frmInvAdjustments
                             End If
                         Next
                     Catch ex As Exception
-                        ' Any failure while repricing, including a missing row or a zero divisor,
-                        ' reaches the outer handler, which shows the error and clears the form.
+                        ' Any failure while repricing, such as a zero divisor, reaches the outer
+                        ' handler, which shows the error and clears the form.
                         Throw ex
                     Finally
                         Try
@@ -227,6 +231,7 @@ Partial Public Class frmInvAdjustments
                     End If
                     ' Consumption and adjustment documents get a picker that shows the employee as
                     ' "number - name", or an empty label when no number is entered.
+                    form.Dispose()
                     form = New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", strAutoSearch, False, "REGULAR", "", False, False, cboLocationDesc.Text, True, mEmp)
                 End If
 
@@ -236,9 +241,13 @@ Partial Public Class frmInvAdjustments
                 ' The picker stays locked to this form's location.
                 form.cboLocation.Enabled = False
 
-                If form.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                Try
+                    If form.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-                PopulateResultsToGrid(e.Row, e.Col, form)
+                    PopulateResultsToGrid(e.Row, e.Col, form)
+                Finally
+                    form.Dispose()
+                End Try
 
                 flxAdjustment_RowColChange(sender, Nothing)
 
