@@ -105,7 +105,7 @@ Partial Public Class arProjActVSBudget
         End If
 
         If Me.RevenueQty1.Value = 0 Then
-            Me.RevenueQty1.Value = "-"
+            Me.RevenueQty1.Text = "-"
         End If
 
         If Me.RevenueValue1.Value = 0 Then
