@@ -8,13 +8,17 @@ Class clTradeDiscounts : Inherits CollectionBase
 
     ''' <summary>
     ''' Loads every non-exception row of an active matrix type whose date range holds the
-    ''' transaction date. The shared connection is opened if needed and closed in Finally, whatever
-    ''' its state on entry.
+    ''' transaction date. The shared connection is opened if needed, and closed in Finally only
+    ''' when it was opened here.
     ''' </summary>
     Public Sub New(ByVal MatrixType As String, ByVal TransactionDate As Date)
 
+        Dim OpenedHere As Boolean = False
         Try
-            If cn.State <> ConnectionState.Open Then cn.Open()
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                OpenedHere = True
+            End If
             Dim cmd As New SqlCommand("SELECT intType, " _
                                  & "decValueFrom, " _
                                  & "decValueTo, " _
@@ -49,7 +53,7 @@ Class clTradeDiscounts : Inherits CollectionBase
             ' A failure while closing is swallowed so it cannot replace an exception already in
             ' flight.
             Try
-                If cn.State <> ConnectionState.Closed Then cn.Close()
+                If OpenedHere AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
         End Try
