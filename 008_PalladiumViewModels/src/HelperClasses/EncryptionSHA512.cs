@@ -24,7 +24,7 @@ namespace Palladium.ViewModels.HelperClasses
             byte[] buffer = new byte[key.GetUpperBound(0) + 1];
             for (int i = 0; i <= key.GetUpperBound(0); i++)
             {
-                buffer[i] = Convert.ToByte(Strings.Asc(key[i]));
+                buffer[i] = Convert.ToByte(Strings.Asc(key[i]) & 0xFF);
             }
             SHA512Managed sha512Managed = new SHA512Managed();
             byte[] hash = sha512Managed.ComputeHash(buffer);
@@ -44,7 +44,7 @@ namespace Palladium.ViewModels.HelperClasses
             byte[] buffer = new byte[key.GetUpperBound(0) + 1];
             for (int i = 0; i <= key.GetUpperBound(0); i++)
             {
-                buffer[i] = Convert.ToByte(Strings.Asc(key[i]));
+                buffer[i] = Convert.ToByte(Strings.Asc(key[i]) & 0xFF);
             }
             SHA512Managed sha512Managed = new SHA512Managed();
             byte[] hash = sha512Managed.ComputeHash(buffer);
