@@ -687,6 +687,11 @@ Friend Class clInvEntry
                                             col.Add(lineItem1)
                                         Next
                                     End If
+                                    ' A bin kit with no component rows posts as the kit itself.
+                                    If col.Count = 0 Then
+                                        RemovingBinEntries.Add(newEntryLine)
+                                        Return
+                                    End If
 
                                     For i = 1 To col.Count
                                         Dim tmp1 As clInvBinLine = CType(col(i), clInvBinLine)
