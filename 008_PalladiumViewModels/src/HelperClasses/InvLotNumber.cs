@@ -49,6 +49,8 @@ namespace Palladium.ViewModels.HelperClasses
             }
             return LotNumber;
         }
+        private static readonly Random random = new Random();
+
         /// <summary>
         /// CreateNumber method to create lot number as integer on startsFrom.
         /// </summary>
@@ -57,9 +59,10 @@ namespace Palladium.ViewModels.HelperClasses
         {
             // Random.Next excludes its upper bound, so the result lies in startsFrom..999999998.
             int maxValue = 999999999;
-            Random random = new Random();
-            var number = random.Next(startsFrom, maxValue);
-            return number;
+            lock (random)
+            {
+                return random.Next(startsFrom, maxValue);
+            }
         }
 
         /// <summary>
@@ -71,11 +74,15 @@ namespace Palladium.ViewModels.HelperClasses
         public int CreateUniqueNumber(string partNumber, int startsFrom, int min, int max, List<string> listCreatedLotNumbers)
         {
             int number = 0;
-            // A startsFrom of 0 yields a random number with no uniqueness check against the
-            // database or the list.
+            // A startsFrom of 0 yields a random number that is checked against the list only,
+            // not against the database.
             if (startsFrom == 0)
             {
                 number = CreateNumber(startsFrom);
+                while (listCreatedLotNumbers != null && !IsUniqueLotNumberInList(number.ToString(), listCreatedLotNumbers))
+                {
+                    number = CreateNumber(startsFrom);
+                }
             }
             else
             {
