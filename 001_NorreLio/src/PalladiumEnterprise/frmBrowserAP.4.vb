@@ -115,8 +115,8 @@ Partial Public Class frmBrowserAP
             cmTransactions.Parameters.AddWithValue("@SQintTransType", PL_VendTransType.GenJournal)
             cmTransactions.Parameters.AddWithValue("@SQDateFrom", Me.dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
             ' BETWEEN includes both ends, so the range runs from midnight on the From day through
-            ' 23:58:59 on the To day. The purchases and trend queries use the same upper bound.
-            cmTransactions.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+            ' 23:59:59 on the To day. The purchases and trend queries use the same upper bound.
+            cmTransactions.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
             Dim daTransactions As New SqlDataAdapter(cmTransactions)
             daTransactions.Fill(dtTransactions)
@@ -384,7 +384,7 @@ Partial Public Class frmBrowserAP
         cmInvHistory.Connection = cn
         cmInvHistory.Parameters.AddWithValue("@SQVendorNumber", txtVendNumber.Text.Trim)
         cmInvHistory.Parameters.AddWithValue("@SQDateFrom", Me.dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
-        cmInvHistory.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+        cmInvHistory.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
         Dim sdr As New SqlClient.SqlDataAdapter(cmInvHistory)
         sdr.Fill(dt)
@@ -476,7 +476,7 @@ Partial Public Class frmBrowserAP
         cmInvHistory.Connection = cn
         cmInvHistory.Parameters.AddWithValue("@SQVendorNumber", txtVendNumber.Text.Trim)
         cmInvHistory.Parameters.AddWithValue("@SQDateFrom", strDateFrom)
-        cmInvHistory.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+        cmInvHistory.Parameters.AddWithValue("@SQDateTo", Me.dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
         Dim sdr As New SqlClient.SqlDataAdapter(cmInvHistory)
         sdr.Fill(dt)
@@ -500,6 +500,7 @@ Partial Public Class frmBrowserAP
             xAxis = C1Chart1.ChartArea.AxisX
             xAxis.AnnoMethod = AnnotationMethodEnum.ValueLabels
             xAxis.Text = ""
+            xAxis.ValueLabels.Clear()
 
             Dim yAxis As Axis
             yAxis = C1Chart1.ChartArea.AxisY

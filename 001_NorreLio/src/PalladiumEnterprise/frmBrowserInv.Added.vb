@@ -445,6 +445,7 @@ Partial Public Class frmBrowserInv
             Dim axX As C1.Win.C1Chart.Axis = C1Chart1.ChartArea.AxisX
             axX.AnnoMethod = C1.Win.C1Chart.AnnotationMethodEnum.ValueLabels
             axX.Text = ""
+            axX.ValueLabels.Clear()
             C1Chart1.ChartArea.AxisY.AnnoFormat = CType(2, C1.Win.C1Chart.FormatEnum)
             C1Chart1.ChartArea.AxisY.Text = ""
             oSeries.PointData.Length = dtSales.Rows.Count
