@@ -449,60 +449,59 @@ Partial Public Class frmBrowserAR
             Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
                 ' If the table holds several rows, later rows overwrite earlier ones.
                 Do While dr.Read
-                    ' An empty value keeps the default Field n label. A NULL value fails at CStr,
-                    ' which ends the read and leaves the later labels unchanged.
-                    If (CStr(dr(0)).Length > 0) Then
+                    ' An empty or NULL value keeps the default Field n label.
+                    If Not dr.IsDBNull(0) AndAlso CStr(dr(0)).Length > 0 Then
                         strOptField1 = dr(0)
                     End If
-                    If (CStr(dr(1)).Length > 0) Then
+                    If Not dr.IsDBNull(1) AndAlso CStr(dr(1)).Length > 0 Then
                         strOptField2 = dr(1)
                     End If
-                    If (CStr(dr(2)).Length > 0) Then
+                    If Not dr.IsDBNull(2) AndAlso CStr(dr(2)).Length > 0 Then
                         strOptField3 = dr(2)
                     End If
-                    If (CStr(dr(3)).Length > 0) Then
+                    If Not dr.IsDBNull(3) AndAlso CStr(dr(3)).Length > 0 Then
                         strOptField4 = dr(3)
                     End If
-                    If (CStr(dr(4)).Length > 0) Then
+                    If Not dr.IsDBNull(4) AndAlso CStr(dr(4)).Length > 0 Then
                         strOptField5 = dr(4)
                     End If
-                    If (CStr(dr(5)).Length > 0) Then
+                    If Not dr.IsDBNull(5) AndAlso CStr(dr(5)).Length > 0 Then
                         strOptField6 = dr(5)
                     End If
-                    If (CStr(dr(6)).Length > 0) Then
+                    If Not dr.IsDBNull(6) AndAlso CStr(dr(6)).Length > 0 Then
                         strOptField7 = dr(6)
                     End If
-                    If (CStr(dr(7)).Length > 0) Then
+                    If Not dr.IsDBNull(7) AndAlso CStr(dr(7)).Length > 0 Then
                         strOptField8 = dr(7)
                     End If
-                    If (CStr(dr(8)).Length > 0) Then
+                    If Not dr.IsDBNull(8) AndAlso CStr(dr(8)).Length > 0 Then
                         strOptField9 = dr(8)
                     End If
-                    If (CStr(dr(9)).Length > 0) Then
+                    If Not dr.IsDBNull(9) AndAlso CStr(dr(9)).Length > 0 Then
                         strOptField10 = dr(9)
                     End If
-                    If (CStr(dr(10)).Length > 0) Then
+                    If Not dr.IsDBNull(10) AndAlso CStr(dr(10)).Length > 0 Then
                         strOptField11 = dr(10)
                     End If
-                    If (CStr(dr(11)).Length > 0) Then
+                    If Not dr.IsDBNull(11) AndAlso CStr(dr(11)).Length > 0 Then
                         strOptField12 = dr(11)
                     End If
-                    If (CStr(dr(12)).Length > 0) Then
+                    If Not dr.IsDBNull(12) AndAlso CStr(dr(12)).Length > 0 Then
                         strOptField13 = dr(12)
                     End If
-                    If (CStr(dr(13)).Length > 0) Then
+                    If Not dr.IsDBNull(13) AndAlso CStr(dr(13)).Length > 0 Then
                         strOptField14 = dr(13)
                     End If
-                    If (CStr(dr(14)).Length > 0) Then
+                    If Not dr.IsDBNull(14) AndAlso CStr(dr(14)).Length > 0 Then
                         strOptField15 = dr(14)
                     End If
-                    If (CStr(dr(15)).Length > 0) Then
+                    If Not dr.IsDBNull(15) AndAlso CStr(dr(15)).Length > 0 Then
                         strOptField16 = dr(15)
                     End If
-                    If (CStr(dr(16)).Length > 0) Then
+                    If Not dr.IsDBNull(16) AndAlso CStr(dr(16)).Length > 0 Then
                         strOptField17 = dr(16)
                     End If
-                    If (CStr(dr(17)).Length > 0) Then
+                    If Not dr.IsDBNull(17) AndAlso CStr(dr(17)).Length > 0 Then
                         strOptField18 = dr(17)
                     End If
                 Loop

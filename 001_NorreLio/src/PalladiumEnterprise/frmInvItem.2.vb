@@ -68,42 +68,42 @@ Partial Public Class frmInvItem
                     ' Each non-empty caption renames its label and records whether the field is
                     ' mandatory. If tblOptFields returns a second row, Add throws on the repeated
                     ' key and the rest of this block is skipped.
-                    If Len(CStr(drOptF.Item(0))) > 0 Then
+                    If Not drOptF.IsDBNull(0) AndAlso Len(CStr(drOptF.Item(0))) > 0 Then
                         lblField1.Text = CStr(drOptF.Item(0)) & ":"
                         dicMandatoryFields.Add("txtField1", drOptF.Item(6))
                         If drOptF.Item(6) Then
                             infoProvider.SetError(txtField1, frmMandatoryFields.strMandatoryMessage)
                         End If
                     End If
-                    If Len(CStr(drOptF.Item(1))) > 0 Then
+                    If Not drOptF.IsDBNull(1) AndAlso Len(CStr(drOptF.Item(1))) > 0 Then
                         lblField2.Text = CStr(drOptF.Item(1)) & ":"
                         dicMandatoryFields.Add("txtField2", drOptF.Item(7))
                         If drOptF.Item(7) Then
                             infoProvider.SetError(txtField2, frmMandatoryFields.strMandatoryMessage)
                         End If
                     End If
-                    If Len(CStr(drOptF.Item(2))) > 0 Then
+                    If Not drOptF.IsDBNull(2) AndAlso Len(CStr(drOptF.Item(2))) > 0 Then
                         lblField3.Text = CStr(drOptF.Item(2)) & ":"
                         dicMandatoryFields.Add("txtField3", drOptF.Item(8))
                         If drOptF.Item(8) Then
                             infoProvider.SetError(txtField3, frmMandatoryFields.strMandatoryMessage)
                         End If
                     End If
-                    If Len(CStr(drOptF.Item(3))) > 0 Then
+                    If Not drOptF.IsDBNull(3) AndAlso Len(CStr(drOptF.Item(3))) > 0 Then
                         lblField4.Text = CStr(drOptF.Item(3)) & ":"
                         dicMandatoryFields.Add("txtField4", drOptF.Item(9))
                         If drOptF.Item(9) Then
                             infoProvider.SetError(txtField4, frmMandatoryFields.strMandatoryMessage)
                         End If
                     End If
-                    If Len(CStr(drOptF.Item(4))) > 0 Then
+                    If Not drOptF.IsDBNull(4) AndAlso Len(CStr(drOptF.Item(4))) > 0 Then
                         lblField5.Text = CStr(drOptF.Item(4)) & ":"
                         dicMandatoryFields.Add("txtField5", drOptF.Item(10))
                         If drOptF.Item(10) Then
                             infoProvider.SetError(txtField5, frmMandatoryFields.strMandatoryMessage)
                         End If
                     End If
-                    If Len(CStr(drOptF.Item(5))) > 0 Then
+                    If Not drOptF.IsDBNull(5) AndAlso Len(CStr(drOptF.Item(5))) > 0 Then
                         lblField6.Text = CStr(drOptF.Item(5)) & ":"
                         dicMandatoryFields.Add("txtField6", drOptF.Item(11))
                         If drOptF.Item(11) Then
