@@ -105,7 +105,7 @@ Partial Public Class frmInvItem
             ' The picker's time of day is replaced by these fixed times, and the dates are sent as
             ' text.
             da.Parameters.AddWithValue("@SQStartDate", dtpFrom.Value.ToString("yyyy-MM-dd 00:00:00"))
-            da.Parameters.AddWithValue("@SQEndDate", dtpTo.Value.ToString("yyyy-MM-dd 23:58:59"))
+            da.Parameters.AddWithValue("@SQEndDate", dtpTo.Value.ToString("yyyy-MM-dd 23:59:59"))
 
             Dim sDA As New SqlDataAdapter(da)
             Dim dtTable As New DataTable
