@@ -255,10 +255,12 @@ Partial Public Class frmCashBookBatch
 
     ''' <summary>The receipts' account and tax code pickers, as flxPayments_CellButtonClick opens them.</summary>
     Private Sub flxReceipts_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxReceipts.CellButtonClick
+        Dim dlgOpened As System.Windows.Forms.Form = Nothing
         Try
             If e.Col = 1 Then
                 Dim frm As New frmAccountPicker(If(blnAllowLinkedJE, frmAccountPicker.AcctToFind.AllAcctsNoBank, frmAccountPicker.AcctToFind.AllGLEntryNoBank), dtpDate.Value < mSysVariables.dteCurrentYearBegan, True, cboCurrencyCodes.Text, strAutoSearch, GLRPJDeptRequired, Date.MinValue, False, "", Nothing, False)
                 strAutoSearch = ""
+                dlgOpened = frm
                 If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     flxReceipts.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
                     flxReceipts(e.Row, 1) = frm.strPickedAcctDeptString
@@ -267,6 +269,7 @@ Partial Public Class frmCashBookBatch
                 End If
             ElseIf e.Col = 6 AndAlso Not oTaxCodesReceipts.TaxNotSetup Then
                 Dim objInputTax As New frmTaxCodePicker
+                dlgOpened = objInputTax
                 For intCT As Integer = 0 To oTaxCodesReceipts.Count - 1
                     objInputTax.lvwTaxCode.Items.Add(oTaxCodesReceipts.Code(intCT).Code).SubItems.Add(oTaxCodesReceipts.Code(intCT).Description)
                 Next
@@ -279,6 +282,7 @@ Partial Public Class frmCashBookBatch
             flxReceipts.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
             flxReceipts.Select(e.Row, 1, True)
         Finally
+            If dlgOpened IsNot Nothing Then dlgOpened.Dispose()
             CalcTotal()
             ValidateGridAddNewIfNeededReceipts()
         End Try
