@@ -299,6 +299,10 @@ DefaultID:
               End If
 
 
+            ElseIf Not IsNothing(flxReceipts.Rows(e.Row).UserData) Then
+
+              flxReceipts(e.Row, 3) = CType(flxReceipts.Rows(e.Row).UserData, String)
+
             Else
 
               flxReceipts(e.Row, 3) = txtDocNumber.Text
