@@ -259,6 +259,7 @@ Partial Public Class frmCompanyOptions
     Private Sub btnDocOptARListDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDocOptARListDelete.Click
         ' Sends a Delete keystroke so the removal goes through BeforeDeleteRow and its
         ' confirmation.
+        flxDocOptFieldsARList.Focus()
         SendKeys.Send("{DEL}")
     End Sub
 
