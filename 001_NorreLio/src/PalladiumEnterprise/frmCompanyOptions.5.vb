@@ -219,7 +219,7 @@ Partial Public Class frmCompanyOptions
             Dim lintLineType As mEntEnums.PL_DocLineOptType = mEntEnums.PL_DocLineOptType.Text_Box
             For i As Integer = 1 To flxDocOptFieldsAP.Rows.Count - 1
                 If StrComp(cboDocOptAPField.Text, flxDocOptFieldsAP.Item(i, 0), CompareMethod.Text) = 0 Then
-                    lintLineType = CType(flxDocOptFieldsAP.Item(flxDocOptFieldsAP.Row, 4), Integer)
+                    lintLineType = CType(flxDocOptFieldsAP.Item(i, 4), Integer)
                 End If
             Next
             ' Verify That Date Can Be Converted
