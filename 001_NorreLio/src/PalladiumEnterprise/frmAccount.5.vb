@@ -25,9 +25,9 @@ Partial Public Class frmAccount
             Dim tmpLen As Long = oFileToOpen.Length
             Dim outputPathAndFile As String = fbdFolders.SelectedPath & "\" & FileName
 
-            Dim FS As New System.IO.FileStream(outputPathAndFile, IO.FileMode.Create, IO.FileAccess.Write)
-            FS.Write(oFileToOpen, 0, tmpLen)
-            FS.Close()
+            Using FS As New System.IO.FileStream(outputPathAndFile, IO.FileMode.Create, IO.FileAccess.Write)
+                FS.Write(oFileToOpen, 0, tmpLen)
+            End Using
 
             ' The list entry is removed only after the write, so a failed write keeps the file in
             ' the list.

@@ -274,9 +274,9 @@ Public Class frmFileCabinet
             'determine file Size
             Dim FileSize As Long
             FileSize = BlobBuffer.Length
-            Dim fsInStream As New FileStream(TargetPath, System.IO.FileMode.Create, FileAccess.Write)
-            fsInStream.Write(BlobBuffer, 0, CInt(FileSize))
-            fsInStream.Close()
+            Using fsInStream As New FileStream(TargetPath, System.IO.FileMode.Create, FileAccess.Write)
+                fsInStream.Write(BlobBuffer, 0, CInt(FileSize))
+            End Using
 
             ' Deletion runs only after the write has finished. Any failure before this point jumps
             ' to the Catch, so the stored copy is kept.

@@ -46,9 +46,9 @@ Partial Public Class frmVendor
             Dim Size As Long = UBound(imageData)
             Dim FullFilePath As String = fbdFolders.SelectedPath & "\" & FileName
             ' FileMode.Create replaces any file of the same name in the chosen folder.
-            Dim newFile As System.IO.FileStream = New System.IO.FileStream(FullFilePath, IO.FileMode.Create, IO.FileAccess.Write)
-            newFile.Write(imageData, 0, Size + 1)
-            newFile.Close()
+            Using newFile As System.IO.FileStream = New System.IO.FileStream(FullFilePath, IO.FileMode.Create, IO.FileAccess.Write)
+                newFile.Write(imageData, 0, Size + 1)
+            End Using
 
             ' The entry is removed from the list only after the file has been written, so a write
             ' error keeps it.

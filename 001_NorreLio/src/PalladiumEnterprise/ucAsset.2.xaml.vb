@@ -371,9 +371,9 @@ Partial Public Class ucAsset
 
             Dim strFileExtract As String = Path & "\" & FileName
             ' FileMode.Create truncates any existing file at this path.
-            Dim fs As New System.IO.FileStream(strFileExtract, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-            fs.Write(_AssetFile.imgFile, 0, _AssetFile.imgFile.Length)
-            fs.Close()
+            Using fs As New System.IO.FileStream(strFileExtract, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                fs.Write(_AssetFile.imgFile, 0, _AssetFile.imgFile.Length)
+            End Using
             ' Reached only when the write did not throw, so a failed write never deletes the
             ' stored file.
             If WithEject = True Then

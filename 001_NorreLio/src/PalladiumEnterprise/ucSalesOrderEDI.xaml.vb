@@ -556,9 +556,9 @@ Partial Public Class ucSalesOrderEDI
             Dim imageBytes As Byte() = oFileList.FirstOrDefault(Function(oFile) oFile.strFileName = FileName).imgFile
             Dim intSize As Long = imageBytes.Length
             Dim strPath As String = PathAndName
-            Dim oStream As New System.IO.FileStream(strPath, IO.FileMode.Create, IO.FileAccess.Write)
-            oStream.Write(imageBytes, 0, intSize)
-            oStream.Close()
+            Using oStream As New System.IO.FileStream(strPath, IO.FileMode.Create, IO.FileAccess.Write)
+                oStream.Write(imageBytes, 0, intSize)
+            End Using
             ' WithEject removes the entry from oFileList only. The database changes on the next
             ' SaveFiles.
             If WithEject Then
