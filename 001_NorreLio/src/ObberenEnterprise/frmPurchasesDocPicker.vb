@@ -318,7 +318,7 @@ Friend Class frmPurchasesDocPicker
                         If cboDepartment.SelectedIndex > 0 Then
                             sSQL &= " AND tblOrderDocP.intDept = @SQDept"
 
-                            cmd.Parameters.AddWithValue("@SQDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                            cmd.Parameters.AddWithValue("@SQDept", CInt(Split(cboDepartment.Text, " ")(0)))
                         End If
 
                     Else

@@ -240,10 +240,10 @@ Partial Public Class frmInvAdjustments
         If blnARDefDept Then
             If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                 For iCount As Integer = 1 To cboDepartment.Items.Count - 1
-                    ' The first four characters of each department entry are read as the
+                    ' Each department entry's text up to the first space is read as the
                     ' department number, and CInt throws if they are not numeric. Item 0 is never
                     ' matched, and if several entries match, the last one wins.
-                    If CInt(Mid(cboDepartment.Items(iCount), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                    If CInt(Split(cboDepartment.Items(iCount), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                         cboDepartment.SelectedIndex = iCount
                     End If
                 Next

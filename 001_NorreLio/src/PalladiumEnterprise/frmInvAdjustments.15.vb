@@ -213,11 +213,11 @@ Partial Public Class frmInvAdjustments
 
                     If Not dr.IsDBNull(8) Then
                         For lngTempIndexValue As Integer = 1 To cboDepartment.Items.Count - 1
-                            ' The department number is the first 4 characters of the item text, so
-                            ' an item "0120 …" compares as 120. Index 0 is skipped because it is
+                            ' The department number is the item text up to the first space, so
+                            ' an item "120 …" compares as 120. Index 0 is skipped because it is
                             ' the entry used when no department is stored. The last match wins,
                             ' and with no match the selection is left unchanged.
-                            If CInt(Mid(CStr(cboDepartment.Items.Item(lngTempIndexValue)), 1, 4)) = CInt(dr.Item(8)) Then
+                            If CInt(Split(CStr(cboDepartment.Items.Item(lngTempIndexValue)), " ")(0)) = CInt(dr.Item(8)) Then
                                 cboDepartment.SelectedIndex = lngTempIndexValue
                             End If
                         Next

@@ -303,10 +303,10 @@ Partial Public Class frmInvAdjustments
                     End If
                     If Not emp.Item(0) Is DBNull.Value Then
                         ' Item 0 is skipped. Every other item must start with a numeric
-                        ' 4-character code, or CInt throws. The last matching item wins.
+                        ' code and a space, or CInt throws. The last matching item wins.
                         For intIndex As Integer = 1 To (cboDepartment.Items.Count - 1)
-                            'MAKE SURE WE READ FIRST 4 CHARACTERS OF CBO ITEM
-                            If CInt(Mid(CType(cboDepartment.Items(intIndex), String), 1, 4)) = CInt(emp.Item(0)) Then
+                            'MAKE SURE WE READ THE NUMBER BEFORE THE FIRST SPACE OF CBO ITEM
+                            If CInt(Split(CType(cboDepartment.Items(intIndex), String), " ")(0)) = CInt(emp.Item(0)) Then
                                 cboDepartment.SelectedIndex = intIndex
                             End If
                         Next

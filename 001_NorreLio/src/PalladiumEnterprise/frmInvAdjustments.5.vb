@@ -405,9 +405,9 @@ Partial Public Class frmInvAdjustments
                 'select input department in combo list
                 Dim DFo As Boolean = False
                 For x = 1 To cboDepartment.Items.Count - 1
-                    ' The department number is read from the first four characters of each combo
-                    ' item, so text starting "0100" matches 100. The search skips index 0.
-                    If CInt(Mid(CStr(cboDepartment.Items(x)), 1, 4)) = IntDept Then
+                    ' The department number is read from each combo item's text up to the first
+                    ' space, so text starting "100 " matches 100. The search skips index 0.
+                    If CInt(Split(CStr(cboDepartment.Items(x)), " ")(0)) = IntDept Then
                         cboDepartment.SelectedIndex = x
                         DFo = True
                         Exit For

@@ -240,10 +240,10 @@ Partial Public Class frmInvAdjustments
                     cboDepartment.SelectedIndex = 0
                 Else
                     For n As Integer = 1 To cboDepartment.Items.Count - 1
-                        ' Each department entry must start with a 4-character numeric code, so
-                        ' "0012 ..." compares as 12. A non-numeric prefix makes CInt throw, and
+                        ' Each department entry must start with a numeric code and a space, so
+                        ' "12 ..." compares as 12. A non-numeric prefix makes CInt throw, and
                         ' the catch block rejects the import. Entry 0 is never compared.
-                        If CInt(Mid(CStr(cboDepartment.Items.Item(n)), 1, 4)) = intRellocd Then
+                        If CInt(Split(CStr(cboDepartment.Items.Item(n)), " ")(0)) = intRellocd Then
                             cboDepartment.SelectedIndex = n
                         End If
                     Next

@@ -181,11 +181,11 @@ Partial Public Class frmInvAssembly
         If blnARDefDept = True Then
             If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                 For i = 1 To cboDepartment.Items.Count - 1
-                    ' The department code is the first four characters of each item, compared as
+                    ' The department code is each item's text up to the first space, compared as
                     ' integers. CInt throws if either side is not numeric. The loop does not stop
                     ' at the first match, so the last match wins. With no match, the previous
                     ' selection stays.
-                    If CInt(Mid(cboDepartment.Items(i), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                    If CInt(Split(cboDepartment.Items(i), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                         cboDepartment.SelectedIndex = i
                     End If
                 Next

@@ -83,11 +83,11 @@ Partial Public Class frmInvAssembly
 
                 If drDocumentReader.IsDBNull(9) = False Then
                     ' Item 0 is skipped here and is the fallback when the department is NULL. Each
-                    ' item's first four characters must parse as an integer or CInt throws. If
-                    ' several items match, the last one wins; if none match, the selection is left
-                    ' as it was.
+                    ' item's text up to the first space must parse as an integer or CInt throws.
+                    ' If several items match, the last one wins; if none match, the selection is
+                    ' left as it was.
                     For i As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(drDocumentReader(9)) Then cboDepartment.SelectedIndex = i
+                        If CInt(Split(CStr(cboDepartment.Items(i)), " ")(0)) = CInt(drDocumentReader(9)) Then cboDepartment.SelectedIndex = i
                     Next
                 Else
                     cboDepartment.SelectedIndex = 0

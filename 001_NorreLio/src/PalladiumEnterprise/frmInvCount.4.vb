@@ -175,12 +175,12 @@ Partial Public Class frmInvCount
             'Init departments
             Dim intDept As Integer = 0
             ' Department 0 is used when the first item is selected or departments are off.
-            ' Otherwise the first four characters of the combo text must parse as an integer, or
+            ' Otherwise the combo text up to the first space must parse as an integer, or
             ' CInt throws and the transaction rolls back.
             If cboDepartment.SelectedIndex = 0 Or mSystemVariables.PL_DepartmentsEnabled = False Then
                 intDept = 0
             Else
-                intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+                intDept = CInt(Split(cboDepartment.Text, " ")(0))
             End If
 
             'Post stock journal gl

@@ -76,10 +76,10 @@ Partial Public Class frmInvRepacking
             'set the default department dropown to store leve intARDefaultDept
             If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                 For Counter As Integer = 1 To cboDepartment.Items.Count - 1
-                    ' Department entries must start with a numeric 4-character code, or CInt
+                    ' Department entries must start with a numeric code and a space, or CInt
                     ' throws. Index 0 is skipped as the none entry. There is no Exit For, so the
                     ' last match wins, and no match leaves the selection unchanged.
-                    If CInt(Mid(cboDepartment.Items(Counter), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                    If CInt(Split(cboDepartment.Items(Counter), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                         cboDepartment.SelectedIndex = Counter
                     End If
                 Next
@@ -328,9 +328,9 @@ Partial Public Class frmInvRepacking
                 'Select the Correct Department
                 If IsDBNull(sdr.Item("intDept")) = False Then
                     For intCntr As Integer = 1 To cboDepartment.Items.Count - 1
-                        ' Same 4-character numeric prefix rule as the default-department lookup; a
+                        ' Same numeric prefix rule as the default-department lookup; a
                         ' saved department missing from the list leaves the selection unchanged.
-                        If CInt(Mid(cboDepartment.Items(intCntr), 1, 4)) = CInt(sdr.Item("intDept")) Then
+                        If CInt(Split(cboDepartment.Items(intCntr), " ")(0)) = CInt(sdr.Item("intDept")) Then
                             cboDepartment.SelectedIndex = intCntr
                         End If
                     Next

@@ -522,10 +522,10 @@ Partial Public Class frmInvTransfer
             If dep = 0 Then
                 Me.cboDepartment.SelectedIndex = 0
             Else
-                ' Entry 0 is skipped. Each other entry's first four characters must parse as an
-                ' integer. If several entries match, the last one wins.
+                ' Entry 0 is skipped. Each other entry's text up to the first space must parse
+                ' as an integer. If several entries match, the last one wins.
                 For k As Integer = 1 To Me.cboDepartment.Items.Count - 1
-                    If CInt(Mid(Me.cboDepartment.Items.Item(k), 1, 4)) = dep Then
+                    If CInt(Split(Me.cboDepartment.Items.Item(k), " ")(0)) = dep Then
                         Me.cboDepartment.SelectedIndex = k
                     End If
                 Next k

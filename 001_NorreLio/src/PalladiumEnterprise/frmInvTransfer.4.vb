@@ -465,7 +465,7 @@ Partial Public Class frmInvTransfer
                 ' Every entry is checked without exiting, so a later match overrides an earlier
                 ' one.
                 For iCount As Integer = 1 To Me.cboDepartment.Items.Count - 1 Step 1
-                    If CInt(Mid(Me.cboDepartment.Items(iCount), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                    If CInt(Split(Me.cboDepartment.Items(iCount), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                         Me.cboDepartment.SelectedIndex = iCount
                     End If
                 Next

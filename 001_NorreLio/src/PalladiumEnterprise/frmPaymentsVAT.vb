@@ -89,7 +89,7 @@ Public Class frmPaymentsVAT
                     ' The loop starts at 1 to skip "- None -". If several items match, the last
                     ' one wins.
                     For iCount = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items(iCount)), 1, 4)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
+                        If CInt(Split(CStr(cboDepartment.Items(iCount)), " ")(0)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
                             cboDepartment.SelectedIndex = iCount
                         End If
                     Next
@@ -292,7 +292,7 @@ Public Class frmPaymentsVAT
         If blnAPDefDept = True Then
             If PL_oCurrentUser.APDefaultDepartment.Length > 0 Then
                 For iCount = 1 To cboDepartment.Items.Count - 1
-                    If CInt(Mid(CStr(cboDepartment.Items(iCount)), 1, 4)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
+                    If CInt(Split(CStr(cboDepartment.Items(iCount)), " ")(0)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
                         cboDepartment.SelectedIndex = iCount
                     End If
                 Next
@@ -408,9 +408,9 @@ Public Class frmPaymentsVAT
             If cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                 intDept = 0
             Else
-                ' The department number is read from the first four characters of the item text,
-                ' which Load builds as "intDept strDesc".
-                intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+                ' The department number is read from the item text up to the first space, which
+                ' Load builds as "intDept strDesc".
+                intDept = CInt(Split(cboDepartment.Text, " ")(0))
             End If
 
 

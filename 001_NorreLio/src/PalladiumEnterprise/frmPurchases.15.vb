@@ -40,12 +40,12 @@ Partial Friend Class frmPurchases
                     cboBuyer.SelectedIndex = 0
 
 
-                    ' Department items after index 0 start with a 4-digit number. Nothing breaks
-                    ' out of the loop, so the last matching item stays selected. Index 0 is the
-                    ' fallback.
+                    ' Department items after index 0 start with a number and a space. Nothing
+                    ' breaks out of the loop, so the last matching item stays selected. Index 0 is
+                    ' the fallback.
                     If Not reader.IsDBNull(1) And blnAPDefDept = False Then
                         For i As Integer = 1 To cboDepartment.Items.Count - 1
-                            If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(reader.Item(1)) Then cboDepartment.SelectedIndex = i
+                            If CInt(Split(CStr(cboDepartment.Items(i)), " ")(0)) = CInt(reader.Item(1)) Then cboDepartment.SelectedIndex = i
                         Next
                     Else
                         cboDepartment.SelectedIndex = 0
@@ -105,7 +105,7 @@ Partial Friend Class frmPurchases
             If Not LoadCombosButDontSet And blnAPDefDept = True Then
                 If PL_oCurrentUser.APDefaultDepartment.Length > 0 Then
                     For i As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then cboDepartment.SelectedIndex = i
+                        If CInt(Split(CStr(cboDepartment.Items(i)), " ")(0)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then cboDepartment.SelectedIndex = i
                     Next
                 Else
                     cboDepartment.SelectedIndex = 0

@@ -101,11 +101,11 @@ Partial Friend Class frmPurchases
                 ' carried over from the reorder document.
                 cboTerms.SelectedIndex = cboTerms.FindStringExact(HdrReader(23))
                 If HdrReader.IsDBNull(24) = False Then
-                    ' Index 0 is skipped. Each remaining item must start with a 4-digit number, or
-                    ' CInt throws. If several items match, the last one wins. If none match, the
-                    ' previous selection stays.
+                    ' Index 0 is skipped. Each remaining item must start with a number and a
+                    ' space, or CInt throws. If several items match, the last one wins. If none
+                    ' match, the previous selection stays.
                     For X = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items(X)), 1, 4)) = CInt(HdrReader(24)) Then
+                        If CInt(Split(CStr(cboDepartment.Items(X)), " ")(0)) = CInt(HdrReader(24)) Then
                             cboDepartment.SelectedIndex = X
                         End If
                     Next

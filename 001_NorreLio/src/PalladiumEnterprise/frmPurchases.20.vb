@@ -122,11 +122,11 @@ Partial Friend Class frmPurchases
 
                 If Not IsDBNull(readerSQOrderDOCP("intDept")) Then
                     For iIndex As Integer = 1 To cboDepartment.Items.Count - 1
-                        ' The first four characters of each entry must parse as an integer, or
+                        ' Each entry's text up to the first space must parse as an integer, or
                         ' CInt throws into the outer Catch. Item 0 is skipped here and is the
                         ' choice used when intDept is NULL. There is no Exit For, so the last
                         ' matching entry wins.
-                        If CInt(Mid(CType(cboDepartment.Items(iIndex), String), 1, 4)) = CType(readerSQOrderDOCP("intDept"), Integer) Then
+                        If CInt(Split(CType(cboDepartment.Items(iIndex), String), " ")(0)) = CType(readerSQOrderDOCP("intDept"), Integer) Then
                             cboDepartment.SelectedIndex = iIndex
                         End If
                     Next

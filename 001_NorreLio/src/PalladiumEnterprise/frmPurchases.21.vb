@@ -109,11 +109,11 @@ Partial Friend Class frmPurchases
                 strEditDoc = CStr(MyCustRow("strTerm"))
 
                 If Not IsDBNull(MyCustRow("intDept")) Then
-                    ' Items from index 1 must start with a four-digit numeric code, or CInt
+                    ' Items from index 1 must start with a numeric code and a space, or CInt
                     ' throws. The loop does not stop on a match, so the last matching item wins.
                     ' Index 0 is used when intDept is null.
                     For icnt = 1 To (cboDepartment.Items.Count - 1) Step 1
-                        If CInt(Mid(CStr(cboDepartment.Items(icnt)), 1, 4)) = _
+                        If CInt(Split(CStr(cboDepartment.Items(icnt)), " ")(0)) = _
                             CInt(MyCustRow("intDept")) Then
                             cboDepartment.SelectedIndex = icnt
                         End If

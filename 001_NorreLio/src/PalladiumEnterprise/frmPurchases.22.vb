@@ -95,10 +95,10 @@ Partial Friend Class frmPurchases
                     cboTerms.SelectedIndex = cboTerms.FindStringExact(dtRowGRV("strTerm"))
                     If Not IsDBNull(dtRowGRV("intDept")) Then
                         ' Department items from index 1 are expected to start with a
-                        ' four-character department number. "0012 Sales" would match intDept 12.
+                        ' department number and a space. "12 Sales" would match intDept 12.
                         ' Index 0 is used when the record has no department.
                         For intDept As Integer = 1 To cboDepartment.Items.Count - 1
-                            If CInt(Mid(cboDepartment.Items(intDept), 1, 4)) = CInt(dtRowGRV("intDept")) Then
+                            If CInt(Split(cboDepartment.Items(intDept), " ")(0)) = CInt(dtRowGRV("intDept")) Then
                                 cboDepartment.SelectedIndex = intDept
                             End If
                         Next

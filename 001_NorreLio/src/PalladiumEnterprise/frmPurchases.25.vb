@@ -217,10 +217,10 @@ Partial Friend Class frmPurchases
                             If OnDept = 0 Then
                                 info = dal.CalculatePurchaseTargetBudgetInfo_Select(Period, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, Convert.ToString(Me.flxPurchases(index, 1)), Me.txtDocNumber.Text, "", -1)
                             ElseIf OnDept = 1 And cboDepartment.SelectedIndex <> 0 Then
-                                ' The department code is the first four characters of the combo
-                                ' text and must convert to an integer. -1 is passed when budgets
+                                ' The department code is the combo text up to the first space
+                                ' and must convert to an integer. -1 is passed when budgets
                                 ' are not kept by department.
-                                info = dal.CalculatePurchaseTargetBudgetInfo_Select(Period, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, Convert.ToString(Me.flxPurchases(index, 1)), Me.txtDocNumber.Text, "", CInt(Mid(Me.cboDepartment.Text, 1, 4)))
+                                info = dal.CalculatePurchaseTargetBudgetInfo_Select(Period, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, Convert.ToString(Me.flxPurchases(index, 1)), Me.txtDocNumber.Text, "", CInt(Split(Me.cboDepartment.Text, " ")(0)))
                             End If
                             If info IsNot Nothing Then
                                 info.PeriodVariance = info.PeriodBudget - (info.PeriodCommitment + Convert.ToDecimal(flxPurchases(index, 14)))

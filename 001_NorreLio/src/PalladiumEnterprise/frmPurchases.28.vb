@@ -650,11 +650,11 @@ Partial Friend Class frmPurchases
 
                         If CapexValue = 0 Then
                             ' CapexValue 0 checks the budget across all departments (-1).
-                            ' CapexValue 1 takes the department id from the first four characters
-                            ' of the combo text, so "0012 Sales" gives 12.
+                            ' CapexValue 1 takes the department id from the combo text up to the
+                            ' first space, so "12 Sales" gives 12.
                             PurchaseTargetBudgetInfo = dal.CalculatePurchaseTargetBudgetInfo_Select(PeriodStartDate, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, flxPurchases(LoopCount, 1), txtDocNumber.Text, strConvertingDocNumber, -1)
                         ElseIf CapexValue = 1 And cboDepartment.SelectedIndex <> 0 Then
-                            PurchaseTargetBudgetInfo = dal.CalculatePurchaseTargetBudgetInfo_Select(PeriodStartDate, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, flxPurchases(LoopCount, 1), txtDocNumber.Text, strConvertingDocNumber, CInt(Mid(cboDepartment.Text, 1, 4)))
+                            PurchaseTargetBudgetInfo = dal.CalculatePurchaseTargetBudgetInfo_Select(PeriodStartDate, dtpDocDate.Value, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, flxPurchases(LoopCount, 1), txtDocNumber.Text, strConvertingDocNumber, CInt(Split(cboDepartment.Text, " ")(0)))
                         End If
 
                     Catch ex As Exception

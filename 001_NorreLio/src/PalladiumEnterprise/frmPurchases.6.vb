@@ -614,13 +614,13 @@ Partial Class frmPurchases
 
                             Dim intDepartment As Integer = 0
                             ' Department 0 is used when the first item is selected or departments
-                            ' are disabled. Otherwise the first four characters of the text
+                            ' are disabled. Otherwise the text up to the first space
                             ' convert implicitly to Integer; non-numeric text throws and rolls
                             ' back.
                             If cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                                 intDepartment = 0
                             Else
-                                intDepartment = Mid(cboDepartment.Text, 1, 4)
+                                intDepartment = Split(cboDepartment.Text, " ")(0)
                             End If
 
                             ' Posted in the home currency at an exchange rate of 1, dated with the

@@ -79,11 +79,11 @@ Partial Public Class frmPurchasesBulkRFQ
                                         .cboDepartment.SelectedIndex = 0
                                     Else
                                         For intCount = 1 To cboDepartment.Items.Count - 1
-                                            ' Departments are matched by the number in their first
-                                            ' four characters, not by list position. CInt throws
-                                            ' if those characters are not numeric, which ends the
+                                            ' Departments are matched by the number before the
+                                            ' first space, not by list position. CInt throws
+                                            ' if that text is not numeric, which ends the
                                             ' whole run through the Catch below.
-                                            If CInt(Mid(.cboDepartment.Items(intCount), 1, 4)) = CInt(Mid(cboDepartment.Items(cboDepartment.SelectedIndex), 1, 4)) Then
+                                            If CInt(Split(.cboDepartment.Items(intCount), " ")(0)) = CInt(Split(cboDepartment.Items(cboDepartment.SelectedIndex), " ")(0)) Then
                                                 .cboDepartment.SelectedIndex = intCount
                                             End If
                                         Next intCount
@@ -180,7 +180,7 @@ Partial Public Class frmPurchasesBulkRFQ
                                         .cboDepartment.SelectedIndex = 0
                                     Else
                                         For intCount = 1 To cboDepartment.Items.Count - 1
-                                            If CInt(Mid(.cboDepartment.Items(intCount), 1, 4)) = CInt(Mid(cboDepartment.Items(cboDepartment.SelectedIndex), 1, 4)) Then
+                                            If CInt(Split(.cboDepartment.Items(intCount), " ")(0)) = CInt(Split(cboDepartment.Items(cboDepartment.SelectedIndex), " ")(0)) Then
                                                 .cboDepartment.SelectedIndex = intCount
                                             End If
                                         Next intCount

@@ -59,9 +59,9 @@ Partial Public Class frmPurchasesBulkRFQ
         If blnAPDefDept Then
             If mSystemVariables.PL_oCurrentUser.APDefaultDepartment.Length > 0 Then
                 For i As Integer = 1 To cboDepartment.Items.Count - 1
-                    ' The first four characters of each department entry are read as a number.
+                    ' Each department entry's text up to the first space is read as a number.
                     ' Index 0 is skipped, and the last match wins.
-                    If CInt(Mid(CStr(cboDepartment.Items.Item(i)), 1, 4)) = CInt(mSystemVariables.PL_oCurrentUser.APDefaultDepartment) Then
+                    If CInt(Split(CStr(cboDepartment.Items.Item(i)), " ")(0)) = CInt(mSystemVariables.PL_oCurrentUser.APDefaultDepartment) Then
                         cboDepartment.SelectedIndex = i
                     End If
                 Next
@@ -321,7 +321,7 @@ Partial Public Class frmPurchasesBulkRFQ
                 blnCleared = CBool(rdrHdr(9)) ' Posted to A/P process
                 If Not rdrHdr.IsDBNull(10) Then
                     For i As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items.Item(i)), 1, 4)) = CType(rdrHdr(10), Integer) Then
+                        If CInt(Split(CStr(cboDepartment.Items.Item(i)), " ")(0)) = CType(rdrHdr(10), Integer) Then
                             cboDepartment.SelectedIndex = i
                         End If
                     Next

@@ -26,7 +26,7 @@ Partial Public Class frmPurchasesBulkRFQ
                            Next
                            cmd.ExecuteNonQuery()
                        End Sub
-            Dim intDept As Object = If(cboDepartment.SelectedIndex > 0, CObj(CInt(Mid(CStr(cboDepartment.SelectedItem), 1, 4))), Nothing)
+            Dim intDept As Object = If(cboDepartment.SelectedIndex > 0, CObj(CInt(Split(CStr(cboDepartment.SelectedItem), " ")(0))), Nothing)
             If blnAdjusting Then
                 For Each strTable As String In {"tblOrderDocRFQ", "tblOrderDocRFQDT", "tblOrderDocRFQVend"}
                     Exec("DELETE FROM " & strTable & " WHERE strOrdRFQDocID = @SQDocNumber", {})

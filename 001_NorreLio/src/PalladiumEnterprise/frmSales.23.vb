@@ -127,13 +127,13 @@ Partial Public Class frmSales
                     Me.cboTerms.SelectedIndex = Me.cboTerms.FindStringExact(strTerm)
                     Me.cboTerms.Enabled = mSystemVariables.PL_oCurrentUser.ARCreditControl
 
-                    ' Item 0 is skipped. The first four characters of every other item must parse
+                    ' Item 0 is skipped. Every other item's text up to the first space must parse
                     ' as a department number, or CInt throws. The loop does not stop at a match,
                     ' so the last matching item wins. When blnARDefDept is set, the department is
                     ' chosen from the user's default after the reader closes.
                     If drCustSettings.IsDBNull(1) = False And blnARDefDept = False Then
                         For intLoopExt As Integer = 1 To Me.cboDepartment.Items.Count - 1
-                            If CInt(Microsoft.VisualBasic.Mid(CStr(cboDepartment.Items(intLoopExt)), 1, 4)) = CInt(drCustSettings(1)) Then
+                            If CInt(Microsoft.VisualBasic.Split(CStr(cboDepartment.Items(intLoopExt)), " ")(0)) = CInt(drCustSettings(1)) Then
                                 Me.cboDepartment.SelectedIndex = intLoopExt
                             End If
                         Next
@@ -297,7 +297,7 @@ Partial Public Class frmSales
                 If blnARDefDept Then
                     If mSystemVariables.PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                         For intLoopExt As Integer = 1 To Me.cboDepartment.Items.Count - 1
-                            If CInt(Microsoft.VisualBasic.Mid(CStr(cboDepartment.Items(intLoopExt)), 1, 4)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then
+                            If CInt(Microsoft.VisualBasic.Split(CStr(cboDepartment.Items(intLoopExt)), " ")(0)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then
                                 Me.cboDepartment.SelectedIndex = intLoopExt
                             End If
                         Next

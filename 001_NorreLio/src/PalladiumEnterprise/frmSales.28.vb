@@ -287,12 +287,12 @@ Partial Public Class frmSales
                 strTerms = CStr(drHead.Item("strTerm"))
 
                 If Not IsDBNull(drHead.Item("intDept")) Then
-                    ' Department items begin with a four-digit code; index 0 is None and is
-                    ' skipped. For example, "0012 Sales" matches department 12. A non-numeric
+                    ' Department items begin with a numeric code and a space; index 0 is None and
+                    ' is skipped. For example, "12 Sales" matches department 12. A non-numeric
                     ' prefix makes CInt throw into the outer Catch, and with no match the
                     ' selection is left as it was.
                     For intCount = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items(intCount)), 1, 4)) = CInt(drHead.Item("intDept")) Then cboDepartment.SelectedIndex = intCount
+                        If CInt(Split(CStr(cboDepartment.Items(intCount)), " ")(0)) = CInt(drHead.Item("intDept")) Then cboDepartment.SelectedIndex = intCount
                     Next
                 Else
                     cboDepartment.SelectedIndex = 0 ' Default department to None

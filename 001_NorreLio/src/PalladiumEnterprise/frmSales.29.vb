@@ -281,10 +281,10 @@ Partial Public Class frmSales
             strTermNo = CStr(dreDocSQConv.Item("strTerm"))
 
             If Not IsDBNull(dreDocSQConv.Item("intDept")) Then
-                ' Index 0 is skipped. The first four characters of each item must convert to an
+                ' Index 0 is skipped. Each item's text up to the first space must convert to an
                 ' integer, or CInt throws. If several items match, the last one stays selected.
                 For Idx As Integer = 1 To cboDepartment.Items.Count - 1
-                    If CInt(Mid(CStr(cboDepartment.Items(Idx)), 1, 4)) = CInt(dreDocSQConv.Item("intDept")) Then cboDepartment.SelectedIndex = Idx
+                    If CInt(Split(CStr(cboDepartment.Items(Idx)), " ")(0)) = CInt(dreDocSQConv.Item("intDept")) Then cboDepartment.SelectedIndex = Idx
                 Next
             Else
                 cboDepartment.SelectedIndex = 0

@@ -48,11 +48,11 @@ Partial Public Class frmSales
             SQLCom.Parameters.AddWithValue("@SQstrComment", txtReference.Text)
             SQLCom.Parameters.AddWithValue("@SQintPayBy", 0)
             ' The department is NULL when the first entry is selected or departments are off.
-            ' Otherwise it is the first four characters of the combo text read as an integer.
+            ' Otherwise it is the combo text up to the first space read as an integer.
             If cboDepartment.SelectedIndex = 0 Or Not PL_DepartmentsEnabled Then
                 SQLCom.Parameters.AddWithValue("@SQintDept", DBNull.Value)
             Else
-                SQLCom.Parameters.AddWithValue("@SQintDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                SQLCom.Parameters.AddWithValue("@SQintDept", CInt(Split(cboDepartment.Text, " ")(0)))
             End If
             If Not blnIsForeign Then
                 SQLCom.Parameters.AddWithValue("@SQstrCurrency", PL_HomeCurrencyCode)

@@ -139,10 +139,10 @@ Partial Public Class frmSales
                 '==========
                 If Not IsDBNull(oReader.Item("intDept")) Then
                     ' Index 0 is skipped, and it is the entry chosen when the department is null.
-                    ' Each item must start with a four-character numeric code. For example, "0012
+                    ' Each item must start with a numeric code and a space. For example, "12
                     ' Sales" matches department 12. The loop has no Exit, so the last match wins.
                     For i As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(cboDepartment.Items.Item(i), 1, 4)) = CInt(oReader.Item("intDept")) Then
+                        If CInt(Split(cboDepartment.Items.Item(i), " ")(0)) = CInt(oReader.Item("intDept")) Then
                             cboDepartment.SelectedIndex = i
                         End If
                     Next

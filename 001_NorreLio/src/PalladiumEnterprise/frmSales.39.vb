@@ -143,10 +143,10 @@ Partial Public Class frmSales
 
             If Not IsDBNull(rowData.Item("intDept")) Then
                 ' The loop starts at 1 because index 0 is the entry used when the DA has no
-                ' department. The first four characters of each item must be numeric: "0012 Sales"
+                ' department. Each item's text up to the first space must be numeric: "12 Sales"
                 ' compares as 12.
                 For x As Integer = 1 To cboDepartment.Items.Count - 1
-                    If CInt(Mid(cboDepartment.Items.Item(x), 1, 4)) = CInt(rowData.Item("intDept")) Then
+                    If CInt(Split(cboDepartment.Items.Item(x), " ")(0)) = CInt(rowData.Item("intDept")) Then
                         cboDepartment.SelectedIndex = x
                     End If
                 Next

@@ -281,10 +281,10 @@ Namespace NorreLio.PalladiumEnterprise
 
                 If Not IsDBNull(dr("intDept")) Then
                     For i As Integer = 1 To cboDepartment.Items.Count - 1
-                        ' Department items start with a four-digit code. Item 0 is skipped, and
-                        ' the loop does not stop at a match, so the last matching item wins. If
-                        ' the first four characters are not numeric, the conversion throws.
-                        If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(dr("intDept")) Then
+                        ' Department items start with a numeric code and a space. Item 0 is
+                        ' skipped, and the loop does not stop at a match, so the last matching
+                        ' item wins. If the code is not numeric, the conversion throws.
+                        If CInt(Microsoft.VisualBasic.Split(CStr(cboDepartment.Items(i)), " ")(0)) = CInt(dr("intDept")) Then
                             cboDepartment.SelectedIndex = i
                         End If
                     Next i

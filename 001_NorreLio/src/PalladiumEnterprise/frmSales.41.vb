@@ -139,11 +139,11 @@ Partial Public Class frmSales
 
                     'select appropriate department
                     If Not IsDBNull(.Item("intDept")) Then
-                        ' Department entries begin with a four-digit code that is compared as a
+                        ' Department entries begin with a numeric code that is compared as a
                         ' number. Index 0 is skipped because it is the entry used when intDept is
                         ' NULL. The last matching entry wins.
                         For intIndex As Integer = 1 To cboDepartment.Items.Count - 1
-                            If CInt(Mid(CStr(cboDepartment.Items(intIndex)), 1, 4)) = CInt(.Item("intDept")) Then cboDepartment.SelectedIndex = intIndex
+                            If CInt(Split(CStr(cboDepartment.Items(intIndex)), " ")(0)) = CInt(.Item("intDept")) Then cboDepartment.SelectedIndex = intIndex
                         Next
                     Else
                         cboDepartment.SelectedIndex = 0

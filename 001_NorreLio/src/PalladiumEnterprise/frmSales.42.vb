@@ -134,10 +134,10 @@ Partial Public Class frmSales
                 nudExchange.Value = 1
                 If Not IsDBNull(rsSales("intDept")) Then
                     For rowi = 1 To cboDepartment.Items.Count - 1
-                        ' Department items from index 1 must start with a number in their first
-                        ' four characters, or CInt throws. There is no exit on a match, so the
-                        ' last matching item wins.
-                        If CInt(Mid(CStr(cboDepartment.Items(rowi)), 1, 4)) = CInt(rsSales("intDept")) Then
+                        ' Department items from index 1 must start with a number followed by a
+                        ' space, or CInt throws. There is no exit on a match, so the last
+                        ' matching item wins.
+                        If CInt(Split(CStr(cboDepartment.Items(rowi)), " ")(0)) = CInt(rsSales("intDept")) Then
                             cboDepartment.SelectedIndex = rowi
                         End If
                     Next

@@ -139,7 +139,7 @@ Partial Public Class frmSales
             txtDocNumber.Text = strDocNumber
 
             Dim intDept As Integer = 0
-            If PL_DepartmentsEnabled AndAlso Len(cboDepartment.Text) >= 4 AndAlso IsNumeric(Mid(cboDepartment.Text, 1, 4)) Then intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+            If PL_DepartmentsEnabled AndAlso IsNumeric(Split(cboDepartment.Text, " ")(0)) Then intDept = CInt(Split(cboDepartment.Text, " ")(0))
             ' The customer is foreign only when multicurrency is on and its currency is not the home one.
             Dim blnIsForeign As Boolean = PL_MulticurrencyEnabled AndAlso StrComp(strCustCurrencyCode, PL_HomeCurrencyCode, CompareMethod.Text) <> 0
             Dim strCurrency As String = If(blnIsForeign, strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode)
@@ -638,7 +638,7 @@ Partial Public Class frmSales
             txtDocNumber.Text = strDocNumber
 
             Dim intDept As Integer = 0
-            If PL_DepartmentsEnabled AndAlso Len(cboDepartment.Text) >= 4 AndAlso IsNumeric(Mid(cboDepartment.Text, 1, 4)) Then intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+            If PL_DepartmentsEnabled AndAlso IsNumeric(Split(cboDepartment.Text, " ")(0)) Then intDept = CInt(Split(cboDepartment.Text, " ")(0))
             Dim blnIsForeign As Boolean = PL_MulticurrencyEnabled AndAlso StrComp(strCustCurrencyCode, PL_HomeCurrencyCode, CompareMethod.Text) <> 0
             Dim strCurrency As String = If(blnIsForeign, strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode)
             Dim decRate As Decimal = If(blnIsForeign, nudExchange.Value, 1D)

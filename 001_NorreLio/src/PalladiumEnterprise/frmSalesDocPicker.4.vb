@@ -715,10 +715,10 @@ Partial Class frmSalesDocPicker
 
                         If cboDepartment.SelectedIndex > 0 Then
                             strSQL += " AND tblOrderDoc.intDept = @SQDept"
-                            ' The first four characters of the department text must convert with
-                            ' CInt. If they do not, CInt throws before the query runs and the
-                            ' Catch reports it.
-                            cmd.Parameters.AddWithValue("@SQDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                            ' The department text up to the first space must convert with CInt.
+                            ' If it does not, CInt throws before the query runs and the Catch
+                            ' reports it.
+                            cmd.Parameters.AddWithValue("@SQDept", CInt(Split(cboDepartment.Text, " ")(0)))
                         End If
 
                     Case TypeToFind.PickTicketsPicked

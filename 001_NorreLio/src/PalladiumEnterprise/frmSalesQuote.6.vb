@@ -256,10 +256,10 @@ Partial Public Class frmSalesQuote
         If blnARDefDept = True Then
             If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                 For iNo = 1 To cboDepartment.Items.Count - 1
-                    ' The first four characters of each department item are compared as an integer
+                    ' Each department item's text up to the first space is compared as an integer
                     ' with the user's default department. Index 0 is never matched here, and if
                     ' several items match, the last one wins.
-                    If CInt(Mid(cboDepartment.Items(iNo), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                    If CInt(Split(cboDepartment.Items(iNo), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                         cboDepartment.SelectedIndex = iNo
                     End If
                 Next

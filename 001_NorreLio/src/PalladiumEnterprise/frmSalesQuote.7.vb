@@ -114,11 +114,11 @@ Partial Public Class frmSalesQuote
 
                         If Not drdCustomerExists.IsDBNull(1) And blnARDefDept = False Then
                             For intCount As Integer = 1 To cboDepartment.Items.Count - 1
-                                ' Items from index 1 must start with a four-digit numeric
-                                ' department code, or CInt throws; index 0 is the fallback entry.
+                                ' Items from index 1 must start with a numeric department
+                                ' code and a space, or CInt throws; index 0 is the fallback entry.
                                 ' The loop does not stop at a match, so the last matching item
                                 ' wins, and no match leaves the selection unchanged.
-                                If CInt(Mid(cboDepartment.Items(intCount), 1, 4)) = CInt(drdCustomerExists.Item(1)) Then
+                                If CInt(Split(cboDepartment.Items(intCount), " ")(0)) = CInt(drdCustomerExists.Item(1)) Then
                                     cboDepartment.SelectedIndex = intCount
                                 End If
                             Next intCount
@@ -183,7 +183,7 @@ Partial Public Class frmSalesQuote
                 If blnARDefDept Then
                     If PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                         For intCount As Integer = 1 To cboDepartment.Items.Count - 1
-                            If CInt(Mid(cboDepartment.Items(intCount), 1, 4)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
+                            If CInt(Split(cboDepartment.Items(intCount), " ")(0)) = CInt(PL_oCurrentUser.ARDefaultDepartment) Then
                                 cboDepartment.SelectedIndex = intCount
                             End If
                         Next

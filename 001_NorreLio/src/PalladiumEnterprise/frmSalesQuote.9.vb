@@ -86,10 +86,10 @@ Partial Public Class frmSalesQuote
                 If Not IsDBNull(drMaster("intDept")) Then
                     'Loop through the departments
                     For i = 1 To cboDepartment.Items.Count - 1
-                        ' The first four characters of each department item must parse as an
+                        ' Each department item's text up to the first space must parse as an
                         ' integer, otherwise CInt throws and the whole load fails. Item 0 is
                         ' skipped, and if several items match, the last one wins.
-                        If CInt(Mid(CStr(cboDepartment.Items(i)), 1, 4)) = CInt(drMaster("intDept")) Then
+                        If CInt(Split(CStr(cboDepartment.Items(i)), " ")(0)) = CInt(drMaster("intDept")) Then
                             cboDepartment.SelectedIndex = i
                         End If
                     Next

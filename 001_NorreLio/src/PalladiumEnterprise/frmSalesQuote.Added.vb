@@ -423,7 +423,7 @@ Partial Public Class frmSalesQuote
                 .AddWithValue("@SQAddInfo", txtAddInfo.Text)
                 .AddWithValue("@SQExchange", nudExchange.Value)
                 .AddWithValue("@SQTerm", cboTerms.Text)
-                .AddWithValue("@SQDept", If(cboDepartment.SelectedIndex > 0, CObj(CInt(Mid(CStr(cboDepartment.SelectedItem), 1, 4))), DBNull.Value))
+                .AddWithValue("@SQDept", If(cboDepartment.SelectedIndex > 0, CObj(CInt(Split(CStr(cboDepartment.SelectedItem), " ")(0))), DBNull.Value))
                 Dim cboFields() As ComboBox = {cboField1, cboField2, cboField3, cboField4, cboField5, cboField6, cboField7, cboField8, cboField9, cboField10, cboField11, cboField12}
                 For i As Integer = 0 To 11
                     .AddWithValue("@SQF" & (i + 1), cboFields(i).Text)

@@ -343,9 +343,9 @@ Public Class frmWHPickTickets
             End If
             If cboDepartment.SelectedIndex > 0 Then
                 cmdSalesOrd.CommandText &= " AND tblOrderDoc.intDept = @SQDept"
-                ' The department number is read from the first four characters of the item text,
-                ' which the load routine builds as number, space, description.
-                cmdSalesOrd.Parameters.AddWithValue("@SQDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                ' The department number is read from the item text up to the first space, which
+                ' the load routine builds as number, space, description.
+                cmdSalesOrd.Parameters.AddWithValue("@SQDept", CInt(Split(cboDepartment.Text, " ")(0)))
             End If
             cmdSalesOrd.CommandText &= " ORDER BY strOrdDocID DESC"
             Using drlSalesOrders As SqlDataReader = cmdSalesOrd.ExecuteReader

@@ -167,10 +167,10 @@ Partial Public Class ucAsset
                     If frm.ucAssetLocation.cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                         newLocation.intDept = 0
                     Else
-                        ' Only the first four characters of the selected value are read as the
-                        ' number. For example, "0042-Stores" gives 42. A non-numeric prefix
+                        ' Only the selected value up to the first space is read as the
+                        ' number. For example, "42 Stores" gives 42. A non-numeric prefix
                         ' throws, the error dialog shows, and nothing is saved.
-                        newLocation.intDept = CType(Mid(frm.ucAssetLocation.cboDepartment.SelectedValue, 1, 4), Integer)
+                        newLocation.intDept = CType(Split(frm.ucAssetLocation.cboDepartment.SelectedValue, " ")(0), Integer)
                     End If
                     newLocation.strCustodian = frm.ucAssetLocation.txtCustodian.Text
                     newLocation.strContactNo = frm.ucAssetLocation.txtContact.Text

@@ -57,7 +57,7 @@ Partial Public Class ucAsset
                 If frm.ucAssetLocation.cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                     newLocation.intDept = 0
                 Else
-                    newLocation.intDept = CType(Mid(frm.ucAssetLocation.cboDepartment.SelectedValue, 1, 4), Integer)
+                    newLocation.intDept = CType(Split(frm.ucAssetLocation.cboDepartment.SelectedValue, " ")(0), Integer)
                 End If
                 newLocation.strCustodian = frm.ucAssetLocation.txtCustodian.Text
                 newLocation.strContactNo = frm.ucAssetLocation.txtContact.Text

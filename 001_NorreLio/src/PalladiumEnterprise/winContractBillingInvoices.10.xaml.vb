@@ -190,11 +190,11 @@ Partial Public Class winContractBillingInvoices
 
                     If Not dtrCustomer.IsDBNull(1) And Not blnARDefDept Then
                         For intCounter As Integer = 1 To cboDepartment.Items.Count - 1
-                            ' The first four characters of each entry are parsed as the department
-                            ' number, e.g. "0012 ..." gives 12. Index 0 is skipped and the loop
+                            ' Each entry's text up to the first space is parsed as the department
+                            ' number, e.g. "12 ..." gives 12. Index 0 is skipped and the loop
                             ' does not stop, so the last matching entry wins. A non-numeric prefix
                             ' throws and clears the form through the outer Catch.
-                            If CInt(Mid(CStr(cboDepartment.Items.Item(intCounter)), 1, 4)) = CInt(dtrCustomer(1)) Then cboDepartment.SelectedIndex = intCounter
+                            If CInt(Split(CStr(cboDepartment.Items.Item(intCounter)), " ")(0)) = CInt(dtrCustomer(1)) Then cboDepartment.SelectedIndex = intCounter
                         Next intCounter
                     Else
                         cboDepartment.SelectedIndex = 0
@@ -282,7 +282,7 @@ Partial Public Class winContractBillingInvoices
             If Not LoadCombosButDontSet And blnARDefDept Then
                 If mSystemVariables.PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
                     For intCounter As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(CStr(cboDepartment.Items.Item(intCounter)), 1, 4)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then cboDepartment.SelectedIndex = intCounter
+                        If CInt(Split(CStr(cboDepartment.Items.Item(intCounter)), " ")(0)) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then cboDepartment.SelectedIndex = intCounter
                     Next intCounter
                 Else
                     cboDepartment.SelectedIndex = 0

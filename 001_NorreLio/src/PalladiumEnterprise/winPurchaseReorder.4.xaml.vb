@@ -96,10 +96,10 @@ Partial Public Class winPurchaseReorder
                 If cboDepartment.SelectedIndex <= 0 Or PL_DepartmentsEnabled = False Then
                     cmd2.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                 Else
-                    ' The department number is taken from the first four characters of the combo
-                    ' text, so "0012 Sales" gives 12. CInt throws if those characters are not
-                    ' numeric. Index 0 counts as no department.
-                    cmd2.Parameters.AddWithValue("@SQintDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                    ' The department number is taken from the combo text up to the first space,
+                    ' so "12 Sales" gives 12. CInt throws if that text is not numeric. Index 0
+                    ' counts as no department.
+                    cmd2.Parameters.AddWithValue("@SQintDept", CInt(Split(cboDepartment.Text, " ")(0)))
                 End If
                 cmd2.Parameters.AddWithValue("@SQstrSubFormated", oCurrencyFormat.FormatNumberToCurrency(0, PL_HomeCurrencyCode))
                 cmd2.Parameters.AddWithValue("@SQstrDiscFormatted", oCurrencyFormat.FormatNumberToCurrency(0, PL_HomeCurrencyCode))

@@ -323,10 +323,10 @@ Partial Public Class winPurchaseReorder
                     'dept
                     If Not rsVendor.IsDBNull(1) And blnAPDefDept = False Then
                         ' Index 0 is the fallback entry. Every later item must begin with a
-                        ' four-character numeric department ID, or CInt raises. If several items
+                        ' numeric department ID and a space, or CInt raises. If several items
                         ' match, the last one stays selected.
                         For l As Integer = 1 To cboDepartment.Items.Count - 1
-                            If CInt(Mid(cboDepartment.Items(l), 1, 4)) = CInt(rsVendor(1)) Then
+                            If CInt(Split(cboDepartment.Items(l), " ")(0)) = CInt(rsVendor(1)) Then
                                 cboDepartment.SelectedIndex = l
                             End If
                         Next
@@ -360,7 +360,7 @@ Partial Public Class winPurchaseReorder
                 If PL_oCurrentUser.APDefaultDepartment.Length > 0 Then
 
                     For l As Integer = 1 To cboDepartment.Items.Count - 1
-                        If CInt(Mid(cboDepartment.Items(l), 1, 4)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
+                        If CInt(Split(cboDepartment.Items(l), " ")(0)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
                             cboDepartment.SelectedIndex = l
                         End If
                     Next
