@@ -221,6 +221,8 @@ Public Class frmInvContainerItemsImportExport
 
             ProgressBar.proStatusBar.Value = 0
             ProgressBar.proStatusBar.Maximum = flxImportExport.Rows.Count - 1
+            btnLoadFile.Enabled = False
+            btnGetData.Enabled = False
             ProgressBar.Show()
 
             For i = 1 To flxImportExport.Rows.Count - 1
@@ -303,6 +305,8 @@ Public Class frmInvContainerItemsImportExport
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
+            btnLoadFile.Enabled = True
+            btnGetData.Enabled = True
             ProgressBar.Close()
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()

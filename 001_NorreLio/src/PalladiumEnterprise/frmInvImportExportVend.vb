@@ -317,6 +317,8 @@ Public Class frmInvImportExportVend
 
             dlgProgress.proStatusBar.Value = 0
             dlgProgress.proStatusBar.Maximum = Me.flxImportExport.Rows.Count - 1
+            btnLoadFile.Enabled = False
+            btnGetData.Enabled = False
             dlgProgress.Show()
 
             For I = 1 To Me.flxImportExport.Rows.Count - 1
@@ -451,6 +453,8 @@ Public Class frmInvImportExportVend
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
+            btnLoadFile.Enabled = True
+            btnGetData.Enabled = True
             dlgProgress.Close()
 
             Try

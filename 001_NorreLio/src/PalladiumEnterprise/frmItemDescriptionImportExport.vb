@@ -320,6 +320,8 @@ Public Class frmItemDescriptionImportExport
                 sr2 = cn.BeginTransaction
                 ProgressForm.proStatusBar.Value = 0
                 ProgressForm.proStatusBar.Maximum = flxImportExport.Rows.Count - 1
+                btnLoadFile.Enabled = False
+                btnGetData.Enabled = False
                 ProgressForm.Show()
                 For i = 1 To flxImportExport.Rows.Count - 1
                     ProgressForm.proStatusBar.Value += 1
@@ -415,6 +417,8 @@ Public Class frmItemDescriptionImportExport
                 ErrorDialog.Show(ex, Me, False)
                 Exit Sub
             Finally
+                btnLoadFile.Enabled = True
+                btnGetData.Enabled = True
                 ProgressForm.Close()
                 Try
                     If cn.State Then cn.Close()

@@ -308,6 +308,8 @@ Public Class frmManufactureBOMImportExport
             oProgressDialog.proStatusBar.Value = 0
             ' There is one progress step per sheet row, including rows that end up skipped.
             oProgressDialog.proStatusBar.Maximum = flxImportExport.Rows.Count - 1
+            btnLoadFile.Enabled = False
+            btnGetData.Enabled = False
             oProgressDialog.Show()
 
             'start at 1 because header is row 0
@@ -603,6 +605,8 @@ Public Class frmManufactureBOMImportExport
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
+            btnLoadFile.Enabled = True
+            btnGetData.Enabled = True
             oProgressDialog.Close()
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()

@@ -184,7 +184,7 @@ Public Class frmVendorsImportContacts
             ' Empty cells become "" so every CStr below yields text, never Nothing. Blank cells
             ' are therefore stored as empty strings, not NULL.
             For rowIndex As Integer = 1 To Me.flxImportExport.Rows.Count - 1
-                If Me.flxImportExport(rowIndex, colIndex) Is Nothing Then Me.flxImportExport(rowIndex, colIndex) = ""
+                If Me.flxImportExport(rowIndex, colIndex) Is Nothing OrElse IsDBNull(Me.flxImportExport(rowIndex, colIndex)) Then Me.flxImportExport(rowIndex, colIndex) = ""
             Next rowIndex
         Next colIndex
 
@@ -201,6 +201,8 @@ Public Class frmVendorsImportContacts
             pb.proStatusBar.Value = 0
             ' The maximum counts every grid row, including rows that will be skipped.
             pb.proStatusBar.Maximum = Me.flxImportExport.Rows.Count - 1
+            btnLoadFile.Enabled = False
+            btnGetData.Enabled = False
             pb.Show()
             For lngCurrItem = 1 To Me.flxImportExport.Rows.Count - 1
                 pb.proStatusBar.Value += 1
@@ -325,6 +327,8 @@ Public Class frmVendorsImportContacts
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
+            btnLoadFile.Enabled = True
+            btnGetData.Enabled = True
             pb.Close()
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
