@@ -252,7 +252,15 @@ Public Class frmCustomerAdvSearch
         RefreshForm()
     End Sub
 
-    Private Sub txtSearch_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyUp
+    ''' <summary>
+    ''' Enter in the search box goes to the box itself, not to the form's AcceptButton (Select), so
+    ''' that KeyDown below sees it.
+    ''' </summary>
+    Private Sub txtSearch_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtSearch.PreviewKeyDown
+        If e.KeyCode = Keys.Enter Then e.IsInputKey = True
+    End Sub
+
+    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
         ' Enter in the search box runs the same search as the Search button, without the key also
         ' reaching the text box.
         If e.KeyCode = Keys.Enter Then

@@ -161,7 +161,15 @@ Public Class frmEmployeeAdvSearch
 
     End Sub
 
-    Private Sub txtSearch_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyUp
+    ''' <summary>
+    ''' Enter in the search box goes to the box itself, not to the form's AcceptButton (Select), so
+    ''' that KeyDown below sees it.
+    ''' </summary>
+    Private Sub txtSearch_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtSearch.PreviewKeyDown
+        If e.KeyCode = Keys.Enter Then e.IsInputKey = True
+    End Sub
+
+    Private Sub txtSearch_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
