@@ -886,9 +886,11 @@ Public Class frmEmailBatchesREC
       Try
         For Each crrRow As dsInvoice.tblCompanyRow In dsResult.tblCompany
           If Not IsDBNull(crrRow("imgLogo")) Then
-            Dim ms As New IO.MemoryStream(CType(crrRow("imgLogo"), Byte()))
-            Dim bmap As Bitmap = New Bitmap(ms)
-            crrRow("imgLogo") = ImageHelper.ConvertImage(bmap, 120, 120, 100, "")
+            Using ms As New IO.MemoryStream(CType(crrRow("imgLogo"), Byte()))
+              Using bmap As Bitmap = New Bitmap(ms)
+                crrRow("imgLogo") = ImageHelper.ConvertImage(bmap, 120, 120, 100, "")
+              End Using
+            End Using
           End If
         Next
       Catch
@@ -1010,9 +1012,11 @@ Public Class frmEmailBatchesREC
       Try
         For Each crrRow As dsSales.tblCompanyRow In dsResult.tblCompany
           If Not IsDBNull(crrRow("imgLogo")) Then
-            Dim ms As New IO.MemoryStream(CType(crrRow("imgLogo"), Byte()))
-            Dim bmap As Bitmap = New Bitmap(ms)
-            crrRow("imgLogo") = ImageHelper.ConvertImage(bmap, 120, 120, 100, "")
+            Using ms As New IO.MemoryStream(CType(crrRow("imgLogo"), Byte()))
+              Using bmap As Bitmap = New Bitmap(ms)
+                crrRow("imgLogo") = ImageHelper.ConvertImage(bmap, 120, 120, 100, "")
+              End Using
+            End Using
           End If
         Next
       Catch
@@ -1021,29 +1025,34 @@ Public Class frmEmailBatchesREC
 
       For Each crrRow As dsSales.tblOrderDocDTRow In dsResult.tblOrderDocDT
         If crrRow("bitShowImage") = True And Not IsDBNull(crrRow("imgImage")) Then
-          Dim ms As New IO.MemoryStream(CType(crrRow("imgImage"), Byte()))
-          Dim bmap As Bitmap = New Bitmap(ms)
-          crrRow("imgImage") = ImageHelper.ConvertImage(bmap, PL_ReportImageWidth, PL_ReportImageHeight, 100, "")
+          Using ms As New IO.MemoryStream(CType(crrRow("imgImage"), Byte()))
+            Using bmap As Bitmap = New Bitmap(ms)
+              crrRow("imgImage") = ImageHelper.ConvertImage(bmap, PL_ReportImageWidth, PL_ReportImageHeight, 100, "")
+            End Using
+          End Using
         End If
 
         If Not IsDBNull(crrRow("strPartExtendedDesc")) Then
-          Dim oRichControl As New DevExpress.XtraRichEdit.RichEditControl
-          oRichControl.HtmlText = CStr(crrRow("strPartExtendedDesc"))
-          crrRow("strPartExtendedDesc") = oRichControl.Text
+          Using oRichControl As New DevExpress.XtraRichEdit.RichEditControl
+            oRichControl.HtmlText = CStr(crrRow("strPartExtendedDesc"))
+            crrRow("strPartExtendedDesc") = oRichControl.Text
+          End Using
         End If
 
         If Not IsDBNull(crrRow("strExtendedDesc")) Then
-          Dim oRich As New DevExpress.XtraRichEdit.RichEditControl
-          oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
-          crrRow("strExtendedDesc") = oRich.Text
+          Using oRich As New DevExpress.XtraRichEdit.RichEditControl
+            oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
+            crrRow("strExtendedDesc") = oRich.Text
+          End Using
         End If
       Next
 
       For Each crrRow As DataRow In dsResult.tblInv
         If Not IsDBNull(crrRow("strExtendedDesc")) Then
-          Dim oRich As New DevExpress.XtraRichEdit.RichEditControl
-          oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
-          crrRow("strExtendedDesc") = oRich.Text
+          Using oRich As New DevExpress.XtraRichEdit.RichEditControl
+            oRich.HtmlText = CStr(crrRow("strExtendedDesc"))
+            crrRow("strExtendedDesc") = oRich.Text
+          End Using
         End If
       Next
 
