@@ -82,54 +82,53 @@ Public Class frmDocumentAdvSearch
                 While sdrTemp.Read
                     ' An empty label keeps the designer text ("Field 1" on the option, "Field1" on
                     ' the column). If tblOptFields has several rows, the last non-empty value
-                    ' wins. A NULL label fails CStr, which ends the loop; labels set so far stay,
-                    ' and loading carries on after the error dialog.
-                    If Len(CStr(sdrTemp.Item(0))) > 0 Then
+                    ' wins. A NULL label is skipped like an empty one.
+                    If Len(sdrTemp.Item(0).ToString()) > 0 Then
                         optFilt1.Text = sdrTemp.Item(0)
                         clhF1.Text = sdrTemp.Item(0)
                     End If
-                    If Len(CStr(sdrTemp.Item(1))) > 0 Then
+                    If Len(sdrTemp.Item(1).ToString()) > 0 Then
                         optFilt2.Text = sdrTemp.Item(1)
                         clhF2.Text = sdrTemp.Item(1)
                     End If
-                    If Len(CStr(sdrTemp.Item(2))) > 0 Then
+                    If Len(sdrTemp.Item(2).ToString()) > 0 Then
                         optFilt3.Text = sdrTemp.Item(2)
                         clhF3.Text = sdrTemp.Item(2)
                     End If
-                    If Len(CStr(sdrTemp.Item(3))) > 0 Then
+                    If Len(sdrTemp.Item(3).ToString()) > 0 Then
                         optFilt4.Text = sdrTemp.Item(3)
                         clhF4.Text = sdrTemp.Item(3)
                     End If
-                    If Len(CStr(sdrTemp.Item(4))) > 0 Then
+                    If Len(sdrTemp.Item(4).ToString()) > 0 Then
                         optFilt5.Text = sdrTemp.Item(4)
                         clhF5.Text = sdrTemp.Item(4)
                     End If
-                    If Len(CStr(sdrTemp.Item(5))) > 0 Then
+                    If Len(sdrTemp.Item(5).ToString()) > 0 Then
                         optFilt6.Text = sdrTemp.Item(5)
                         clhF6.Text = sdrTemp.Item(5)
                     End If
 
-                    If Len(CStr(sdrTemp.Item(6))) > 0 Then
+                    If Len(sdrTemp.Item(6).ToString()) > 0 Then
                         optFilt7.Text = sdrTemp.Item(6)
                         clhF7.Text = sdrTemp.Item(6)
                     End If
-                    If Len(CStr(sdrTemp.Item(7))) > 0 Then
+                    If Len(sdrTemp.Item(7).ToString()) > 0 Then
                         optFilt8.Text = sdrTemp.Item(7)
                         clhF8.Text = sdrTemp.Item(7)
                     End If
-                    If Len(CStr(sdrTemp.Item(8))) > 0 Then
+                    If Len(sdrTemp.Item(8).ToString()) > 0 Then
                         optFilt9.Text = sdrTemp.Item(8)
                         clhF9.Text = sdrTemp.Item(8)
                     End If
-                    If Len(CStr(sdrTemp.Item(9))) > 0 Then
+                    If Len(sdrTemp.Item(9).ToString()) > 0 Then
                         optFilt10.Text = sdrTemp.Item(9)
                         clhF10.Text = sdrTemp.Item(9)
                     End If
-                    If Len(CStr(sdrTemp.Item(10))) > 0 Then
+                    If Len(sdrTemp.Item(10).ToString()) > 0 Then
                         optFilt11.Text = sdrTemp.Item(10)
                         clhF11.Text = sdrTemp.Item(10)
                     End If
-                    If Len(CStr(sdrTemp.Item(11))) > 0 Then
+                    If Len(sdrTemp.Item(11).ToString()) > 0 Then
                         optFilt12.Text = sdrTemp.Item(11)
                         clhF12.Text = sdrTemp.Item(11)
                     End If

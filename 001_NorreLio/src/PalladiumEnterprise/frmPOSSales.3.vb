@@ -113,7 +113,7 @@ Partial Public Class frmPOSSales
             Using dbReader As SqlDataReader = mufCommand.ExecuteReader()
                 Do While dbReader.Read()
                     'Field 1
-                    If Len(CStr(dbReader.Item(0))) > 0 Then
+                    If Len(dbReader.Item(0).ToString()) > 0 Then
                         lblField1.Text = CStr(dbReader.Item(0)) & ":"
                         ' The mandatory flag for field n is the column 14 places after its
                         ' caption. For example, caption item 0 pairs with flag item 14, and
@@ -121,62 +121,62 @@ Partial Public Class frmPOSSales
                         dicMandatoryFields.Add("cboField1", dbReader.Item(14))
                     End If
                     'Field 2
-                    If Len(CStr(dbReader.Item(1))) > 0 Then
+                    If Len(dbReader.Item(1).ToString()) > 0 Then
                         lblField2.Text = CStr(dbReader.Item(1)) & ":"
                         dicMandatoryFields.Add("cboField2", dbReader.Item(15))
                     End If
                     'Field 3
-                    If Len(CStr(dbReader.Item(2))) > 0 Then
+                    If Len(dbReader.Item(2).ToString()) > 0 Then
                         lblField3.Text = CStr(dbReader.Item(2)) & ":"
                         dicMandatoryFields.Add("cboField3", dbReader.Item(16))
                     End If
                     'Field 4
-                    If Len(CStr(dbReader.Item(3))) > 0 Then
+                    If Len(dbReader.Item(3).ToString()) > 0 Then
                         lblField4.Text = CStr(dbReader.Item(3)) & ":"
                         dicMandatoryFields.Add("cboField4", dbReader.Item(17))
                     End If
                     'Field 5
-                    If Len(CStr(dbReader.Item(4))) > 0 Then
+                    If Len(dbReader.Item(4).ToString()) > 0 Then
                         lblField5.Text = CStr(dbReader.Item(4)) & ":"
                         dicMandatoryFields.Add("cboField5", dbReader.Item(18))
                     End If
                     'Field 6
-                    If Len(CStr(dbReader.Item(5))) > 0 Then
+                    If Len(dbReader.Item(5).ToString()) > 0 Then
                         lblField6.Text = CStr(dbReader.Item(5)) & ":"
                         dicMandatoryFields.Add("cboField6", dbReader.Item(19))
                     End If
                     'Field 7
-                    If Len(CStr(dbReader.Item(6))) > 0 Then
+                    If Len(dbReader.Item(6).ToString()) > 0 Then
                         lblField7.Text = CStr(dbReader.Item(6)) & ":"
                         dicMandatoryFields.Add("cboField7", dbReader.Item(20))
                     End If
                     'Field 8
-                    If Len(CStr(dbReader.Item(7))) > 0 Then
+                    If Len(dbReader.Item(7).ToString()) > 0 Then
                         lblField8.Text = CStr(dbReader.Item(7)) & ":"
                         dicMandatoryFields.Add("cboField8", dbReader.Item(21))
                     End If
                     'Field 9
-                    If Len(CStr(dbReader.Item(8))) > 0 Then
+                    If Len(dbReader.Item(8).ToString()) > 0 Then
                         lblField9.Text = CStr(dbReader.Item(8)) & ":"
                         dicMandatoryFields.Add("cboField9", dbReader.Item(22))
                     End If
                     'Field 10
-                    If Len(CStr(dbReader.Item(9))) > 0 Then
+                    If Len(dbReader.Item(9).ToString()) > 0 Then
                         lblField10.Text = CStr(dbReader.Item(9)) & ":"
                         dicMandatoryFields.Add("cboField10", dbReader.Item(23))
                     End If
                     'Field 11
-                    If Len(CStr(dbReader.Item(10))) > 0 Then
+                    If Len(dbReader.Item(10).ToString()) > 0 Then
                         lblField11.Text = CStr(dbReader.Item(10)) & ":"
                         dicMandatoryFields.Add("cboField11", dbReader.Item(24))
                     End If
                     'Field 12
-                    If Len(CStr(dbReader.Item(11))) > 0 Then
+                    If Len(dbReader.Item(11).ToString()) > 0 Then
                         lblField12.Text = CStr(dbReader.Item(11)) & ":"
                         dicMandatoryFields.Add("cboField12", dbReader.Item(25))
                     End If
                     'Field 13
-                    If Len(CStr(dbReader.Item(12))) > 0 Then
+                    If Len(dbReader.Item(12).ToString()) > 0 Then
                         lblField13.Text = CStr(dbReader.Item(12)) & ":"
                         ' Fields 13 and 14 are date pickers, so their keys use the dtp prefix
                         ' instead of cbo.
@@ -184,7 +184,7 @@ Partial Public Class frmPOSSales
 
                     End If
                     'Field 14
-                    If Len(CStr(dbReader.Item(13))) > 0 Then
+                    If Len(dbReader.Item(13).ToString()) > 0 Then
                         lblField14.Text = CStr(dbReader.Item(13)) & ":"
                         dicMandatoryFields.Add("dtpField14", dbReader.Item(27))
                     End If

@@ -1269,55 +1269,55 @@ Partial Public Class frmPurchaseView
             Using sdr As SqlDataReader = sqlCmd.ExecuteReader
 
                 While sdr.Read()
-                    If Len(CStr(sdr.Item(0))) > 0 Then
+                    If Len(sdr.Item(0).ToString()) > 0 Then
                         lblField1.Content = CStr(sdr.Item(0)) & ":"
                         ' Dictionary.Add throws on a key already present, so a second tblOptFields
                         ' row would end the loop at its first caption through the empty Catch.
                         dicMandatoryFields.Add("txtField1", sdr.Item(14))
                     End If
-                    If Len(CStr(sdr.Item(1))) > 0 Then
+                    If Len(sdr.Item(1).ToString()) > 0 Then
                         lblField2.Content = CStr(sdr.Item(1)) & ":"
                         ' Fields 2 to 4 are keyed with a cbo prefix; the others use txt.
                         dicMandatoryFields.Add("cboField2", sdr.Item(15))
                     End If
-                    If Len(CStr(sdr.Item(2))) > 0 Then
+                    If Len(sdr.Item(2).ToString()) > 0 Then
                         lblField3.Content = CStr(sdr.Item(2)) & ":"
                         dicMandatoryFields.Add("cboField3", sdr.Item(16))
                     End If
-                    If Len(CStr(sdr.Item(3))) > 0 Then
+                    If Len(sdr.Item(3).ToString()) > 0 Then
                         lblField4.Content = CStr(sdr.Item(3)) & ":"
                         dicMandatoryFields.Add("cboField4", sdr.Item(17))
                     End If
-                    If Len(CStr(sdr.Item(4))) > 0 Then
+                    If Len(sdr.Item(4).ToString()) > 0 Then
                         lblField5.Content = CStr(sdr.Item(4)) & ":"
                         dicMandatoryFields.Add("txtField5", sdr.Item(18))
                     End If
-                    If Len(CStr(sdr.Item(5))) > 0 Then
+                    If Len(sdr.Item(5).ToString()) > 0 Then
                         lblField6.Content = CStr(sdr.Item(5)) & ":"
                         dicMandatoryFields.Add("txtField6", sdr.Item(19))
                     End If
-                    If Len(CStr(sdr.Item(6))) > 0 Then
+                    If Len(sdr.Item(6).ToString()) > 0 Then
                         lblField7.Content = CStr(sdr.Item(6)) & ":"
                         dicMandatoryFields.Add("txtField7", sdr.Item(20))
                     End If
-                    If Len(CStr(sdr.Item(7))) > 0 Then
+                    If Len(sdr.Item(7).ToString()) > 0 Then
                         lblField8.Content = CStr(sdr.Item(7)) & ":"
                         dicMandatoryFields.Add("txtField8", sdr.Item(21))
                     End If
 
-                    If Len(CStr(sdr.Item(8))) > 0 Then
+                    If Len(sdr.Item(8).ToString()) > 0 Then
                         lblField9.Content = CStr(sdr.Item(8)) & ":"
                         dicMandatoryFields.Add("txtField9", sdr.Item(22))
                     End If
-                    If Len(CStr(sdr.Item(9))) > 0 Then
+                    If Len(sdr.Item(9).ToString()) > 0 Then
                         lblField10.Content = CStr(sdr.Item(9)) & ":"
                         dicMandatoryFields.Add("txtField10", sdr.Item(23))
                     End If
-                    If Len(CStr(sdr.Item(10))) > 0 Then
+                    If Len(sdr.Item(10).ToString()) > 0 Then
                         lblField11.Content = CStr(sdr.Item(10)) & ":"
                         dicMandatoryFields.Add("txtField11", sdr.Item(24))
                     End If
-                    If Len(CStr(sdr.Item(11))) > 0 Then
+                    If Len(sdr.Item(11).ToString()) > 0 Then
                         lblField12.Content = CStr(sdr.Item(11)) & ":"
                         dicMandatoryFields.Add("txtField12", sdr.Item(25))
                     End If

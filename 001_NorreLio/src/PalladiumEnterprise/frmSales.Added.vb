@@ -122,7 +122,7 @@ Partial Public Class frmSales
             Using rdrOpt As SqlDataReader = New SqlCommand("SELECT strRecDoc1, strRecDoc2, strRecDoc3, strRecDoc4, strRecDoc5, strRecDoc6, strRecDoc7, strRecDoc8, strRecDoc9, strRecDoc10, strRecDoc11, strRecDoc12, strRecDoc13, strRecDoc14, bitRecDoc1, bitRecDoc2, bitRecDoc3, bitRecDoc4, bitRecDoc5, bitRecDoc6, bitRecDoc7, bitRecDoc8, bitRecDoc9, bitRecDoc10, bitRecDoc11, bitRecDoc12, bitRecDoc13, bitRecDoc14 FROM tblOptFields", cn).ExecuteReader
                 While rdrOpt.Read
                     For intField As Integer = 1 To 14
-                        If Len(CStr(rdrOpt(intField - 1))) > 0 Then
+                        If Len(rdrOpt(intField - 1).ToString()) > 0 Then
                             Controls.Find("lblField" & intField, True)(0).Text = CStr(rdrOpt(intField - 1)) & ":"
                             dicMandatoryFields.Add(If(intField > 12, "dtpField", "cboField") & intField, CBool(rdrOpt(intField + 13)))
                         End If

@@ -101,10 +101,9 @@ Partial Public Class frmSalesDeliveryAdvice
                 ' read.
                 Do While rdr.Read
                     ' Columns 0 to 13 are the labels and 14 to 27 their mandatory flags, so label
-                    ' n pairs with flag n + 14 (label 0 with flag 14). An empty label keeps the
-                    ' designer caption and adds no dictionary entry. A NULL label fails CStr and
-                    ' ends the Try.
-                    If Len(CStr(rdr(0))) > 0 Then
+                    ' n pairs with flag n + 14 (label 0 with flag 14). An empty or NULL label keeps
+                    ' the designer caption and adds no dictionary entry.
+                    If Len(rdr(0).ToString()) > 0 Then
                         Me.lblField1.Text = CStr(rdr(0)) & ":"
                         dicMandatoryFields.Add("cboField1", CBool(rdr(14)))
                         If CBool(rdr(14)) Then
@@ -112,7 +111,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(1))) > 0 Then
+                    If Len(rdr(1).ToString()) > 0 Then
                         Me.lblField2.Text = CStr(rdr(1)) & ":"
                         dicMandatoryFields.Add("cboField2", CBool(rdr(15)))
                         If CBool(rdr(15)) Then
@@ -120,7 +119,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(2))) > 0 Then
+                    If Len(rdr(2).ToString()) > 0 Then
                         Me.lblField3.Text = CStr(rdr(2)) & ":"
                         dicMandatoryFields.Add("cboField3", CBool(rdr(16)))
                         If CBool(rdr(16)) Then
@@ -128,7 +127,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(3))) > 0 Then
+                    If Len(rdr(3).ToString()) > 0 Then
                         Me.lblField4.Text = CStr(rdr(3)) & ":"
                         dicMandatoryFields.Add("cboField4", CBool(rdr(17)))
                         If CBool(rdr(17)) Then
@@ -136,7 +135,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(4))) > 0 Then
+                    If Len(rdr(4).ToString()) > 0 Then
                         Me.lblField5.Text = CStr(rdr(4)) & ":"
                         dicMandatoryFields.Add("cboField5", CBool(rdr(18)))
                         If CBool(rdr(18)) Then
@@ -144,7 +143,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(5))) > 0 Then
+                    If Len(rdr(5).ToString()) > 0 Then
                         Me.lblField6.Text = CStr(rdr(5)) & ":"
                         dicMandatoryFields.Add("cboField6", CBool(rdr(19)))
                         If CBool(rdr(19)) Then
@@ -152,7 +151,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(6))) > 0 Then
+                    If Len(rdr(6).ToString()) > 0 Then
                         Me.lblField7.Text = CStr(rdr(6)) & ":"
                         dicMandatoryFields.Add("cboField7", CBool(rdr(20)))
                         If CBool(rdr(20)) Then
@@ -160,7 +159,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(7))) > 0 Then
+                    If Len(rdr(7).ToString()) > 0 Then
                         Me.lblField8.Text = CStr(rdr(7)) & ":"
                         dicMandatoryFields.Add("cboField8", CBool(rdr(21)))
                         If CBool(rdr(21)) Then
@@ -168,7 +167,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(8))) > 0 Then
+                    If Len(rdr(8).ToString()) > 0 Then
                         Me.lblField9.Text = CStr(rdr(8)) & ":"
                         dicMandatoryFields.Add("cboField9", CBool(rdr(22)))
                         If CBool(rdr(22)) Then
@@ -176,7 +175,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(9))) > 0 Then
+                    If Len(rdr(9).ToString()) > 0 Then
                         Me.lblField10.Text = CStr(rdr(9)) & ":"
                         dicMandatoryFields.Add("cboField10", CBool(rdr(23)))
                         If CBool(rdr(23)) Then
@@ -184,7 +183,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(10))) > 0 Then
+                    If Len(rdr(10).ToString()) > 0 Then
                         Me.lblField11.Text = CStr(rdr(10)) & ":"
                         dicMandatoryFields.Add("cboField11", CBool(rdr(24)))
                         If CBool(rdr(24)) Then
@@ -192,7 +191,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(11))) > 0 Then
+                    If Len(rdr(11).ToString()) > 0 Then
                         Me.lblField12.Text = CStr(rdr(11)) & ":"
                         dicMandatoryFields.Add("cboField12", CBool(rdr(25)))
                         If CBool(rdr(25)) Then
@@ -200,7 +199,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(12))) > 0 Then
+                    If Len(rdr(12).ToString()) > 0 Then
                         Me.lblField13.Text = CStr(rdr(12)) & ":"
                         ' Dictionary keys are control names, so fields 13 and 14 use their date
                         ' picker names rather than cboField names. Lookups must use the same keys.
@@ -210,7 +209,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End If
                     End If
 
-                    If Len(CStr(rdr(13))) > 0 Then
+                    If Len(rdr(13).ToString()) > 0 Then
                         Me.lblField14.Text = CStr(rdr(13)) & ":"
                         dicMandatoryFields.Add("dtpField14", CBool(rdr(27)))
                         If CBool(rdr(27)) Then

@@ -35,67 +35,66 @@ Partial Public Class frmSalesInvoiceView
                 ' Each row overwrites the labels, but adding a key already added by an earlier row
                 ' throws and stops the load. In practice this reads a single row.
                 Do While drSettings.Read
-                    ' CStr throws on a NULL name, which ends the load at that field. An empty
-                    ' string skips the field.
-                    If Len(CStr(drSettings.Item(0))) > 0 Then
+                    ' An empty or NULL name skips the field.
+                    If Len(drSettings.Item(0).ToString()) > 0 Then
                         lblField1.Content = CStr(drSettings.Item(0)) & ":"
                         ' Keys are plain strings whose prefixes differ (txt, cbo, dtp). Code that
                         ' reads dicMandatoryFields must use exactly these spellings.
                         dicMandatoryFields.Add("txtField1", CBool(drSettings.Item(14)))
                     End If
-                    If Len(CStr(drSettings.Item(1))) > 0 Then
+                    If Len(drSettings.Item(1).ToString()) > 0 Then
                         lblField2.Content = CStr(drSettings.Item(1)) & ":"
                         ' Fields 2 to 4 use the cbo prefix, fields 5 to 12 use txt, and fields 13
                         ' and 14 use dtp.
                         dicMandatoryFields.Add("cboField2", CBool(drSettings.Item(15)))
                     End If
-                    If Len(CStr(drSettings.Item(2))) > 0 Then
+                    If Len(drSettings.Item(2).ToString()) > 0 Then
                         lblField3.Content = CStr(drSettings.Item(2)) & ":"
                         dicMandatoryFields.Add("cboField3", CBool(drSettings.Item(16)))
                     End If
-                    If Len(CStr(drSettings.Item(3))) > 0 Then
+                    If Len(drSettings.Item(3).ToString()) > 0 Then
                         lblField4.Content = CStr(drSettings.Item(3)) & ":"
                         dicMandatoryFields.Add("cboField4", CBool(drSettings.Item(17)))
                     End If
-                    If Len(CStr(drSettings.Item(4))) > 0 Then
+                    If Len(drSettings.Item(4).ToString()) > 0 Then
                         lblField5.Content = CStr(drSettings.Item(4)) & ":"
                         dicMandatoryFields.Add("txtField5", CBool(drSettings.Item(18)))
                     End If
-                    If Len(CStr(drSettings.Item(5))) > 0 Then
+                    If Len(drSettings.Item(5).ToString()) > 0 Then
                         lblField6.Content = CStr(drSettings.Item(5)) & ":"
                         dicMandatoryFields.Add("txtField6", CBool(drSettings.Item(19)))
                     End If
-                    If Len(CStr(drSettings.Item(6))) > 0 Then
+                    If Len(drSettings.Item(6).ToString()) > 0 Then
                         lblField7.Content = CStr(drSettings.Item(6)) & ":"
                         dicMandatoryFields.Add("txtField7", CBool(drSettings.Item(20)))
                     End If
-                    If Len(CStr(drSettings.Item(7))) > 0 Then
+                    If Len(drSettings.Item(7).ToString()) > 0 Then
                         lblField8.Content = CStr(drSettings.Item(7)) & ":"
                         dicMandatoryFields.Add("txtField8", CBool(drSettings.Item(21)))
                     End If
-                    If Len(CStr(drSettings.Item(8))) > 0 Then
+                    If Len(drSettings.Item(8).ToString()) > 0 Then
                         lblField9.Content = CStr(drSettings.Item(8)) & ":"
                         dicMandatoryFields.Add("txtField9", CBool(drSettings.Item(22)))
                     End If
-                    If Len(CStr(drSettings.Item(9))) > 0 Then
+                    If Len(drSettings.Item(9).ToString()) > 0 Then
                         lblField10.Content = CStr(drSettings.Item(9)) & ":"
                         dicMandatoryFields.Add("txtField10", CBool(drSettings.Item(23)))
                     End If
-                    If Len(CStr(drSettings.Item(10))) > 0 Then
+                    If Len(drSettings.Item(10).ToString()) > 0 Then
                         lblField11.Content = CStr(drSettings.Item(10)) & ":"
                         dicMandatoryFields.Add("txtField11", CBool(drSettings.Item(24)))
                     End If
-                    If Len(CStr(drSettings.Item(11))) > 0 Then
+                    If Len(drSettings.Item(11).ToString()) > 0 Then
                         lblField12.Content = CStr(drSettings.Item(11)) & ":"
                         dicMandatoryFields.Add("txtField12", CBool(drSettings.Item(25)))
                     End If
-                    If Len(CStr(drSettings.Item(12))) > 0 Then
+                    If Len(drSettings.Item(12).ToString()) > 0 Then
                         lblField13.Content = CStr(drSettings.Item(12)) & ":"
                         ' A NULL flag makes CBool throw after the label has already been set, so
                         ' the label can show without a matching dictionary entry.
                         dicMandatoryFields.Add("dtpField13", CBool(drSettings.Item(26)))
                     End If
-                    If Len(CStr(drSettings.Item(13))) > 0 Then
+                    If Len(drSettings.Item(13).ToString()) > 0 Then
                         lblField14.Content = CStr(drSettings.Item(13)) & ":"
                         dicMandatoryFields.Add("dtpField14", CBool(drSettings.Item(27)))
                     End If

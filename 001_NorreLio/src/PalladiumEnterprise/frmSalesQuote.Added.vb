@@ -300,7 +300,7 @@ Partial Public Class frmSalesQuote
             Using rdr As SqlDataReader = New SqlCommand("SELECT strRecDoc1, strRecDoc2, strRecDoc3, strRecDoc4, strRecDoc5, strRecDoc6, strRecDoc7, strRecDoc8, strRecDoc9, strRecDoc10, strRecDoc11, strRecDoc12, bitRecDoc1, bitRecDoc2, bitRecDoc3, bitRecDoc4, bitRecDoc5, bitRecDoc6, bitRecDoc7, bitRecDoc8, bitRecDoc9, bitRecDoc10, bitRecDoc11, bitRecDoc12 FROM tblOptFields", cn).ExecuteReader
                 While rdr.Read
                     For intField As Integer = 1 To 12
-                        If Len(CStr(rdr(intField - 1))) > 0 Then
+                        If Len(rdr(intField - 1).ToString()) > 0 Then
                             Controls.Find("lblField" & intField, True)(0).Text = CStr(rdr(intField - 1)) & ":"
                             dicMandatoryFields.Add("cboField" & intField, CBool(rdr(intField + 11)))
                         End If
