@@ -118,6 +118,7 @@ Partial Public Class frmImportPastelConvWizard
 
         Dim Trans As SqlTransaction = Nothing
         Dim bitCurrencyImported As Boolean = chkWizCurrencyImported.Checked
+        Dim bitTaxCodeImported As Boolean = chkWizTaxCodeImported.Checked
         bitStepFailed = False
 
         ' These buttons are disabled because the DoEvents calls below process clicks mid-import.
@@ -221,6 +222,7 @@ Partial Public Class frmImportPastelConvWizard
             If bitStepFailed Then
                 Trans.Rollback()
                 chkWizCurrencyImported.Checked = bitCurrencyImported
+                chkWizTaxCodeImported.Checked = bitTaxCodeImported
                 btnImportMasterfiles.Enabled = True
                 lblStatus.Text = ""
                 proStatusBar.Value = 0
@@ -255,6 +257,7 @@ Partial Public Class frmImportPastelConvWizard
             Catch
             End Try
             chkWizCurrencyImported.Checked = bitCurrencyImported
+            chkWizTaxCodeImported.Checked = bitTaxCodeImported
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Cancel_Button.Enabled = True

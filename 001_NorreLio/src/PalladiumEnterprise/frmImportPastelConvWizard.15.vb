@@ -395,6 +395,7 @@ Partial Public Class frmImportPastelConvWizard
             chkWizTaxCodeImported.Checked = True
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -420,6 +421,7 @@ Partial Public Class frmImportPastelConvWizard
             Application.DoEvents()
 
         Catch ex As Exception
+            bitStepFailed = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
