@@ -62,6 +62,34 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ValueBasedCashBookDefaultIsSavedWithGRVAccrual()
+            ' Value Based is saved as the cash-book default while payables accrue at the GRV cost.
+            Dim strCompany As String = server.CreateSampleCompany()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString = strCompany
+
+            Using frm As New frmCompanyOptions
+                frm.Show()
+                frm.chkDisableSMS.Checked = False
+                frm.chkDisablePOS.Checked = False
+                frm.optPOSEQuantityOnly.Checked = True
+                frm.optPayCodeConFreeFormat.Checked = True
+                frm.optRecCodeConFreeFormat.Checked = True
+                frm.optAPGRVAccrual.Checked = True
+                frm.optCBItemInclusion.Checked = True
+                DialogPlay.Play(AddressOf frm.OK_Button.PerformClick, Function(dialog As Form) False)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT intCBDefaultItem FROM tblCoOpts", cn)
+                    Assert.Equal(CInt(Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ValueBased.Value_Based), CInt(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
