@@ -105,6 +105,46 @@ Namespace Forms
             Assert.Equal("HARBOUR", PurchasesTests.Scalar(strCompany, "SELECT strCustName FROM tblCustomerContacts WHERE strName = 'Anne Lee'"))
         End Sub
 
+        <Fact>
+        Public Sub ItemLinkedOnANewCustomerIsSavedWithHistoryOff()
+            ' The sample company keeps no sales history; an item linked on a new customer is saved all the same.
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim strFailed As String = Nothing
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Customers"), Function(dlg) False)
+                Using frm As frmCustomers = Application.OpenForms.OfType(Of frmCustomers)().Single()
+                    DialogPlay.Play(AddressOf frm.btnNew.PerformClick,
+                        Function(dlg)
+                            Dim card As frmCustomer = TryCast(dlg, frmCustomer)
+                            If card Is Nothing OrElse card.txtCustNumber.Text = "HARBOUR" Then Return False
+                            card.txtCustNumber.Text = "HARBOUR"
+                            card.txtCustomerName.Text = "Harbour Foods"
+                            Try
+                                DialogPlay.Play(AddressOf card.btnCustomerPriceNew.PerformClick,
+                                    Function(pick)
+                                        Dim picker = TryCast(pick, frmInvPickerNew)
+                                        If picker Is Nothing Then Return pick Is card ' the card, until the picker shows
+                                        ' The list comes in once the picker's refresh has run.
+                                        Dim grid = picker.pnlInventory.Controls.OfType(Of Global.Palladium.Controls.WinPickerControl)().SingleOrDefault()
+                                        If grid Is Nothing OrElse grid.thisView.RowCount = 0 Then Return True
+                                        grid.thisView.FocusedRowHandle = Enumerable.Range(0, grid.thisView.RowCount).Single(Function(r) CStr(grid.thisView.GetRowCellValue(r, "strPartNumber")) = "WIDGET")
+                                        picker.OK_Button.PerformClick()
+                                        Return True
+                                    End Function)
+                            Catch ex As InvalidOperationException
+                                strFailed = ex.Message ' an unexpected dialog, read once the card is closed
+                            End Try
+                            card.flxItemCustomers(1, 4) = "C1"
+                            card.cmdOk.PerformClick()
+                            Return True
+                        End Function)
+                End Using
+            End Using
+            Assert.True(strFailed Is Nothing, strFailed)
+            Assert.Equal("C1", PurchasesTests.Scalar(strCompany, "SELECT strItemCode FROM tblInvCustomer WHERE strPartNumber = 'WIDGET' AND strCustName = 'HARBOUR'"))
+        End Sub
+
     End Class
 
 End Namespace
