@@ -104,6 +104,54 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub FileAttachedToAnAccountIsExtractedWhole()
+            ' A 10-byte file dropped on the card's files and extracted again is written with all 10 bytes.
+            Dim strCompany As String = CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            Dim strDir As String = Path.Combine(Path.GetTempPath(), "account-files-" & Guid.NewGuid().ToString("N"))
+            Dim strOut As String = Path.Combine(strDir, "out")
+            Directory.CreateDirectory(strOut)
+            Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("0123456789")
+            File.WriteAllBytes(Path.Combine(strDir, "note.txt"), bytes)
+            Dim strFailed As String = Nothing
+            Try
+                Using main As New frmMain, frm As New frmAccounts
+                    mSystemVariables.MainForm = main
+                    frm.Show()
+                    frm.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "6000").Selected = True
+                    DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                        Function(dlg)
+                            Dim card As frmAccount = TryCast(dlg, frmAccount)
+                            If card Is Nothing Then Return False
+                            Dim drop As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(strDir, "note.txt")})
+                            card.GetType().GetMethod("lvwFiles_DragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(card, {card.lvwFiles, New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+                            Dim h As IntPtr = card.lvwFiles.Handle ' Mono selects a list's item once the list has its window
+                            card.lvwFiles.Items(0).Selected = True
+                            card.fbdFolders.SelectedPath = strOut
+                            Try
+                                ' OK in the folder dialog, on the folder it opens at.
+                                DialogPlay.Play(AddressOf card.btnFExtract.PerformClick,
+                                    Function(folder)
+                                        If folder Is card Then Return True
+                                        folder.DialogResult = DialogResult.OK
+                                        Return True
+                                    End Function)
+                            Catch ex As InvalidOperationException
+                                strFailed = ex.Message
+                            End Try
+                            card.DialogResult = DialogResult.Cancel
+                            Return True
+                        End Function)
+                    mSystemVariables.MainForm = Nothing
+                End Using
+                Assert.True(strFailed Is Nothing, strFailed)
+                Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(strOut, "note.txt")))
+            Finally
+                Directory.Delete(strDir, True)
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub DeleteRefusesAnAccountWithPostingsOrALinkAndRemovesAnUnusedOne()
             Dim strCompany As String = CreateSampleCompany(server,
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitUsed) VALUES ('1060', 'Petty Cash', 1, 1, 1, 'ZAR', 1), ('1070', 'Spare Cash', 1, 1, 1, 'ZAR', 0)")
