@@ -90,6 +90,32 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub AirtimePasswordWithAccentsIsShownAgainAsSaved()
+            ' The airtime password "Pässwörd", stored encrypted, shows as typed when the options open again.
+            Dim strCompany As String = server.CreateSampleCompany()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString = strCompany
+
+            Using frm As New frmCompanyOptions
+                frm.Show()
+                frm.chkDisableSMS.Checked = False
+                frm.chkDisablePOS.Checked = False
+                frm.optPOSEQuantityOnly.Checked = True
+                frm.optPayCodeConFreeFormat.Checked = True
+                frm.optRecCodeConFreeFormat.Checked = True
+                frm.txtAirPassword.Text = "Pässwörd"
+                DialogPlay.Play(AddressOf frm.OK_Button.PerformClick, Function(dialog As Form) False)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+
+            Using frm As New frmCompanyOptions
+                frm.Show()
+                Assert.Equal("Pässwörd", frm.txtAirPassword.Text)
+                frm.Close()
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
