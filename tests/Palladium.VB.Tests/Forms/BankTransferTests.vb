@@ -85,6 +85,59 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub NewFromTheCashBookKeepsTheForeignBankRate()
+            ' Opened as frmCashBook does on a USD bank, New keeps its rate of 15: 100 posts 1,500.00 home on both legs.
+            Dim strCompany As String = CreateLedger()
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitBank, bitRecon, strCurrency) VALUES ('1020', 'Dollar Account', 1, 0, 1, 1, 'USD'); INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate) VALUES ('USD', @SQDate, 15)", cn)
+                    cmd.Parameters.AddWithValue("@SQDate", mSysVariables.dteSessionDate)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+
+            mSystemVariables.PL_MulticurrencyEnabled = True ' the company's multicurrency option, as the start loads it
+            Try
+                Using main As New frmMain
+                    mSystemVariables.MainForm = main
+                    DialogPlay.Play(Sub()
+                                        Using frm As New frmBankTransfer
+                                            frm.cmdFindFrom.Visible = False
+                                            frm.txtAcctFrom.Text = "1020"
+                                            frm.txtDescFrom.Text = "Dollar Account"
+                                            frm.blnDontClearFromOnNew = True
+                                            frm.Show()
+                                            frm.btnNew.PerformClick()
+                                            frm.cmdFindTo.PerformClick()
+                                            frm.nudAmount.Value = 100
+                                            frm.btnRecord.PerformClick()
+                                        End Using
+                                    End Sub,
+                                    Function(dlg)
+                                        Dim picker As frmAccountPicker = TryCast(dlg, frmAccountPicker)
+                                        If picker Is Nothing Then Return False
+                                        picker.lvwAccounts.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "1000").Selected = True
+                                        picker.GetType().GetMethod("OK_Button_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(picker, {picker.OK_Button, EventArgs.Empty})
+                                        Return True
+                                    End Function)
+                    mSystemVariables.MainForm = Nothing
+                End Using
+            Finally
+                mSystemVariables.PL_MulticurrencyEnabled = False
+            End Try
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT E.intGLNumber, E.decDebits, E.decCredits FROM tblJournalEnt E ORDER BY E.intGLNumber", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Dim lines As New List(Of String)
+                    Do While dr.Read()
+                        lines.Add(String.Format("{0}|{1:0.00}|{2:0.00}", dr(0), dr(1), dr(2)))
+                    Loop
+                    Assert.Equal({"1000|1500.00|0.00", "1020|0.00|1500.00"}, lines.ToArray())
+                End Using
+            End Using
+        End Sub
 
         <Fact>
         Public Sub ExpenseMovesCurrentEarningsAndAnUnbalancedEntryWritesNothing()
