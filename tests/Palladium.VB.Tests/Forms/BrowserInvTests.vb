@@ -65,6 +65,45 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub TheActivityOpeningBalanceTakesInMovementsBeforeTheFromDate()
+            ' The Activity tab's Opening Balance adds a purchase of 5 worth 50.00 dated before From to the opening 10 worth 100.00.
+            Dim strCompany As String = server.CreateSampleCompany()
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .InvShowItemCost = True}
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            frmMain.LoadSessionDates()
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                For Each strSql As String In {
+                    "UPDATE tblInv SET strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
+                    "UPDATE tblInvExt SET decOnHand = decOnHand + 5, decAvail = decAvail + 5, decValue = decValue + 50 WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'",
+                    "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '" & mSysVariables.dteSessionDate.AddDays(-30).ToString("yyyy-MM-dd") & "', 4, 'GRV-000000001', 'Stock in', 1, 'Administrator')",
+                    "INSERT INTO tblInvTrackingDT (lngInvTrackID, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, intLineNo) VALUES (1, 'WIDGET', 'MAIN', 5, 50, 5, 0, 50, 0, 1)"}
+                    Call New SqlCommand(strSql, cn).ExecuteNonQuery()
+                Next
+            End Using
+
+            Dim strOpening As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmBrowserInv("WIDGET", "", "")
+                                        frm.Show()
+                                        frm.tcBrowser.SelectedTab = frm.tpActivity
+                                        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = frm.fgActivity
+                                        strOpening = String.Join(" ", fg(fg.Rows.Fixed, "Details"), fg.GetDataDisplay(fg.Rows.Fixed, fg.Cols("On Hand Quantity").Index), fg.GetDataDisplay(fg.Rows.Fixed, fg.Cols("On Hand Value").Index))
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("Opening Balance 15.0000 150.0000", strOpening)
+        End Sub
+
+        <Fact>
         Public Sub ThePanelItemOpensOnTheItemPickedInTheItemPicker()
             Dim strCompany As String = server.CreateSampleCompany()
             Using cn As New SqlConnection(strCompany)
