@@ -99,6 +99,28 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub AnAutoNumberedReceiptKeepsItsTypedReferenceWhenItsAccountIsEnteredAgain()
+            ' With auto-increment on, a reference typed on receipts row 2 stays when that row's account is entered again.
+            AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub() OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Cash Book Batch").Tag)), Function(dlg) False)
+                Using frm As frmCashBookBatch = Application.OpenForms.OfType(Of frmCashBookBatch)().Single()
+                    frm.chkAutoIncrement.Checked = True
+                    Edit(frm, frm.flxReceipts, 1, 1, "4000")
+                    Edit(frm, frm.flxReceipts, 2, 1, "4000")
+                    Edit(frm, frm.flxReceipts, 2, 3, "DEP-77")
+                    Edit(frm, frm.flxReceipts, 2, 1, "4000")
+                    Assert.Equal("DEP-77", CStr(frm.flxReceipts(2, 3)))
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
