@@ -95,6 +95,25 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ACashAmountOfWholeCoinsIsCountedAndKept()
+            ' 0.30 typed on the 10c coins row is 3 coins, kept in the row and the slip total.
+            AccountsTests.CreateSampleCompany(server, "INSERT INTO tblDepositSlipsD (decDemon, txtDenomName) VALUES (0.10, '10c Coins')")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub() OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Deposit Slips").Tag)), Function(dlg) False)
+                Using frm As frmDepositSlips = Application.OpenForms.OfType(Of frmDepositSlips)().Single()
+                    Dim intRow As Integer = frm.flxCash.FindRow("10c Coins", 1, 1, False)
+                    Edit(frm, frm.flxCash, intRow, 2, 0.3D)
+                    Assert.Equal("3|0.30|0.30", String.Format("{0:0}|{1:0.00}|{2:0.00}", frm.flxCash(intRow, 0), frm.flxCash(intRow, 2), frm.nudSlipTotal.Value))
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
