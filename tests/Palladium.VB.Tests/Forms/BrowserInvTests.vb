@@ -65,6 +65,45 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub TheSalesTabListsAnInvoiceLineWithNoCost()
+            ' An invoice line with no cost (decCOGS NULL) in the range is listed, its Margin % left blank.
+            Dim strCompany As String = server.CreateSampleCompany()
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .InvShowItemCost = True}
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            frmMain.LoadSessionDates()
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                For Each strSql As String In {
+                    "UPDATE tblInv SET strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
+                    "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt) VALUES ('INV-000000001', 1, '" & mSysVariables.dteSessionDate.ToString("yyyy-MM-dd") & "', '" & mSysVariables.dteSessionDate.ToString("yyyy-MM-dd") & "', 'Administrator', 'Blue Bay Traders', 'PO 7', 200, 30, 230, 0, '', 0)",
+                    "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, strPartDesc, strLocation, intType, decQty, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, decCOGS, strSalesName, bitDiscountTax) VALUES ('INV-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 1, 10, 20, 200, 30, 23, 230, NULL, '', 0)"}
+                    Call New SqlCommand(strSql, cn).ExecuteNonQuery()
+                Next
+            End Using
+
+            Dim strSales As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmBrowserInv("WIDGET", "", "")
+                                        frm.Show()
+                                        frm.tcBrowser.SelectedTab = frm.tpSales
+                                        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = frm.fgcSales.Grid
+                                        If Not fg.Cols.Contains("Document") Then Return ' the refresh failed before binding the grid
+                                        strSales = String.Join("|", Enumerable.Range(fg.Rows.Fixed, fg.Rows.Count - fg.Rows.Fixed).Where(Function(r) Not fg.Rows(r).IsNode).Select(Function(r) String.Join(" ", fg(r, "Document"), fg.GetDataDisplay(r, fg.Cols("Revenue").Index), "[" & fg.GetDataDisplay(r, fg.Cols("Margin %").Index) & "]")))
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("INV-000000001 200.00 []", strSales)
+        End Sub
+
+        <Fact>
         Public Sub TheActivityOpeningBalanceTakesInMovementsBeforeTheFromDate()
             ' The Activity tab's Opening Balance adds a purchase of 5 worth 50.00 dated before From to the opening 10 worth 100.00.
             Dim strCompany As String = server.CreateSampleCompany()
