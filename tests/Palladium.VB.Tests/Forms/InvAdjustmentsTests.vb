@@ -141,6 +141,43 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub AnIssuedRequisitionLineTakesABinThatCoversItsQuantity()
+            ' With bins on, issuing a requisition for 5 takes bin B1 (10 available), not A1 (1 available).
+            OpenCompany("UPDATE tblInvExtBin SET decAvail = 1, decOnHand = 1 WHERE strPartNumber = 'WID-1'",
+                        "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitReceivingBin, bitProductionBin, bitStockingBin, bitInactive) VALUES ('MAIN', 'B1', 'Floor', 0, 1, 0, 1, 0)",
+                        "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'WID-1', 'MAIN', lngId, 10, 0, 10, 1, 0 FROM tblInvLocBin WHERE strBinCode = 'B1'",
+                        "UPDATE tblInvExt SET decOnHand = 11, decAvail = 11, decValue = 27.5 WHERE strPartNumber = 'WID-1'")
+            mSystemVariables.PL_BinAllow = True
+            Dim strBin As String = Nothing
+            Try
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmInvAdjustments
+                                        frm.SetAdjustmentType(mEnums.PL_AdjustmentDocType.ICR)
+                                        frm.Show()
+                                        Edit(frm, 1, 1, "WID-1")
+                                        Edit(frm, 1, 4, "5")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                    Using frm As New frmInvAdjustments
+                                        frm.SetAdjustmentType(mEnums.PL_AdjustmentDocType.InvIssReq)
+                                        frm.Show()
+                                        frm.btnConvert.PerformClick()
+                                        strBin = CStr(frm.flxAdjustment(1, 6))
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    If Not TypeOf dlg Is frmInvDocPicker Then Return False
+                                    CType(dlg, frmInvDocPicker).strPickedDocNumber = "ICR-000000001"
+                                    dlg.DialogResult = DialogResult.OK
+                                    Return True
+                                End Function)
+            Finally
+                mSystemVariables.PL_BinAllow = False
+            End Try
+            Assert.Equal("B1", strBin)
+        End Sub
+
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
         Friend Shared Sub Edit(ByVal frm As frmInvAdjustments, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
