@@ -389,6 +389,23 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub OpeningBalancesAtOneLocationAddToTheItemsStockAtAnother()
+            ' 10 worth 25 opened into MAIN's bin adds to the 5 worth 12 the item holds at BRANCH: 15 worth 37 in all.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('BRANCH', 0, 'Branch', 0)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive, decSumAvail, decSumOnHand, decSumValue, decSumOpenQty, decSumOpenValue) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0, 5, 5, 12, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decOpenQty, decOpenValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 0, 0), ('WID-1', 'BRANCH', 'STOCK', 5, 0, 5, 0, 12, 0, 0, 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 0, 0, 0, 1, 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            ImportOpeningSheet(Function(frm) frm.optInvHist, {"WID-1", "MAIN", 10D, 25D, "A1"})
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(decSumOnHand AS int) AS varchar) + '/' + CAST(CAST(decSumValue AS int) AS varchar) FROM tblInv WHERE strPartNumber = 'WID-1'", cn)
+                cn.Open()
+                Assert.Equal("15/37", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub OpeningBalancesImportsACustomersOpenInvoiceIntoItsBalance()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCustomers SET strTerm = '30 Days'")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
