@@ -300,6 +300,41 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub InvoiceForAnAutoBuildKitTakesTheKitOutOfStockAndPostsItsRevenueAndCost()
+            ' Two of an auto-build kit sold with no component list leave MAIN, and the line's revenue and cost post.
+            Dim strCompany As String = StockedCompany(server, "UPDATE tblInv SET bitAutoBuild = 1 WHERE strPartNumber = 'WIDGET'")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "On Account"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'"))
+            ' Revenue 2 × 20.00 credited to sales, the cost 2 × 10.00 debited to cost of sales.
+            Assert.Equal("-40.00|20.00", Scalar(strCompany, "SELECT " & String.Join(" + '|' + ", {"4000", "5000"}.Select(Function(strAccount) "CAST(CAST(SUM(CASE WHEN E.intGLNumber = '" & strAccount & "' THEN E.decDebits - E.decCredits ELSE 0 END) AS decimal(19,2)) AS varchar)")) &
+                                                       " FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID"))
+        End Sub
+
+        <Fact>
         Public Sub SalesOrderIsReloadedAndConvertedOntoAnInvoice()
             ' Blue Bay, in the general category the document picker lists (the sample customers have
             ' none), gets its invoices from sales orders (its invoice workflow); the sales order form's
