@@ -98,7 +98,7 @@ Partial Public Class frmInvAdjustments
 
                     'Bin Number or Bin Location are either 0 or Nothing.
                     If AdjustmentType = 1 OrElse AdjustmentType = 3 Then
-                        If mSystemVariables.PL_BinAllow AndAlso flxAdjustment(lRowCount, 22) Is Nothing OrElse Len(CStr(flxAdjustment(lRowCount, 22))) <= 0 Then
+                        If mSystemVariables.PL_BinAllow AndAlso (flxAdjustment(lRowCount, 22) Is Nothing OrElse Len(CStr(flxAdjustment(lRowCount, 22))) <= 0) Then
                             Throw New InvalidUserOperationException("Line #" & lRowCount & " has no bin assigned.")
                         End If
                     End If
