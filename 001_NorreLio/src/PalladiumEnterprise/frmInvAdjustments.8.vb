@@ -250,6 +250,19 @@ Partial Public Class frmInvAdjustments
             End If
         Else
             Dim blnLastYear As Boolean
+            ' Dates before the start of the current fiscal year use the LY tables. The earlier
+            ' allocation rows are cleared once, before any grid row adds its share.
+            If dtpBuildDate.Value < mSysVariables.dteCurrentYearBegan Then
+                blnLastYear = True
+                Dim tmpCmd As New SqlCommand("DELETE FROM tblCenterEntLY WHERE lngJourID = @SQJournal", cn, Trans)
+                tmpCmd.Parameters.AddWithValue("@SQJournal", lngJournalID)
+                tmpCmd.ExecuteNonQuery()
+            Else
+                blnLastYear = False
+                Dim tmpCmd As New SqlCommand("DELETE FROM tblCenterEnt WHERE lngJourID = @SQJournal", cn, Trans)
+                tmpCmd.Parameters.AddWithValue("@SQJournal", lngJournalID)
+                tmpCmd.ExecuteNonQuery()
+            End If
 
             ' Row 0 is skipped. A row is allocated only when column 1 has text and column 23 is
             ' neither empty nor "-- None --".
