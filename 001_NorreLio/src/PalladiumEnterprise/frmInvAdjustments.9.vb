@@ -40,14 +40,19 @@ Partial Public Class frmInvAdjustments
                         Else
                             Exit Sub
                         End If
-                    Catch
+                    Catch ex As Exception
+                        mSystemVariables.ErrorDialog.Show(ex, Me)
+                        Exit Sub
                     Finally
-                        ' Errors from FileRecord are swallowed here. The flags and cursor are
-                        ' always reset, so later clicks are not blocked.
+                        ' The flags and cursor are always reset, so later clicks are not blocked.
                         Cursor = Cursors.Default
                         blnRecordInProgress = False
                         btnRecord.Tag() = ""
                     End Try
+
+                    ' FileRecord reports its own errors and leaves btnRecord enabled when the
+                    ' document was not recorded, so no labels print then.
+                    If btnRecord.Enabled Then Exit Sub
                 End If
 
                 Try
