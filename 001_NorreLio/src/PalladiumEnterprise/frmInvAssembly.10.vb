@@ -16,6 +16,7 @@ Partial Public Class frmInvAssembly
             Dim lngBinId As Integer = IIf(String.IsNullOrEmpty(flxAssembly(row, 16)), 0, flxAssembly(row, 16))
             Dim index As Integer = -1
             Dim pickerOpened As Boolean = False
+            Dim locationBackedOut As Boolean = False
             Dim strBinCodeOld As String = flxAssembly(row, 21)
             Dim lngBinIdOld As String = flxAssembly(row, 17)
 
@@ -40,12 +41,10 @@ Partial Public Class frmInvAssembly
                 Else
                     index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty AndAlso x.lngBinId = lngBinId)
 
-                    If index < 0 Then
+                    ' Part and quantity alone can fit several bins, so this fallback is only taken
+                    ' when exactly one bin matches; an ambiguous case goes to the picker.
+                    If index < 0 AndAlso listAssembledInvBinExt.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty).Count = 1 Then
                         index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty)
-
-                        If index < 0 AndAlso listAssembledInvBinExt.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty).Count = 1 Then
-                            index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty)
-                        End If
                     End If
                 End If
 
@@ -62,6 +61,7 @@ Partial Public Class frmInvAssembly
                 ' This must run before the new match, because it backs the quantities recorded at
                 ' the old location out of bin availability.
                 AdjustPreviousLocationQty(row, GridType.AssembledItem)
+                locationBackedOut = True
 
                 If PL_BinAllow Then
                     index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocName AndAlso x.decAvail = decAvail AndAlso x.lngBinId = lngBinId)
@@ -76,12 +76,10 @@ Partial Public Class frmInvAssembly
                 Else
                     index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty AndAlso x.lngBinId = lngBinId)
 
-                    If index < 0 Then
+                    ' Part and quantity alone can fit several bins, so this fallback is only taken
+                    ' when exactly one bin matches; an ambiguous case goes to the picker.
+                    If index < 0 AndAlso listAssembledInvBinExt.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty).Count = 1 Then
                         index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty)
-
-                        If index < 0 AndAlso listAssembledInvBinExt.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty).Count = 1 Then
-                            index = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.decAvail = decQty)
-                        End If
                     End If
                 End If
 
@@ -140,6 +138,20 @@ Partial Public Class frmInvAssembly
 
             If pickerOpened Then
                 openPickerForAssemblyItem(row)
+
+                ' A cancelled picker keeps the committed location, so the quantities backed out of
+                ' it are applied again.
+                If locationBackedOut AndAlso strLocName <> CStr(flxAssembly(row, 19)) Then
+                    Dim strLocNamePrev As String = flxAssembly(row, 19)
+
+                    For Each item In listInvBinExtAssembledRowId.Where(Function(x) x.intRowId = CInt(row) AndAlso x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocNamePrev).ToList
+                        Dim indexPrev As Integer = listAssembledInvBinExt.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocNamePrev AndAlso x.lngBinId = item.lngBinId AndAlso x.strBinCode = item.strBinCode)
+
+                        If indexPrev > -1 Then
+                            listAssembledInvBinExt(indexPrev).decAvail += item.decIssueQty
+                        End If
+                    Next
+                End If
             Else
                 ' Columns 18 and 19 are the committed quantity and location. Later edits compare
                 ' against them, and a cancelled picker restores them.
@@ -240,9 +252,9 @@ Partial Public Class frmInvAssembly
                 ' row already held an entry, its old quantity is taken back below, so only the
                 ' change applies. Example: available 10, earlier 3, now 5 gives 10 + 5 - 3 = 12.
                 listAssembledInvBinExt(index).decAvail += decQty
-                ' Matches on intRowId alone, taken from column 16. The first entry with that id is
-                ' overwritten, whatever bin it named.
-                Dim indexAssembled As Integer = listInvBinExtAssembledRowId.FindIndex(Function(x) x.intRowId = invAssembledBinExt.intRowId)
+                ' Matches on intRowId, taken from column 16, and on the bin, so each bin of a
+                ' split row keeps its own entry.
+                Dim indexAssembled As Integer = listInvBinExtAssembledRowId.FindIndex(Function(x) x.intRowId = invAssembledBinExt.intRowId AndAlso x.lngBinId = invAssembledBinExt.lngBinId AndAlso x.strBinCode = invAssembledBinExt.strBinCode)
 
                 If indexAssembled > -1 Then
                     listAssembledInvBinExt(index).decAvail -= listInvBinExtAssembledRowId(indexAssembled).decIssueQty
@@ -276,8 +288,9 @@ Partial Public Class frmInvAssembly
     End Sub
     ''' <summary>
     ''' Backs out the quantities recorded at a row's previous location from column 19. Components
-    ''' get their issued quantity back, and assembled items lose what they had added. Entries are
-    ''' matched by part and location, not by row, and they stay in the row lists.
+    ''' get their issued quantity back, and assembled items lose what they had added. Component
+    ''' entries are matched by part and location, assembled ones also by row, and they stay in the
+    ''' row lists.
     ''' </summary>
     Private Sub AdjustPreviousLocationQty(ByVal row As Integer, ByVal type As GridType)
         If type = GridType.AssemblyComponent Then
@@ -298,7 +311,7 @@ Partial Public Class frmInvAssembly
         ElseIf type = GridType.AssembledItem Then
             Dim strLocName As String = flxAssembly(row, 19)
             Dim strPartNumber As String = flxAssembly(row, 0)
-            Dim listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtAssembledRowId.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocName).ToList
+            Dim listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtAssembledRowId.Where(Function(x) x.intRowId = CInt(row) AndAlso x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocName).ToList
             Dim index As Integer
 
             If listInvBinExt IsNot Nothing Then
