@@ -122,103 +122,103 @@ Partial Public Class frmInvAssembly
     End Sub
 
     ''' <summary>
-    ''' Keeps column 16 equal to the grid row index and pulls bin entry ids down to match. Every row
+    ''' Keeps column 16 equal to the grid row index and moves bin entry ids to match. Every row
     ''' gets its index written, whether blank or not.
     ''' </summary>
     Private Sub CorrectRowNumberForAddDeleteRow(row As Integer, isRowAdding As Boolean, type As GridType)
         Try
             If type = GridType.AssemblyComponent Then
                 If Not isRowAdding Then
-                    ' On delete, entries for the removed row and for every row after it are
-                    ' dropped before renumbering. Later lines therefore keep no bin entries.
-                    listComponentInvBinExt.RemoveAll(Function(x) x.intRowId >= row)
-                    listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId >= row)
+                    ' On delete, entries for the removed row are dropped before renumbering.
+                    ' Later lines keep their bin entries.
+                    listComponentInvBinExt.RemoveAll(Function(x) x.intRowId = row)
+                    listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId = row)
                     For lngRowCounter As Integer = 1 To flxComponent.Rows.Count - 1
                         If Not String.IsNullOrWhiteSpace(flxComponent(lngRowCounter, 0)) Then
                             If listComponentInvBinExt IsNot Nothing Then
-                                ' Any entry whose id is at or past this row is set to this row.
-                                ' For example, an entry still tagged 5 becomes 4 when row 4 is the
-                                ' last filled row.
-                                For Each item In listComponentInvBinExt.Where(Function(x) x.intRowId >= lngRowCounter)
+                                ' Entries tagged with the id still in column 16 are set to this row.
+                                ' For example, an entry tagged 5 becomes 4 when that line now sits
+                                ' at row 4.
+                                For Each item In listComponentInvBinExt.Where(Function(x) x.intRowId = CInt(flxComponent(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             If listInvBinExtComponentRowId IsNot Nothing Then
-                                For Each item In listInvBinExtComponentRowId.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listInvBinExtComponentRowId.Where(Function(x) x.intRowId = CInt(flxComponent(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             flxComponent(lngRowCounter, 16) = lngRowCounter
                         Else
                             flxComponent(lngRowCounter, 16) = lngRowCounter
-                            listComponentInvBinExt.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
-                            listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
+                            listComponentInvBinExt.RemoveAll(Function(x) x.intRowId = lngRowCounter)
+                            listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId = lngRowCounter)
                         End If
                     Next
                 Else
                     ' When adding, rows are walked from the bottom up, so the highest ids are
-                    ' folded down before the lower rows are visited.
+                    ' moved before the lower rows are visited.
                     For lngRowCounter As Integer = flxComponent.Rows.Count - 1 To 1 Step -1
                         If Not String.IsNullOrWhiteSpace(flxComponent(lngRowCounter, 0)) Then
                             If listComponentInvBinExt IsNot Nothing Then
-                                For Each item In listComponentInvBinExt.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listComponentInvBinExt.Where(Function(x) x.intRowId = CInt(flxComponent(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             If listInvBinExtComponentRowId IsNot Nothing Then
-                                For Each item In listInvBinExtComponentRowId.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listInvBinExtComponentRowId.Where(Function(x) x.intRowId = CInt(flxComponent(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             flxComponent(lngRowCounter, 16) = lngRowCounter
                         Else
                             flxComponent(lngRowCounter, 16) = lngRowCounter
-                            listComponentInvBinExt.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
-                            listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
+                            listComponentInvBinExt.RemoveAll(Function(x) x.intRowId = lngRowCounter)
+                            listInvBinExtComponentRowId.RemoveAll(Function(x) x.intRowId = lngRowCounter)
                         End If
                     Next
                 End If
             Else
                 If Not isRowAdding Then
-                    listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId >= row)
-                    listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId >= row)
+                    listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId = row)
+                    listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId = row)
                     For lngRowCounter As Integer = 1 To flxAssembly.Rows.Count - 1
                         If Not String.IsNullOrWhiteSpace(flxAssembly(lngRowCounter, 0)) Then
                             If listAssembledInvBinExt IsNot Nothing Then
-                                For Each item In listAssembledInvBinExt.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listAssembledInvBinExt.Where(Function(x) x.intRowId = CInt(flxAssembly(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             If listInvBinExtAssembledRowId IsNot Nothing Then
-                                For Each item In listInvBinExtAssembledRowId.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listInvBinExtAssembledRowId.Where(Function(x) x.intRowId = CInt(flxAssembly(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             flxAssembly(lngRowCounter, 16) = lngRowCounter
                         Else
                             flxAssembly(lngRowCounter, 16) = lngRowCounter
-                            listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
-                            listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
+                            listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId = lngRowCounter)
+                            listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId = lngRowCounter)
                         End If
                     Next
                 Else
                     For lngRowCounter As Integer = flxAssembly.Rows.Count - 1 To 1 Step -1
                         If Not String.IsNullOrWhiteSpace(flxAssembly(lngRowCounter, 0)) Then
                             If listAssembledInvBinExt IsNot Nothing Then
-                                For Each item In listAssembledInvBinExt.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listAssembledInvBinExt.Where(Function(x) x.intRowId = CInt(flxAssembly(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             If listInvBinExtAssembledRowId IsNot Nothing Then
-                                For Each item In listInvBinExtAssembledRowId.Where(Function(x) x.intRowId >= lngRowCounter)
+                                For Each item In listInvBinExtAssembledRowId.Where(Function(x) x.intRowId = CInt(flxAssembly(lngRowCounter, 16)))
                                     item.intRowId = lngRowCounter
                                 Next
                             End If
                             flxAssembly(lngRowCounter, 16) = lngRowCounter
                         Else
                             flxAssembly(lngRowCounter, 16) = lngRowCounter
-                            listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
-                            listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId >= lngRowCounter)
+                            listAssembledInvBinExt.RemoveAll(Function(x) x.intRowId = lngRowCounter)
+                            listInvBinExtAssembledRowId.RemoveAll(Function(x) x.intRowId = lngRowCounter)
                         End If
                     Next
                 End If
@@ -271,7 +271,8 @@ Partial Public Class frmInvAssembly
             Next
 
             Return True
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
             Return False
         End Try
     End Function
