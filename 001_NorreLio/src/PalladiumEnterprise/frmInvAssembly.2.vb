@@ -35,6 +35,7 @@ Partial Public Class frmInvAssembly
             ' resets it and cancels.
             Me.Tag = "Closing"
             Dim i As Integer
+            Dim blnPrompted As Boolean
             ' Unsaved lines are only checked while recording is still possible. Row 0 is skipped,
             ' and a line counts as entered when column 0 is non-empty (an empty cell converts to
             ' "" and has length 0).
@@ -44,22 +45,24 @@ Partial Public Class frmInvAssembly
                         If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                             Me.Tag = ""
                             e.Cancel = True
-
+                            Exit Sub
                         End If
-                        ' Only one prompt is ever shown: the first filled row ends the handler
+                        ' Only one prompt is ever shown: the first filled row ends the checks
                         ' whatever the answer.
-                        Exit Sub
+                        blnPrompted = True
+                        Exit For
                     End If
                 Next
 
                 ' The component grid is checked only when no assembly row is filled.
                 For i = 1 To flxComponent.Rows.Count - 1
-                    If Len(CStr(flxComponent(i, 0))) > 0 Then
+                    If Not blnPrompted AndAlso Len(CStr(flxComponent(i, 0))) > 0 Then
                         If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                             Me.Tag = ""
                             e.Cancel = True
+                            Exit Sub
                         End If
-                        Exit Sub
+                        Exit For
                     End If
                 Next
             End If
