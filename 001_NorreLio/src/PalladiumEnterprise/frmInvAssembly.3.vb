@@ -514,14 +514,14 @@ Partial Public Class frmInvAssembly
 
                         Using drUnitCmd As SqlClient.SqlDataReader = dUnitCmd.ExecuteReader(CommandBehavior.SingleRow)
 
-                            drUnitCmd.Read()
+                            Dim blnHasStock As Boolean = drUnitCmd.Read()
 
-                            Dim decOnHand As Decimal = CDec(drUnitCmd(1))
+                            Dim decOnHand As Decimal = If(blnHasStock, CDec(drUnitCmd(1)), 0D)
 
                             If decOnHand > 0 Then unitcost = Math.Round(CDec(drUnitCmd(0)) / decOnHand, 4)
 
                             flx1(i6, "OnHandQty") = decOnHand
-                            flx1(i6, "AvailableQty") = CDec(drUnitCmd(2))
+                            flx1(i6, "AvailableQty") = If(blnHasStock, CDec(drUnitCmd(2)), 0D)
 
                             drUnitCmd.Close()
                         End Using
@@ -539,13 +539,7 @@ Partial Public Class frmInvAssembly
 
                 Next
 
-                ' For dimension-tracked items the total is divided by the row's OnHandQty value
-                ' instead of decQty.
-                If CBool(newRow("SerialDimFlag")) Then
-                    newRow("UnitCost") = Math.Round(decAmtTotal / newRow("OnHandQty"), 4)
-                Else
-                    newRow("UnitCost") = Math.Round(decAmtTotal / decQty, 4)
-                End If
+                newRow("UnitCost") = Math.Round(decAmtTotal / decQty, 4)
 
                 newRow("Amount") = decAmtTotal
 
