@@ -63,7 +63,7 @@ Partial Public Class frmInvAssembly
                             ' handler then clears the row.
                             decPricePerSerialisable = Math.Round(CDec(rstInvPart.Item(2)) / CDec(rstInvPart.Item(3)), 4)
                             rstInvPart.Close()
-                            flxComponent(Row, 2) = FetchInvLocation(strPartNumberComponentPrevious)
+                            flxComponent(Row, 2) = FetchInvLocation(strPartNumberComponent)
                             flxComponent(Row, 19) = flxComponent(Row, 2)
                         Else
                             rstInvPart.Close()
