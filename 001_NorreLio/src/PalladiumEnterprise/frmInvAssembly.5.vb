@@ -104,7 +104,7 @@ Partial Public Class frmInvAssembly
                                 ' stock queries that follow.
                                 SQRDRbom.Close()
 
-                                flxAssembly(Row, 2) = FetchInvLocation(strPartNumber)
+                                flxAssembly(Row, 2) = FetchInvLocation(strBOMPartNumber)
                                 ' Column 19 keeps a copy of the location found at lookup.
                                 flxAssembly(Row, 19) = flxAssembly(Row, 2)
 
