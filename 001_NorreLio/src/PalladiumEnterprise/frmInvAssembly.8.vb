@@ -280,9 +280,10 @@ Partial Public Class frmInvAssembly : Inherits Form
                 ' The RichEditControl turns the stored HTML into plain text. Rows with a null
                 ' extended description are left as they are.
                 If Not IsDBNull(row.Item("strExtendedDesc")) Then
-                    Dim rtb As New DevExpress.XtraRichEdit.RichEditControl
-                    rtb.HtmlText = row.Item("strExtendedDesc")
-                    row.Item("strExtendedDesc") = rtb.Text
+                    Using rtb As New DevExpress.XtraRichEdit.RichEditControl
+                        rtb.HtmlText = row.Item("strExtendedDesc")
+                        row.Item("strExtendedDesc") = rtb.Text
+                    End Using
                 End If
             Next
 
