@@ -20,7 +20,7 @@ Public Class frmInvBinLocationPicker
             SQcmd.Connection = cn
             ' The join is limited to the current user, so each bin gives at most one row while the
             ' subquery still counts all users.
-            SQcmd.CommandText = "SELECT tblInvLocBin.strBinCode ,strDescription ,decCapacity,ISNULL((SELECT COUNT(tblInvLocBinSec.strBinCode) FROM tblInvLocBinSec WHERE tblInvLocBinSec.strBinCode = tblInvLocBin.strBinCode AND tblInvLocBinSec.strLocName = tblInvLocBin.strLocName), 0),ISNULL(tblInvLocBinSec.strUserName, '') FROM tblInvLocBin LEFT JOIN tblInvLocBinSec ON tblInvLocBin.strBinCode = tblInvLocBinSec.strBinCode AND tblInvLocBinSec.strLocName = tblInvLocBin.strLocName AND tblInvLocBinSec.strUserName = @SQUserName WHERE tblInvLocBin.strLocName = @SQLocation ORDER BY tblInvLocBin.strLocName"
+            SQcmd.CommandText = "SELECT tblInvLocBin.strBinCode ,strDescription ,decCapacity,ISNULL((SELECT COUNT(tblInvLocBinSec.strBinCode) FROM tblInvLocBinSec WHERE tblInvLocBinSec.strBinCode = tblInvLocBin.strBinCode AND tblInvLocBinSec.strLocName = tblInvLocBin.strLocName), 0),ISNULL(tblInvLocBinSec.strUserName, '') FROM tblInvLocBin LEFT JOIN tblInvLocBinSec ON tblInvLocBin.strBinCode = tblInvLocBinSec.strBinCode AND tblInvLocBinSec.strLocName = tblInvLocBin.strLocName AND tblInvLocBinSec.strUserName = @SQUserName WHERE tblInvLocBin.strLocName = @SQLocation ORDER BY tblInvLocBin.strBinCode"
             SQcmd.Parameters.AddWithValue("@SQLocation", Me.strLocation)
             SQcmd.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
 
