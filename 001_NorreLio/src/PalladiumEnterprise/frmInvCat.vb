@@ -283,6 +283,7 @@ Public Class frmInvCat
             End With
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
             ' Any failure yields Nothing rather than an empty list, so callers must check for
             ' Nothing.
             Return Nothing
