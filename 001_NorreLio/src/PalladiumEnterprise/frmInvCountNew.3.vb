@@ -34,7 +34,6 @@ Partial Public Class frmInvCountNew
                     btnRecord.Tag = "Record"
                     Cursor = Cursors.WaitCursor
                     FileRecord()
-                Catch
                 Finally
                     ' Finally clears the wait cursor, the flag and the tag whichever way
                     ' FileRecord ends, so the screen never stays locked.
@@ -43,6 +42,8 @@ Partial Public Class frmInvCountNew
                     btnRecord.Tag = ""
                 End Try
             End If
+            ' FileRecord disables btnRecord only once the count is recorded.
+            If btnRecord.Enabled Then Exit Sub
             Dim rpt As New crStockCount
             Dim ds As dsStockCount
             Dim pvCurrentCoName As ParameterValues
@@ -104,13 +105,13 @@ Partial Public Class frmInvCountNew
                     btnRecord.Tag = "Record"
                     Cursor = Cursors.WaitCursor
                     FileRecord()
-                Catch
                 Finally
                     Cursor = Cursors.Default
                     blnRecordInProgress = False
                     btnRecord.Tag = ""
                 End Try
             End If
+            If btnRecord.Enabled Then Exit Sub
             Dim rpt As New crStockCount
             Dim ds As dsStockCount
             Dim pvCurrentCoName As ParameterValues
@@ -302,7 +303,7 @@ Partial Public Class frmInvCountNew
                             Dim nrowSN As Row = flxImportSN.Rows.Add()
                             nrowSN(0) = cboLocation.Text
                             nrowSN(1) = strCategory
-                            nrowSN(2) = CStr(flxAdjustment(z, 0))
+                            nrowSN(2) = CStr(flxAdjustment(z, 1))
                             nrowSN(3) = nSerial.Item(s - 1).SerialNumber
                             nrowSN(4) = nSerial.Item(s - 1).Quantity
                             nrowSN(5) = nSerial.Item(s - 1).ExpiryDate
@@ -322,6 +323,9 @@ Partial Public Class frmInvCountNew
         Finally
             flxImportAdj.Redraw = True
             flxImportSN.Redraw = True
+            If cn.State <> ConnectionState.Closed Then
+                cn.Close()
+            End If
 
         End Try
 
