@@ -32,13 +32,13 @@ Partial Public Class frmInvCountNew
                     parts += CStr(flxAdjustment(I, 1)) & ","
                     drNew.Item(1) = CStr(flxAdjustment(I, 1))
                     drNew.Item(2) = CStr(flxAdjustment(I, 2))
-                    ' The two radio options swap columns 6 and 7 between Item(3) and Item(5). With
-                    ' Actual checked, Item(3) takes column 7 and Item(5) takes column 6. Otherwise
-                    ' the reverse.
+                    ' The two radio options swap columns 6 and 7 between Item(3) (the count) and
+                    ' Item(5) (the variance). With Actual checked, Item(3) takes column 6 and
+                    ' Item(5) takes column 7. Otherwise the reverse.
                     If optActual.Checked = True Then
-                        drNew.Item(3) = CDec(flxAdjustment(I, 7))
-                    Else
                         drNew.Item(3) = CDec(flxAdjustment(I, 6))
+                    Else
+                        drNew.Item(3) = CDec(flxAdjustment(I, 7))
                     End If
                     ' An empty cell in column 5 is written as zero.
                     If flxAdjustment(I, 5) Is Nothing Then
@@ -109,7 +109,7 @@ Partial Public Class frmInvCountNew
                 ' 0.
                 Dim cmSearchInv As New SqlCommand("SELECT tblInvTrackingDT.intLineNo, tblInvTrackingDT.strPartNumber AS PartNumber, tblInv.strDesc AS " &
                                                     "Description, (tblInvTrackingDT.decOnHand + tblInvTrackingDT.decQty) AS Available, tblInvTrackingDT.decOnHand " &
-                                                    "AS OnHand, tblInvTrackingDT.decQty AS Variance, ISNULL(tblInvTrackingDT.decValue / tblInvTrackingDT.decQty,0) AS ValueEa, " &
+                                                    "AS OnHand, tblInvTrackingDT.decQty AS Variance, ISNULL(tblInvTrackingDT.decValue / NULLIF(tblInvTrackingDT.decQty,0),0) AS ValueEa, " &
                                                     "tblInvTrackingDT.decValue AS ValueTotal, tblInvTracking.lngInvTrackID, tblInvTracking.strSource, " &
                                                     "CONVERT(varchar(20), tblInvTracking.dteJournalDate, 103) AS dteJournalDate, tblInvTracking.strComment, " &
                                                     "tblInvTracking.strUserName " &
