@@ -44,9 +44,9 @@ Public Class frmInvDimension
          mCN.Close()
 
       Catch ex As Exception
-         ' Errors are only shown here, not rethrown, so OK_Button_Click still closes with
+         ' Errors are rethrown for OK_Button_Click to show, so it does not close with
          ' DialogResult.OK after a failed update.
-         MsgBox(ex.Message)
+         Throw
       Finally
          mCommand.Dispose()
          mCN.Dispose()
@@ -102,6 +102,7 @@ Public Class frmInvDimension
    'BUGFIX.16.08.12
    Private Sub GoodToGo()
       If txtCode.Text.Length = 0 OrElse txtDesc.Text.Length = 0 Then
+         OK_Button.Enabled = False
          Return
       End If
 
@@ -114,9 +115,11 @@ Public Class frmInvDimension
          End If
       Next
 
-      ' Any nonzero count enables OK. Nothing here ever disables it again.
+      ' Any nonzero count enables OK. A zero count disables it.
       If lGood Then
          OK_Button.Enabled = True
+      Else
+         OK_Button.Enabled = False
       End If
 
    End Sub
