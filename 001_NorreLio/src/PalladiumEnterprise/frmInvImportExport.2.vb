@@ -449,7 +449,8 @@ Partial Public Class frmInvImportExport
                         ' Strict Off.
                         If Me.flxImportExport(i, 10) < Decimal.Zero Then
                             Me.flxImportExport(i, 10) = Decimal.One
-                        ElseIf CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
+                        End If
+                        If CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
                             Me.flxImportExport(i, 12) = Decimal.One
                         End If
                     Next
@@ -627,7 +628,8 @@ Partial Public Class frmInvImportExport
                         ' below-zero replacement applies here.
                         If Me.flxImportExport(i, 10) < Decimal.Zero Then
                             Me.flxImportExport(i, 10) = Decimal.One
-                        ElseIf CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
+                        End If
+                        If CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
                             Me.flxImportExport(i, 12) = Decimal.One
                         End If
                     Next
@@ -801,7 +803,8 @@ Partial Public Class frmInvImportExport
                         ' example -3 gives 1.
                         If Me.flxImportExport(i, 10) < Decimal.Zero Then
                             Me.flxImportExport(i, 10) = Decimal.One
-                        ElseIf CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
+                        End If
+                        If CDec(Me.flxImportExport(i, 12)) < Decimal.Zero Then
                             Me.flxImportExport(i, 12) = Decimal.One
                         End If
                     Next
