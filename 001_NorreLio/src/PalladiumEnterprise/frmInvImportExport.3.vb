@@ -499,7 +499,7 @@ Partial Public Class frmInvImportExport
                         ' closed by the Using block before the next item's command runs, since a
                         ' connection can serve only one open reader at a time.
                         Dim cmdkenya As New SqlCommand("select strItemClsNm,strItemClsCd, * from tblKenyaeTIMSItemClassifications WHERE strItemClsCd = @SQItemClsCd", cn)
-                        cmdkenya.Parameters.AddWithValue("@SQItemClsCd", PL_InvItemType.Items)
+                        cmdkenya.Parameters.AddWithValue("@SQItemClsCd", myImportItems(i).KenyaItemClassificationCode)
                         Using dataRead As SqlDataReader = cmdkenya.ExecuteReader
                             While dataRead.Read
                                 ' When several rows match, the last one read wins. When none
