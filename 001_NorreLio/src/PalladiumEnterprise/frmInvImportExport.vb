@@ -67,6 +67,14 @@ Partial Public Class frmInvImportExport
             ErrorDialog.Show(ex, Me, False)
             ' On failure the buttons keep their designer visibility.
             Return
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then
+                    cn.Close()
+                End If
+            Catch ex As Exception
+
+            End Try
         End Try
 
         ' Show the item number buttons only if the company's ESD is enabled and country is Kenya
