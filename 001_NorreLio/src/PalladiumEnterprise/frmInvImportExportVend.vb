@@ -493,8 +493,8 @@ Public Class frmInvImportExportVend
 
         Dim frmMap As New frmInvVendFieldMapping(colList)
         frmMap.txtNumber.Text = strVendorName
-        ' The stored mapping is read again only when the dialog does not return OK.
-        If frmMap.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+        ' The stored mapping is read again only when the dialog returns OK.
+        If frmMap.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Try
                 If cn.State <> ConnectionState.Open Then cn.Open()
                 Dim cmd As New SqlCommand("SELECT * FROM tblInvVendMapping WHERE strVendorName = @SQstrVendName", cn)
