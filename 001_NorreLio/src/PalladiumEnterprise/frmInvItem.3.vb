@@ -576,6 +576,9 @@ Partial Public Class frmInvItem
 
                 End If
 
+                ' The grid row is removed only after the DELETE and the connection succeeded.
+                flxItemVendors.Rows.Remove(flxItemVendors.Row)
+
             Catch ex As Exception
                 mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Finally
@@ -584,9 +587,6 @@ Partial Public Class frmInvItem
                 Catch ex2 As Exception
 
                 End Try
-                ' This runs in Finally, so the grid row is removed even when the DELETE or the
-                ' connection failed.
-                flxItemVendors.Rows.Remove(flxItemVendors.Row)
             End Try
         End If
     End Sub
