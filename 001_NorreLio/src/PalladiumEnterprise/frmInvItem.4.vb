@@ -250,7 +250,7 @@ Partial Public Class frmInvItem
     Private Sub flxInvHist_AfterEdit(sender As Object, e As RowColEventArgs) Handles flxInvHist.AfterEdit
 
         'qty should not be negative or 0
-        If System.Math.Round(CDec(flxInvHist.Item(e.Row, 1)), 2) <= 0 Then flxInvHist.Item(e.Row, 2) = 0D
+        If System.Math.Round(CDec(flxInvHist.Item(e.Row, 1)), 2) <= 0 Then flxInvHist.Item(e.Row, 1) = 1D
 
         'cost should not be negative
         If System.Math.Round(CDec(flxInvHist.Item(e.Row, 2)), 2) < 0 Then flxInvHist.Item(e.Row, 2) = CDec(flxInvHist.Item(e.Row, 2)) * -1
@@ -433,9 +433,8 @@ Partial Public Class frmInvItem
             flxBOM.Item(Row, 2) = itm.ItemDescription
             dblSalesQty = itm.Quantity
             If dblSalesQty = 0 Then dblSalesQty = 1
-            ' The Col 1 lookup below clears this row and rewrites column 4 from its Integer
-            ' Quantity parameter. A fractional pick quantity is therefore rounded, e.g. 2.5
-            ' becomes 2.
+            ' The Col 1 lookup below clears this row and rewrites column 4 from its Decimal
+            ' Quantity parameter, so a fractional pick quantity is kept.
             flxBOM.Item(Row, 4) = dblSalesQty
 
             'AFTER EDIT
@@ -454,7 +453,7 @@ SkipIteration:
 
     End Sub
 
-    Private Function FlxAfterEditBOM(ByVal Col As Integer, ByVal Row As Integer, Optional Quantity As Integer = 1) As Boolean
+    Private Function FlxAfterEditBOM(ByVal Col As Integer, ByVal Row As Integer, Optional Quantity As Decimal = 1) As Boolean
 
         strAutoSearch = ""
 
