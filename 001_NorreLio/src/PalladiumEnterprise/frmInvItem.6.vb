@@ -224,7 +224,7 @@ Partial Public Class frmInvItem
         If chkAutoBuild.Checked = True Then
             ' OrElse keeps cell (1,1) from being read when the grid has too few rows. The grid
             ' needs more than two rows, including the header, and a non-empty first cell to pass.
-            If flxBOM.Rows.Count - 1 <= 1 OrElse CStr(flxBOM(1, 1)).Length = 0 Then
+            If flxBOM.Rows.Count - 1 <= 1 OrElse Len(CStr(flxBOM(1, 1))) = 0 Then
                 If Not blnWarningShown Then
                     lblRequired.Text = "* Bill Of Materials Required (BOM)"
                     blnWarningShown = True
@@ -368,13 +368,20 @@ Partial Public Class frmInvItem
                 chkDimensionPurchases.Enabled = True
                 chkDimensionSales.Checked = True
                 chkDimensionPurchases.Checked = True
-                ' The profile is matched by description with LIKE, and the first match supplies
-                ' the rounding decimals. With no match, the decimal quantity box is left as it
-                ' was.
+                ' The profile is matched by description with LIKE. The match whose description
+                ' equals the selection, else the first match, supplies the rounding decimals. With
+                ' no match, the decimal quantity box is left as it was.
                 dtblDimensions = GetDBRecordsasDataset("SELECT * FROM tblDimensionProfiles WHERE strDescription LIKE '%" & Replace(CStr(cboDimensionProfile.SelectedItem), "'", "''") & "%'")
                 If dtblDimensions.Rows.Count > 0 Then
+                    Dim rowProfile As DataRow = dtblDimensions.Rows(0)
+                    For Each rowMatch As DataRow In dtblDimensions.Rows
+                        If CStr(rowMatch.Item("strDescription")) = CStr(cboDimensionProfile.SelectedItem) Then
+                            rowProfile = rowMatch
+                            Exit For
+                        End If
+                    Next
                     cboDecimalQuantity.Enabled = False
-                    cboDecimalQuantity.Text = dtblDimensions.Rows(0).Item("introundingDecimals")
+                    cboDecimalQuantity.Text = rowProfile.Item("introundingDecimals")
                 End If
             End If
         End If
@@ -399,6 +406,7 @@ Partial Public Class frmInvItem
             Return Dataset
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return Dataset
         Finally
             Dataset.Dispose()
             If cn IsNot Nothing Then cn.Dispose()
@@ -458,12 +466,12 @@ Partial Public Class frmInvItem
             End If
 
             ' With no rows in tblUsers, the item's default location is returned. Otherwise the
-            ' user's default location is returned, unless the item is inactive there; then the
-            ' item's default location is returned. If neither location has a row, the result is an
-            ' empty string.
+            ' user's default location is returned, unless the item is inactive or has no row
+            ' there; then the item's default location is returned. If neither location has a
+            ' row, the result is an empty string.
             cmdloc = New SqlCommand("SELECT ISNULL(CASE WHEN ISNULL((SELECT COUNT(strUserName) FROM tblUsers),0) = 0 THEN " _
                 & "ISNULL((SELECT EXT.strLocName FROM tblInvExt EXT WHERE EXT.strPartNumber = INV.strPartNumber AND EXT.bitDefault = 1),'') " _
-                & "ELSE CASE WHEN ISNULL(IE.bitInactive,0) = 1 THEN ISNULL((SELECT EXT.strLocName FROM tblInvExt EXT WHERE EXT.strPartNumber = INV.strPartNumber AND EXT.bitDefault = 1),'') ELSE IE.strLocName END END,'') " _
+                & "ELSE CASE WHEN ISNULL(IE.bitInactive,0) = 1 OR IE.strLocName IS NULL THEN ISNULL((SELECT EXT.strLocName FROM tblInvExt EXT WHERE EXT.strPartNumber = INV.strPartNumber AND EXT.bitDefault = 1),'') ELSE IE.strLocName END END,'') " _
                 & "FROM tblInv INV LEFT JOIN tblInvExt IE ON INV.strPartNumber = IE.strPartNumber AND IE.strLocName = @SQDefLocName " _
                 & "WHERE (INV.strPartNumber = @SQPartNumber OR INV.strBarCode = @SQPartNumber OR INV.strBarCode2 = @SQPartNumber) AND (INV.bitInactive = 0)", cn)
             cmdloc.Parameters.AddWithValue("@SQPartNumber", strPartNumber)
