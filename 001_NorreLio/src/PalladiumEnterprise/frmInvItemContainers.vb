@@ -62,6 +62,7 @@ Public Class frmInvItemContainers
             dataAdapter.Fill(resultTable)
             Return resultTable
         Catch ex As Exception
+            Throw
         End Try
     End Function
 
