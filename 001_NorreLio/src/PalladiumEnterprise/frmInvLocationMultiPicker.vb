@@ -31,6 +31,12 @@ Public Class frmInvLocationMultiPicker
 
         Try
 
+            ' RefreshForm drops every tick, so the ticked names are kept and put back after it.
+            Dim lstTicked As New List(Of String)
+            For X As Integer = 1 To flxPicker.Rows.Count - 1
+                If CBool(flxPicker.Item(X, 0)) Then lstTicked.Add(CStr(flxPicker.Item(X, 1)))
+            Next
+
             ' The form stays hidden and its New button is driven directly, so only its add dialog
             ' is seen.
             frm.Hide()
@@ -39,6 +45,10 @@ Public Class frmInvLocationMultiPicker
 
             'Data may have been updated... refresh it
             RefreshForm()
+            For X As Integer = 1 To flxPicker.Rows.Count - 1
+                If lstTicked.Contains(CStr(flxPicker.Item(X, 1))) Then flxPicker.Item(X, 0) = True
+            Next
+            GoodToGo()
 
         Catch ex As Exception
 
