@@ -110,16 +110,21 @@ Public Class frmInvNumberRenameMap
 
     Private Sub flxMapItems_CellButtonClick(sender As System.Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxMapItems.CellButtonClick
 
+        Dim frmNewPart As frmInvPickerNew = Nothing
+
         Try
 
-            Dim frmNewPart As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
+            frmNewPart = New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
             ' Inventory, and any type not listed here, keeps the Item picker built above.
             Select Case flxMapItems.Item(e.Row, "Type")
                 Case PL_InvItemType.Service
+                    frmNewPart.Dispose()
                     frmNewPart = New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Service, "", "", False, "REGULAR", "", False, False, "", False, "")
                 Case PL_InvItemType.Journal
+                    frmNewPart.Dispose()
                     frmNewPart = New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Journal, "", "", False, "REGULAR", "", False, False, "", False, "")
                 Case PL_InvItemType.Buyout
+                    frmNewPart.Dispose()
                     frmNewPart = New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Buyout, "", "", False, "REGULAR", "", False, False, "", False, "")
             End Select
             ' Multiple selection is hidden so exactly one part comes back.
@@ -136,6 +141,8 @@ Public Class frmInvNumberRenameMap
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+        Finally
+            If Not frmNewPart Is Nothing Then frmNewPart.Dispose()
         End Try
 
     End Sub
