@@ -71,7 +71,7 @@ Partial Public Class frmInvPickerNew
                             ' "<<ALL ...>>" entry at index 0 in each. Later code relies on an
                             ' equal index meaning the same name, so these two Add calls must stay
                             ' together.
-                            cboFilterCustVend.Items.Add(CStr(drRead.Item(0)) & " - " & CStr(drRead.Item(1)))
+                            cboFilterCustVend.Items.Add(CStr(drRead.Item(0)) & " - " & drRead.Item(1).ToString())
                             cboFilterCustVendNum.Items.Add(CStr(drRead.Item(0)))
                         End While
                         drRead.Close()
@@ -125,7 +125,7 @@ Partial Public Class frmInvPickerNew
                                          "ORDER BY strCustName", cn)
                     Using drRead As SqlDataReader = dr.ExecuteReader
                         While drRead.Read
-                            cboFilterCustVend.Items.Add(CStr(drRead.Item(0)) & " - " & CStr(drRead.Item(1)))
+                            cboFilterCustVend.Items.Add(CStr(drRead.Item(0)) & " - " & drRead.Item(1).ToString())
                             cboFilterCustVendNum.Items.Add(CStr(drRead.Item(0)))
                         End While
                         drRead.Close()
@@ -154,7 +154,7 @@ Partial Public Class frmInvPickerNew
                                          "ORDER BY strEmpNumber", cn)
                     Using drRead As SqlDataReader = dr.ExecuteReader
                         While drRead.Read
-                            cboFilterEmployee.Items.Add(CStr(drRead.Item(0)) & " - " & CStr(drRead.Item(1)))
+                            cboFilterEmployee.Items.Add(CStr(drRead.Item(0)) & " - " & drRead.Item(1).ToString())
                         End While
                         drRead.Close()
                     End Using
