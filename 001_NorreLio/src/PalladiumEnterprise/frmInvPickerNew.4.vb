@@ -10,6 +10,7 @@ Partial Public Class frmInvPickerNew
     Inherits System.Windows.Forms.Form
 
 #Region "Variable definitions and assigning values"
+    Private refreshTaskError As Exception
 
 #End Region
 
@@ -243,7 +244,7 @@ Partial Public Class frmInvPickerNew
                     End If
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
         End If
@@ -265,9 +266,9 @@ Partial Public Class frmInvPickerNew
     End Sub
 
     Private Sub RefreshForm()
-        Me.Cursor = Cursors.WaitCursor
         ' Nothing is loaded while the form is still initialising.
         If blnFormLoading Then Exit Sub
+        Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
         Dim strSearch As String = txtSearch.Text
         Try
@@ -296,6 +297,7 @@ Partial Public Class frmInvPickerNew
             ' The flag is set before the thread starts. If it were set afterwards, a fast worker
             ' could clear it first and the wait loop below would never end.
             iWorking = True
+            refreshTaskError = Nothing
             strCat = strCurrentCategory
             ' Combo values are copied into fields here on the UI thread. The worker thread reads
             ' only these fields, never the controls.
@@ -304,7 +306,16 @@ Partial Public Class frmInvPickerNew
             strLocation = cboLocation.Text
             strEmployee = cboFilterEmployee.Text
 
-            Dim td = New System.Threading.Thread(Sub() RefreshFormTask(strSearch))
+            ' An error on the worker thread is handed to this thread, which throws it after the
+            ' wait below.
+            Dim td = New System.Threading.Thread(Sub()
+                                                     Try
+                                                         RefreshFormTask(strSearch)
+                                                     Catch ex As Exception
+                                                         refreshTaskError = ex
+                                                         iWorking = False
+                                                     End Try
+                                                 End Sub)
             td.SetApartmentState(Threading.ApartmentState.STA)
             td.Start()
 
@@ -320,6 +331,7 @@ Partial Public Class frmInvPickerNew
             Do While iWorking
                 System.Threading.Thread.Sleep(20)
             Loop
+            If refreshTaskError IsNot Nothing Then Throw refreshTaskError
 
             If Filteredlists IsNot Nothing AndAlso Filteredlists.Count > 0 Then
                 ' The total comes from intRecordCount on the first row. An empty result or a zero
