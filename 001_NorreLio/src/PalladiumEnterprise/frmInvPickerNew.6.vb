@@ -389,7 +389,7 @@ Partial Public Class frmInvPickerNew
                     ' Location is stored as a list index, not a name, so it only points at the
                     ' same entry while the tblInvLoc list keeps the same rows in the same order.
                     cboLocation.SelectedIndex = ReadXml("Location")
-                    strLocName = ReadXml("Location")
+                    strLocName = cboLocation.Text
                 Catch
                     ' A bad stored index falls back to the first entry.
                     cboLocation.SelectedIndex = 0
@@ -637,16 +637,16 @@ Partial Public Class frmInvPickerNew
 
     End Sub
     Private Sub frmInvPickerNew_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' Keys.Next is the Page Down key and moves one page back; btnBack.Enabled keeps the page
+        ' Keys.Prior is the Page Up key and moves one page back; btnBack.Enabled keeps the page
         ' at 1 or above.
-        If (e.KeyCode = Keys.Next) Then
+        If (e.KeyCode = Keys.Prior) Then
             If (btnBack.Enabled) Then
                 iPageNum -= 1
                 numPageNumber.Value = iPageNum
             End If
         End If
-        If (e.KeyCode = Keys.Prior) Then
-            ' Keys.Prior is the Page Up key and moves one page forward, only while btnNext is
+        If (e.KeyCode = Keys.Next) Then
+            ' Keys.Next is the Page Down key and moves one page forward, only while btnNext is
             ' enabled.
             If (btnNext.Enabled) Then
                 iPageNum += 1
@@ -657,8 +657,8 @@ Partial Public Class frmInvPickerNew
     End Sub
 
     Private Sub frmInvPickerNew_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        ' Skipped until _pickercontrol exists.
-        If (Not _pickercontrol Is Nothing) Then
+        ' Skipped until _pickercontrol exists, and while the panel has no height.
+        If (Not _pickercontrol Is Nothing) AndAlso pnlInventory.Height > 0 Then
             ' Rows are taken as 23 pixels high, for example a 460-pixel panel gives 20 rows per
             ' page.
             pageSize = Math.Ceiling(pnlInventory.Height / 23)
