@@ -263,15 +263,15 @@ Partial Public Class frmInvPricelist
                 flxSpecialPricing(e.Row, 7) = True
             End If
 
-            If promotionalStartDate = flxSpecialPricing(e.Row, 4) Then
+            If promotionalStartDate <> flxSpecialPricing(e.Row, 4) Then
                 flxSpecialPricing(e.Row, 8) = True
             End If
 
-            If promotionalEndDate = flxSpecialPricing(e.Row, 5) Then
+            If promotionalEndDate <> flxSpecialPricing(e.Row, 5) Then
                 flxSpecialPricing(e.Row, 9) = True
             End If
 
-            If promotionalPrice = flxSpecialPricing(e.Row, 6) Then
+            If promotionalPrice <> flxSpecialPricing(e.Row, 6) Then
                 flxSpecialPricing(e.Row, 10) = True
             End If
 
