@@ -333,10 +333,10 @@ Partial Public Class frmInvPricelist
     Private Sub chkLinkStockReceive_CheckedChanged(sender As Object, e As EventArgs) Handles chkLinkStockReceive.CheckedChanged
         Try
             ' Checking stock receive enables increase-only; unchecking it clears and disables
-            ' increase-only, but only when that box was checked.
+            ' increase-only.
             If chkLinkStockReceive.Checked Then
                 chkLinkPriceIncreaseOnly.Enabled = True
-            ElseIf Not chkLinkStockReceive.Checked And chkLinkPriceIncreaseOnly.Checked Then
+            Else
                 chkLinkPriceIncreaseOnly.Checked = False
                 chkLinkPriceIncreaseOnly.Enabled = False
             End If
