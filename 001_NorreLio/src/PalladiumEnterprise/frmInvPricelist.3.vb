@@ -42,11 +42,11 @@ Partial Public Class frmInvPricelist
                         ElseIf iCounter = 1 Then
                             filter.Condition2.Parameter = SearchItem
                         End If
+                        ' The counter advances only for non-empty words. So only the first two
+                        ' words count: "a  b" with two spaces uses "a" and "b", and a third word is
+                        ' ignored.
+                        iCounter += 1
                     End If
-                    ' The counter also advances for empty tokens. So only the first two split
-                    ' positions count: "a  b" with two spaces uses "a" alone, and a third word is
-                    ' ignored.
-                    iCounter += 1
                 Next
             End If
 
@@ -253,16 +253,15 @@ Partial Public Class frmInvPricelist
             End If
 
             ' Codes: specific with Per Item = 1, specific with Fixed % = 2, all with Per Item = 3,
-            ' all with Fixed % = 4, anything else = 0. These read optSpecificItems, optAllItems
-            ' and cboPriceLevelType, not the optLink and cboLinkPriceLevelType controls that
-            ' SaveLinkToOtherPricelistData uses for intType.
-            If optSpecificItems.Checked AndAlso cboPriceLevelType.SelectedItem = "Per Item" Then
+            ' all with Fixed % = 4, anything else = 0. These read the same optLink and
+            ' cboLinkPriceLevelType controls that SaveLinkToOtherPricelistData uses for intType.
+            If optLinkSpecificItems.Checked AndAlso cboLinkPriceLevelType.SelectedItem = "Per Item" Then
                 intPriceBaseType = 1
-            ElseIf optSpecificItems.Checked AndAlso cboPriceLevelType.SelectedItem = "Fixed %" Then
+            ElseIf optLinkSpecificItems.Checked AndAlso cboLinkPriceLevelType.SelectedItem = "Fixed %" Then
                 intPriceBaseType = 2
-            ElseIf optAllItems.Checked AndAlso cboPriceLevelType.SelectedItem = "Per Item" Then
+            ElseIf optLinkAllItems.Checked AndAlso cboLinkPriceLevelType.SelectedItem = "Per Item" Then
                 intPriceBaseType = 3
-            ElseIf optAllItems.Checked AndAlso cboPriceLevelType.SelectedItem = "Fixed %" Then
+            ElseIf optLinkAllItems.Checked AndAlso cboLinkPriceLevelType.SelectedItem = "Fixed %" Then
                 intPriceBaseType = 4
             End If
 
@@ -426,11 +425,11 @@ Partial Public Class frmInvPricelist
 
             Dim strPriceLevel As String
             strPriceLevel = Nothing
-            ' IIf evaluates both branches, so cboLinkPriceLevel.SelectedItem.ToString runs even
-            ' for "Per Item" and throws NullReferenceException if nothing is selected. The price
+            ' The If operator evaluates only the chosen branch, so
+            ' cboLinkPriceLevel.SelectedItem.ToString runs only for "Fixed %". The price
             ' level is kept only for "Fixed %"; otherwise it stays Nothing and is written as
             ' DBNull below.
-            strPriceLevel = IIf(cboLinkPriceLevelType.SelectedItem = "Fixed %", cboLinkPriceLevel.SelectedItem.ToString, Nothing)
+            strPriceLevel = If(cboLinkPriceLevelType.SelectedItem = "Fixed %", cboLinkPriceLevel.SelectedItem.ToString, Nothing)
 
 
             cmd = New SqlCommand
@@ -490,7 +489,7 @@ Partial Public Class frmInvPricelist
         Try
             If e.Col = 3 Then
                 ' The flag stays False while this method may switch the options. If an exception
-                ' is thrown before the end, it remains False.
+                ' is thrown before the end, the Catch sets it back to True.
                 If flxGrid.Name = "flxLinkByCategory" Then
                     IsRequiredToUnselectAllCheckboxForLinkCategory = False
                 ElseIf flxGrid.Name = "flxLinkByItems" Then
@@ -539,7 +538,11 @@ Partial Public Class frmInvPricelist
         Catch
             ' Any failure cancels the edit.
             e.Cancel = True
-            isRequiredToUncheckAll = True
+            If flxGrid.Name = "flxLinkByCategory" Then
+                IsRequiredToUnselectAllCheckboxForLinkCategory = True
+            ElseIf flxGrid.Name = "flxLinkByItems" Then
+                IsRequiredToUnselectAllCheckboxForLinkItems = True
+            End If
         End Try
 
     End Sub
