@@ -64,7 +64,8 @@ Partial Public Class frmInvPricelist
                                 nCmdByItems.Parameters.AddWithValue("@SqlPricelistMasterId", SqlDbType.Int).Value = CInt(dt.Rows(0)("PricelistMasterId"))
                                 nCmdByItems.Parameters.AddWithValue("@SqlUidPriceBaseId", SqlDbType.UniqueIdentifier).Value = flxValueBased(flxValueBased.RowSel, 4)
                             Else
-                                nCmdByItems = New SqlClient.SqlCommand("SELECT tblInv.strPartNumber AS PartNumber, tblInv.strDesc AS Description, CONVERT(bit,1) AS IsMarkupOnCostAvailable, tblPricelistsItemsMaster.decMarkupPrice AS MarkupPrice, tblPricelistsItemsMaster.strPriceLevel AS PriceLevel from tblInv LEFT JOIN tblInvPrice on tblInv.strPartNumber = tblInvPrice.strPartNumber INNER JOIN tblPricelistsItemsMaster on tblInvPrice.uidPriceBasedID = tblPricelistsItemsMaster.uidPriceBasedID where tblInvPrice.uidPriceBasedID=@SqlUidPriceBaseId", cn)
+                                nCmdByItems = New SqlClient.SqlCommand("SELECT tblInv.strPartNumber AS PartNumber, tblInv.strDesc AS Description, CONVERT(bit,1) AS IsMarkupOnCostAvailable, tblPricelistsItemsMaster.decMarkupPrice AS MarkupPrice, tblPricelistsItemsMaster.strPriceLevel AS PriceLevel from tblInv LEFT JOIN tblInvPrice on tblInv.strPartNumber = tblInvPrice.strPartNumber INNER JOIN tblPricelistsItemsMaster on tblInvPrice.uidPriceBasedID = tblPricelistsItemsMaster.uidPriceBasedID and tblPricelistsItemsMaster.intPricelistMasterId = @SqlPricelistMasterId where tblInvPrice.uidPriceBasedID=@SqlUidPriceBaseId", cn)
+                                nCmdByItems.Parameters.AddWithValue("@SqlPricelistMasterId", SqlDbType.Int).Value = CInt(dt.Rows(0)("PricelistMasterId"))
                                 nCmdByItems.Parameters.AddWithValue("@SqlUidPriceBaseId", SqlDbType.UniqueIdentifier).Value = flxValueBased(flxValueBased.RowSel, 4)
                             End If
                             If PL_InvSortDescription = False Then
@@ -215,9 +216,10 @@ Partial Public Class frmInvPricelist
         ' Category data is loaded for every price list type, not only type 1.
         SetMarkupByCategoryData()
 
-        ' This lookup is keyed by price base id only, without the price list name, and only the
-        ' first row is read.
-        Dim cmdMarkupSecond As New SqlClient.SqlCommand("Select intType As Type,strPriceLevelType As PriceLevelType,strPriceLevel As PriceLevel," & "ISNULL(decMarkupPrice,0) As MarkupPrice FROM tblPricelistsItemsMaster WHERE uidPriceBasedID=@SqlUidPriceBaseId", cn)
+        ' This lookup is keyed by price base id and price list name, and only the first row is
+        ' read.
+        Dim cmdMarkupSecond As New SqlClient.SqlCommand("Select intType As Type,strPriceLevelType As PriceLevelType,strPriceLevel As PriceLevel," & "ISNULL(decMarkupPrice,0) As MarkupPrice FROM tblPricelistsItemsMaster WHERE uidPriceBasedID=@SqlUidPriceBaseId AND strPricelist=@SqlPricelist", cn)
+        cmdMarkupSecond.Parameters.AddWithValue("@SqlPricelist", SqlDbType.NVarChar).Value = strSelectedPriceList
         cmdMarkupSecond.Parameters.AddWithValue("@SqlUidPriceBaseId", SqlDbType.UniqueIdentifier).Value = flxValueBased(flxValueBased.RowSel, 4)
         Dim dtTblMarkup As New DataTable
         Using dAdapterMarkupSecond As New SqlClient.SqlDataAdapter(cmdMarkupSecond)
