@@ -41,7 +41,9 @@ Partial Public Class frmInvPricelist
             End If
 
             Dim priceLevel As String = Nothing
-            priceLevel = IIf(cboPriceLevelType.SelectedItem = "Fixed %", cboPriceLevel.SelectedItem.ToString(), Nothing)
+            If cboPriceLevelType.SelectedItem = "Fixed %" Then
+                priceLevel = cboPriceLevel.SelectedItem.ToString()
+            End If
             Dim strSql As String = String.Empty
             Dim cmdSql As New SqlCommand
             ' Validation shows its own warning. On failure this throws, so no master, item or
