@@ -222,7 +222,7 @@ Partial Public Class frmInvPricelist
                     sqlUpdate.ExecuteNonQuery()
 
 
-                    If CDec(flxPricingCopy(z, 5)) <> CDec(flxPricingCopy(z, 6) Or CBool(flxSpecialPricing(z, 7)) Or CBool(flxSpecialPricing(z, 8)) Or CBool(flxSpecialPricing(z, 9)) Or CBool(flxSpecialPricing(z, 10)) Or CBool(flxCashOnTender(z, 5)) Or CBool(flxCashOnTender(z, 6))) Then
+                    If CDec(flxPricingCopy(z, 5)) <> CDec(flxPricingCopy(z, 6)) Or CBool(flxSpecialPricing(z, 7)) Or CBool(flxSpecialPricing(z, 8)) Or CBool(flxSpecialPricing(z, 9)) Or CBool(flxSpecialPricing(z, 10)) Or CBool(flxCashOnTender(z, 5)) Or CBool(flxCashOnTender(z, 6)) Then
                         Dim objPricelistTrack As New clPricelistTracking
                         Dim objSpecialPricelistTrack As New clPricelistTracking
 
