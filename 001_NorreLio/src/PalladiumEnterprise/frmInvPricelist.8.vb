@@ -17,6 +17,7 @@ Partial Public Class frmInvPricelist
         Dim tran As SqlTransaction = Nothing
         Dim intPriceListType As Integer
         Dim uidPriceBasedID As Guid
+        Dim changedRows As New List(Of Integer)
         Try
 
             ' Commands are bound to both cn and tran, so the connection must be open before the
@@ -26,8 +27,8 @@ Partial Public Class frmInvPricelist
 
             intPriceListType = 0
             ' The tblPriceData header row is inserted only for a new list whose tag is still
-            ' empty. Setting the tag afterwards keeps a later save in this session from inserting
-            ' the header a second time.
+            ' empty. Setting the tag after the commit keeps a later save in this session from
+            ' inserting the header a second time.
             If CStr(txtItem.Tag) = "" AndAlso bNew Then
                 Dim CMQ3 As New SqlCommand( _
                     "INSERT INTO tblPriceData " & _
@@ -45,7 +46,6 @@ Partial Public Class frmInvPricelist
                 End If
 
                 CMQ3.ExecuteNonQuery()
-                txtItem.Tag = txtItem.Text
             End If
 
             ' This id identifies the new dated version. It is shared by the tblPriceListsByDate,
@@ -482,23 +482,9 @@ Partial Public Class frmInvPricelist
                             CMD4.ExecuteNonQuery()
                             clPLTrackList.Save(tran, priceTrack.PartNumber, "Manual", priceTrack.Pricelist, priceTrack.PriceFrom, priceTrack.PriceTo, priceTrack.PriceGuid, False, Nothing, Nothing, Nothing, False, Nothing, Nothing, Nothing)
                         Next
-                        ' The change flags are cleared and the saved copies are refreshed from the
-                        ' current values, so a later save compares against what was written here.
-                        flxSpecialPricing(n, 7) = False
-                        flxSpecialPricing(n, 8) = False
-                        flxSpecialPricing(n, 9) = False
-                        flxSpecialPricing(n, 10) = False
-
-                        flxSpecialPricing(n, 11) = flxSpecialPricing(n, 3)
-                        flxSpecialPricing(n, 12) = flxSpecialPricing(n, 4)
-                        flxSpecialPricing(n, 13) = flxSpecialPricing(n, 5)
-                        flxSpecialPricing(n, 14) = flxSpecialPricing(n, 6)
-
-                        flxCashOnTender(n, 5) = False
-                        flxCashOnTender(n, 6) = False
-
-                        flxCashOnTender(n, 7) = flxCashOnTender(n, 3)
-                        flxCashOnTender(n, 8) = flxCashOnTender(n, 4)
+                        ' The row is recorded so that, after the commit, its change flags are
+                        ' cleared and the saved copies are refreshed from the current values.
+                        changedRows.Add(n)
 
                     End If
 
@@ -557,6 +543,26 @@ Partial Public Class frmInvPricelist
 
             ' The UI refresh below runs only after a successful commit.
             tran.Commit()
+
+            If bNew Then txtItem.Tag = txtItem.Text
+            ' A later save compares against what was written here.
+            For Each r As Integer In changedRows
+                flxSpecialPricing(r, 7) = False
+                flxSpecialPricing(r, 8) = False
+                flxSpecialPricing(r, 9) = False
+                flxSpecialPricing(r, 10) = False
+
+                flxSpecialPricing(r, 11) = flxSpecialPricing(r, 3)
+                flxSpecialPricing(r, 12) = flxSpecialPricing(r, 4)
+                flxSpecialPricing(r, 13) = flxSpecialPricing(r, 5)
+                flxSpecialPricing(r, 14) = flxSpecialPricing(r, 6)
+
+                flxCashOnTender(r, 5) = False
+                flxCashOnTender(r, 6) = False
+
+                flxCashOnTender(r, 7) = flxCashOnTender(r, 3)
+                flxCashOnTender(r, 8) = flxCashOnTender(r, 4)
+            Next
 
             MainForm.RefreshAllForms()
             tsDetails.Tag = ""
