@@ -275,17 +275,24 @@ Partial Public Class frmInvPricelist
 
     Private Function LastUpdatedDateforPricelist() As String
         If String.IsNullOrEmpty(txtItem.Text) <> True Then
-            If cn.State <> ConnectionState.Open Then cn.Open()
+            Try
+                If cn.State <> ConnectionState.Open Then cn.Open()
 
-            Dim LatestDate As String = String.Empty
+                Dim LatestDate As String = String.Empty
 
-            Dim dteCmd As New SqlClient.SqlCommand("select max(dteFinishDate) from tblPriceListsByDate where strPricelist = @SQstrPricelist", cn)
-            dteCmd.Parameters.AddWithValue("@SQstrPricelist", txtItem.Text)
-            ' ExecuteScalar gives DBNull when there are no rows, and that becomes an empty string.
-            ' A date is formatted with the current culture, which RefreshDetails uses again to
-            ' parse it.
-            LatestDate = Convert.ToString(dteCmd.ExecuteScalar())
-            Return LatestDate
+                Dim dteCmd As New SqlClient.SqlCommand("select max(dteFinishDate) from tblPriceListsByDate where strPricelist = @SQstrPricelist", cn)
+                dteCmd.Parameters.AddWithValue("@SQstrPricelist", txtItem.Text)
+                ' ExecuteScalar gives DBNull when there are no rows, and that becomes an empty
+                ' string. A date is formatted with the current culture, which RefreshDetails uses
+                ' again to parse it.
+                LatestDate = Convert.ToString(dteCmd.ExecuteScalar())
+                Return LatestDate
+            Finally
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+                End Try
+            End Try
         Else
             Return String.Empty
         End If
