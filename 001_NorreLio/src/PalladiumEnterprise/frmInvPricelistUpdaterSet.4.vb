@@ -108,9 +108,9 @@ Partial Public Class frmInvPricelistUpdaterSet
         cmdGetData.CommandText &= "INNER JOIN tblPriceData ON tblInvPrice.strPricelist = tblPriceData.strPricelist "
         cmdGetData.CommandText &= "INNER JOIN tblPriceListsByDate On tblInvPrice.uidPriceBasedID = tblPriceListsByDate.uidPriceBasedID "
 
-        ' The LEFT JOIN with ISNULL(bitPreferred, 1) keeps items that have no vendor row.
-        ' Otherwise only preferred vendor rows pass.
-        cmdGetData.CommandText &= "LEFT JOIn tblInvVend On tblInv.strPartNumber = tblInvVend.strPartNumber "
+        ' The LEFT JOIN takes only the preferred vendor row, so an item with no vendor row, or
+        ' with no preferred one, is still listed.
+        cmdGetData.CommandText &= "LEFT JOIn tblInvVend On tblInv.strPartNumber = tblInvVend.strPartNumber AND tblInvVend.bitPreferred = 1 "
         cmdGetData.CommandText &= "WHERE "
         cmdGetData.CommandText &= "(tblInv.intType <> 5) "
         cmdGetData.CommandText &= "AND (tblPriceData.bitInactive = 0) "
@@ -185,13 +185,13 @@ Partial Public Class frmInvPricelistUpdaterSet
 
 
                 ' A selling price below the cost gives 0. A selling price equal to the cost, or
-                ' both at zero, gives 100. Example: selling 0.24 and cost 0.12 give (1 - 0.5) *
+                ' both at zero, gives 0. Example: selling 0.24 and cost 0.12 give (1 - 0.5) *
                 ' 100 = 50.
                 Dim decOldMarginLC As Decimal
                 'Calculate Margin % = 1 – (Cost / Selling) i.e 24% = 1- (.12/.24)
                 If decOldSelling > 0 And decOldSelling - decOldLocalCost > 0 Then
                     decOldMarginLC = (1 - (decOldLocalCost / decOldSelling)) * 100
-                ElseIf decOldSelling - decOldLocalCost < 0 Then
+                ElseIf decOldSelling - decOldLocalCost <= 0 Then
                     decOldMarginLC = 0
                 Else
                     decOldMarginLC = 100
@@ -200,13 +200,13 @@ Partial Public Class frmInvPricelistUpdaterSet
                 decOldMarginLC = Math.Round(decOldMarginLC, 4)
 
                 ' A zero cost with a positive selling price falls to the last branch and gives
-                ' 100, as does a cost equal to the selling price. Example: (0.24 / 0.12 - 1) * 100
+                ' 100. A cost equal to the selling price gives 0. Example: (0.24 / 0.12 - 1) * 100
                 ' = 100.
                 Dim decOldMarkupLC As Decimal
                 'Calculate mark up = (sell / cost) -1, i.e 100% = (.24/.12) -1
                 If decOldLocalCost > 0 And decOldSelling - decOldLocalCost > 0 Then
                     decOldMarkupLC = ((decOldSelling / decOldLocalCost) - 1) * 100
-                ElseIf decOldSelling - decOldLocalCost < 0 Then
+                ElseIf decOldSelling - decOldLocalCost <= 0 Then
                     decOldMarkupLC = 0
                 Else
                     decOldMarkupLC = 100
@@ -218,7 +218,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate Margin % = 1 – (Cost / Selling) i.e 24% = 1- (.12/.24)
                 If decOldSelling > 0 And decOldSelling - decOldImportCost > 0 Then
                     decOldMarginIC = (1 - (decOldImportCost / decOldSelling)) * 100
-                ElseIf decOldSelling - decOldImportCost < 0 Then
+                ElseIf decOldSelling - decOldImportCost <= 0 Then
                     decOldMarginIC = 0
                 Else
                     decOldMarginIC = 100
@@ -229,7 +229,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate mark up = (sell / cost) -1, i.e 100% = (.24/.12) -1
                 If decOldImportCost > 0 And decOldSelling - decOldImportCost > 0 Then
                     decOldMarkupIC = ((decOldSelling / decOldImportCost) - 1) * 100
-                ElseIf decOldSelling - decOldImportCost < 0 Then
+                ElseIf decOldSelling - decOldImportCost <= 0 Then
                     decOldMarkupIC = 0
                 Else
                     decOldMarkupIC = 100
@@ -248,7 +248,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate Margin % = 1 – (Cost / Selling) i.e 24% = 1- (.12/.24)
                 If decOldSelling > 0 And decOldSelling - decNewLocalCost > 0 Then
                     decNewMarginLC = (1 - (decNewLocalCost / decOldSelling)) * 100
-                ElseIf decOldSelling - decNewLocalCost < 0 Then
+                ElseIf decOldSelling - decNewLocalCost <= 0 Then
                     decNewMarginLC = 0
                 Else
                     decNewMarginLC = 100
@@ -259,7 +259,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate mark up = (sell / cost) -1, i.e 100% = (.24/.12) -1
                 If decNewLocalCost > 0 And decOldSelling - decNewLocalCost > 0 Then
                     decNewMarkupLC = ((decOldSelling / decNewLocalCost) - 1) * 100
-                ElseIf decOldSelling - decNewLocalCost < 0 Then
+                ElseIf decOldSelling - decNewLocalCost <= 0 Then
                     decNewMarkupLC = 0
                 Else
                     decNewMarkupLC = 100
@@ -271,7 +271,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate Margin % = 1 – (Cost / Selling) i.e 24% = 1- (.12/.24)
                 If decOldSelling > 0 And decOldSelling - decNewImportCost > 0 Then
                     decNewMarginIC = (1 - (decNewImportCost / decOldSelling)) * 100
-                ElseIf decOldSelling - decNewImportCost < 0 Then
+                ElseIf decOldSelling - decNewImportCost <= 0 Then
                     decNewMarginIC = 0
                 Else
                     decNewMarginIC = 100
@@ -282,7 +282,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                 'Calculate mark up = (sell / cost) -1, i.e 100% = (.24/.12) -1
                 If decNewImportCost > 0 And decOldSelling - decNewImportCost > 0 Then
                     decNewMarkupIC = ((decOldSelling / decNewImportCost) - 1) * 100
-                ElseIf decOldSelling - decNewImportCost < 0 Then
+                ElseIf decOldSelling - decNewImportCost <= 0 Then
                     decNewMarkupIC = 0
                 Else
                     decNewMarkupIC = 100
