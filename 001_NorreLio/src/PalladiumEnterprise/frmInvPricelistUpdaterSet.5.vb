@@ -21,9 +21,9 @@ Partial Public Class frmInvPricelistUpdaterSet
                     If CDec(flxSelling(e.Row, "Old Selling")) = 0 Then
                         flxSelling(e.Row, "Price Increase %") = Math.Round(Math.Abs((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / 1) * 100, 2)
                     Else
-                        ' Math.Abs makes a drop show as a positive figure: old 80 to new 100 gives
-                        ' 25.00, and old 100 to new 80 gives 20.00.
-                        flxSelling(e.Row, "Price Increase %") = Math.Round(Math.Abs((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / CDec(flxSelling(e.Row, "Old Selling"))) * 100, 2)
+                        ' A drop shows as a negative figure: old 80 to new 100 gives
+                        ' 25.00, and old 100 to new 80 gives -20.00.
+                        flxSelling(e.Row, "Price Increase %") = Math.Round(((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / CDec(flxSelling(e.Row, "Old Selling"))) * 100, 2)
                     End If
 
                     ' Cells are converted implicitly, so an empty or non-numeric cell throws and
@@ -87,7 +87,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarginLocalCost As Decimal
                     If vNewSelling > 0 And (vNewSelling - vNewLocalCost) > 0 Then
                         vNewMarginLocalCost = (1 - (vNewLocalCost / vNewSelling)) * 100
-                    ElseIf (vNewSelling - vNewLocalCost) < 0 Then
+                    ElseIf (vNewSelling - vNewLocalCost) <= 0 Then
                         vNewMarginLocalCost = 0
                     Else
                         vNewMarginLocalCost = 100
@@ -98,7 +98,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarkupLocalCost As Decimal
                     If vNewLocalCost > 0 And (vNewSelling - vNewLocalCost) > 0 Then
                         vNewMarkupLocalCost = ((vNewSelling - vNewLocalCost) / vNewLocalCost) * 100
-                    ElseIf (vNewSelling - vNewLocalCost) < 0 Then
+                    ElseIf (vNewSelling - vNewLocalCost) <= 0 Then
                         vNewMarkupLocalCost = 0
                     Else
                         vNewMarkupLocalCost = 100
@@ -108,7 +108,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarginImportCost As Decimal
                     If vNewSelling > 0 And (vNewSelling - vNewImportCost) > 0 Then
                         vNewMarginImportCost = (1 - (vNewImportCost / vNewSelling)) * 100
-                    ElseIf (vNewSelling - vNewImportCost) < 0 Then
+                    ElseIf (vNewSelling - vNewImportCost) <= 0 Then
                         vNewMarginImportCost = 0
                     Else
                         vNewMarginImportCost = 100
@@ -119,7 +119,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarkupImportCost As Decimal
                     If vNewImportCost > 0 And (vNewSelling - vNewImportCost) > 0 Then
                         vNewMarkupImportCost = ((vNewSelling - vNewImportCost) / vNewImportCost) * 100
-                    ElseIf (vNewSelling - vNewImportCost) < 0 Then
+                    ElseIf (vNewSelling - vNewImportCost) <= 0 Then
                         vNewMarkupImportCost = 0
 
                     Else
@@ -142,7 +142,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     If CDec(flxSelling(e.Row, "Old Selling")) = 0 Then
                         flxSelling(e.Row, "Price Increase %") = Math.Round(Math.Abs((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / 1) * 100, 2)
                     Else
-                        flxSelling(e.Row, "Price Increase %") = Math.Round(Math.Abs((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / CDec(flxSelling(e.Row, "Old Selling"))) * 100, 2)
+                        flxSelling(e.Row, "Price Increase %") = Math.Round(((CDec(flxSelling(e.Row, "New Selling Price")) - CDec(flxSelling(e.Row, "Old Selling"))) / CDec(flxSelling(e.Row, "Old Selling"))) * 100, 2)
                     End If
                 End If
 
@@ -151,9 +151,9 @@ Partial Public Class frmInvPricelistUpdaterSet
                 If e.Col = 15 Then
 
 
-                    ' The increase is rounded to 4 places and always added: 10 or -10 on an old
-                    ' price of 80 both give 88.
-                    flxSelling(e.Row, "New Selling Price") = Math.Round(Math.Abs((CDec(flxSelling(e.Row, "Price Increase %")) * CDec(flxSelling(e.Row, "Old Selling"))) / 100), 4) + CDec(flxSelling(e.Row, "Old Selling"))
+                    ' The increase is rounded to 4 places and added with its sign: on an old
+                    ' price of 80, 10 gives 88 and -10 gives 72.
+                    flxSelling(e.Row, "New Selling Price") = Math.Round((CDec(flxSelling(e.Row, "Price Increase %")) * CDec(flxSelling(e.Row, "Old Selling"))) / 100, 4) + CDec(flxSelling(e.Row, "Old Selling"))
 
                     Dim vOldLocalCost As Decimal = flxSelling(e.Row, "Old Local Cost")
                     Dim vOldImportCost As Decimal = flxSelling(e.Row, "Old Import Cost")
@@ -211,7 +211,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarginLocalCost As Decimal
                     If vNewSelling > 0 And (vNewSelling - vNewLocalCost) > 0 Then
                         vNewMarginLocalCost = (1 - (vNewLocalCost / vNewSelling)) * 100
-                    ElseIf (vNewSelling - vNewLocalCost) < 0 Then
+                    ElseIf (vNewSelling - vNewLocalCost) <= 0 Then
                         vNewMarginLocalCost = 0
                     Else
                         vNewMarginLocalCost = 100
@@ -222,7 +222,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarkupLocalCost As Decimal
                     If vNewLocalCost > 0 And (vNewSelling - vNewLocalCost) > 0 Then
                         vNewMarkupLocalCost = ((vNewSelling - vNewLocalCost) / vNewLocalCost) * 100
-                    ElseIf (vNewSelling - vNewLocalCost) < 0 Then
+                    ElseIf (vNewSelling - vNewLocalCost) <= 0 Then
                         vNewMarkupLocalCost = 0
                     Else
                         vNewMarkupLocalCost = 100
@@ -234,7 +234,7 @@ Partial Public Class frmInvPricelistUpdaterSet
 
                     If vNewSelling > 0 And (vNewSelling - vNewImportCost) > 0 Then
                         vNewMarginImportCost = (1 - (vNewImportCost / vNewSelling)) * 100
-                    ElseIf (vNewSelling - vNewImportCost) < 0 Then
+                    ElseIf (vNewSelling - vNewImportCost) <= 0 Then
                         vNewMarginImportCost = 0
                     Else
                         vNewMarginImportCost = 100
@@ -246,7 +246,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim vNewMarkupImportCost As Decimal
                     If vNewImportCost > 0 And (vNewSelling - vNewImportCost) > 0 Then
                         vNewMarkupImportCost = ((vNewSelling - vNewImportCost) / vNewImportCost) * 100
-                    ElseIf (vNewSelling - vNewImportCost) < 0 Then
+                    ElseIf (vNewSelling - vNewImportCost) <= 0 Then
                         vNewMarkupImportCost = 0
                     Else
                         vNewMarkupImportCost = 100
