@@ -27,9 +27,9 @@ Partial Public Class frmInvPricelistUpdaterSet
                         Dim Percent As Decimal = (Math.Abs((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / 1) * 100)
                         flxPLSelling(e.Row, "Price Increase %") = Math.Round(Percent, 2)
                     Else
-                        ' Math.Abs makes a price drop show as a positive increase: old 200 and new
-                        ' 180 gives 10, the same as 200 to 220.
-                        Dim Percent As Decimal = (Math.Abs((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / CDec(flxPLSelling(e.Row, "Old Selling"))) * 100)
+                        ' A price drop shows as a negative increase: old 200 and new 180 gives
+                        ' -10, against 10 for 200 to 220.
+                        Dim Percent As Decimal = (((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / CDec(flxPLSelling(e.Row, "Old Selling"))) * 100)
                         flxPLSelling(e.Row, "Price Increase %") = Math.Round(Percent, 2)
                     End If
                     Dim dblLocalCost As Decimal = CDec(flxPLSelling(e.Row, "Old Local Cost"))
@@ -132,15 +132,15 @@ Partial Public Class frmInvPricelistUpdaterSet
                         Dim Percent As Decimal = (Math.Abs((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / 1) * 100)
                         flxPLSelling(e.Row, "Price Increase %") = Math.Round(Percent, 2)
                     Else
-                        Dim Percent As Decimal = (Math.Abs((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / CDec(flxPLSelling(e.Row, "Old Selling"))) * 100)
+                        Dim Percent As Decimal = (((CDec(flxPLSelling(e.Row, "New Selling Price")) - CDec(flxPLSelling(e.Row, "Old Selling"))) / CDec(flxPLSelling(e.Row, "Old Selling"))) * 100)
                         flxPLSelling(e.Row, "Price Increase %") = Math.Round(Percent, 2)
                     End If
                 End If
                 If e.Col = 13 Then
                     ' The price has to be written before it is read back on the next lines, so the
-                    ' margins below use the new price. Math.Abs means the amount is always added:
-                    ' old 200 at -10 gives 220, the same as at 10.
-                    flxPLSelling(e.Row, "New Selling Price") = (Math.Round(Math.Abs(CDec(flxPLSelling(e.Row, "Price Increase %")) * CDec(flxPLSelling(e.Row, "Old Selling")) / 100), 4)) + CDec(flxPLSelling(e.Row, "Old Selling"))
+                    ' margins below use the new price. The sign of the percentage is kept:
+                    ' old 200 at -10 gives 180, and at 10 gives 220.
+                    flxPLSelling(e.Row, "New Selling Price") = (Math.Round((CDec(flxPLSelling(e.Row, "Price Increase %")) * CDec(flxPLSelling(e.Row, "Old Selling")) / 100), 4)) + CDec(flxPLSelling(e.Row, "Old Selling"))
                     Dim dblLocalCost As Decimal = CDec(flxPLSelling(e.Row, "Old Local Cost"))
                     Dim dblImportCost As Decimal = CDec(flxPLSelling(e.Row, "Old Import Cost"))
                     Dim dblNewPrice As Decimal = CDec(flxPLSelling(e.Row, "New Selling Price"))
