@@ -31,6 +31,7 @@ Partial Public Class frmInvPricelistUpdaterSet
             Dim sqlCmdSell As New SqlClient.SqlCommand("UPDATE tblInvPrice SET decSelling = @SQSell, decEstLocalCost = @SQdecEstLocalCost, decEstImportCost = @SQdecEstImportCost WHERE strPartNumber = @SQPart AND strPricelist = @SQPricelist AND uidPriceBasedID = @SQuidPriceBasedID", cn, sqlTrans)
             ' Stamps the part as updated for every flagged row, even when no value changed.
             Dim sqlCmdUpdate As New SqlClient.SqlCommand("UPDATE tblInv SET dteLastUpdated = GETDATE() WHERE strPartNumber = @SQPart", cn, sqlTrans)
+            Dim lstSavedRows As New List(Of Integer)
             ' Starts at 1 because row 0 is the header row.
             For intCtr As Integer = 1 To flxSellingCopy.Rows.Count - 1
                 If CInt(flxSellingCopy.Item(intCtr, "Flg")) = 1 Then
@@ -139,12 +140,12 @@ Partial Public Class frmInvPricelistUpdaterSet
                             Dim linkPriceBaseId As Guid
                             Dim linkedMarkupPrice As Decimal = 0
                             Dim objTrackingPricelist As New clPricelistTracking
-                            ' Each linked entry starts from currentSellingPrice, which is the
-                            ' price computed for the previous entry in lstLinkPricelists, not
-                            ' necessarily its own parent. The list order therefore decides the
-                            ' base of every step.
+                            Dim dicComputedPrice As New Dictionary(Of Guid, Decimal)
+                            dicComputedPrice(firstPriceBaselistUid) = decSell
+                            ' Each linked entry starts from the price computed for the price base
+                            ' it links to, so siblings share their parent's price.
                             For i As Integer = 0 To lstLinkPricelists.Count - 1
-                                newSellingPrice = currentSellingPrice
+                                If Not dicComputedPrice.TryGetValue(lstLinkPricelists(i).uidLinkPricelisId, newSellingPrice) Then newSellingPrice = currentSellingPrice
                                 previousSellingPrice = lstLinkPricelists(i).SellingPrice
                                 strPriceLevel = lstLinkPricelists(i).Pricelist
                                 linkPriceBaseId = lstLinkPricelists(i).PriceBaseId
@@ -269,8 +270,8 @@ Partial Public Class frmInvPricelistUpdaterSet
                                         End If
                                 End Select
                                 ' With no markup found (zero, NULL, or a pricelist type other than
-                                ' 3 and 4), the entry is neither priced nor tracked, and
-                                ' currentSellingPrice stays unchanged for the next entry.
+                                ' 3 and 4), the entry is neither priced nor tracked, and entries
+                                ' linked to it start from its parent's price.
                                 If decFixedMarkupper <> 0 Then
                                     ' A blank level or "Increase" adds the markup, and any other
                                     ' text subtracts it. With price 100, SellFromStock 1 and a 10
@@ -318,11 +319,12 @@ Partial Public Class frmInvPricelistUpdaterSet
                                         objPLTrack.PartNumber = strPartNumber
                                         objTrackingPricelist.Add(objPLTrack)
                                     End If
-                                    ' The next entry builds on this computed price even when it
-                                    ' was not queued for saving, for example a decrease blocked by
-                                    ' IsOnlySellingPriceIncrease.
+                                    ' Entries linked to this one build on this computed price even
+                                    ' when it was not queued for saving, for example a decrease
+                                    ' blocked by IsOnlySellingPriceIncrease.
                                     currentSellingPrice = linkedMarkupPrice
                                 End If
+                                dicComputedPrice(linkPriceBaseId) = If(decFixedMarkupper <> 0, linkedMarkupPrice, newSellingPrice)
                             Next
                             ' Linked prices are written only after every entry has been computed.
                             ' Each gets its own update and log entry in the same transaction.
@@ -341,14 +343,17 @@ Partial Public Class frmInvPricelistUpdaterSet
                             Next
                         End If
                     End If
-                    ' Clears the flag so a later save does not process the row again.
-                    flxSellingCopy.Item(intCtr, "Flg") = 0
+                    ' The flag is cleared after the commit so a later save does not process the row again.
+                    lstSavedRows.Add(intCtr)
 
                 End If
             Next
             ' The commit comes only after all rows. Any exception before this point undoes every
             ' row's prices, costs, timestamps and logs.
             sqlTrans.Commit()
+            For Each intRow As Integer In lstSavedRows
+                flxSellingCopy.Item(intRow, "Flg") = 0
+            Next
             ' The screen is marked saved and OK disabled only after a successful commit.
             blnPLFlag = False
             OK_Button.Enabled = False
