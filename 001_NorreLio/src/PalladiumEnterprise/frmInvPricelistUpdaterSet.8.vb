@@ -85,6 +85,7 @@ Partial Public Class frmInvPricelistUpdaterSet
             ' than one month after the start date, e.g. From 10 Jan with To 20 Feb becomes To 10
             ' Feb.
             If bIsFromLoad = True Then
+                dtpDateTo.MaxDate = dtpDateFrom.Value.AddMonths(1)
                 If dtpDateTo.Value > dtpDateFrom.Value.AddMonths(1) Then
                     dtpDateTo.Value = dtpDateFrom.Value.AddMonths(1)
                 End If
@@ -93,7 +94,6 @@ Partial Public Class frmInvPricelistUpdaterSet
                 If dtpDateTo.Value < dtpDateFrom.Value Then
                     dtpDateTo.Value = dtpDateFrom.Value.AddMonths(1)
                 End If
-                dtpDateTo.MaxDate = dtpDateFrom.MaxDate.AddMonths(1)
             End If
 
         Catch ex As Exception
