@@ -163,6 +163,7 @@ Public Class frmInvProductionJob
         mnuDelete.Visible = False
         btnViewComponents.Enabled = False
         cboWorkCentre.SelectedIndex = 0
+        cboWorkCentre.Enabled = True
 
         'Set new job
         _blnNewJob = True
@@ -210,9 +211,9 @@ Public Class frmInvProductionJob
                 ' 9,999,999,999,999, or the assignment throws.
                 nudReqQty.Value = drJob(3)
                 nudReqQty.Enabled = False
+                cboLocation.Items.Clear()
                 cboLocation.Items.Add(CStr(drJob(4)))
-                ' Index 0 is the stored location only while cboLocation was empty beforehand, as
-                ' ClearTheform leaves it.
+                ' The list is cleared first, so index 0 is the stored location.
                 cboLocation.SelectedIndex = 0
                 cboLocation.Enabled = False
                 dtpStartDate.Value = drJob(5)
@@ -252,6 +253,8 @@ Public Class frmInvProductionJob
                     dtpCompletionDate.Enabled = False
                     dtpCompletionTime.Enabled = False
                     txtAssemblyNumber.Enabled = False
+                    btnDelete.Visible = False
+                    mnuDelete.Visible = False
                 Else
                     chkManufactureComplete.Enabled = True
                     btnDelete.Visible = True
@@ -508,6 +511,7 @@ Public Class frmInvProductionJob
             ' Existing-job path: completion has been recorded, so everything is locked and delete
             ' is hidden.
             dtpCompletionDate.Enabled = False
+            dtpCompletionTime.Enabled = False
             nudManufacturedQty.Enabled = False
             txtAssemblyNumber.Enabled = False
             cmdFindAssembly.Enabled = False
@@ -773,12 +777,11 @@ Public Class frmInvProductionJob
             Dim rptReport As New crInvProductionSchedule
 
             'Fill data
+            ' If uFillData fails, its exception goes to the catch below.
             Dim dsDataSet As dsInvProductionSchedule = uFillData()
 
             'Check if anything is returned
             If dsDataSet.Tables(0).Rows.Count = 0 Then
-                ' If uFillData failed it returned Nothing, and the access above throws into the
-                ' catch below.
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
 
@@ -895,10 +898,12 @@ Public Class frmInvProductionJob
             If cn.State Then
                 cn.Close()
             End If
-            ' The connection is closed only on success. Any exception returns Nothing.
+            ' Any exception closes the connection and is passed on to the caller.
             Return dsDataSet
 
         Catch ex As System.Exception
+            If cn.State Then cn.Close()
+            Throw
         End Try
     End Function
 
