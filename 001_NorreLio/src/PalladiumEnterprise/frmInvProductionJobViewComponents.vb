@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmInvProductionJobViewComponents
     Dim strPartNumber As String
-    Dim decReqQty As String
+    Dim decReqQty As Decimal
 
     Public Sub New(ByVal PartNumber As String, ByVal ReqQty As Decimal)
 
@@ -54,11 +54,10 @@ Public Class frmInvProductionJobViewComponents
                 Row.Close()
             End Using
 
-            lvwComponents.EndUpdate()
-
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
+            lvwComponents.EndUpdate()
             ' The connection is closed whether or not the query failed, and errors from closing it
             ' are ignored.
             Try
