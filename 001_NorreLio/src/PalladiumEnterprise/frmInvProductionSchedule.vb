@@ -129,6 +129,7 @@ Public Class frmInvProductionSchedule
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Me.Close()
+            Return
         Finally
             blnFormLoad = False
             Try
