@@ -144,7 +144,7 @@ Partial Public Class frmInvRepacking
                         CheckQuantityAvailable(Row, GridType.RepackagingItem)
                         'allow for part change on record with Serial or Lot.
                         'Refresh SerialsListRepackagedItem
-                        If flxRepackagedItems(Row, 14) Then
+                        If CBool(flxRepackagedItems(Row, 11)) Then
                             RefreshSerialNumbersRepackagedItems(Row)
                         End If
                     Catch ex As Exception
