@@ -145,8 +145,9 @@ Partial Public Class frmInvRepacking
 
         End If
 
+        Dim rpt As crInvRepacking = Nothing
         Try
-            Dim rpt As New crInvRepacking
+            rpt = New crInvRepacking
 
             'Populate data set then report.
             Dim ds As dsInvRepackaging = uFillData()
@@ -174,6 +175,9 @@ Partial Public Class frmInvRepacking
             Catch : End Try
 
         Catch ex As Exception
+            Try
+                If Not rpt Is Nothing Then rpt.Close()
+            Catch : End Try
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
 
@@ -211,8 +215,9 @@ Partial Public Class frmInvRepacking
 
         End If
 
+        Dim rpt As crInvRepacking = Nothing
         Try
-            Dim rpt As New crInvRepacking
+            rpt = New crInvRepacking
 
             'Populate data set then report.
             Dim ds As dsInvRepackaging = uFillData()
@@ -237,6 +242,9 @@ Partial Public Class frmInvRepacking
             Catch : End Try
 
         Catch ex As Exception
+            Try
+                If Not rpt Is Nothing Then rpt.Close()
+            Catch : End Try
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
 
@@ -357,7 +365,7 @@ Partial Public Class frmInvRepacking
                         Throw New InvalidUserOperationException("Original Items Line " & lngCount & " has no quantity for adjustment.")
                     ElseIf CBool(flxOriginalIItems(lngCount, 11)) And (flxOriginalIItems.Rows(lngCount).UserData Is Nothing Or flxOriginalIItems(lngCount, 10) = "Unassigned") Then
                         Throw New InvalidUserOperationException("Original Items Line #" & lngCount & " Does Not Have Serial / Lot Numbers Assigned.")
-                    ElseIf (mSystemVariables.PL_BinAllow AndAlso flxOriginalIItems(lngCount, 19) Is Nothing OrElse Len(CStr(flxOriginalIItems(lngCount, 19))) <= 0) Then
+                    ElseIf (mSystemVariables.PL_BinAllow AndAlso (flxOriginalIItems(lngCount, 19) Is Nothing OrElse Len(CStr(flxOriginalIItems(lngCount, 19))) <= 0)) Then
                         Throw New InvalidUserOperationException("Original Items Line " & lngCount & " has no bin assigned.")
                     ElseIf Not String.IsNullOrEmpty(flxOriginalIItems(lngCount, 5)) Then 'Bin Code Security Check Original items
                         Dim objcmd As New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", mSystemVariables.cn)
@@ -386,7 +394,7 @@ Partial Public Class frmInvRepacking
                         Throw New InvalidUserOperationException("Repackaged Items Line " & lngCount & " has no quantity for adjustment.")
                     ElseIf CBool(flxRepackagedItems(lngCount, 11)) And (flxRepackagedItems.Rows(lngCount).Item(11) = True) And (flxRepackagedItems.Rows(lngCount).UserData Is Nothing Or flxRepackagedItems(lngCount, 10) = "Unassigned") Then
                         Throw New InvalidUserOperationException("Repackaged Items Line #" & lngCount & " Does Not Have Serial / Lot Numbers Assigned.")
-                    ElseIf (mSystemVariables.PL_BinAllow AndAlso flxRepackagedItems(lngCount, 19) Is Nothing OrElse Len(CStr(flxRepackagedItems(lngCount, 19))) <= 0) Then
+                    ElseIf (mSystemVariables.PL_BinAllow AndAlso (flxRepackagedItems(lngCount, 19) Is Nothing OrElse Len(CStr(flxRepackagedItems(lngCount, 19))) <= 0)) Then
                         Throw New InvalidUserOperationException("Repackaged Items Line " & lngCount & " has no bin assigned.")
                     ElseIf Not String.IsNullOrEmpty(flxRepackagedItems(lngCount, 5)) Then 'Bin Code Security Check Repackaged items
                         Dim objcmd As New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", mSystemVariables.cn)
