@@ -120,9 +120,9 @@ Partial Public Class frmInvRepacking
                     ' single-bin path runs only for one id. An empty value becomes "0".
                     If Not CStr(IIf(String.IsNullOrEmpty(flxOriginalIItems.Item(row, GridOrginalItemColumn.LocationIds)) = True, 0, flxOriginalIItems.Item(row, GridOrginalItemColumn.LocationIds))).Contains(",") Then
                         Dim lngBinID As Long = CLng(IIf(String.IsNullOrEmpty(flxOriginalIItems.Item(row, GridOrginalItemColumn.LocationIds)) = True, 0, flxOriginalIItems.Item(row, GridOrginalItemColumn.LocationIds)))
-                        ' Counts every entry in listInvBinExtOIRowId with a positive issue
+                        ' Counts this row's entries in listInvBinExtOIRowId with a positive issue
                         ' quantity. Any count other than one sends the row to the picker.
-                        Dim listNew As List(Of InvBinExt) = listInvBinExtOIRowId.Where(Function(u) u.decIssueQty > 0).ToList
+                        Dim listNew As List(Of InvBinExt) = listInvBinExtOIRowId.Where(Function(u) u.intRowId = row AndAlso u.decIssueQty > 0).ToList
                         If listNew.Count = 1 Then
                             If PL_BinAllow = True Then
                                 ' The quantity was edited, so the bin is found again by its id
