@@ -115,8 +115,10 @@ Partial Public Class frmInvRepacking
                         flxRepackagedItems(row, 19) = listRIInvBinExt(iIndex).strBinCode
                         flxRepackagedItems(row, 5) = listRIInvBinExt(iIndex).strBinCode
                         flxRepackagedItems(row, 16) = listRIInvBinExt(iIndex).lngBinId
-                        ' Records under the bin code and id already held in the row.
-                        UpdateBinQtyAssignList(row, strPartNumber, strBinCode, decCurrentIssueQty, lngBinId, GridType.RepackagingItem)
+                        ' Clears the entry under the bin held in the row, then records under the matched bin.
+                        UpdateBinQtyAssignList(row, strPartNumber, strBinCode, 0D, lngBinId, GridType.RepackagingItem)
+                        listInvBinExtRIRowId.RemoveAll(Function(x) x.decIssueQty = 0)
+                        UpdateBinQtyAssignList(row, strPartNumber, listRIInvBinExt(iIndex).strBinCode, decCurrentIssueQty, listRIInvBinExt(iIndex).lngBinId, GridType.RepackagingItem)
 
                         If CBool(flxRepackagedItems(row, 11)) And CDec(flxRepackagedItems(row, 4)) <> CDec(flxRepackagedItems(row, 17)) Then
                             flxRepackagedItems(row, 10) = "Unassigned"
@@ -173,6 +175,8 @@ Partial Public Class frmInvRepacking
             If winBinPicker.ShowDialog Then
                 If strLoc <> CStr(flxRepackagedItems(row, 18)) Then
                     listInvBinExtRIRowId.RemoveAll(Function(x) x.intRowId = row)
+                Else
+                    Call AdjustQtyOnRowDelete(row, GridType.RepackagingItem)
                 End If
 
                 With winBinPicker
@@ -320,7 +324,8 @@ Partial Public Class frmInvRepacking
     End Sub
 
     ''' <summary>
-    ''' Adds each deleted row's recorded quantity back to the matching master bin, for both grids.
+    ''' Reverses each deleted row's recorded quantity in the matching master bin, for both grids:
+    ''' original items get it back and repackaged items lose it.
     ''' Entries are matched on intRowId equal to the row argument.
     ''' </summary>
     Private Sub AdjustQtyOnRowDelete(ByVal row As Integer, ByVal type As GridType)
@@ -344,7 +349,7 @@ Partial Public Class frmInvRepacking
                     Dim iIndex As Integer = listRIInvBinExt.FindIndex(Function(x) x.strPartNumber = invBinExt.strPartNumber AndAlso x.strBinCode = invBinExt.strBinCode AndAlso x.lngBinId = invBinExt.lngBinId)
 
                     If iIndex > -1 Then
-                        listRIInvBinExt(iIndex).decAvail += invBinExt.decIssueQty
+                        listRIInvBinExt(iIndex).decAvail -= invBinExt.decIssueQty
                     End If
                 Next
             End If
