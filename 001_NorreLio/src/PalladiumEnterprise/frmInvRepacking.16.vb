@@ -54,13 +54,13 @@ Partial Public Class frmInvRepacking
                     For lRow As Integer = flxOriginalIItems.Rows.Count - 1 To 1 Step -1
                         If Not String.IsNullOrWhiteSpace(flxOriginalIItems(lRow, 1)) Then
                             If listOIInvBinExt IsNot Nothing Then
-                                For Each li As InvBinExt In listOIInvBinExt.Where(Function(s As InvBinExt) s.intRowId = lRow)
+                                For Each li As InvBinExt In listOIInvBinExt.Where(Function(s As InvBinExt) s.intRowId = flxOriginalIItems(lRow, 15))
                                     li.intRowId = lRow
                                 Next
                             End If
 
                             If listInvBinExtOIRowId IsNot Nothing Then
-                                For Each li As InvBinExt In listInvBinExtOIRowId.Where(Function(s As InvBinExt) s.intRowId = lRow)
+                                For Each li As InvBinExt In listInvBinExtOIRowId.Where(Function(s As InvBinExt) s.intRowId = flxOriginalIItems(lRow, 15))
                                     li.intRowId = lRow
                                 Next
                             End If
@@ -106,13 +106,13 @@ Partial Public Class frmInvRepacking
                     For lRow As Integer = flxRepackagedItems.Rows.Count - 1 To 1 Step -1
                         If Not String.IsNullOrWhiteSpace(flxRepackagedItems(lRow, 1)) Then
                             If listRIInvBinExt IsNot Nothing Then
-                                For Each li As InvBinExt In listRIInvBinExt.Where(Function(s As InvBinExt) s.intRowId = lRow)
+                                For Each li As InvBinExt In listRIInvBinExt.Where(Function(s As InvBinExt) s.intRowId = flxRepackagedItems(lRow, 15))
                                     li.intRowId = lRow
                                 Next
                             End If
 
                             If listInvBinExtRIRowId IsNot Nothing Then
-                                For Each li As InvBinExt In listInvBinExtRIRowId.Where(Function(s As InvBinExt) s.intRowId = lRow)
+                                For Each li As InvBinExt In listInvBinExtRIRowId.Where(Function(s As InvBinExt) s.intRowId = flxRepackagedItems(lRow, 15))
                                     li.intRowId = lRow
                                 Next
                             End If
@@ -168,8 +168,8 @@ Partial Public Class frmInvRepacking
 
             Return True
         Catch ex As Exception
-            ' Any exception, such as a non-numeric quantity cell, returns False with no message
-            ' shown.
+            ' Any exception, such as a non-numeric quantity cell, is shown and returns False.
+            mSystemVariables.ErrorDialog.ShowDialog(ex, Me, False)
             Return False
         End Try
     End Function
