@@ -59,20 +59,21 @@ Partial Public Class frmInvRepacking
         ' stays on screen untouched.
         If ClearForm(False, True) Then
 
-            Dim frmb As New frmInvDocPicker(frmInvDocPicker.DocTypeToFind.Repacking, dtePickerStartDate, dtePickerEndDate, True, False, False)
+            Using frmb As New frmInvDocPicker(frmInvDocPicker.DocTypeToFind.Repacking, dtePickerStartDate, dtePickerEndDate, True, False, False)
 
-            ' Even when the picker is cancelled, its date range is kept so the next Open starts
-            ' with the same range the user last chose.
-            If frmb.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                ' Even when the picker is cancelled, its date range is kept so the next Open starts
+                ' with the same range the user last chose.
+                If frmb.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                    dtePickerStartDate = frmb.dtpStart.Value
+                    dtePickerEndDate = frmb.dtpEnd.Value
+                    Exit Sub
+                End If
+
                 dtePickerStartDate = frmb.dtpStart.Value
                 dtePickerEndDate = frmb.dtpEnd.Value
-                Exit Sub
-            End If
 
-            dtePickerStartDate = frmb.dtpStart.Value
-            dtePickerEndDate = frmb.dtpEnd.Value
-
-            LoadDocument(frmb.strPickedDocNumber)
+                LoadDocument(frmb.strPickedDocNumber)
+            End Using
 
             ' Refreshed after LoadDocument so the paperclip icon reflects the files of the
             ' document just opened.
