@@ -407,6 +407,7 @@ Partial Public Class frmInvRepacking
             End If
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             'make sure each time, either through completion
             'or error that the connection is closed
