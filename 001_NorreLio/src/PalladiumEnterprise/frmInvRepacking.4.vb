@@ -205,11 +205,13 @@ Partial Public Class frmInvRepacking
             End Using
 
         Catch ex As Exception
-            '   do nothing
+            ErrorDialog.Show(ex, Me, False)
 
         Finally
             ' Select the first element.
-            cboReasonCode.SelectedIndex = 0
+            If cboReasonCode.Items.Count > 0 Then
+                cboReasonCode.SelectedIndex = 0
+            End If
 
             ' Close database connection if necessary.
             Try
