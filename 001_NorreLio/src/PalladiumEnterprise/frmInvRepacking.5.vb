@@ -184,13 +184,13 @@ Partial Public Class frmInvRepacking
 
         Dim flag As Boolean = False
         Dim fCost As Decimal = 0
+        Dim bitFirst As Boolean = True
         ' All filled original rows must share one unit cost (column 8) for chkUnitCost to be
         ' usable.
         For i = 1 To flxOriginalIItems.Rows.Count - 1
             If Len(CStr(flxOriginalIItems.Item(i, 1))) <> 0 Then
-                ' The reference cost is taken only from row 1. If row 1 has no part, later rows
-                ' are compared against 0.
-                If i = 1 Then fCost = CDec(flxOriginalIItems.Item(i, 8))
+                ' The reference cost is taken from the first filled row.
+                If bitFirst Then fCost = CDec(flxOriginalIItems.Item(i, 8)) : bitFirst = False
 
                 If Not fCost = CDec(flxOriginalIItems.Item(i, 8)) Then
                     flag = True
