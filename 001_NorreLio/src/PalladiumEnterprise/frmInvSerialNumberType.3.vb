@@ -150,6 +150,7 @@ Partial Public Class frmInvSerialNumberType
             If chkBCEnabled.Checked = True Then
 
                 Dim intBreakdownEndCount As Integer = 0
+                Dim decLastEnd As Decimal = 0
                 ' The Flag Length Counts Towards The 50 Character Limit Along With Every Field
                 ' Width.
                 intBreakdownEndCount = txtBCFlag.Text.Length
@@ -178,6 +179,7 @@ Partial Public Class frmInvSerialNumberType
                         ' Width Includes Both Ends, So Start 1 And End 10 Gives 10. With A 2
                         ' Character Flag And Fields At 1-10 And 11-20, The Total Is 22.
                         intBreakdownEndCount = intBreakdownEndCount + (CInt(nudBCEndPos1.Value - nudBCStartPos1.Value) + 1)
+                        decLastEnd = nudBCEndPos1.Value
                     End If
                 End If
                 If chkBCEnable2.Checked = True Then
@@ -188,12 +190,13 @@ Partial Public Class frmInvSerialNumberType
                         If nudBCEndPos2.Value < nudBCStartPos2.Value Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
-                        ' Fields Must Not Overlap, So Each Start Must Lie After The Previous Row's
-                        ' End Position.
+                        ' Fields Must Not Overlap, So Each Start Must Lie After The End Position Of
+                        ' The Previous Enabled Row.
                         If nudBCStartPos2.Value <= nudBCEndPos1.Value Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
                         intBreakdownEndCount = intBreakdownEndCount + (CInt(nudBCEndPos2.Value - nudBCStartPos2.Value) + 1)
+                        decLastEnd = nudBCEndPos2.Value
                     End If
                 End If
                 If chkBCEnable3.Checked = True Then
@@ -204,10 +207,11 @@ Partial Public Class frmInvSerialNumberType
                         If nudBCEndPos3.Value < nudBCStartPos3.Value Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
-                        If nudBCStartPos3.Value <= nudBCEndPos2.Value Then
+                        If nudBCStartPos3.Value <= decLastEnd Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
                         intBreakdownEndCount = intBreakdownEndCount + (CInt(nudBCEndPos3.Value - nudBCStartPos3.Value) + 1)
+                        decLastEnd = nudBCEndPos3.Value
                     End If
                 End If
                 If chkBCEnable4.Checked = True Then
@@ -218,10 +222,11 @@ Partial Public Class frmInvSerialNumberType
                         If nudBCEndPos4.Value < nudBCStartPos4.Value Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
-                        If nudBCStartPos4.Value <= nudBCEndPos3.Value Then
+                        If nudBCStartPos4.Value <= decLastEnd Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
                         intBreakdownEndCount = intBreakdownEndCount + (CInt(nudBCEndPos4.Value - nudBCStartPos4.Value) + 1)
+                        decLastEnd = nudBCEndPos4.Value
                     End If
                 End If
                 If chkBCEnable5.Checked = True Then
@@ -232,7 +237,7 @@ Partial Public Class frmInvSerialNumberType
                         If nudBCEndPos5.Value < nudBCStartPos5.Value Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
-                        If nudBCStartPos5.Value <= nudBCEndPos4.Value Then
+                        If nudBCStartPos5.Value <= decLastEnd Then
                             OK_Button.Enabled = False : Exit Sub
                         End If
                         intBreakdownEndCount = intBreakdownEndCount + (CInt(nudBCEndPos5.Value - nudBCStartPos5.Value) + 1)
