@@ -12,9 +12,12 @@ Public Class frmInvSubCatGroup
     End Enum
     Private Sub flxSubCategory_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSubCategory.AfterEdit
         If e.Col = SubCategoryGridCols.Category Then
+            If Not String.IsNullOrEmpty(CStr(flxSubCategory.Item(e.Row, 1))) AndAlso Not CheckDuplicateCode(e.Row) Then
+                Exit Sub
+            End If
             For i As Integer = 1 To flxSubCategory.Rows.Count - 1
-                ' Any empty code cell means a blank entry row still exists, so no duplicate check
-                ' or new row is needed yet.
+                ' Any empty code cell means a blank entry row still exists, so no new row is
+                ' needed yet.
                 If String.IsNullOrEmpty(CStr(flxSubCategory.Item(i, 1))) Then
                     Exit Sub
                 End If
