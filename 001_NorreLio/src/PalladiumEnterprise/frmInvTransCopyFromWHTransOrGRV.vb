@@ -285,6 +285,7 @@ Public Class frmInvTransCopyFromWHTransOrGRV
 
             flxCopySO.Redraw = True
         Catch ex As Exception
+            flxCopySO.Redraw = True
             ErrorDialog.Show(ex, Me, False)
         Finally
             Try
