@@ -60,7 +60,8 @@ Partial Public Class frmInvTransfer
 
             Return True
         Catch ex As Exception
-            ' A bad cell value or a Nothing list also blocks the save, with no message shown.
+            ' A bad cell value or a Nothing list also blocks the save, and the error is shown.
+            ErrorDialog.Show(ex, Me, False)
             Return False
 
         End Try
