@@ -80,10 +80,11 @@ Partial Public Class frmInvTransfer
             ' gives plain text for printing. Null descriptions stay null.
             For Each row As DataRow In dsAdj.tblInv
                 If IsDBNull(row.Item("strExtendedDesc")) = False Then
-                    Dim ctlTemp As New DevExpress.XtraRichEdit.RichEditControl
-                    ctlTemp.HtmlText = CStr(row.Item("strExtendedDesc"))
-                    ' This changes only the dataset copy, not the stored description.
-                    row.Item("strExtendedDesc") = ctlTemp.Text
+                    Using ctlTemp As New DevExpress.XtraRichEdit.RichEditControl
+                        ctlTemp.HtmlText = CStr(row.Item("strExtendedDesc"))
+                        ' This changes only the dataset copy, not the stored description.
+                        row.Item("strExtendedDesc") = ctlTemp.Text
+                    End Using
                 End If
             Next
             Return dsAdj
