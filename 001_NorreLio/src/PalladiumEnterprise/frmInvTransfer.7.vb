@@ -24,6 +24,7 @@ Partial Public Class frmInvTransfer
         ' attach to one transaction.
         objForm.TransactionID = strTempGuid
         objForm.ShowDialog(Me)
+        objForm.Dispose()
     End Sub
 
     Private Sub Panel_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragDrop, Panel2.DragDrop
@@ -268,10 +269,10 @@ Partial Public Class frmInvTransfer
                     If intSameIndex < 0 Then
                         intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.strBinCode = strRowBinCode)
 
-                        ' A default bin is used only when exactly one bin is flagged default. With
-                        ' several defaults, nothing is chosen and the picker opens.
-                        If intSameIndex < 0 AndAlso listInvFromBinExt.Where(Function(i) i.bitDefault = 1).Count = 1 Then
-                            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = 1)
+                        ' A default bin is used only when exactly one of the line's bins is flagged
+                        ' default. With several defaults, nothing is chosen and the picker opens.
+                        If intSameIndex < 0 AndAlso listInvFromBinExt.Where(Function(i) i.bitDefault = True AndAlso i.intRowId = intLineNo).Count = 1 Then
+                            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = True AndAlso i.intRowId = intLineNo)
                         End If
                     End If
                 Else
@@ -282,8 +283,8 @@ Partial Public Class frmInvTransfer
                     If intSameIndex < 0 Then
                         intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.strBinCode = strRowBinCode)
 
-                        If intSameIndex < 0 AndAlso listInvFromBinExt.Where(Function(i) i.bitDefault = 1).Count = 1 Then
-                            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = 1)
+                        If intSameIndex < 0 AndAlso listInvFromBinExt.Where(Function(i) i.bitDefault = True).Count = 1 Then
+                            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = True)
                         End If
                     End If
                 End If
@@ -307,7 +308,7 @@ Partial Public Class frmInvTransfer
                 If listBinExtFullQty.Count = 1 Then
 
                     If PL_BinAllow Then
-                        intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.intRowId = intLineNo)
+                        intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.intRowId = intLineNo AndAlso i.strBinCode = strRowBinCode)
                     Else
                         intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.strBinCode = strRowBinCode)
                     End If
@@ -377,12 +378,12 @@ Partial Public Class frmInvTransfer
 
         Dim intSameIndex As Integer = -1
 
-        ' With enforcement, the bin named like the location is chosen. Otherwise the first default
-        ' bin is chosen, even if several are flagged default.
+        ' With enforcement, the line's bin named like the location is chosen. Otherwise the line's
+        ' first default bin is chosen, even if several are flagged default.
         If PL_BinAllow Then
-            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.strBinCode = strLocation)
+            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.strBinCode = strLocation AndAlso i.intRowId = intLineNo)
         Else
-            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = 1)
+            intSameIndex = listInvFromBinExt.FindIndex(Function(i) i.bitDefault = True AndAlso i.intRowId = intLineNo)
         End If
 
         If intSameIndex > -1 Then
@@ -416,9 +417,9 @@ Partial Public Class frmInvTransfer
         intSameIndex = -1
 
         If PL_BinAllow Then
-            intSameIndex = listInvToBinExt.FindIndex(Function(i) i.strBinCode = strLocation)
+            intSameIndex = listInvToBinExt.FindIndex(Function(i) i.strBinCode = strLocation AndAlso i.intRowId = intLineNo)
         Else
-            intSameIndex = listInvToBinExt.FindIndex(Function(i) i.bitDefault = 1)
+            intSameIndex = listInvToBinExt.FindIndex(Function(i) i.bitDefault = True AndAlso i.intRowId = intLineNo)
         End If
 
         If intSameIndex > -1 Then
