@@ -375,9 +375,9 @@ Partial Public Class frmInvTransfer
                 For Each objinv2 In listBinQty_2
                     Dim index2 As Integer = listInvToBinExt.FindIndex(Function(x) x.strPartNumber = objinv2.strPartNumber AndAlso x.strBinCode = objinv2.strBinCode)
                     If (index2 > -1) Then
-                        ' Adds each assigned quantity to the matching destination bin's
+                        ' Takes each assigned quantity off the matching destination bin's
                         ' availability.
-                        listInvToBinExt(index2).decAvail += objinv2.decIssueQty
+                        listInvToBinExt(index2).decAvail -= objinv2.decIssueQty
                     End If
                 Next
             End If
