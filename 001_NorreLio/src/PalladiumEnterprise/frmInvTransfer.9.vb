@@ -28,24 +28,25 @@ Partial Public Class frmInvTransfer
                 ' cannot keep stale bins.
                 For i As Integer = 1 To flxTransfer.Rows.Count - 1
                     If Not String.IsNullOrWhiteSpace(CStr(flxTransfer(i, 0))) Then
+                        Dim oldId As Integer = If(flxTransfer(i, 18) Is Nothing, i, CInt(flxTransfer(i, 18)))
                         If listInvFromBinExt IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvFromBinExt.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvFromBinExt.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
                         If listInvBinExtFromBinRowId IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvBinExtFromBinRowId.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvBinExtFromBinRowId.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
 
                         If listInvToBinExt IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvToBinExt.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvToBinExt.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
                         If listInvBinExtToBinRowId IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvBinExtToBinRowId.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvBinExtToBinRowId.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
@@ -67,24 +68,25 @@ Partial Public Class frmInvTransfer
                 ' When a row is added, the grid is walked from the bottom up.
                 For i As Integer = flxTransfer.Rows.Count - 1 To 1 Step -1
                     If Not String.IsNullOrWhiteSpace(CStr(flxTransfer(i, 0))) Then
+                        Dim oldId As Integer = If(flxTransfer(i, 18) Is Nothing, i, CInt(flxTransfer(i, 18)))
                         If listInvFromBinExt IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvFromBinExt.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvFromBinExt.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
                         If listInvBinExtFromBinRowId IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvBinExtFromBinRowId.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvBinExtFromBinRowId.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
 
                         If listInvToBinExt IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvToBinExt.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvToBinExt.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
                         If listInvBinExtToBinRowId IsNot Nothing Then
-                            For Each b As DAL.InvBinExt In listInvBinExtToBinRowId.Where(Function(a) a.intRowId = i)
+                            For Each b As DAL.InvBinExt In listInvBinExtToBinRowId.Where(Function(a) a.intRowId = oldId).ToList()
                                 b.intRowId = i
                             Next
                         End If
@@ -357,8 +359,13 @@ Partial Public Class frmInvTransfer
                         btnRecord.Tag = "Record"
                         Me.Cursor = Cursors.WaitCursor
                         FileRecord()
+                        ' FileRecord shows its own errors and leaves Record enabled when nothing
+                        ' was recorded, so no labels are printed then.
+                        If btnRecord.Enabled Then Exit Sub
 
-                    Catch
+                    Catch ex As Exception
+                        ErrorDialog.Show(ex, Me, False)
+                        Exit Sub
                     Finally
                         ' The flags and cursor are restored whether or not FileRecord succeeds.
                         Me.Cursor = Cursors.Default
