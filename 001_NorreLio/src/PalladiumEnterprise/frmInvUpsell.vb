@@ -68,6 +68,7 @@ Public Class frmUpsellAddMultiItems
             da.Fill(dt)
             Return dt
         Catch ex As Exception
+            Throw
         End Try
     End Function
 
