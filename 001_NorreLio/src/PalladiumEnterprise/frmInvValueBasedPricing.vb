@@ -14,6 +14,8 @@ Public Class frmInvValueBasedPricing
     'Vars to Hold The Details
     Friend TransactionType As ValueBased
 
+    Private bolSaveFailed As Boolean = False
+
     Friend Sub New(ByVal ValueBasedForm As ValueBased)
 
         ' This call is required by the Windows Form Designer.
@@ -150,6 +152,8 @@ Public Class frmInvValueBasedPricing
 
         SaveValueBasedPricing()
 
+        If bolSaveFailed Then Exit Sub
+
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
 
@@ -269,7 +273,7 @@ Public Class frmInvValueBasedPricing
 
                     End If
 
-                    If dtpEnd.Value >= CDate(flxValueBased.Item(intC1, 1)) And dtpEnd.Value <= CDate(flxValueBased.Item(intC1, 2)) Then
+                    If dtpEnd.Value >= CDate(flxValueBased.Item(intC1, 1)) And dtpStart.Value <= CDate(flxValueBased.Item(intC1, 2)) Then
 
                         MessageBox.Show("Finish Date Overlaps Within The Dates For Row (" & intC1 & ")" & vbCrLf &
                                         "Start: " & CDate(flxValueBased.Item(intC1, 1)).ToString("yyyy-MM-dd") & vbCrLf &
@@ -1350,6 +1354,8 @@ Public Class frmInvValueBasedPricing
 
         Dim transaction As SqlTransaction = Nothing
 
+        bolSaveFailed = False
+
         ' Commits any cell still being edited, so its value is part of what gets saved.
         flxValueBasedPricing.FinishEditing()
         flxValueBasedIncl.FinishEditing()
@@ -1527,13 +1533,13 @@ Public Class frmInvValueBasedPricing
                             command6.Parameters.AddWithValue("@SQstrUserName", PL_oCurrentUser.UserName)
                             command6.Parameters.AddWithValue("@SQuidValueBasedID", uidValueBasedID)
                             command6.Parameters.AddWithValue("@SQintType", mEntEnums.PL_ValueBasedTracking.ValueToEdit)
-                            command6.Parameters.AddWithValue("@SQstrCategoryFrom", CStr(flxValueBasedPricing.Item(intC1, 1)))
-
                             If flxValueBasedPricing.Item(intC1, 8) Is Nothing Then
-                                command6.Parameters.AddWithValue("@SQstrCategoryTo", DBNull.Value)
+                                command6.Parameters.AddWithValue("@SQstrCategoryFrom", DBNull.Value)
                             Else
-                                command6.Parameters.AddWithValue("@SQstrCategoryTo", CStr(flxValueBasedPricing.Item(intC1, 8)))
+                                command6.Parameters.AddWithValue("@SQstrCategoryFrom", CStr(flxValueBasedPricing.Item(intC1, 8)))
                             End If
+
+                            command6.Parameters.AddWithValue("@SQstrCategoryTo", CStr(flxValueBasedPricing.Item(intC1, 1)))
 
                             command6.Parameters.AddWithValue("@SQdecSpecialValueFrom", 0D)
                             command6.Parameters.AddWithValue("@SQdecSpecialValueTo", 0D)
@@ -1654,6 +1660,8 @@ Public Class frmInvValueBasedPricing
             End Try
 
             ErrorDialog.Show(ex, Me, False)
+
+            bolSaveFailed = True
 
             ' Returning here keeps the detail view open with the user's edits still in place.
             Exit Sub
