@@ -175,7 +175,10 @@ Public Class frmInvVendFieldMapping
 
             mappingCMD.ExecuteNonQuery()
             transaction.Commit()
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
+            ' OK_Button.DialogResult has already set OK; clear it so the dialog stays open.
+            Me.DialogResult = Windows.Forms.DialogResult.None
             ErrorDialog.Show(ex, Me, False)
             Try
                 If Not transaction Is Nothing Then transaction.Rollback()
@@ -189,8 +192,6 @@ Public Class frmInvVendFieldMapping
 
             End Try
         End Try
-        ' Runs after the Try, so the dialog returns OK whether or not the commit happened.
-        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
     Private Sub Cancel_Button_Click(sender As System.Object, e As System.EventArgs) Handles Cancel_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
