@@ -132,13 +132,18 @@ Public Class frmInvWorkCentres
         ' for another try.
         Do Until WorkCentresForm.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK
 
+            Dim SQLTrans As SqlTransaction = Nothing
+
             Try
 
                 'Attempt a connection retry
                 If cn.State <> ConnectionState.Open Then cn.Open()
 
+                SQLTrans = cn.BeginTransaction()
+
                 'Add record to DataBase
                 Dim SQLCommand As New SqlClient.SqlCommand("UPDATE tblInvWorkCentre SET strInvWCCode = @SQInvWCCode,strDesc = @SQDesc,bitInactive = @SQInactive WHERE strInvWCCode = @SQOldInvWCCode", cn)
+                SQLCommand.Transaction = SQLTrans
                 SQLCommand.Parameters.AddWithValue("@SQInvWCCode", WorkCentresForm.txtCode.Text)
                 SQLCommand.Parameters.AddWithValue("@SQDesc", WorkCentresForm.txtDesc.Text)
                 SQLCommand.Parameters.AddWithValue("@SQInactive", WorkCentresForm.chkInactive.Checked)
@@ -153,9 +158,13 @@ Public Class frmInvWorkCentres
                 Dim SQLComm As New SqlClient.SqlCommand("UPDATE tblProductionSchedule SET strInvWCCode = @SQInvWCCode WHERE strInvWCCode = @SQOldInvWCCode", cn)
                 SQLComm.Parameters.AddWithValue("@SQInvWCCode", WorkCentresForm.txtCode.Text)
                 SQLComm.Parameters.AddWithValue("@SQOldInvWCCode", lvwWorkCentres.SelectedItems(0).Text)
+                SQLComm.Transaction = SQLTrans
 
                 'Run Query
                 SQLComm.ExecuteNonQuery()
+
+                SQLTrans.Commit()
+                SQLTrans = Nothing
 
                 'Refresh All MDI Forms
                 MainForm.RefreshAllForms()
@@ -170,6 +179,12 @@ Public Class frmInvWorkCentres
                 Exit Do
 
             Catch ex As Exception
+                If SQLTrans IsNot Nothing Then
+                    Try
+                        SQLTrans.Rollback()
+                    Catch
+                    End Try
+                End If
                 ErrorDialog.Show(ex, Me, False)
             Finally
                 Try
@@ -248,9 +263,6 @@ Public Class frmInvWorkCentres
         'Delete
         If e.KeyCode = Keys.Delete And btnDelete.Enabled = True Then
             If lvwWorkCentres.SelectedItems.Count = 0 Then Exit Sub
-
-            'Confirm the Delete
-            If MessageBox.Show("Are you sure you want to remove this Work Centre?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
 
             btnDelete.PerformClick()
         End If
