@@ -157,8 +157,8 @@ Partial Public Class frmInvWorkOrders
                 flxWO.Select(flxWO.Rows.Count - 1, 0, True)
             End If
             If flxComponent.Rows.Count - 1 > 0 Then
-                flxComponent.Select(flxWO.Rows.Count - 1, 1, True)
-                flxComponent.Select(flxWO.Rows.Count - 1, 0, True)
+                flxComponent.Select(flxComponent.Rows.Count - 1, 1, True)
+                flxComponent.Select(flxComponent.Rows.Count - 1, 0, True)
             End If
             Try
                 ' Close errors are swallowed so they cannot replace the error already being
@@ -332,7 +332,16 @@ Partial Public Class frmInvWorkOrders
                         Catch ex As Exception
                             ' Errors for one line are not shown. The loop continues with the next
                             ' ticked line.
-                            flxWO.Rows.Remove(flxWO.Rows.Count - 1)
+                            For index As Integer = flxComponent.Rows.Count - 1 To 1 Step -1
+                                If StrComp(CType(flxComponent(index, 0), String), GetNextTempDocNumber(lngAutoNumber), CompareMethod.Text) = 0 Then
+                                    flxComponent.Rows.Remove(index)
+                                End If
+                            Next
+                            For index As Integer = flxWO.Rows.Count - 1 To 1 Step -1
+                                If StrComp(CType(flxWO(index, 0), String), GetNextTempDocNumber(lngAutoNumber), CompareMethod.Text) = 0 Then
+                                    flxWO.Rows.Remove(index)
+                                End If
+                            Next
                         Finally
                             Try
                                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -359,8 +368,8 @@ Partial Public Class frmInvWorkOrders
                 flxWO.Select(flxWO.Rows.Count - 1, 0, True)
             End If
             If flxComponent.Rows.Count - 1 > 0 Then
-                flxComponent.Select(flxWO.Rows.Count - 1, 1, True)
-                flxComponent.Select(flxWO.Rows.Count - 1, 0, True)
+                flxComponent.Select(flxComponent.Rows.Count - 1, 1, True)
+                flxComponent.Select(flxComponent.Rows.Count - 1, 0, True)
             End If
         End Try
         ' Reached only when no early exit or error took place.
