@@ -104,6 +104,7 @@ Partial Public Class frmInvWorkOrders
                                 ' Throwing here ends the whole loop. Rows added for earlier
                                 ' selections stay in both grids.
                                 If Not reader.HasRows Then
+                                    flxWO.Rows.Remove(ThisRow.Index)
                                     Const Err_Message As String = "Inventory Item Not Listed In Bill Of Materials."
                                     Throw New InventoryNotFoundException(Err_Message)
                                 Else
