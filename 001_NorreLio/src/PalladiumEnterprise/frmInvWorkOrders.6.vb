@@ -580,10 +580,11 @@ Partial Public Class frmInvWorkOrders
             For Each dtrCurrent As DataRow In objDataset.tblInv
                 If Not IsDBNull(dtrCurrent.Item("strExtendedDesc")) Then
 
-                    Dim objControl As New RichEditControl
-                    objControl.HtmlText = dtrCurrent.Item("strExtendedDesc")
+                    Using objControl As New RichEditControl
+                        objControl.HtmlText = dtrCurrent.Item("strExtendedDesc")
 
-                    dtrCurrent.Item("strExtendedDesc") = objControl.Text
+                        dtrCurrent.Item("strExtendedDesc") = objControl.Text
+                    End Using
 
                 End If
             Next dtrCurrent
