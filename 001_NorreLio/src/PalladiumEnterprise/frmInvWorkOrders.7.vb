@@ -147,6 +147,7 @@ Partial Public Class frmInvWorkOrders
             End If
 
         Catch ex As Exception
+            lblWHInfoWO.Text = String.Empty
 
         Finally
 
@@ -296,6 +297,7 @@ Partial Public Class frmInvWorkOrders
             End If
 
         Catch ex As Exception
+            lblWHInfoComp.Text = String.Empty
 
         Finally
 
