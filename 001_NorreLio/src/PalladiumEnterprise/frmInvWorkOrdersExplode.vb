@@ -91,27 +91,29 @@ Public Class frmInvWorkOrdersExplode
         Try
             If e.Col = 3 Then
                 ' The location picker is filtered by the part number in column 1.
-                Dim frmInvLocPicker As New frmInvLocationPicker(CStr(flxWO.Item(e.Row, 1)), True, 1, False)
+                Using frmInvLocPicker As New frmInvLocationPicker(CStr(flxWO.Item(e.Row, 1)), True, 1, False)
 
-                If frmInvLocPicker.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
-                    Exit Sub
-                End If
+                    If frmInvLocPicker.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+                        Exit Sub
+                    End If
 
-                'Update the Location to the Selected Item
-                flxWO.Item(e.Row, e.Col) = frmInvLocPicker.lvwInventory.SelectedItems.Item(0).Text
+                    'Update the Location to the Selected Item
+                    flxWO.Item(e.Row, e.Col) = frmInvLocPicker.lvwInventory.SelectedItems.Item(0).Text
+                End Using
             ElseIf e.Col = 4 Then
-                Dim frmWorkCentre As New frmInvWorkCentrePicker()
+                Using frmWorkCentre As New frmInvWorkCentrePicker()
 
-                If frmWorkCentre.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
-                    Exit Sub
-                End If
+                    If frmWorkCentre.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+                        Exit Sub
+                    End If
 
-                'Update the Work Centre to the Selected Item
-                If frmWorkCentre.lvwWorkCentre.SelectedItems.Item(0).Text.Contains("<< None >>") Then
-                    flxWO.Item(e.Row, e.Col) = ""
-                Else
-                    flxWO.Item(e.Row, e.Col) = frmWorkCentre.lvwWorkCentre.SelectedItems.Item(0).Text
-                End If
+                    'Update the Work Centre to the Selected Item
+                    If frmWorkCentre.lvwWorkCentre.SelectedItems.Item(0).Text.Contains("<< None >>") Then
+                        flxWO.Item(e.Row, e.Col) = ""
+                    Else
+                        flxWO.Item(e.Row, e.Col) = frmWorkCentre.lvwWorkCentre.SelectedItems.Item(0).Text
+                    End If
+                End Using
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
