@@ -20,6 +20,7 @@ Friend Class frmItemWeight
                 i += 1
             End If
         Next
+        flxItemWeight.Rows.Count = i + 1
 
         With flxItemWeight.Styles(C1.Win.C1FlexGrid.CellStyleEnum.Subtotal1)
             .BackColor = Color.LightSkyBlue
