@@ -41,8 +41,8 @@ Partial Public Class frmJournalEntry
             Dim curAPAmountDebit As Decimal = 0
             Dim curARAmountCredit As Decimal = 0
             Dim curARAmountDebit As Decimal = 0
-            ' Declared once for the whole loop rather than per row. Once a row keeps its document
-            ' department, this stays non-zero for every later row.
+            ' Declared once for the whole loop and cleared at the start of each AP or AR row, so it
+            ' only records whether the current row kept its document department.
             Dim intDeptID As Integer = 0
 
 
@@ -425,6 +425,7 @@ Partial Public Class frmJournalEntry
                     Else ' This is an AP or AR transaction
                         ' AP and AR are matched exactly here. Any other type that did not contain
                         ' "GL" falls through and posts nothing.
+                        intDeptID = 0
                         Select Case CStr(Me.flxEntries(intCount, 1))
                             Case "AP"
                                 Dim strAccount As String = Me.flxEntries(intCount, "strAccount")
@@ -538,8 +539,7 @@ Partial Public Class frmJournalEntry
                                 ' "4000/2" becomes "4000". This writes into the grid itself, so
                                 ' the cell stays changed after the rollback. It only happens while
                                 ' intDeptID is 0. intDeptID is set when the document department is
-                                ' kept and is not cleared between rows, so once any row sets it,
-                                ' later rows skip this trimming.
+                                ' kept on this row, and is cleared again before the next row.
                                 If intDeptID = 0 And Me.flxEntries(intCount, 13).ToString.LastIndexOf("/") >= 0 Then
                                     Me.flxEntries(intCount, 13) = Me.flxEntries(intCount, 13).ToString.Substring(0, Me.flxEntries(intCount, 13).ToString.LastIndexOf("/"))
                                 End If
@@ -590,7 +590,7 @@ Partial Public Class frmJournalEntry
                                         ' In the home currency, a non-zero column 9 puts the AP
                                         ' account on the True side and the contra account on the
                                         ' False side, the reverse of the column 8 case.
-                                        gl.AddEntry(gLAccount, Me.flxEntries(intCount, 9), True, strLineComment, departmentNum, 0, "", False, "", 0, False, False, "", False)
+                                        gl.AddEntry(gLAccount, Me.flxEntries(intCount, 9), True, strLineComment, departmentNum, 0, "", False, "", 0, False, Me.flxEntries(intCount, 27), Me.flxEntries(intCount, 7), False)
                                         If Me.flxEntries(intCount, 14) Is Nothing OrElse Me.flxEntries(intCount, 14) = "" Then
                                             gl.AddEntry(GetAccountNumber(Me.flxEntries(intCount, 13)), Me.flxEntries(intCount, 9), False, strLineComment, departmentNum, 0, "", False, "", 0, False, Me.flxEntries(intCount, 27), Me.flxEntries(intCount, 7), False)
                                         Else
@@ -814,7 +814,7 @@ Partial Public Class frmJournalEntry
                                     End If
                                 End If
                                 ' Same trimming as the AP branch. It depends on the same
-                                ' intDeptID, which carries over from earlier AP or AR rows.
+                                ' intDeptID, which is cleared at the start of each row.
                                 If intDeptID = 0 And Me.flxEntries(intCount, 13).ToString.LastIndexOf("/") >= 0 Then
                                     Me.flxEntries(intCount, 13) = Me.flxEntries(intCount, 13).ToString.Substring(0, Me.flxEntries(intCount, 13).ToString.LastIndexOf("/"))
                                 End If
