@@ -38,13 +38,16 @@ Partial Public Class frmJournalEntry
                 ' user reopens a named entry.
                 If Not SystemVariables.PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
                     FileRecord()
+                    If blnFileRecordFailed Then Exit Sub
                 ElseIf PL_oCurrentUser.UserName = strJEUserName AndAlso Not String.IsNullOrWhiteSpace(strREName) Then
                     SaveRecordApproval(strREName, False)
                 Else
                     strNewDocNumber = GetNextDocNumberApproval(0)
                     SaveRecordApproval(strNewDocNumber, False)
                 End If
-            Catch
+            Catch Ex As Exception
+                ErrorDialog.Show(Ex, Me, False)
+                Exit Sub
             Finally
                 ' Reset in Finally so a failed record does not leave the screen blocked or the
                 ' cursor waiting.
@@ -316,7 +319,7 @@ Partial Public Class frmJournalEntry
                                 rowNewRow(19) = CInt(drGetJEDocDt(14))
                                 If Not drGetJEDocDt.IsDBNull(13) Then
                                     rowNewRow(21) = CStr(drGetJEDocDt(13))
-                                    lblGLContraInfo.Text = CStr(rowNewRow(21))
+                                    .lblGLContraInfo.Text = CStr(rowNewRow(21))
                                 End If
                             Loop
                             drGetJEDocDt.Close()
@@ -328,7 +331,7 @@ Partial Public Class frmJournalEntry
                                 ' Dates before the start of the current year look up last year's
                                 ' account table. A missing account makes ExecuteScalar return
                                 ' Nothing, which CInt turns into 0. Any error also gives 0.
-                                If dtpDate.Value < dteCurrentYearBegan Then
+                                If .dtpDate.Value < dteCurrentYearBegan Then
                                     Try
                                         'Account Class
                                         Dim cmdGroopGetAccClassLY As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT intAccClass FROM tblAccountsLY WHERE intGLNumber = @SQGLNumber", cn)
@@ -392,13 +395,13 @@ Partial Public Class frmJournalEntry
                             .flxEntries.Cols(12).Visible = False
                         End If
 
-                        CalcGLTotals()
-                        ValidateGridAddNewIfNeeded()
+                        .CalcGLTotals()
+                        .ValidateGridAddNewIfNeeded()
                         .flxEntries.Select(.flxEntries.Rows.Count - 1, 1, True)
                         ' Recording is allowed again only after the grid, totals and selection are
                         ' set.
                         .btnRecord.Enabled = True
-                        If .nudExchange.Visible Then LoadExchangeRate()
+                        If .nudExchange.Visible Then .LoadExchangeRate()
                         ' The currency comes from the reversed document and is locked from here
                         ' on.
                         .cboCurrency.Enabled = False
@@ -408,7 +411,7 @@ Partial Public Class frmJournalEntry
                         ' remaining document numbers, also skipping dlg.Close.
                         .strREName = ""
                         ErrorDialog.Show(Ex, Me, False)
-                        ClearForm(True, True)
+                        .ClearForm(True, True)
                         Exit Sub
                     Finally
                         Try
@@ -439,24 +442,34 @@ Partial Public Class frmJournalEntry
             ' One transaction covers both updates, so the journal and its document change
             ' together.
             Tx = cn.BeginTransaction
-            Dim cmdUpdateJE As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblJournal SET strComment = @SQstrComment, " _
-                                            & "bitIstobeReversed=@SQbitIsTobeReversed, dteReverseDate=@SQdteReverseDate Where lngJourId = @lngJournalID", cn, Tx)
-            cmdUpdateJE.Parameters.AddWithValue("@lngJournalID", lngJournalID)
-            cmdUpdateJE.Parameters.AddWithValue("@SQstrComment", dlg.txtComment.Text)
-            cmdUpdateJE.Parameters.AddWithValue("@SQbitIsTobeReversed", dlg.chkIsReversed.IsChecked)
-            ' The reverse date is stored only when reversing is checked; otherwise it is null.
-            cmdUpdateJE.Parameters.AddWithValue("@SQdteReverseDate", IIf(dlg.chkIsReversed.IsChecked.Value, CDate(dlg.dtpReversingDate.DateTime), DBNull.Value))
-            cmdUpdateJE.ExecuteNonQuery()
+            Try
+                Dim cmdUpdateJE As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblJournal SET strComment = @SQstrComment, " _
+                                                & "bitIstobeReversed=@SQbitIsTobeReversed, dteReverseDate=@SQdteReverseDate Where lngJourId = @lngJournalID", cn, Tx)
+                cmdUpdateJE.Parameters.AddWithValue("@lngJournalID", lngJournalID)
+                cmdUpdateJE.Parameters.AddWithValue("@SQstrComment", dlg.txtComment.Text)
+                cmdUpdateJE.Parameters.AddWithValue("@SQbitIsTobeReversed", dlg.chkIsReversed.IsChecked)
+                ' The reverse date is stored only when reversing is checked; otherwise it is null.
+                cmdUpdateJE.Parameters.AddWithValue("@SQdteReverseDate", IIf(dlg.chkIsReversed.IsChecked.Value, CDate(dlg.dtpReversingDate.DateTime), DBNull.Value))
+                cmdUpdateJE.ExecuteNonQuery()
 
-            ' The same values go to the document table, matched on the same journal ID.
-            Dim cmdUpdateJEDoc As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblJournalEntryDoc SET strComment = @SQstrComment, " _
-                                            & "bitIstobeReversed=@SQbitIsTobeReversed, dteReverseDate=@SQdteReverseDate Where lngJourId = @lngJournalID", cn, Tx)
-            cmdUpdateJEDoc.Parameters.AddWithValue("@lngJournalID", lngJournalID)
-            cmdUpdateJEDoc.Parameters.AddWithValue("@SQstrComment", dlg.txtComment.Text)
-            cmdUpdateJEDoc.Parameters.AddWithValue("@SQbitIsTobeReversed", dlg.chkIsReversed.IsChecked)
-            cmdUpdateJEDoc.Parameters.AddWithValue("@SQdteReverseDate", IIf(dlg.chkIsReversed.IsChecked.Value, CDate(dlg.dtpReversingDate.DateTime), DBNull.Value))
-            cmdUpdateJEDoc.ExecuteNonQuery()
-            Tx.Commit()
+                ' The same values go to the document table, matched on the same journal ID.
+                Dim cmdUpdateJEDoc As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE tblJournalEntryDoc SET strComment = @SQstrComment, " _
+                                                & "bitIstobeReversed=@SQbitIsTobeReversed, dteReverseDate=@SQdteReverseDate Where lngJourId = @lngJournalID", cn, Tx)
+                cmdUpdateJEDoc.Parameters.AddWithValue("@lngJournalID", lngJournalID)
+                cmdUpdateJEDoc.Parameters.AddWithValue("@SQstrComment", dlg.txtComment.Text)
+                cmdUpdateJEDoc.Parameters.AddWithValue("@SQbitIsTobeReversed", dlg.chkIsReversed.IsChecked)
+                cmdUpdateJEDoc.Parameters.AddWithValue("@SQdteReverseDate", IIf(dlg.chkIsReversed.IsChecked.Value, CDate(dlg.dtpReversingDate.DateTime), DBNull.Value))
+                cmdUpdateJEDoc.ExecuteNonQuery()
+                Tx.Commit()
+            Catch ex As Exception
+                Try
+                    Tx.Rollback()
+                Catch
+                End Try
+                cn.Close()
+                ErrorDialog.Show(ex, Me, False)
+                Exit Sub
+            End Try
             ' The form fields are updated only after the commit succeeds.
             txtComment.Text = dlg.txtComment.Text
             chkReversing.Checked = dlg.chkIsReversed.IsChecked.Value
