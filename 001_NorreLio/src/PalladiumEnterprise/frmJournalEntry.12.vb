@@ -29,7 +29,7 @@ Partial Public Class frmJournalEntry
             ' The assignment here replaces any cancel set above, so column 6 depends only on
             ' whether column 1 contains "GL".
             If e.Col = 6 Then
-                If CStr(flxEntries.Item(e.Row, 1)).Contains("GL") Then
+                If Convert.ToString(flxEntries.Item(e.Row, 1)).Contains("GL") Then
                     e.Cancel = True
                 Else
                     e.Cancel = False
