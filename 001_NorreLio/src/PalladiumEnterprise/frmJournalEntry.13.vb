@@ -136,145 +136,148 @@ Partial Public Class frmJournalEntry
                     End If
 
                     ' Open picker here
-                    Dim frmApplyJE As New frmJournalEntryApply(frmJournalEntryApply.TypeToFind.AccountsPayable, dtePickerStartDate, dtePickerEndDate, strHomeCurr, flxEntries.Rows.Item(e.Row).UserData)
+                    Using frmApplyJE As New frmJournalEntryApply(frmJournalEntryApply.TypeToFind.AccountsPayable, dtePickerStartDate, dtePickerEndDate, strHomeCurr, flxEntries.Rows.Item(e.Row).UserData)
 
-                    frmApplyJE.txtVendName.Text = CType(flxEntries.Item(e.Row, 2), String)
+                        frmApplyJE.txtVendName.Text = CType(flxEntries.Item(e.Row, 2), String)
 
-                    If Not frmApplyJE.ShowDialog(Me) = DialogResult.OK Then
-                        Exit Sub
-                    Else
-                        With frmApplyJE
-                            ' Create new instance here
-                            Dim clApplyHeader As New clJEApplied()
+                        If Not frmApplyJE.ShowDialog(Me) = DialogResult.OK Then
+                            Exit Sub
+                        Else
+                            With frmApplyJE
+                                ' Create new instance here
+                                Dim clApplyHeader As New clJEApplied()
 
-                            ' Keep track of what was done to set the amounts
-                            Dim dblLineDebit As Decimal = 0.0
-                            ' The Orig totals sum column 10 of the applied grid, which is the
-                            ' value kept as LocalAmount, not column 11.
-                            Dim dblLineDebitOrig As Decimal = 0.0
-                            Dim dblLineCredit As Decimal = 0.0
-                            Dim dblLineCreditOrig As Decimal = 0.0
+                                ' Keep track of what was done to set the amounts
+                                Dim dblLineDebit As Decimal = 0.0
+                                ' The Orig totals sum column 10 of the applied grid, which is the
+                                ' value kept as LocalAmount, not column 11.
+                                Dim dblLineDebitOrig As Decimal = 0.0
+                                Dim dblLineCredit As Decimal = 0.0
+                                Dim dblLineCreditOrig As Decimal = 0.0
 
-                            ' Row 0 of the applied grid is its header, so data starts at 1. With
-                            ' no data rows, the collection stays empty.
-                            For i = 1 To .flxAPARApplied.Rows.Count - 1
+                                ' Row 0 of the applied grid is its header, so data starts at 1. With
+                                ' no data rows, the collection stays empty.
+                                For i = 1 To .flxAPARApplied.Rows.Count - 1
 
-                                ' Create Header
-                                Dim clApply As New clJEApply
-                                clApply.CuVeNumber = CType(.flxAPARApplied.Item(i, 1), String)
-                                clApply.CuVeName = CType(.flxAPARApplied.Item(i, 2), String)
-                                clApply.DocDate = CType(.flxAPARApplied.Item(i, 3), DateTime)
-                                clApply.Document = CType(.flxAPARApplied.Item(i, 4), String)
-                                clApply.Reference = CType(.flxAPARApplied.Item(i, 5), String)
-                                clApply.Debit = CType(.flxAPARApplied.Item(i, 6), Decimal)
-                                clApply.Credit = CType(.flxAPARApplied.Item(i, 7), Decimal)
-                                clApply.Currency = CType(.flxAPARApplied.Item(i, 8), String)
-                                clApply.Exchange = CType(.flxAPARApplied.Item(i, 9), Decimal)
-                                clApply.LocalAmount = CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                clApply.OriginalAmount = CType(.flxAPARApplied.Item(i, 11), Decimal)
-                                clApplyHeader.Add(clApply)
+                                    ' Create Header
+                                    Dim clApply As New clJEApply
+                                    clApply.CuVeNumber = CType(.flxAPARApplied.Item(i, 1), String)
+                                    clApply.CuVeName = CType(.flxAPARApplied.Item(i, 2), String)
+                                    clApply.DocDate = CType(.flxAPARApplied.Item(i, 3), DateTime)
+                                    clApply.Document = CType(.flxAPARApplied.Item(i, 4), String)
+                                    clApply.Reference = CType(.flxAPARApplied.Item(i, 5), String)
+                                    clApply.Debit = CType(.flxAPARApplied.Item(i, 6), Decimal)
+                                    clApply.Credit = CType(.flxAPARApplied.Item(i, 7), Decimal)
+                                    clApply.Currency = CType(.flxAPARApplied.Item(i, 8), String)
+                                    clApply.Exchange = CType(.flxAPARApplied.Item(i, 9), Decimal)
+                                    clApply.LocalAmount = CType(.flxAPARApplied.Item(i, 10), Decimal)
+                                    clApply.OriginalAmount = CType(.flxAPARApplied.Item(i, 11), Decimal)
+                                    clApplyHeader.Add(clApply)
 
-                                ' A row whose debit is zero or less counts on the credit side,
-                                ' even when its credit is zero too. It then adds its column-10
-                                ' amount to the credit-side total.
-                                If CType(.flxAPARApplied.Item(i, 6), Decimal) > 0 Then
-                                    dblLineDebit += CType(.flxAPARApplied.Item(i, 6), Decimal)
-                                    dblLineDebitOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                Else
-                                    dblLineCredit += CType(.flxAPARApplied.Item(i, 7), Decimal)
-                                    dblLineCreditOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                End If
-
-                            Next
-
-                            ' The row's UserData is replaced, not added to. The earlier set is
-                            ' what was passed to the apply form when it opened.
-                            flxEntries.Rows.Item(e.Row).UserData = clApplyHeader
-
-                            ' When cboMultipleSelect is at index 0 or only one row was applied,
-                            ' the line takes that document's own values from the last row of the
-                            ' applied grid.
-                            If .cboMultipleSelect.SelectedIndex = 0 Or clApplyHeader.Count = 1 Then ' Just one transaction or only 1 record selected
-
-                                flxEntries.Item(e.Row, 6) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 4), String)
-
-                                ' e.Col is 6 in this branch, so this reads column 6 of the applied
-                                ' grid, the same debit column summed in the loop above. Moving the
-                                ' button to another column would change which applied column lands
-                                ' in the debit cell.
-                                flxEntries.Item(e.Row, 8) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, e.Col), Decimal)
-                                flxEntries.Item(e.Row, 9) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal)
-
-                                If frmApplyJE.blnForeign Then
-                                    flxEntries.Item(e.Row, 10) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 8), String)
-                                    flxEntries.Item(e.Row, 11) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 9), Decimal)
-                                    flxEntries.Item(e.Row, 12) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 10), Decimal)
-                                End If
-
-                                ' An applied row with zero debit and zero credit sets both flags
-                                ' 22 and 23. Flags are only ever set to True in this handler, so a
-                                ' flag set by an earlier application stays set.
-                                If CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 6), Decimal) = 0.0 And CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal) = 0.0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                    flxEntries.Item(e.Row, 23) = True
-                                ElseIf flxEntries.Item(e.Row, 8) > 0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                ElseIf flxEntries.Item(e.Row, 9) > 0 Then
-                                    flxEntries.Item(e.Row, 23) = True
-                                End If
-                            Else
-                                ' When several documents are applied, the document cell shows this
-                                ' marker instead of a number.
-                                flxEntries.Item(e.Row, 6) = "<<MULTIPLE>>"
-                                If dblLineDebit = 0.0 And dblLineCredit = 0.0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                    flxEntries.Item(e.Row, 23) = True
-                                ElseIf dblLineDebit > dblLineCredit Then
-                                    flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
-                                    flxEntries.Item(e.Row, 9) = 0D
-                                    If frmApplyJE.blnForeign Then
-                                        flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                    ' A row whose debit is zero or less counts on the credit side,
+                                    ' even when its credit is zero too. It then adds its column-10
+                                    ' amount to the credit-side total.
+                                    If CType(.flxAPARApplied.Item(i, 6), Decimal) > 0 Then
+                                        dblLineDebit += CType(.flxAPARApplied.Item(i, 6), Decimal)
+                                        dblLineDebitOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
+                                    Else
+                                        dblLineCredit += CType(.flxAPARApplied.Item(i, 7), Decimal)
+                                        dblLineCreditOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
                                     End If
-                                    flxEntries.Item(e.Row, 22) = True
-                                ElseIf dblLineCredit > dblLineDebit Then
-                                    flxEntries.Item(e.Row, 8) = 0D
-                                    flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
+
+                                Next
+
+                                ' The row's UserData is replaced, not added to. The earlier set is
+                                ' what was passed to the apply form when it opened.
+                                flxEntries.Rows.Item(e.Row).UserData = clApplyHeader
+
+                                ' When cboMultipleSelect is at index 0 or only one row was applied,
+                                ' the line takes that document's own values from the last row of the
+                                ' applied grid.
+                                If .cboMultipleSelect.SelectedIndex = 0 Or clApplyHeader.Count = 1 Then ' Just one transaction or only 1 record selected
+
+                                    flxEntries.Item(e.Row, 6) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 4), String)
+
+                                    ' e.Col is 6 in this branch, so this reads column 6 of the applied
+                                    ' grid, the same debit column summed in the loop above. Moving the
+                                    ' button to another column would change which applied column lands
+                                    ' in the debit cell.
+                                    flxEntries.Item(e.Row, 8) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, e.Col), Decimal)
+                                    flxEntries.Item(e.Row, 9) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal)
+
                                     If frmApplyJE.blnForeign Then
-                                        flxEntries.Item(e.Row, 12) = dblLineCreditOrig - dblLineDebitOrig
+                                        flxEntries.Item(e.Row, 10) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 8), String)
+                                        flxEntries.Item(e.Row, 11) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 9), Decimal)
+                                        flxEntries.Item(e.Row, 12) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 10), Decimal)
                                     End If
-                                    flxEntries.Item(e.Row, 23) = True
+
+                                    ' An applied row with zero debit and zero credit sets both flags
+                                    ' 22 and 23. Flags are only ever set to True in this handler, so a
+                                    ' flag set by an earlier application stays set.
+                                    If CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 6), Decimal) = 0.0 And CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal) = 0.0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                        flxEntries.Item(e.Row, 23) = True
+                                    ElseIf flxEntries.Item(e.Row, 8) > 0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                    ElseIf flxEntries.Item(e.Row, 9) > 0 Then
+                                        flxEntries.Item(e.Row, 23) = True
+                                    End If
                                 Else
-                                    If dblLineDebitOrig < dblLineCreditOrig Then
+                                    ' When several documents are applied, the document cell shows this
+                                    ' marker instead of a number.
+                                    flxEntries.Item(e.Row, 6) = "<<MULTIPLE>>"
+                                    If dblLineDebit = 0.0 And dblLineCredit = 0.0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                        flxEntries.Item(e.Row, 23) = True
+                                    ElseIf dblLineDebit > dblLineCredit Then
                                         flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
                                         flxEntries.Item(e.Row, 9) = 0D
                                         If frmApplyJE.blnForeign Then
                                             flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 8), 4)
                                         End If
                                         flxEntries.Item(e.Row, 22) = True
-                                    ElseIf dblLineCreditOrig < dblLineDebitOrig Then
+                                    ElseIf dblLineCredit > dblLineDebit Then
                                         flxEntries.Item(e.Row, 8) = 0D
                                         flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
                                         If frmApplyJE.blnForeign Then
-                                            flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            flxEntries.Item(e.Row, 12) = dblLineCreditOrig - dblLineDebitOrig
+                                            flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 9), 4)
                                         End If
                                         flxEntries.Item(e.Row, 23) = True
+                                    Else
+                                        If dblLineDebitOrig < dblLineCreditOrig Then
+                                            flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
+                                            flxEntries.Item(e.Row, 9) = 0D
+                                            If frmApplyJE.blnForeign Then
+                                                flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            End If
+                                            flxEntries.Item(e.Row, 22) = True
+                                        ElseIf dblLineCreditOrig < dblLineDebitOrig Then
+                                            flxEntries.Item(e.Row, 8) = 0D
+                                            flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
+                                            If frmApplyJE.blnForeign Then
+                                                flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            End If
+                                            flxEntries.Item(e.Row, 23) = True
+                                        End If
                                     End If
                                 End If
+
+                                ' Approvers are bound only when the line ends with a positive debit or
+                                ' credit. An empty cell converts to 0 here.
+                                If CType(flxEntries.Item(e.Row, 8), Decimal) > 0 Or CType(flxEntries.Item(e.Row, 9), Decimal) > 0 Then
+                                    Call BindApprovers(, CType(e.Row, Int16))
+                                End If
+
+                            End With
+
+                            If flxEntries.ColSel <> 8 Then
+                                flxEntries.Select(e.Row, 8, True)
                             End If
 
-                            ' Approvers are bound only when the line ends with a positive debit or
-                            ' credit. An empty cell converts to 0 here.
-                            If CType(flxEntries.Item(e.Row, 8), Decimal) > 0 Or CType(flxEntries.Item(e.Row, 9), Decimal) > 0 Then
-                                Call BindApprovers(, CType(e.Row, Int16))
-                            End If
-
-                        End With
-
-                        If flxEntries.ColSel <> 8 Then
-                            flxEntries.Select(e.Row, 8, True)
                         End If
-
-                    End If
+                    End Using
                 End If
 
             ElseIf CType(flxEntries.Item(e.Row, 1), String).Contains("AR") Then
@@ -298,7 +301,7 @@ Partial Public Class frmJournalEntry
 
                 End If
 
-                ' This works the same as the AP apply, except that a netted foreign line also
+                ' This works the same as the AP apply, where a netted foreign line also
                 ' rebuilds its exchange rate in column 11.
                 If e.Col = 6 Then
                     Dim strHomeCurr As String = mSystemVariables.PL_HomeCurrencyCode
@@ -390,7 +393,7 @@ Partial Public Class frmJournalEntry
                                         ' and rounded to four places. For example, 1,100.00 in
                                         ' column 12 over 1,000.00 in column 8 gives 1.1000. Column
                                         ' 8 is above zero in this branch, so the division cannot
-                                        ' be by zero. The AP branch leaves column 11 as it was.
+                                        ' be by zero. The AP branch rebuilds column 11 the same way.
                                         flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 8), 4)
                                     End If
                                     flxEntries.Item(e.Row, 22) = True
@@ -521,8 +524,8 @@ Partial Public Class frmJournalEntry
 
             If e.Col = 14 Then
 
-                ' An exception thrown outside the inner Try blocks ends in the empty Catch below
-                ' with no message. Its Finally still closes cn.
+                ' An exception thrown outside the inner Try blocks ends in the Catch below,
+                ' which shows it. Its Finally still closes cn.
                 Try
 
                     If cn.State <> ConnectionState.Open Then Call cn.Open()
@@ -885,7 +888,7 @@ Partial Public Class frmJournalEntry
                     End Select
 
                 Catch ex As Exception
-
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 Finally
                     Try
                         ' Closes cn whatever path the tax handling took, independent of what the
