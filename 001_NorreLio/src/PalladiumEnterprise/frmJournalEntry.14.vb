@@ -95,6 +95,8 @@ Partial Public Class frmJournalEntry
                 Exit Sub
             End If
 
+            ' Row is below 1 on the header or when nothing is selected.
+            If flxEntries.Row < 1 Then Exit Sub
             intRowNumber = flxEntries.Row
             ' The code assumes the cursor follows the original line down, leaving the new line at
             ' Row - 1, which takes column 1 from the line below it.
