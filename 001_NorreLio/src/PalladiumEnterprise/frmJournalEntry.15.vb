@@ -122,7 +122,7 @@ Partial Public Class frmJournalEntry
                     End If
 
                     'if currency is home or 'bitIsForeign' is false use local amounts
-                    If Not CBool(rdt(22)) Then
+                    If Not CBool(rdt(22)) OrElse CStr(rdt(20)) = PL_HomeCurrencyCode Then
                         r(8) = CDec(rdt(9))
                         r(9) = CDec(rdt(10))
                         ' AP and AR lines are marked as debit (column 22) when the local debit is
