@@ -422,10 +422,11 @@ Partial Public Class frmJournalEntry
 
             End Using
 
-            ' Any failure is swallowed and returns 1 with no message.
+            ' Any failure is shown to the user and returns 1.
             Return dblRet
 
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
 
             Try
