@@ -198,7 +198,8 @@ Partial Public Class frmJournalEntry
             ' A group matches when the value lies inside its limits, inclusive at both ends. For
             ' example, 5,000 matches a group from 0 to 5,000. The tab keeps the number apart from
             ' "and".
-            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & nudCredits.Value & vbTab & "and  docLimitIncTo >= " & nudCredits.Value & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
+            Dim docValue As String = If(nudExchange.Visible, nudCredits.Value * nudExchange.Value, nudCredits.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & docValue & vbTab & "and  docLimitIncTo >= " & docValue & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
         ElseIf CDec(flxEntries.Item(row, 8)) > 0
             approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & CDec(flxEntries.Item(row, 8)) & vbTab & "and  docLimitIncTo >= " & CDec(flxEntries.Item(row, 8)) & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
         Else
@@ -261,7 +262,12 @@ Partial Public Class frmJournalEntry
         ' has to approve. The document is approved and posted at once.
         If dtApproverPriorityLevel.Rows.Count <> 0 AndAlso dtApproverPriorityLevel.Rows.Count = 1 AndAlso PL_oCurrentUser.UserName = dtApproverPriorityLevel.Rows(0)("strUserName") Then
             'Single User Log in.. So update the doc
-            UpdateApproverStatus(strCurrentDocNumber, cboApprovers.SelectedValue, 1, PL_oCurrentUser.UserName)
+            Try
+                UpdateApproverStatus(strCurrentDocNumber, cboApprovers.SelectedValue, 1, PL_oCurrentUser.UserName)
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
+                Exit Sub
+            End Try
 
             Dim dtUserReceiveNotification As DataTable
             ' Group 0 and priority 1 for both current and last level mark this as a complete,
@@ -403,6 +409,7 @@ Partial Public Class frmJournalEntry
                 transaction.Rollback()
             End If
             UserStatusUpdateCommand.Dispose()
+            Throw
         Finally
             ' With a transaction the connection is left open, because closing it would end the
             ' caller's transaction. Without one it is always closed, even if it was open before
