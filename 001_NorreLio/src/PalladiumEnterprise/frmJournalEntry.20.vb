@@ -22,68 +22,71 @@ Partial Public Class frmJournalEntry
             blnIsConnectionClose = True
         End If
 
-        Dim dtblUserDetails As New DataTable()
-        dtblUserDetails.Columns.Add("strUserName", GetType(String))
-        dtblUserDetails.Columns.Add("PreferredNotification", GetType(String))
-        dtblUserDetails.Columns.Add("strDocStatus", GetType(String))
-        dtblUserDetails.Columns.Add("strJECreatedUName", GetType(String))
+        Try
+            Dim dtblUserDetails As New DataTable()
+            dtblUserDetails.Columns.Add("strUserName", GetType(String))
+            dtblUserDetails.Columns.Add("PreferredNotification", GetType(String))
+            dtblUserDetails.Columns.Add("strDocStatus", GetType(String))
+            dtblUserDetails.Columns.Add("strJECreatedUName", GetType(String))
 
-        ' Picks approvers of type 3 in the group at the lowest priority level that still has a
-        ' pending (status 0) tracking row for this document. If the entry is posted or nobody is
-        ' pending, MIN yields NULL and no row matches, so nobody is notified.
-        Dim SqlCmd1 As SqlCommand = New SqlCommand("SELECT strUserName ,PreferredNotification ,intApproverGroupId FROM tblApprovalsDocLimit" +
-                                                  " WHERE priorityLevel =" +
-                                                  "( SELECT MIN(tblApprovalsDocLimit.priorityLevel) FROM tblApprovalsDocLimit" +
-                                                  " INNER JOIN tblGLApprovalsUserTracking ON tblApprovalsDocLimit.intApproverGroupId = tblGLApprovalsUserTracking.intGroupId AND tblApprovalsDocLimit.strUserName = tblGLApprovalsUserTracking.strUserName" +
-                                                  " INNER JOIN tblJournalEntryDocApprovalPending ON tblGLApprovalsUserTracking.strOrdGLDocID = tblJournalEntryDocApprovalPending.strJENo" +
-                                                  " WHERE tblGLApprovalsUserTracking.strOrdGLDocID = @SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId = @SqlGroupId AND tblGLApprovalsUserTracking.intApprovalStatus = 0 AND tblJournalEntryDocApprovalPending.bitPosted = 0)" +
-                                                  " AND intApproverGroupId = @SqlGroupId AND intApproverType = " & CStr(3) +
-                                                  " AND EXISTS (SELECT 1 FROM tblGLApprovalsUserTracking AS t WHERE t.strOrdGLDocID = @SqlDocNumber AND t.intGroupId = @SqlGroupId AND t.strUserName = tblApprovalsDocLimit.strUserName AND t.intApprovalStatus = 0)", cn)
-        SqlCmd1.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
-        SqlCmd1.Parameters.AddWithValue("@SqlGroupId", intGroupId)
+            ' Picks approvers of type 3 in the group at the lowest priority level that still has a
+            ' pending (status 0) tracking row for this document. If the entry is posted or nobody is
+            ' pending, MIN yields NULL and no row matches, so nobody is notified.
+            Dim SqlCmd1 As SqlCommand = New SqlCommand("SELECT strUserName ,PreferredNotification ,intApproverGroupId FROM tblApprovalsDocLimit" +
+                                                      " WHERE priorityLevel =" +
+                                                      "( SELECT MIN(tblApprovalsDocLimit.priorityLevel) FROM tblApprovalsDocLimit" +
+                                                      " INNER JOIN tblGLApprovalsUserTracking ON tblApprovalsDocLimit.intApproverGroupId = tblGLApprovalsUserTracking.intGroupId AND tblApprovalsDocLimit.strUserName = tblGLApprovalsUserTracking.strUserName" +
+                                                      " INNER JOIN tblJournalEntryDocApprovalPending ON tblGLApprovalsUserTracking.strOrdGLDocID = tblJournalEntryDocApprovalPending.strJENo" +
+                                                      " WHERE tblGLApprovalsUserTracking.strOrdGLDocID = @SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId = @SqlGroupId AND tblGLApprovalsUserTracking.intApprovalStatus = 0 AND tblJournalEntryDocApprovalPending.bitPosted = 0)" +
+                                                      " AND intApproverGroupId = @SqlGroupId AND intApproverType = " & CStr(3) +
+                                                      " AND EXISTS (SELECT 1 FROM tblGLApprovalsUserTracking AS t WHERE t.strOrdGLDocID = @SqlDocNumber AND t.intGroupId = @SqlGroupId AND t.strUserName = tblApprovalsDocLimit.strUserName AND t.intApprovalStatus = 0)", cn)
+            SqlCmd1.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
+            SqlCmd1.Parameters.AddWithValue("@SqlGroupId", intGroupId)
 
-        ''Get user Notification Preference
-        Dim strPOCreatedUName As String
+            ''Get user Notification Preference
+            Dim strPOCreatedUName As String
 
-        Using objReader As SqlDataReader = SqlCmd1.ExecuteReader
-            If objReader.HasRows Then
-                ' Only the first returned row is used, even if several users share the lowest
-                ' priority level.
-                objReader.Read()
-                ' The Pending status is set here because SendNotificatioToPOApprover skips every
-                ' row whose strDocStatus is not Pending.
-                dtblUserDetails.Rows.Add(objReader("strUserName"), objReader("PreferredNotification"), ClPOApprovers.PQUserApprovalStatus.Pending.ToString)
+            Using objReader As SqlDataReader = SqlCmd1.ExecuteReader
+                If objReader.HasRows Then
+                    ' Only the first returned row is used, even if several users share the lowest
+                    ' priority level.
+                    objReader.Read()
+                    ' The Pending status is set here because SendNotificatioToPOApprover skips every
+                    ' row whose strDocStatus is not Pending.
+                    dtblUserDetails.Rows.Add(objReader("strUserName"), objReader("PreferredNotification"), ClPOApprovers.PQUserApprovalStatus.Pending.ToString)
+                End If
+                objReader.Close()
+            End Using
+
+            'Get JE Created User Name
+            Dim SqlGetPOCreatedUN As SqlCommand = New SqlCommand("SELECT strUserName FROM tblJournalEntryDocApprovalPending WHERE strJENo = @SqlDocNumber", cn)
+            SqlGetPOCreatedUN.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
+            ' Stays empty when the entry has no pending-approval row, and the *UU* placeholder is then
+            ' replaced with an empty string.
+            strPOCreatedUName = String.Empty
+            Using objReader As SqlDataReader = SqlGetPOCreatedUN.ExecuteReader()
+                If objReader.HasRows Then
+                    objReader.Read()
+                    strPOCreatedUName = objReader("strUserName")
+                End If
+                objReader.Close()
+            End Using
+
+            'Add JE Created User Name
+            For i = 0 To dtblUserDetails.Rows.Count - 1
+                dtblUserDetails.Rows(i)("strJECreatedUName") = strPOCreatedUName
+            Next
+
+            'Send Notification 
+            If dtblUserDetails.Rows.Count <> 0 Then
+                SendNotificatioToPOApprover(dtblUserDetails, True)
             End If
-            objReader.Close()
-        End Using
 
-        'Get JE Created User Name
-        Dim SqlGetPOCreatedUN As SqlCommand = New SqlCommand("SELECT strUserName FROM tblJournalEntryDocApprovalPending WHERE strJENo = @SqlDocNumber", cn)
-        SqlGetPOCreatedUN.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
-        ' Stays empty when the entry has no pending-approval row, and the *UU* placeholder is then
-        ' replaced with an empty string.
-        strPOCreatedUName = String.Empty
-        Using objReader As SqlDataReader = SqlGetPOCreatedUN.ExecuteReader()
-            If objReader.HasRows Then
-                objReader.Read()
-                strPOCreatedUName = objReader("strUserName")
+        Finally
+            If blnIsConnectionClose Then
+                cn.Close()
             End If
-            objReader.Close()
-        End Using
-
-        'Add JE Created User Name
-        For i = 0 To dtblUserDetails.Rows.Count - 1
-            dtblUserDetails.Rows(i)("strJECreatedUName") = strPOCreatedUName
-        Next
-
-        'Send Notification 
-        If dtblUserDetails.Rows.Count <> 0 Then
-            SendNotificatioToPOApprover(dtblUserDetails, True)
-        End If
-
-        If blnIsConnectionClose Then
-            cn.Close()
-        End If
+        End Try
 
     End Sub
 
