@@ -141,12 +141,14 @@ Partial Public Class frmJournalEntry
             If frmJEPicker.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
                 dtePickerStartDate = frmJEPicker.dtpStart.Value
                 dtePickerEndDate = frmJEPicker.dtpEnd.Value
+                frmJEPicker.Dispose()
                 Exit Sub
             End If
             dtePickerStartDate = frmJEPicker.dtpStart.Value
             dtePickerEndDate = frmJEPicker.dtpEnd.Value
             ' A document loads only when the picker returns OK.
             LoadDocument(frmJEPicker.strPickedDocID)
+            frmJEPicker.Dispose()
         End If
     End Sub
 
