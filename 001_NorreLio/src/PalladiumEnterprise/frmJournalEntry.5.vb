@@ -43,6 +43,9 @@ Partial Public Class frmJournalEntry
                 ' code, and a non-Nothing UserData marks a row with an applied payment or receipt.
                 For Count As Integer = 1 To flxEntries.Rows.Count - 1
                     flxEntries(Count, 27) = False 'Clear this, just in case it is set to true from when the form was loaded...
+                    ' Once all four flags are set, later rows cannot change any of them, so only
+                    ' the clearing above still runs for them.
+                    If blnAP And blnAR And blnPayment And blnReceipt Then Continue For
                     Select Case CStr(flxEntries(Count, 1))
                         Case "AP"
                             If Not blnAP Then blnAP = True
@@ -55,11 +58,6 @@ Partial Public Class frmJournalEntry
                                 blnReceipt = True
                             End If
                     End Select
-                    ' Once all four flags are set, later rows cannot change any of them, so the
-                    ' scan stops early.
-                    If blnAP And blnAR And blnPayment And blnReceipt Then
-                        Exit For
-                    End If
                 Next
                 ' Every exit from here on, including the Exit Sub calls, passes through the outer
                 ' Finally, which closes this connection.
