@@ -39,12 +39,16 @@ Partial Public Class frmJournalEntry
         End Try
 
         ChooseName = New frmJournalEntryREPicker(True)
-        If ChooseName.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            ' A blank name saves nothing.
-            If Len(ChooseName.txtName.Text) <> 0 Then
-                SaveRecord(ChooseName.txtName.Text, boolOverwrite)
+        Try
+            If ChooseName.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                ' A blank name saves nothing.
+                If Len(ChooseName.txtName.Text) <> 0 Then
+                    SaveRecord(ChooseName.txtName.Text, boolOverwrite)
+                End If
             End If
-        End If
+        Finally
+            ChooseName.Dispose()
+        End Try
     End Sub
 
     Private Sub btnSave_EnabledChanged(sender As Object, e As EventArgs) Handles btnSave.EnabledChanged
