@@ -143,7 +143,7 @@ Partial Public Class frmJournalEntry
                                 End Try
                             Else
 
-                                If r(19) = mEntEnums.PL_JournalEntryModules.CustomerReceivables Then
+                                If CInt(objReader2(12)) = mEntEnums.PL_JournalEntryModules.CustomerReceivables Then
 
                                     oCustomerExemptions = New clTaxExemptions()
                                     Dim auxCustomerLine As New clTaxLine(oTaxCodesSales, oCustomerExemptions, Nothing)
@@ -167,7 +167,7 @@ Partial Public Class frmJournalEntry
                                         r(20) = auxCustomerLine.ReturnTotal()
                                     End If
 
-                                ElseIf r(19) = mEntEnums.PL_JournalEntryModules.AccountsPayable Then
+                                ElseIf CInt(objReader2(12)) = mEntEnums.PL_JournalEntryModules.AccountsPayable Then
 
                                     oVendorExemptions = New clTaxExemptions()
                                     Dim auxVendorLine As New clTaxLine(oTaxCodesPurchases, oVendorExemptions, Nothing)
@@ -283,7 +283,8 @@ Partial Public Class frmJournalEntry
                         End If
                     End If
 
-                    ' Column 19 is filled here from the stored document count.
+                    ' Column 19 is filled here from the stored tax type, which the tax block above
+                    ' reads straight from the reader.
                     r(19) = CInt(objReader2(12)) 'Amount of Docs
                     If Not objReader2.IsDBNull(11) Then r(21) = CStr(objReader2(11)) 'Bit base for Foreign
                     r(27) = CBool(objReader2(24)) 'BitLetter
