@@ -185,7 +185,7 @@ Partial Public Class frmJournalEntry
 
                                                 End Try
                                             Else
-                                                Select Case r.Item(19)
+                                                Select Case CInt(.Item(12))
                                                     Case mEntEnums.PL_JournalEntryModules.AR
                                                         oCustomerExemptions = New clTaxExemptions
                                                         Dim txCodeLine As New clTaxLine(oTaxCodesSales, _
