@@ -41,6 +41,7 @@ Partial Public Class frmJournalEntry
                     If Not SystemVariables.PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
 
                         FileRecord()
+                        If blnFileRecordFailed Then Return
 
                     Else
                         ' The user who created the entry resubmits under its existing approval
@@ -54,8 +55,9 @@ Partial Public Class frmJournalEntry
 
                     End If
 
-                Catch
-
+                Catch ex As Exception
+                    Call mSystemVariables.ErrorDialog.Show(ex, Me, False)
+                    Return
                 Finally
                     Me.Cursor = Cursors.Default
                     blnRecordInProgress = False
