@@ -286,6 +286,8 @@ Public Class frmInvContainerItemsImportExport
                 If Not tmpSQtran Is Nothing Then tmpSQtran.Rollback()
             Catch
             End Try
+            MessageBox.Show("Part Number or Item Number not found on row: " & CStr(i) & Chr(13) & Chr(10) & "Import Cancelled" _
+                , Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Catch ex As SqlException When ex.Number = 8152
             ProgressBar.Close()
