@@ -136,10 +136,12 @@ Partial Public Class frmInvCount
             ' same part and bin.
             flxImportAdj.Cols.Insert(flxImportAdj.Cols.Count)
 
-            Try
-                ' This pass adds a grid row for each import row whose part and bin are not yet in
-                ' the grid. It applies no location or category filter; only the pass below does.
-                For i As Integer = 1 To flxImportAdj.Rows.Count - 1
+            ' This pass adds a grid row for each import row for the selected location and category
+            ' whose part and bin are not yet in the grid. An error on one import row is shown and
+            ' the loop moves on to the next row.
+            For i As Integer = 1 To flxImportAdj.Rows.Count - 1
+                If Not (StrComp(cboLocation.Text, CStr(flxImportAdj(i, 1)), CompareMethod.Text) = 0 AndAlso (strSelectedCategory = "ALL" Or StrComp(strSelectedCategory, UCase(flxImportAdj(i, 2)), CompareMethod.Text) = 0)) Then Continue For
+                Try
                     If flxAdjustment.Rows.Count - 1 = 0 Then
                         ValidateGridAddNewIfNeeded()
                         ' The part number is written and its after-edit handler runs before the
@@ -174,9 +176,10 @@ Partial Public Class frmInvCount
                             End If
                         Next
                     End If
-                Next
-            Catch
-            End Try
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
+                End Try
+            Next
 
             ' Each import row updates only the first grid row with the same part and bin (see the
             ' Exit For below). An error on one import row is shown and the loop moves on to the
@@ -428,6 +431,8 @@ Partial Public Class frmInvCount
             ' Resetting the flag in Finally covers every exit, including the Exit Sub calls after
             ' a No answer.
             blnSNLotCancelled = False
+            ' The entry row removed at the start is put back on every exit.
+            ValidateGridAddNewIfNeeded()
         End Try
     End Sub
 
