@@ -396,10 +396,10 @@ Partial Public Class frmInvItem
 
                             dr1.Close()
                             Beep()
+                            strAutoSearch = CType(flxItemContainers(Row, 0), String)
                             flxItemContainers.Rows(Row).Clear(ClearFlags.Content)
                             flxItemContainers.Select(Row, 0, True)
-                            Dim myArguments As New RowColEventArgs(Row, Col)
-                            strAutoSearch = CType(flxItemContainers(Row, 0), String)
+                            Dim myArguments As New RowColEventArgs(Row, 0)
                             flxItemContainers_CellButtonClick(Nothing, myArguments)
                             Exit Function
 
