@@ -58,6 +58,8 @@ Partial Public Class frmInvPickerNew
 
             Next
             If quantityOK Then
+               ' OK_Button's DialogResult has already set OK, which would still close the form.
+               Me.DialogResult = DialogResult.None
                Dim ex As New Exception("Quantity is in an incorrect format.")
                ErrorDialog.Show(ex, Me, False)
             Else
@@ -94,7 +96,7 @@ Partial Public Class frmInvPickerNew
                If CType(_pickercontrol.thisView, ColumnView).GetFocusedRow.GetType Is GetType(DataRowView) Then
                   strPickedPart = CType(CType(_pickercontrol.thisView, ColumnView).GetFocusedRow, DataRowView).Row.Field(Of String)("strPartNumber")
                   strPickedPartDesc = CType(CType(_pickercontrol.thisView, ColumnView).GetFocusedRow, DataRowView).Row.Field(Of String)("strDesc")
-                  If CType(CType(_pickercontrol.thisView, ColumnView).GetFocusedRow, DataRowView).Row.Field(Of String)("intType") = 1 Then
+                  If Convert.ToString(CType(CType(_pickercontrol.thisView, ColumnView).GetFocusedRow, DataRowView).Row("intType")) = "1" Then
                      blnIsMFG = True
                   End If
                Else
@@ -225,7 +227,7 @@ Partial Public Class frmInvPickerNew
          svrComm.Parameters.AddWithValue("@SQVendorSelected", strVendorSelected)
 
          strResults = svrComm.ExecuteScalar
-         If Not strResults.ToString = "" Then
+         If Not String.IsNullOrEmpty(strResults) Then
             GetVendorName = strResults
          End If
 
@@ -256,7 +258,7 @@ Partial Public Class frmInvPickerNew
          svrComm.Parameters.AddWithValue("@SQCustomerSelected", strCustomerSelected)
 
          strResults = svrComm.ExecuteScalar
-         If Not strResults.ToString = "" Then
+         If Not String.IsNullOrEmpty(strResults) Then
             GetCustomerName = strResults
          End If
 
@@ -288,7 +290,7 @@ Partial Public Class frmInvPickerNew
          svrComm.Parameters.AddWithValue("@SQEmpSelected", strEmpSelected)
 
          strResults = svrComm.ExecuteScalar
-         If Not strResults.ToString = "" Then
+         If Not String.IsNullOrEmpty(strResults) Then
             GetEmpName = strResults
          End If
 
@@ -377,6 +379,7 @@ Partial Public Class frmInvPickerNew
          frmSC.Cancel_Button.Text = "Done"
          frmSC.Text = "Item Stock Check"
          frmSC.ShowDialog(Me)
+         frmSC.Dispose()
       End If
    End Sub
 
@@ -419,6 +422,7 @@ Partial Public Class frmInvPickerNew
          End If
 
       Catch ex As Exception
+         ErrorDialog.Show(ex, Me, False)
       Finally
          ' frmIC is closed even when the add flow throws.
          frmIC.Close()
