@@ -209,19 +209,19 @@ Public Class frmItemDescriptionImportExport
                     If StrComp("New Description", CStr(flxImportExport.Item(0, flxImportExport.Cols.Count - 1)), CompareMethod.Text) <> 0 Then
                         Throw New ImportArgumentException("(New Description): Import file is missing header (top row) and is therefore rejected.")
                     End If
-                    If Convert.ToString(flxImportExport.Item(0, i)) = "Number" Then
+                    If StrComp("Number", Convert.ToString(flxImportExport.Item(0, i)), CompareMethod.Text) = 0 Then
                         flxImportExport.Cols(i).Name = "PartNumber"
                         flxImportExport.Cols(i).TextAlignFixed = 1
                         flxImportExport.Cols(i).TextAlign = 1
                         flxImportExport.Cols(i).AllowEditing = False
                         flxImportExport.Cols(i).AllowSorting = False
-                    ElseIf Convert.ToString(flxImportExport.Item(0, i)) = "Description" Then
+                    ElseIf StrComp("Description", Convert.ToString(flxImportExport.Item(0, i)), CompareMethod.Text) = 0 Then
                         flxImportExport.Cols(i).Name = "PartDescription"
                         flxImportExport.Cols(i).TextAlignFixed = 1
                         flxImportExport.Cols(i).TextAlign = 1
                         flxImportExport.Cols(i).AllowEditing = False
                         flxImportExport.Cols(i).AllowSorting = False
-                    ElseIf Convert.ToString(flxImportExport.Item(0, i)) = "New Description" Then
+                    ElseIf StrComp("New Description", Convert.ToString(flxImportExport.Item(0, i)), CompareMethod.Text) = 0 Then
                         flxImportExport.Cols(i).Name = "NewPartDescription"
                         flxImportExport.Cols(i).TextAlignFixed = 1
                         flxImportExport.Cols(i).TextAlign = 1
@@ -311,6 +311,7 @@ Public Class frmItemDescriptionImportExport
             Dim sr2 As SqlTransaction = Nothing
             Dim CountUpdate As Integer = 0
             Dim Count As Integer = 0
+            Dim ii As Integer = 0
             Dim ProgressForm As New frmProgressDialog()
             Try
                 If cn.State <> ConnectionState.Open Then cn.Open()
@@ -345,8 +346,8 @@ Public Class frmItemDescriptionImportExport
 
                     Dim intInsertCount As Integer = 0
 
-                    For ii As Integer = 1 To flxImportExport.Cols.Count - 1
-                        If Len(CStr(flxImportExport.Item(i, ii))) > 0 Then
+                    For ii = 1 To flxImportExport.Cols.Count - 1
+                        If Len(CStr(flxImportExport.Item(i, ii))) > 0 AndAlso Len(CStr(flxImportExport.Item(i, "PartNumber"))) > 0 Then
                             ' Only attribute columns are written. Number, Description and New
                             ' Description are never stored in tblInvDescriptionList.
                             If flxImportExport.Cols("PartDescription").Index < ii AndAlso flxImportExport.Cols("NewPartDescription").Index > ii Then
@@ -383,6 +384,7 @@ Public Class frmItemDescriptionImportExport
                     ' strDesc changes only when attributes were written. A part whose attribute
                     ' cells are all blank loses its attribute rows but keeps its old strDesc.
                     If intInsertCount <> 0 Then
+                        ii = flxImportExport.Cols("NewPartDescription").Index
                         Dim cmdUpdateDescription As SqlCommand = New SqlCommand("Update tblInv set strDesc=@SQNewDescription where strPartNumber=@SQPartNumber", cn, sr2)
                         cmdUpdateDescription.Parameters.AddWithValue("@SQNewDescription", CStr(flxImportExport.Item(i, "NewPartDescription")).Trim)
                         cmdUpdateDescription.Parameters.AddWithValue("@SQPartNumber", CStr(flxImportExport.Item(i, "PartNumber")))
@@ -398,7 +400,7 @@ Public Class frmItemDescriptionImportExport
                     If sr2 IsNot Nothing Then sr2.Rollback()
                 Catch
                 End Try
-                MessageBox.Show("Description not found on row: " & CStr(i) & " and column:" & CStr(i) & vbNewLine & "Import Cancelled", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Description not found on row: " & CStr(i) & " and column:" & CStr(ii) & vbNewLine & "Import Cancelled", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Catch toolong As SqlException When toolong.Number = 8152
                 ProgressForm.Close()
@@ -406,7 +408,7 @@ Public Class frmItemDescriptionImportExport
                     If sr2 IsNot Nothing Then sr2.Rollback()
                 Catch
                 End Try
-                MessageBox.Show("Text length limit exceeded on row: " & CStr(i) & " and column:" & CStr(i) & vbNewLine & "Import Cancelled", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Text length limit exceeded on row: " & CStr(i) & " and column:" & CStr(ii) & vbNewLine & "Import Cancelled", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Catch ex As Exception
                 ProgressForm.Close()
