@@ -46,6 +46,7 @@ Partial Public Class frmInvAdjustments
         ' enabled, ends here with nothing printed.
         If btnRecord.Enabled Then Exit Sub
 
+        Dim cr As ReportDocument = Nothing
         Try
             Dim strFileName As String = ""
             Dim clForms As clFormsSets = New clFormsSets
@@ -86,7 +87,7 @@ Partial Public Class frmInvAdjustments
                 Exit Sub
             End If
 
-            Dim cr As ReportDocument = New ReportDocument()
+            cr = New ReportDocument()
             Dim ds As dsStockCount
 
             ' OpenReportByTempCopy works on a temporary copy of the report file rather than the
@@ -272,6 +273,10 @@ Partial Public Class frmInvAdjustments
             End Try
 
         Catch ex As Exception
+            Try
+                If Not cr Is Nothing Then cr.Close()
+            Catch
+            End Try
             ErrorDialog.Show(ex, Me, False)
 
         End Try
@@ -306,6 +311,7 @@ Partial Public Class frmInvAdjustments
         ' ends here.
         If btnRecord.Enabled = True Then Exit Sub
 
+        Dim cr As ReportDocument = Nothing
         Try
             Dim strFileName As String = ""
             Dim clForms As clFormsSets = New clFormsSets
@@ -338,7 +344,7 @@ Partial Public Class frmInvAdjustments
 
             End Select
 
-            Dim cr As ReportDocument = New ReportDocument()
+            cr = New ReportDocument()
             Dim ds As dsStockCount
 
             cr.Load(strFileName, OpenReportMethod.OpenReportByTempCopy)
@@ -472,6 +478,10 @@ Partial Public Class frmInvAdjustments
             End Try
 
         Catch ex As Exception
+            Try
+                If Not cr Is Nothing Then cr.Close()
+            Catch
+            End Try
             ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -496,80 +506,80 @@ Partial Public Class frmInvAdjustments
 
             Dim cr As ReportDocument = New ReportDocument()
             Try
-            cr.Load(strFileName, OpenReportMethod.OpenReportByTempCopy)
+                cr.Load(strFileName, OpenReportMethod.OpenReportByTempCopy)
 
-            ' The data must hold rows before the export, or a NoDataFoundException is thrown.
-            Dim ds As dsStockCount = uFillData()
-            If ds.Tables(0).Rows.Count = 0 Then Throw New Global.Palladium.Common.Helpers.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                ' The data must hold rows before the export, or a NoDataFoundException is thrown.
+                Dim ds As dsStockCount = uFillData()
+                If ds.Tables(0).Rows.Count = 0 Then Throw New Global.Palladium.Common.Helpers.NoDataFoundException("The report requested was blank and therefore cancelled.")
 
-            cr.SetDataSource(CType(ds, DataSet))
+                cr.SetDataSource(CType(ds, DataSet))
 
-            Dim cmd As SqlCommand = New SqlCommand("SELECT * FROM tblCompany", cn)
-            If cn.State = ConnectionState.Closed Then cn.Open()
-            Dim dtr As SqlDataReader = cmd.ExecuteReader
+                Dim cmd As SqlCommand = New SqlCommand("SELECT * FROM tblCompany", cn)
+                If cn.State = ConnectionState.Closed Then cn.Open()
+                Dim dtr As SqlDataReader = cmd.ExecuteReader
 
-            Using dtr
-                If dtr.HasRows = False Then
-                    Throw New Global.Palladium.Common.Helpers.NoDataFoundException("Company Info is Missing.")
-                End If
+                Using dtr
+                    If dtr.HasRows = False Then
+                        Throw New Global.Palladium.Common.Helpers.NoDataFoundException("Company Info is Missing.")
+                    End If
 
-                dtr.Read()
+                    dtr.Read()
 
-                Dim oPVs As ParameterValues = New ParameterValues
-                oPVs.AddValue(CStr(dtr(0)))
-                cr.ParameterFields("CoName").CurrentValues = oPVs
+                    Dim oPVs As ParameterValues = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(0)))
+                    cr.ParameterFields("CoName").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(1)))
-                cr.ParameterFields("CoAddress1").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(1)))
+                    cr.ParameterFields("CoAddress1").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(2)))
-                cr.ParameterFields("CoAddress2").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(2)))
+                    cr.ParameterFields("CoAddress2").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(3)))
-                cr.ParameterFields("CoCity").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(3)))
+                    cr.ParameterFields("CoCity").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(4)))
-                cr.ParameterFields("CoProvince").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(4)))
+                    cr.ParameterFields("CoProvince").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(5)))
-                cr.ParameterFields("CoPostal").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(5)))
+                    cr.ParameterFields("CoPostal").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(7)))
-                cr.ParameterFields("CoPhone1").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(7)))
+                    cr.ParameterFields("CoPhone1").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(9)))
-                cr.ParameterFields("CoFax").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(9)))
+                    cr.ParameterFields("CoFax").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(10)))
-                cr.ParameterFields("CoEmail").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(10)))
+                    cr.ParameterFields("CoEmail").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(11)))
-                cr.ParameterFields("CoCK").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(11)))
+                    cr.ParameterFields("CoCK").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(CStr(dtr(12)))
-                cr.ParameterFields("CoVAT").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(CStr(dtr(12)))
+                    cr.ParameterFields("CoVAT").CurrentValues = oPVs
 
-                oPVs = New ParameterValues
-                oPVs.AddValue(PL_oCurrentUser.InvShowItemCost)
-                cr.ParameterFields("IsUnitCost").CurrentValues = oPVs
+                    oPVs = New ParameterValues
+                    oPVs.AddValue(PL_oCurrentUser.InvShowItemCost)
+                    cr.ParameterFields("IsUnitCost").CurrentValues = oPVs
 
-                dtr.Close()
-            End Using
+                    dtr.Close()
+                End Using
 
-            ' The file is named after the document number and placed in the Internet cache folder.
-            ' For example, document IR001 gives "<InternetCache>\IR001.pdf".
-            strFile = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & lblDocNumber.Text & ".pdf"
-            cr.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strFile)
+                ' The file is named after the document number and placed in the Internet cache folder.
+                ' For example, document IR001 gives "<InternetCache>\IR001.pdf".
+                strFile = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & lblDocNumber.Text & ".pdf"
+                cr.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strFile)
             Finally
                 cr.Close()
                 cr.Dispose()
