@@ -239,6 +239,7 @@ Partial Public Class frmInvAdjustments
                 If intRellocd = 0 Then
                     cboDepartment.SelectedIndex = 0
                 Else
+                    cboDepartment.SelectedIndex = -1
                     For n As Integer = 1 To cboDepartment.Items.Count - 1
                         ' Each department entry must start with a numeric code and a space, so
                         ' "12 ..." compares as 12. A non-numeric prefix makes CInt throw, and
