@@ -59,7 +59,7 @@ Partial Public Class frmManufacturePostWIP
                     End If
 
                     'Begin Bin Location Code
-                    If (mSystemVariables.PL_BinAllow AndAlso Me.flxInventory(I, 22) Is Nothing) OrElse Len(CStr(Me.flxInventory(I, 22))) <= 0 Then
+                    If mSystemVariables.PL_BinAllow AndAlso (Me.flxInventory(I, 22) Is Nothing OrElse Len(CStr(Me.flxInventory(I, 22))) <= 0) Then
                         Throw New NorreLio.Palladium.Common.Settings.InvalidUserOperationException("Line #" & I & " has no bin assigned.")
                     End If
                     'End Bin Location Code
