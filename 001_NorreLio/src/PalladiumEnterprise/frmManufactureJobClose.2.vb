@@ -176,6 +176,9 @@ Partial Public Class frmManufactureJobClose
             End Try
         End If
 
+        ' A failed record leaves btnRecord enabled, and then no labels print.
+        If btnRecord.Enabled Then Exit Sub
+
         Try
             'get bin qtys
             If cn.State <> ConnectionState.Open Then cn.Open()
