@@ -273,7 +273,7 @@ Partial Public Class frmInvAssembly
                 ' Components are consumed, so the signs run opposite to the assembled case.
                 ' Example: available 10, earlier 3, now 5 gives 10 - 5 + 3 = 8.
                 listComponentInvBinExt(index2).decAvail -= decQty
-                Dim indexAssembled As Integer = listInvBinExtComponentRowId.FindIndex(Function(x) x.intRowId = invComponentBinExt.intRowId)
+                Dim indexAssembled As Integer = listInvBinExtComponentRowId.FindIndex(Function(x) x.intRowId = invComponentBinExt.intRowId AndAlso x.lngBinId = invComponentBinExt.lngBinId AndAlso x.strBinCode = invComponentBinExt.strBinCode)
 
                 If indexAssembled > -1 Then
                     listComponentInvBinExt(index2).decAvail += listInvBinExtComponentRowId(indexAssembled).decIssueQty
@@ -288,15 +288,14 @@ Partial Public Class frmInvAssembly
     End Sub
     ''' <summary>
     ''' Backs out the quantities recorded at a row's previous location from column 19. Components
-    ''' get their issued quantity back, and assembled items lose what they had added. Component
-    ''' entries are matched by part and location, assembled ones also by row, and they stay in the
-    ''' row lists.
+    ''' get their issued quantity back, and assembled items lose what they had added. Entries are
+    ''' matched by row, part and location, and they stay in the row lists.
     ''' </summary>
     Private Sub AdjustPreviousLocationQty(ByVal row As Integer, ByVal type As GridType)
         If type = GridType.AssemblyComponent Then
             Dim strLocName As String = flxComponent(row, 19)
             Dim strPartNumber As String = flxComponent(row, 0)
-            Dim listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtComponentRowId.Where(Function(x) x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocName).ToList
+            Dim listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtComponentRowId.Where(Function(x) x.intRowId = CInt(row) AndAlso x.strPartNumber = strPartNumber AndAlso x.strLocName = strLocName).ToList
             Dim index As Integer
 
             If listInvBinExt IsNot Nothing Then

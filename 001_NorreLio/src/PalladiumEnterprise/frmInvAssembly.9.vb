@@ -31,6 +31,7 @@ Partial Public Class frmInvAssembly
 
             Dim index As Integer = -1
             Dim bIsPickerClick As Boolean = False
+            Dim locationBackedOut As Boolean = False
             Dim strBinCode As String
             Dim strBinCodeRowId As String
 
@@ -75,6 +76,7 @@ Partial Public Class frmInvAssembly
                 End If
             ElseIf Not componentItemId = CStr(flxComponent(row, 19)) Then
                 AdjustPreviousLocationQty(row, GridType.AssemblyComponent)
+                locationBackedOut = True
                 If PL_BinAllow Then
                     index = listComponentInvBinExt.FindIndex(Function(c) c.Equals(componentLocationRowId, StringComparison.InvariantCultureIgnoreCase) AndAlso c.decTotalQty >= componentIssueQty AndAlso c.decIssueQty = 0 AndAlso (isExactBinMatch = True AndAlso c.lngItemBatchExpiryId = lngExpiryBinId OrElse isExactBinMatch = False))
                     If index < 0 Then
@@ -143,6 +145,20 @@ Partial Public Class frmInvAssembly
             ' The picker stores them itself on confirmation.
             If bIsPickerClick = True Then
                 openPickerForAssemblyComponent(row)
+
+                ' A cancelled picker keeps the committed location, so the quantities given back to
+                ' it are issued again.
+                If locationBackedOut AndAlso componentItemId <> CStr(flxComponent(row, 19)) Then
+                    Dim strLocNamePrev As String = flxComponent(row, 19)
+
+                    For Each item In listInvBinExtComponentRowId.Where(Function(x) x.intRowId = CInt(row) AndAlso x.strPartNumber = componentLocationRowId AndAlso x.strLocName = strLocNamePrev).ToList
+                        Dim indexPrev As Integer = listComponentInvBinExt.FindIndex(Function(x) x.strPartNumber = componentLocationRowId AndAlso x.strLocName = strLocNamePrev AndAlso x.lngBinId = item.lngBinId AndAlso x.strBinCode = item.strBinCode)
+
+                        If indexPrev > -1 Then
+                            listComponentInvBinExt(indexPrev).decAvail -= item.decIssueQty
+                        End If
+                    Next
+                End If
             Else
                 flxComponent(row, 18) = componentIssueQty
                 flxComponent(row, 19) = componentItemId
