@@ -106,9 +106,10 @@ Partial Public Class frmInvAdjustments
                 ' the database.
                 If Not IsDBNull(row("strExtendedDesc")) Then
                     'Checks if html or simple text. If simple text then extracts the text only.
-                    Dim mRichText As New DevExpress.XtraRichEdit.RichEditControl
-                    mRichText.HtmlText = row("strExtendedDesc")
-                    row("strExtendedDesc") = mRichText.Text
+                    Using mRichText As New DevExpress.XtraRichEdit.RichEditControl
+                        mRichText.HtmlText = row("strExtendedDesc")
+                        row("strExtendedDesc") = mRichText.Text
+                    End Using
                 End If
             Next
 
