@@ -18,7 +18,7 @@ Partial Public Class frmInvItem
 
     Private strAutoSearch As String
 
-    Friend Function FlxAfterEdit(ByVal Col As Integer, ByVal Row As Integer, Optional Quantity As Integer = 1) As Boolean
+    Friend Function FlxAfterEdit(ByVal Col As Integer, ByVal Row As Integer, Optional Quantity As Decimal = 1) As Boolean
 
         ' Cleared on entry so that stale search text never seeds a later, unrelated find.
         strAutoSearch = ""

@@ -439,7 +439,7 @@ Partial Public Class frmInvItem
             If frm.ShowDialog(Me) <> DialogResult.OK OrElse frm.SelectedItems.Count = 0 Then Exit Sub
             Dim itm As frmInvPickerNew.SelectedItem = frm.SelectedItems(0)
             flxItemUpsell(e.Row, 1) = itm.ItemCode
-            FlxAfterEdit(1, e.Row, CInt(If(itm.Quantity = 0, 1, itm.Quantity)))
+            FlxAfterEdit(1, e.Row, If(itm.Quantity = 0, 1D, itm.Quantity))
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
         End Try
