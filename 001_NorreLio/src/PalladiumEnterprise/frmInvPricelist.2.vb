@@ -38,10 +38,9 @@ Partial Public Class frmInvPricelist
                         ElseIf iCounter = 1 Then
                             df.Condition2.Parameter = item
                         End If
+                        ' The counter advances only for non-empty words.
+                        iCounter = iCounter + 1
                     End If
-                    ' The counter advances for empty entries too, so it counts split positions
-                    ' rather than non-empty words.
-                    iCounter = iCounter + 1
                 Next
             End If
 

@@ -105,8 +105,8 @@ Partial Public Class frmInvPricelist
                         ElseIf iCounter = 1 Then
                             filter.Condition2.Parameter = SearchItem
                         End If
+                        iCounter += 1
                     End If
-                    iCounter += 1
                 Next
             End If
 
@@ -163,8 +163,8 @@ Partial Public Class frmInvPricelist
                         ElseIf iCounter = 1 Then
                             filter.Condition2.Parameter = SearchItem
                         End If
+                        iCounter += 1
                     End If
-                    iCounter += 1
                 Next
             End If
 
