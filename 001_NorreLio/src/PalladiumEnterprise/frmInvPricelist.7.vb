@@ -21,6 +21,7 @@ Partial Public Class frmInvPricelist
     ''' </summary>
     Private Sub UpdateQuery()
         Dim tx As SqlClient.SqlTransaction = Nothing
+        Dim changedRows As New List(Of Integer)
         Try
 
             If cn.State <> ConnectionState.Open Then cn.Open()
@@ -491,21 +492,9 @@ Partial Public Class frmInvPricelist
                             Next
 
 
-                            ' Clears the change flags and copies the edited values into the
-                            ' snapshot columns, so the next save compares against what was just
-                            ' written.
-                            flxSpecialPricing(z, 7) = False
-                            flxSpecialPricing(z, 8) = False
-                            flxSpecialPricing(z, 9) = False
-                            flxSpecialPricing(z, 10) = False
-                            flxSpecialPricing(z, 11) = flxSpecialPricing(z, 3) 'promotional Pricing
-                            flxSpecialPricing(z, 12) = flxSpecialPricing(z, 4) 'promotional Start Date
-                            flxSpecialPricing(z, 13) = flxSpecialPricing(z, 5) 'promotional End Date
-                            flxSpecialPricing(z, 14) = flxSpecialPricing(z, 6) 'promotional Price
-                            flxCashOnTender(z, 5) = False 'Cash on tender
-                            flxCashOnTender(z, 6) = False ' Cash amount on tender
-                            flxCashOnTender(z, 7) = flxCashOnTender(z, 3)
-                            flxCashOnTender(z, 8) = flxCashOnTender(z, 4)
+                            ' The row is recorded so that, after the commit, its change flags are
+                            ' cleared and the edited values copied into the snapshot columns.
+                            changedRows.Add(z)
                         End If
 
                     End If
@@ -563,6 +552,21 @@ Partial Public Class frmInvPricelist
             ' Forms are refreshed and grids reloaded only after the commit, so they read committed
             ' data.
             tx.Commit()
+            ' The next save compares against what was just written.
+            For Each r As Integer In changedRows
+                flxSpecialPricing(r, 7) = False
+                flxSpecialPricing(r, 8) = False
+                flxSpecialPricing(r, 9) = False
+                flxSpecialPricing(r, 10) = False
+                flxSpecialPricing(r, 11) = flxSpecialPricing(r, 3) 'promotional Pricing
+                flxSpecialPricing(r, 12) = flxSpecialPricing(r, 4) 'promotional Start Date
+                flxSpecialPricing(r, 13) = flxSpecialPricing(r, 5) 'promotional End Date
+                flxSpecialPricing(r, 14) = flxSpecialPricing(r, 6) 'promotional Price
+                flxCashOnTender(r, 5) = False 'Cash on tender
+                flxCashOnTender(r, 6) = False ' Cash amount on tender
+                flxCashOnTender(r, 7) = flxCashOnTender(r, 3)
+                flxCashOnTender(r, 8) = flxCashOnTender(r, 4)
+            Next
             MainForm.RefreshAllForms()
 
             tsDetails.Tag = ""
