@@ -40,12 +40,10 @@ Partial Public Class frmInvPricelistUpdaterSet
                     ' Checking price > 0 first keeps the division off a zero price.
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblLocalCost) > 0)) Then
                         dblMargin = ((1 - (dblLocalCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblLocalCost) < 0) Then
-                        ' A price below cost gives 0, not a negative margin.
+                    ElseIf ((dblNewPrice - dblLocalCost) <= 0) Then
+                        ' A price at or below cost gives 0, not a negative margin.
                         dblMargin = 0
                     Else
-                        ' Every other case, including a price equal to cost or a zero price, gives
-                        ' 100.
                         dblMargin = 100
                     End If
                     dblMargin = Math.Round(dblMargin, 4)
@@ -54,7 +52,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     ' 25. A zero cost skips the division and falls through to 100.
                     If ((dblLocalCost > 0) And ((dblNewPrice - dblLocalCost) > 0)) Then
                         dblMarkup = (((dblNewPrice - dblLocalCost) / dblLocalCost) * 100)
-                    ElseIf ((dblNewPrice - dblLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblLocalCost) <= 0) Then
                         dblMarkup = 0
                     Else
                         dblMarkup = 100
@@ -63,7 +61,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblChargeMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblImportCost) > 0)) Then
                         dblChargeMargin = ((1 - (dblImportCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblImportCost) <= 0) Then
                         dblChargeMargin = 0
                     Else
                         dblChargeMargin = 100
@@ -72,7 +70,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblChargeMarkup As Decimal
                     If ((dblImportCost > 0) And ((dblNewPrice - dblImportCost) > 0)) Then
                         dblChargeMarkup = (((dblNewPrice - dblImportCost) / dblImportCost) * 100)
-                    ElseIf ((dblNewPrice - dblImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblImportCost) <= 0) Then
                         dblChargeMarkup = 0
                     Else
                         dblChargeMarkup = 100
@@ -86,7 +84,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblNewLocalCost) > 0)) Then
                         dblNewMargin = ((1 - (dblNewLocalCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblNewLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewLocalCost) <= 0) Then
                         dblNewMargin = 0
                     Else
                         dblNewMargin = 100
@@ -95,7 +93,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewMarkup As Decimal
                     If ((dblNewLocalCost > 0) And ((dblNewPrice - dblNewLocalCost) > 0)) Then
                         dblNewMarkup = (((dblNewPrice - dblNewLocalCost) / dblNewLocalCost) * 100)
-                    ElseIf ((dblNewPrice - dblNewLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewLocalCost) <= 0) Then
                         dblNewMarkup = 0
                     Else
                         dblNewMarkup = 100
@@ -104,7 +102,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewChargeMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblNewImportCost) > 0)) Then
                         dblNewChargeMargin = ((1 - (dblNewImportCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblNewImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewImportCost) <= 0) Then
                         dblNewChargeMargin = 0
                     Else
                         dblNewChargeMargin = 100
@@ -113,7 +111,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewChargeMarkup As Decimal
                     If ((dblNewImportCost > 0) And ((dblNewPrice - dblNewImportCost) > 0)) Then
                         dblNewChargeMarkup = (((dblNewPrice - dblNewImportCost) / dblNewImportCost) * 100)
-                    ElseIf ((dblNewPrice - dblNewImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewImportCost) <= 0) Then
                         dblNewChargeMarkup = 0
                     Else
                         dblNewChargeMarkup = 100
@@ -147,7 +145,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblLocalCost) > 0)) Then
                         dblMargin = ((1 - (dblLocalCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblLocalCost) <= 0) Then
                         dblMargin = 0
                     Else
                         dblMargin = 100
@@ -156,7 +154,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblMarkup As Decimal
                     If ((dblLocalCost > 0) And ((dblNewPrice - dblLocalCost) > 0)) Then
                         dblMarkup = (((dblNewPrice - dblLocalCost) / dblLocalCost) * 100)
-                    ElseIf ((dblNewPrice - dblLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblLocalCost) <= 0) Then
                         dblMarkup = 0
                     Else
                         dblMarkup = 100
@@ -165,7 +163,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblChargeMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblImportCost) > 0)) Then
                         dblChargeMargin = ((1 - (dblImportCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblImportCost) <= 0) Then
                         dblChargeMargin = 0
                     Else
                         dblChargeMargin = 100
@@ -174,7 +172,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblChargeMarkup As Decimal
                     If ((dblImportCost > 0) And ((dblNewPrice - dblImportCost) > 0)) Then
                         dblChargeMarkup = (((dblNewPrice - dblImportCost) / dblImportCost) * 100)
-                    ElseIf ((dblNewPrice - dblImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblImportCost) <= 0) Then
                         dblChargeMarkup = 0
                     Else
                         dblChargeMarkup = 100
@@ -186,7 +184,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblNewLocalCost) > 0)) Then
                         dblNewMargin = ((1 - (dblNewLocalCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblNewLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewLocalCost) <= 0) Then
                         dblNewMargin = 0
                     Else
                         dblNewMargin = 100
@@ -195,7 +193,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewMarkup As Decimal
                     If ((dblNewLocalCost > 0) And ((dblNewPrice - dblNewLocalCost) > 0)) Then
                         dblNewMarkup = (((dblNewPrice - dblNewLocalCost) / dblNewLocalCost) * 100)
-                    ElseIf ((dblNewPrice - dblNewLocalCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewLocalCost) <= 0) Then
                         dblNewMarkup = 0
                     Else
                         dblNewMarkup = 100
@@ -204,7 +202,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewChargeMargin As Decimal
                     If ((dblNewPrice > 0) And ((dblNewPrice - dblNewImportCost) > 0)) Then
                         dblNewChargeMargin = ((1 - (dblNewImportCost / dblNewPrice)) * 100)
-                    ElseIf ((dblNewPrice - dblNewImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewImportCost) <= 0) Then
                         dblNewChargeMargin = 0
                     Else
                         dblNewChargeMargin = 100
@@ -213,7 +211,7 @@ Partial Public Class frmInvPricelistUpdaterSet
                     Dim dblNewChargeMarkup As Decimal
                     If ((dblNewImportCost > 0) And ((dblNewPrice - dblNewImportCost) > 0)) Then
                         dblNewChargeMarkup = (((dblNewPrice - dblNewImportCost) / dblNewImportCost) * 100)
-                    ElseIf ((dblNewPrice - dblNewImportCost) < 0) Then
+                    ElseIf ((dblNewPrice - dblNewImportCost) <= 0) Then
                         dblNewChargeMarkup = 0
                     Else
                         dblNewChargeMarkup = 100
