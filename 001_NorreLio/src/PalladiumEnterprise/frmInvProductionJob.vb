@@ -98,9 +98,10 @@ Public Class frmInvProductionJob
             End Using
 
         Catch ex As Exception
-            ' On failure the form closes, yet ClearTheform below still runs.
+            ' On failure the form closes and ClearTheform below is skipped.
             ErrorDialog.Show(ex, Me, False)
             Me.Close()
+            Return
 
         Finally
             'Close database

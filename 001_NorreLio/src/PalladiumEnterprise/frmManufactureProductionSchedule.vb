@@ -81,6 +81,7 @@ Public Class frmManufactureProductionSchedule
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
             Me.Close()
+            Return
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
