@@ -155,7 +155,7 @@ Partial Public Class frmInvRepacking
                     CheckQuantityAvailable(Row, GridType.OriginalItem)
 
                     flxOriginalIItems(Row, 9) = flxOriginalIItems(Row, 8)
-                    If CBool(flxOriginalIItems(Row, 14)) Then RefreshSerialNumbersOriginalItems(Row)
+                    If CBool(flxOriginalIItems(Row, 11)) Then RefreshSerialNumbersOriginalItems(Row)
 
                 Catch ex As Exception
                     Throw ex
