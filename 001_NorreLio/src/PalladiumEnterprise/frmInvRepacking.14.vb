@@ -196,6 +196,8 @@ Partial Public Class frmInvRepacking
                 'user choose New Item
                 If strPreviousItemDescp <> CStr(flxOriginalIItems.Item(row, GridOrginalItemColumn.PrevCorpId)) Then
                     listInvBinExtOIRowId.RemoveAll(Function(v) v.intRowId = row)
+                Else
+                    Call AdjustQtyOnRowDelete(row, GridType.OriginalItem)
                 End If
 
                 'Add into List
