@@ -320,9 +320,10 @@ Public Class frmInvCat
 
     Private Sub flxSubCategory_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSubCategory.AfterEdit
         If e.Col = SubCategoryGridCols.Category Then
+            If Not String.IsNullOrEmpty(CStr(flxSubCategory.Item(e.Row, SubCategoryGridCols.Category))) AndAlso Not CheckDuplicateCode(e.Row) Then Exit Sub
             For x As Integer = 1 To flxSubCategory.Rows.Count - 1
-                ' Any empty code stops the check, including the trailing blank row. So a new blank
-                ' row is only added once every row, the last one included, has a code.
+                ' Any empty code stops the blank-row check, including the trailing blank row. So a
+                ' new blank row is only added once every row, the last one included, has a code.
                 If String.IsNullOrEmpty(CStr(flxSubCategory.Item(x, SubCategoryGridCols.Category))) Then Exit Sub
             Next x
             If CheckDuplicateCode(e.Row) Then ValidateGridAddNewIfNeeded()
