@@ -126,7 +126,7 @@ Partial Public Class frmInvPricelist
                     If dtpStart.Value >= CType(flxValueBased.Item(i, 1), Date) And dtpStart.Value <= CType(flxValueBased.Item(i, 2), Date) Then
                         MessageBox.Show(String.Concat("Start Date Falls Within The Dates For Row (", i, ")" & vbNewLine & "Start: ", CType(flxValueBased.Item(i, 1), Date).ToString("yyyy-MM-dd"), vbNewLine & "Finish: ", CType(flxValueBased.Item(i, 2), Date).ToString("yyyy-MM-dd")), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Return
-                    ElseIf dtpEnd.Value >= CType(flxValueBased.Item(i, 1), Date) And dtpEnd.Value <= CType(flxValueBased.Item(i, 2), Date) Then
+                    ElseIf dtpEnd.Value >= CType(flxValueBased.Item(i, 1), Date) And dtpStart.Value <= CType(flxValueBased.Item(i, 2), Date) Then
                         MessageBox.Show(String.Concat("Finish Date Overlaps Within The Dates For Row (", i, ")" & vbNewLine & "Start: ", CType(flxValueBased.Item(i, 1), Date).ToString("yyyy-MM-dd"), vbNewLine & "Finish: ", CType(flxValueBased.Item(i, 2), Date).ToString("yyyy-MM-dd")), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Return
                     End If
