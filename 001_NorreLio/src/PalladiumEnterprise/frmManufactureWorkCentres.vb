@@ -448,9 +448,7 @@ RestartEdit:
 		
 		If e.KeyCode = Keys.Delete And btnDelete.Enabled Then
 			If Not lvwWorkCentres.SelectedItems.Count = 0 Then
-				If MessageBox.Show("Are you sure you want to remove this item?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.No Then
-					btnDelete.PerformClick()
-				End If
+				btnDelete.PerformClick()
 			End If
 		End If
 		
