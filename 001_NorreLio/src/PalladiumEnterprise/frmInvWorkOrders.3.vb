@@ -138,12 +138,13 @@ Partial Public Class frmInvWorkOrders
             End Try
             If btnRecord.Enabled = True Then Exit Sub
         End If
+        Dim CrReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Dim strForm As String = ""
             Dim Forms As New clFormsSets
             strForm = Forms.InvWO
             If Len(strForm) = 0 Then Throw New IO.FileNotFoundException("Inventory Adjustment Form Not Found.")
-            Dim CrReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            CrReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             CrReport.Load(strForm, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
             Dim rptData As dsInvWorkOrder = uFillData()
             If rptData.Tables(0).Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
@@ -206,6 +207,10 @@ Partial Public Class frmInvWorkOrders
             Catch
             End Try
         Catch ex As Exception
+            Try
+                If Not CrReport Is Nothing Then CrReport.Close()
+            Catch
+            End Try
             ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
