@@ -293,28 +293,30 @@ Partial Public Class frmInvWorkOrders
             ' Once selected, return this value then write it into the cell
             If e.Col = 7 Then
                 ' Looking At Location
-                Dim frmInvLocationPicker As New frmInvLocationPicker(CStr(flxWO.GetData(e.Row, 5)), True, 1, False)
+                Using frmInvLocationPicker As New frmInvLocationPicker(CStr(flxWO.GetData(e.Row, 5)), True, 1, False)
 
-                If frmInvLocationPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    ' Load Value & System Adjusts To Change
-                    flxWO.SetData(e.Row, e.Col, CStr(frmInvLocationPicker.lvwInventory.SelectedItems.Item(0).Text))
-                    GetWarehouseDetailsWO(e.Row)
-                End If
+                    If frmInvLocationPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        ' Load Value & System Adjusts To Change
+                        flxWO.SetData(e.Row, e.Col, CStr(frmInvLocationPicker.lvwInventory.SelectedItems.Item(0).Text))
+                        GetWarehouseDetailsWO(e.Row)
+                    End If
+                End Using
 
             ElseIf e.Col = 8 Then
                 ' Looking At Work Centre
-                Dim frmInvWorkCentrePicker As New frmInvWorkCentrePicker
+                Using frmInvWorkCentrePicker As New frmInvWorkCentrePicker
 
-                ' Picking the "<< None >>" entry clears the work centre instead of storing that
-                ' text.
-                If frmInvWorkCentrePicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    ' Load Value & System Adjusts To Change
-                    If frmInvWorkCentrePicker.lvwWorkCentre.SelectedItems.Item(0).Text.Contains("<< None >>") Then
-                        flxWO.SetData(e.Row, e.Col, "")
-                    Else
-                        flxWO.SetData(e.Row, e.Col, CStr(frmInvWorkCentrePicker.lvwWorkCentre.SelectedItems.Item(0).Text))
+                    ' Picking the "<< None >>" entry clears the work centre instead of storing that
+                    ' text.
+                    If frmInvWorkCentrePicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        ' Load Value & System Adjusts To Change
+                        If frmInvWorkCentrePicker.lvwWorkCentre.SelectedItems.Item(0).Text.Contains("<< None >>") Then
+                            flxWO.SetData(e.Row, e.Col, "")
+                        Else
+                            flxWO.SetData(e.Row, e.Col, CStr(frmInvWorkCentrePicker.lvwWorkCentre.SelectedItems.Item(0).Text))
+                        End If
                     End If
-                End If
+                End Using
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
@@ -328,13 +330,14 @@ Partial Public Class frmInvWorkOrders
             ' Once selected, return this value then write it into the cell
             If e.Col = 3 Then
                 ' Looking At Location
-                Dim frmInvLocationPicker As New frmInvLocationPicker(CStr(flxComponent.GetData(e.Row, 1)), True, 1, False)
+                Using frmInvLocationPicker As New frmInvLocationPicker(CStr(flxComponent.GetData(e.Row, 1)), True, 1, False)
 
-                If frmInvLocationPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    ' Load Value & System Adjusts To Change
-                    flxComponent.SetData(e.Row, e.Col, CStr(frmInvLocationPicker.lvwInventory.SelectedItems.Item(0).Text))
-                    GetWarehouseDetailsComponent(e.Row)
-                End If
+                    If frmInvLocationPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        ' Load Value & System Adjusts To Change
+                        flxComponent.SetData(e.Row, e.Col, CStr(frmInvLocationPicker.lvwInventory.SelectedItems.Item(0).Text))
+                        GetWarehouseDetailsComponent(e.Row)
+                    End If
+                End Using
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
