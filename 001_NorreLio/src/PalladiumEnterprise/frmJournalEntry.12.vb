@@ -49,14 +49,14 @@ Partial Public Class frmJournalEntry
 
             ' Entity
             If e.Col = 13 Then
-                If (CDec(flxEntries.Item(e.Row, 8)) = 0 And CDec(flxEntries.Item(e.Row, 9)) = 0) AndAlso (Not CStr(flxEntries.Item(e.Row, 1)).Contains("GL") And CDec(flxEntries.Item(e.Row, 12)) = 0) Then
+                If (CDec(flxEntries.Item(e.Row, 8)) = 0 And CDec(flxEntries.Item(e.Row, 9)) = 0) AndAlso (Not Convert.ToString(flxEntries.Item(e.Row, 1)).Contains("GL") And CDec(flxEntries.Item(e.Row, 12)) = 0) Then
                     e.Cancel = True
                 End If
             End If
 
             'Project
             If e.Col = 14 Then
-                If (CDec(flxEntries.Item(e.Row, 8)) = 0 And CDec(flxEntries.Item(e.Row, 9)) = 0) AndAlso (Not CStr(flxEntries.Item(e.Row, 1)).Contains("GL") And CDec(flxEntries.Item(e.Row, 12)) = 0) Then
+                If (CDec(flxEntries.Item(e.Row, 8)) = 0 And CDec(flxEntries.Item(e.Row, 9)) = 0) AndAlso (Not Convert.ToString(flxEntries.Item(e.Row, 1)).Contains("GL") And CDec(flxEntries.Item(e.Row, 12)) = 0) Then
                     e.Cancel = True
                 End If
                 If flxEntries.Item(e.Row, 13) Is Nothing Then
@@ -70,7 +70,7 @@ Partial Public Class frmJournalEntry
 
             ' Document number
             If e.Col = 15 Then
-                If CStr(flxEntries.Item(e.Row, 1)).Contains("GL") Then
+                If Convert.ToString(flxEntries.Item(e.Row, 1)).Contains("GL") Then
                     ' And binds tighter than Or, so this cancels when column 14 is empty, or when
                     ' column 13 is empty and column 25 is not 15.
                     If flxEntries.Item(e.Row, 13) Is Nothing And (flxEntries.Item(e.Row, 25) Is Nothing OrElse Not CInt(flxEntries.Item(e.Row, 25)) = 15) Or flxEntries.Item(e.Row, 14) Is Nothing Then
@@ -84,7 +84,7 @@ Partial Public Class frmJournalEntry
 
             ' Document date
             If e.Col = 16 Then
-                If CStr(flxEntries.Item(e.Row, 1)).Contains("GL") Then
+                If Convert.ToString(flxEntries.Item(e.Row, 1)).Contains("GL") Then
                     If flxEntries.Item(e.Row, 13) Is Nothing And (flxEntries.Item(e.Row, 25) Is Nothing OrElse Not CInt(flxEntries.Item(e.Row, 25)) = 15) Or flxEntries.Item(e.Row, 14) Is Nothing Then
 
                         e.Cancel = True
