@@ -310,134 +310,135 @@ Partial Public Class frmJournalEntry
                     End If
 
                     ' Open picker here
-                    Dim frmApplyJE As New frmJournalEntryApply(frmJournalEntryApply.TypeToFind.AccountsReceivable, dtePickerStartDate, dtePickerEndDate, strHomeCurr, flxEntries.Rows.Item(e.Row).UserData)
+                    Using frmApplyJE As New frmJournalEntryApply(frmJournalEntryApply.TypeToFind.AccountsReceivable, dtePickerStartDate, dtePickerEndDate, strHomeCurr, flxEntries.Rows.Item(e.Row).UserData)
 
-                    frmApplyJE.txtCustName.Text = CType(flxEntries.Item(e.Row, 2), String)
+                        frmApplyJE.txtCustName.Text = CType(flxEntries.Item(e.Row, 2), String)
 
-                    If Not frmApplyJE.ShowDialog(Me) = DialogResult.OK Then
-                        Exit Sub
-                    Else
-                        With frmApplyJE
-                            ' Create new instance here
-                            Dim clApplyHeader As New clJEApplied()
+                        If Not frmApplyJE.ShowDialog(Me) = DialogResult.OK Then
+                            Exit Sub
+                        Else
+                            With frmApplyJE
+                                ' Create new instance here
+                                Dim clApplyHeader As New clJEApplied()
 
-                            ' Keep track of what was done to set the amounts
-                            Dim dblLineDebit As Decimal = 0.0
-                            Dim dblLineDebitOrig As Decimal = 0.0
-                            Dim dblLineCredit As Decimal = 0.0
-                            Dim dblLineCreditOrig As Decimal = 0.0
+                                ' Keep track of what was done to set the amounts
+                                Dim dblLineDebit As Decimal = 0.0
+                                Dim dblLineDebitOrig As Decimal = 0.0
+                                Dim dblLineCredit As Decimal = 0.0
+                                Dim dblLineCreditOrig As Decimal = 0.0
 
-                            For i = 1 To .flxAPARApplied.Rows.Count - 1
+                                For i = 1 To .flxAPARApplied.Rows.Count - 1
 
-                                ' Create Header
-                                Dim clApply As New clJEApply
-                                clApply.CuVeNumber = CType(.flxAPARApplied.Item(i, 1), String)
-                                clApply.CuVeName = CType(.flxAPARApplied.Item(i, 2), String)
-                                clApply.DocDate = CType(.flxAPARApplied.Item(i, 3), DateTime)
-                                clApply.Document = CType(.flxAPARApplied.Item(i, 4), String)
-                                clApply.Reference = CType(.flxAPARApplied.Item(i, 5), String)
-                                clApply.Debit = CType(.flxAPARApplied.Item(i, 6), Decimal)
-                                clApply.Credit = CType(.flxAPARApplied.Item(i, 7), Decimal)
-                                clApply.Currency = CType(.flxAPARApplied.Item(i, 8), String)
-                                clApply.Exchange = CType(.flxAPARApplied.Item(i, 9), Decimal)
-                                clApply.LocalAmount = CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                clApply.OriginalAmount = CType(.flxAPARApplied.Item(i, 11), Decimal)
-                                clApplyHeader.Add(clApply)
+                                    ' Create Header
+                                    Dim clApply As New clJEApply
+                                    clApply.CuVeNumber = CType(.flxAPARApplied.Item(i, 1), String)
+                                    clApply.CuVeName = CType(.flxAPARApplied.Item(i, 2), String)
+                                    clApply.DocDate = CType(.flxAPARApplied.Item(i, 3), DateTime)
+                                    clApply.Document = CType(.flxAPARApplied.Item(i, 4), String)
+                                    clApply.Reference = CType(.flxAPARApplied.Item(i, 5), String)
+                                    clApply.Debit = CType(.flxAPARApplied.Item(i, 6), Decimal)
+                                    clApply.Credit = CType(.flxAPARApplied.Item(i, 7), Decimal)
+                                    clApply.Currency = CType(.flxAPARApplied.Item(i, 8), String)
+                                    clApply.Exchange = CType(.flxAPARApplied.Item(i, 9), Decimal)
+                                    clApply.LocalAmount = CType(.flxAPARApplied.Item(i, 10), Decimal)
+                                    clApply.OriginalAmount = CType(.flxAPARApplied.Item(i, 11), Decimal)
+                                    clApplyHeader.Add(clApply)
 
-                                If CType(.flxAPARApplied.Item(i, 6), Decimal) > 0 Then
-                                    dblLineDebit += CType(.flxAPARApplied.Item(i, 6), Decimal)
-                                    dblLineDebitOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                Else
-                                    dblLineCredit += CType(.flxAPARApplied.Item(i, 7), Decimal)
-                                    dblLineCreditOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
-                                End If
-
-                            Next
-
-                            flxEntries.Rows.Item(e.Row).UserData = clApplyHeader
-
-                            If .cboMultipleSelect.SelectedIndex = 0 Or clApplyHeader.Count = 1 Then ' Just one transaction or only one record selected
-                                flxEntries.Item(e.Row, 6) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 4), String)
-
-                                ' e.Col is 6 here too, so the debit cell takes column 6 of the
-                                ' applied grid. The button column and the applied debit column
-                                ' must stay the same number.
-                                flxEntries.Item(e.Row, 8) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, e.Col), Decimal)
-                                flxEntries.Item(e.Row, 9) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal)
-
-                                If frmApplyJE.blnForeign Then
-                                    flxEntries.Item(e.Row, 10) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 8), String)
-                                    flxEntries.Item(e.Row, 11) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 9), Decimal)
-                                    flxEntries.Item(e.Row, 12) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 10), Decimal)
-                                End If
-
-                                If CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 6), Decimal) = 0.0 And CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal) = 0.0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                    flxEntries.Item(e.Row, 23) = True
-                                ElseIf flxEntries.Item(e.Row, 8) > 0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                ElseIf flxEntries.Item(e.Row, 9) > 0 Then
-                                    flxEntries.Item(e.Row, 23) = True
-                                End If
-                            Else
-                                flxEntries.Item(e.Row, 6) = "<<MULTIPLE>>"
-                                If dblLineDebit = 0.0 And dblLineCredit = 0.0 Then
-                                    flxEntries.Item(e.Row, 22) = True
-                                    flxEntries.Item(e.Row, 23) = True
-                                ElseIf dblLineDebit > dblLineCredit Then
-                                    flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
-                                    flxEntries.Item(e.Row, 9) = 0D
-                                    If frmApplyJE.blnForeign Then
-                                        flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
-                                        ' The exchange rate is rebuilt from the two netted amounts
-                                        ' and rounded to four places. For example, 1,100.00 in
-                                        ' column 12 over 1,000.00 in column 8 gives 1.1000. Column
-                                        ' 8 is above zero in this branch, so the division cannot
-                                        ' be by zero. The AP branch rebuilds column 11 the same way.
-                                        flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 8), 4)
+                                    If CType(.flxAPARApplied.Item(i, 6), Decimal) > 0 Then
+                                        dblLineDebit += CType(.flxAPARApplied.Item(i, 6), Decimal)
+                                        dblLineDebitOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
+                                    Else
+                                        dblLineCredit += CType(.flxAPARApplied.Item(i, 7), Decimal)
+                                        dblLineCreditOrig += CType(.flxAPARApplied.Item(i, 10), Decimal)
                                     End If
-                                    flxEntries.Item(e.Row, 22) = True
-                                ElseIf dblLineCredit > dblLineDebit Then
-                                    flxEntries.Item(e.Row, 8) = 0D
-                                    flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
+
+                                Next
+
+                                flxEntries.Rows.Item(e.Row).UserData = clApplyHeader
+
+                                If .cboMultipleSelect.SelectedIndex = 0 Or clApplyHeader.Count = 1 Then ' Just one transaction or only one record selected
+                                    flxEntries.Item(e.Row, 6) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 4), String)
+
+                                    ' e.Col is 6 here too, so the debit cell takes column 6 of the
+                                    ' applied grid. The button column and the applied debit column
+                                    ' must stay the same number.
+                                    flxEntries.Item(e.Row, 8) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, e.Col), Decimal)
+                                    flxEntries.Item(e.Row, 9) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal)
+
                                     If frmApplyJE.blnForeign Then
-                                        flxEntries.Item(e.Row, 12) = dblLineCreditOrig - dblLineDebitOrig
-                                        ' This is the same rebuild against the credit side: 920.00
-                                        ' over 800.00 gives 1.1500. Column 9 is above zero in this
-                                        ' branch.
-                                        flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 9), 4)
+                                        flxEntries.Item(e.Row, 10) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 8), String)
+                                        flxEntries.Item(e.Row, 11) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 9), Decimal)
+                                        flxEntries.Item(e.Row, 12) = CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 10), Decimal)
                                     End If
-                                    flxEntries.Item(e.Row, 23) = True
+
+                                    If CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 6), Decimal) = 0.0 And CType(frmApplyJE.flxAPARApplied.Item(frmApplyJE.flxAPARApplied.Rows.Count - 1, 7), Decimal) = 0.0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                        flxEntries.Item(e.Row, 23) = True
+                                    ElseIf flxEntries.Item(e.Row, 8) > 0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                    ElseIf flxEntries.Item(e.Row, 9) > 0 Then
+                                        flxEntries.Item(e.Row, 23) = True
+                                    End If
                                 Else
-                                    If dblLineDebitOrig < dblLineCreditOrig Then
+                                    flxEntries.Item(e.Row, 6) = "<<MULTIPLE>>"
+                                    If dblLineDebit = 0.0 And dblLineCredit = 0.0 Then
+                                        flxEntries.Item(e.Row, 22) = True
+                                        flxEntries.Item(e.Row, 23) = True
+                                    ElseIf dblLineDebit > dblLineCredit Then
                                         flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
                                         flxEntries.Item(e.Row, 9) = 0D
                                         If frmApplyJE.blnForeign Then
                                             flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            ' The exchange rate is rebuilt from the two netted amounts
+                                            ' and rounded to four places. For example, 1,100.00 in
+                                            ' column 12 over 1,000.00 in column 8 gives 1.1000. Column
+                                            ' 8 is above zero in this branch, so the division cannot
+                                            ' be by zero. The AP branch rebuilds column 11 the same way.
+                                            flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 8), 4)
                                         End If
                                         flxEntries.Item(e.Row, 22) = True
-                                    ElseIf dblLineCreditOrig < dblLineDebitOrig Then
+                                    ElseIf dblLineCredit > dblLineDebit Then
                                         flxEntries.Item(e.Row, 8) = 0D
                                         flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
                                         If frmApplyJE.blnForeign Then
-                                            flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            flxEntries.Item(e.Row, 12) = dblLineCreditOrig - dblLineDebitOrig
+                                            ' This is the same rebuild against the credit side: 920.00
+                                            ' over 800.00 gives 1.1500. Column 9 is above zero in this
+                                            ' branch.
+                                            flxEntries.Item(e.Row, 11) = Math.Round(flxEntries.Item(e.Row, 12) / flxEntries.Item(e.Row, 9), 4)
                                         End If
                                         flxEntries.Item(e.Row, 23) = True
+                                    Else
+                                        If dblLineDebitOrig < dblLineCreditOrig Then
+                                            flxEntries.Item(e.Row, 8) = dblLineDebit - dblLineCredit
+                                            flxEntries.Item(e.Row, 9) = 0D
+                                            If frmApplyJE.blnForeign Then
+                                                flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            End If
+                                            flxEntries.Item(e.Row, 22) = True
+                                        ElseIf dblLineCreditOrig < dblLineDebitOrig Then
+                                            flxEntries.Item(e.Row, 8) = 0D
+                                            flxEntries.Item(e.Row, 9) = dblLineCredit - dblLineDebit
+                                            If frmApplyJE.blnForeign Then
+                                                flxEntries.Item(e.Row, 12) = dblLineDebitOrig - dblLineCreditOrig
+                                            End If
+                                            flxEntries.Item(e.Row, 23) = True
+                                        End If
                                     End If
                                 End If
+
+                                If CType(flxEntries.Item(e.Row, 8), Decimal) > 0 Or CType(flxEntries.Item(e.Row, 9), Decimal) > 0 Then
+                                    Call BindApprovers(, CType(e.Row, Int16))
+                                End If
+
+                            End With
+
+                            If flxEntries.ColSel <> 8 Then
+                                flxEntries.Select(e.Row, 8, True)
                             End If
 
-                            If CType(flxEntries.Item(e.Row, 8), Decimal) > 0 Or CType(flxEntries.Item(e.Row, 9), Decimal) > 0 Then
-                                Call BindApprovers(, CType(e.Row, Int16))
-                            End If
-
-                        End With
-
-                        If flxEntries.ColSel <> 8 Then
-                            flxEntries.Select(e.Row, 8, True)
                         End If
-
-                    End If
+                    End Using
                 End If
 
             Else
