@@ -524,6 +524,8 @@ DefaultID:
         If Me.flxPayments.Rows.Count = 1 Then
           ValidateGridAddNewIfNeededPayments()
           Exit Sub
+        ElseIf flxPayments.Row < 1 Then
+          Exit Sub
         Else
           Me.flxPayments.Rows.Insert(flxPayments.Row)
         End If
@@ -534,6 +536,8 @@ DefaultID:
         blnDTLinesChanged = True
         If Me.flxReceipts.Rows.Count = 1 Then
           ValidateGridAddNewIfNeededReceipts()
+          Exit Sub
+        ElseIf flxReceipts.Row < 1 Then
           Exit Sub
         Else
           Me.flxReceipts.Rows.Insert(Me.flxReceipts.Row)
