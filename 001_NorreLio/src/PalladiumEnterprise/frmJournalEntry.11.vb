@@ -183,7 +183,7 @@ Partial Public Class frmJournalEntry
                                 rowNewRow(5) = CStr(drGetJEDocDt(7))
 
                                 ' if home currency
-                                If Not CBool(drGetJEDocDt(22)) Then
+                                If Not CBool(drGetJEDocDt(22)) OrElse CStr(drGetJEDocDt(20)) = PL_HomeCurrencyCode Then
                                     ' The two stored amounts go in crossed, reader column 10 into
                                     ' grid column 8 and column 9 into grid column 9, the same
                                     ' crossing used for the foreign amounts (24 into 8, 23 into
