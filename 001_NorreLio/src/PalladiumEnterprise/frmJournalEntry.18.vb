@@ -201,9 +201,9 @@ Partial Public Class frmJournalEntry
             Dim docValue As String = If(nudExchange.Visible, nudCredits.Value * nudExchange.Value, nudCredits.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
             approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & docValue & vbTab & "and  docLimitIncTo >= " & docValue & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
         ElseIf CDec(flxEntries.Item(row, 8)) > 0
-            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & CDec(flxEntries.Item(row, 8)) & vbTab & "and  docLimitIncTo >= " & CDec(flxEntries.Item(row, 8)) & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
+            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & CDec(flxEntries.Item(row, 8)).ToString(System.Globalization.CultureInfo.InvariantCulture) & vbTab & "and  docLimitIncTo >= " & CDec(flxEntries.Item(row, 8)).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
         Else
-            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & CDec(flxEntries.Item(row, 9)) & vbTab & "and  docLimitIncTo >= " & CDec(flxEntries.Item(row, 9)) & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
+            approversDT = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom <= " & CDec(flxEntries.Item(row, 9)).ToString(System.Globalization.CultureInfo.InvariantCulture) & vbTab & "and  docLimitIncTo >= " & CDec(flxEntries.Item(row, 9)).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and intApproverType = " & mEntEnums.PL_ApproverType.JEApprover)
         End If
 
         cboApprovers.DataSource = approversDT
