@@ -42,8 +42,8 @@ Partial Public Class frmInvCountNew
             'Comment Delete the Dummy Row
             flxAdjustment.Rows.Remove(flxAdjustment.Rows.Count - 1)
 
-            ' Cancelling returns after the dummy row has already been removed. The Finally block
-            ' still clears the import flags.
+            ' Cancelling returns after the dummy row has been removed. The Finally block puts it
+            ' back and clears the import flags.
             If ofdExcel.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
             Dim strFileName As String
@@ -183,14 +183,14 @@ Partial Public Class frmInvCountNew
             ' Adds column 8 after the trimming above, to hold the match flag.
             flxImportAdj.Cols.Insert(flxImportAdj.Cols.Count)
 
-            ' Any exception in this pass is discarded. The pass simply ends, and the quantity pass
-            ' below still runs.
-            Try
-                'Comment Loop through each line of the Excel Spreadsheet
-                For x = 1 To flxImportAdj.Rows.Count - 1
+            ' Only sheet rows for the selected location and category are added, as in the pass
+            ' below. An error on one sheet row is shown and the loop moves on to the next row.
+            'Comment Loop through each line of the Excel Spreadsheet
+            For x = 1 To flxImportAdj.Rows.Count - 1
+                If Not (StrComp(cboLocation.Text, flxImportAdj(x, 1), vbTextCompare) = 0 AndAlso (strCat = "ALL" Or StrComp(strCat, UCase(flxImportAdj(x, 2)), vbTextCompare) = 0)) Then Continue For
+                Try
                     ' This branch runs only while the grid has no data rows. Once a row has been
-                    ' added, later sheet rows go to the matching branch. Rows are added without
-                    ' filtering by location or category.
+                    ' added, later sheet rows go to the matching branch.
                     If (flxAdjustment.Rows.Count - 1) = 0 Then
                         ' The code after this call treats the last grid row as the row to fill.
                         ValidateGridAddNewIfNeeded()
@@ -231,10 +231,11 @@ Partial Public Class frmInvCountNew
                             End If
                         Next
                     End If
-                Next
-            Catch
-
-            End Try
+                Catch ex As Exception
+                    Dim er As Exception = ex
+                    ErrorDialog.Show(er, Me, False)
+                End Try
+            Next
 
             'Comment Loop through each line of the Excel Spreadsheet
             For x = 1 To flxImportAdj.Rows.Count - 1
@@ -558,7 +559,9 @@ Partial Public Class frmInvCountNew
             Dim er As Exception = ex
             ErrorDialog.Show(er, Me, False)
         Finally
-            ' This runs on every exit, including the Exit Sub paths inside the loops.
+            ' This runs on every exit, including the Exit Sub paths inside the loops. The entry row
+            ' removed at the start is put back.
+            ValidateGridAddNewIfNeeded()
             blnSNLotCancelled = False
             blnImportInProgress = False
         End Try
