@@ -23,27 +23,7 @@ Namespace Forms
 
         <Fact>
         Public Sub TransferMovesStockAndValueAndRefusesNegativeStock()
-            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
-                dir = dir.Parent
-            Loop
-            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)")
-            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0), ('WID-1', 'SHOP', 'STOCK', 0, 0, 0, 0, 0, 0)")
-            batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('SHOP', 'S1', 'Shop bin', 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1), ('WID-1', 'SHOP', 2, 0, 0, 0, 1, 1)")
-            batches.Add("UPDATE tblCoOpts SET bitNegInv = 0")
-            Dim strCompany As String = server.CreateCompany(batches.ToArray())
-            mSysVariables.PL_CurrentConnectionString = strCompany
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.cn = New SqlConnection(strCompany)
-            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            frmMain.LoadSessionDates()
-            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            Dim strCompany As String = OpenCompany()
 
             Dim strRefusal As String = Nothing
             Dim blnRecorded As Boolean, strFirstNumber As String = Nothing, strFirstRefusal As String = Nothing
@@ -85,6 +65,69 @@ Namespace Forms
                 Assert.Equal("4.0000|10.0000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WID-1' AND strLocName = 'SHOP'"))
                 Assert.Equal("1", value("SELECT COUNT(*) FROM tblInvTrfDoc"))
                 Assert.Equal("MAIN|SHOP|4.0000|10.0000", value("SELECT d.strLocName + '|' + d.strToLocName + '|' + CAST(l.decQty AS varchar) + '|' + CAST(l.decAmount AS varchar) FROM tblInvTrfDoc d INNER JOIN tblInvTrfDocDT l ON l.strTrfDocID = d.strTrfDocID WHERE d.strTrfDocID = 'BRC-000000001'"))
+            End Using
+        End Sub
+
+        ''' <summary>The sample company with WID-1 (10 at 2.50 in MAIN's shelf bin A1), the SHOP location (bin S1) and the given rows.</summary>
+        Private Function OpenCompany(ByVal ParamArray extra() As String) As String
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)")
+            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0), ('WID-1', 'SHOP', 'STOCK', 0, 0, 0, 0, 0, 0)")
+            batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('SHOP', 'S1', 'Shop bin', 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1), ('WID-1', 'SHOP', 2, 0, 0, 0, 1, 1)")
+            batches.Add("UPDATE tblCoOpts SET bitNegInv = 0")
+            batches.AddRange(extra)
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            Return strCompany
+        End Function
+
+        <Fact>
+        Public Sub ALineKeepsTheFromBinNamedAsItsLocationWhenItsQuantityIsEntered()
+            ' With bins enforced, a line first takes the bin named as its From location: WID-1 has
+            ' 4 in A1 (listed first) and 6 in the bin MAIN at MAIN, and 5 in S1 at SHOP.
+            Dim strCompany As String = OpenCompany("UPDATE tblInvExtBin SET decAvail = 4, decOnHand = 4, bitDefault = 0 WHERE lngBinId = 1",
+                                                   "UPDATE tblInvExtBin SET decAvail = 5, decOnHand = 5 WHERE lngBinId = 2",
+                                                   "UPDATE tblInvExt SET decOnHand = 5, decAvail = 5, decValue = 12.5 WHERE strLocName = 'SHOP'",
+                                                   "UPDATE tblInv SET decSumOnHand = 15, decSumAvail = 15, decSumValue = 37.5 WHERE strPartNumber = 'WID-1'",
+                                                   "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'MAIN', 'Floor', 0)",
+                                                   "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'WID-1', 'MAIN', lngId, 6, 0, 6, 1, 0 FROM tblInvLocBin WHERE strBinCode = 'MAIN' AND strLocName = 'MAIN'")
+            mSystemVariables.PL_BinAllow = True
+            Try
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Inventory
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Transfers").Tag))
+                                    End Using
+                                    Using frm As frmInvTransfer = Application.OpenForms.OfType(Of frmInvTransfer)().Single()
+                                        frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("SHOP")
+                                        Edit(frm, 1, 0, "WID-1")
+                                        Edit(frm, 1, 2, "3")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+            Finally
+                mSystemVariables.PL_BinAllow = False
+            End Try
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("MAIN", value("SELECT b.strBinCode FROM tblInvTrfDocDT l INNER JOIN tblInvLocBin b ON b.lngId = l.lngFromBinId"))
+                Assert.Equal("4.0000|3.0000", value("SELECT CAST(SUM(CASE WHEN lngBinId = 1 THEN decOnHand ELSE 0 END) AS varchar) + '|' + CAST(SUM(CASE WHEN lngBinId <> 1 THEN decOnHand ELSE 0 END) AS varchar) FROM tblInvExtBin WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
             End Using
         End Sub
 
