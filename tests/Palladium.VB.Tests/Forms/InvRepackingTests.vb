@@ -21,8 +21,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        <Fact>
-        Public Sub ABoxRepackedIntoUnitsLeavesAndComesInUnderOneJournal()
+        ''' <summary>The sample company with a box in bin B1 and no units in bin U1, at MAIN, and the settings the form reads.</summary>
+        Private Function CreateCompany() As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -45,18 +45,21 @@ Namespace Forms
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
+            Return strCompany
+        End Function
 
+        ''' <summary>Opens Repacking from the Inventory panel, runs the user's steps and clicks Record; gives the messages shown, and the number recorded ("" when nothing was).</summary>
+        Private Shared Function Repack(ByVal steps As Action(Of frmInvRepacking), ByRef strNumber As String) As List(Of String)
             Dim lstMessages As New List(Of String)
-            Dim strNumber As String = Nothing
+            Dim strRecorded As String = Nothing
             DialogPlay.Play(Sub()
                                 Using panel As New frmMain_Inventory
                                     OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Repacking").Tag))
                                 End Using
                                 Using frm As frmInvRepacking = Application.OpenForms.OfType(Of frmInvRepacking)().Single()
-                                    Edit(frm.flxOriginalIItems, 1, 1, "BOX")
-                                    Edit(frm.flxRepackagedItems, 1, 1, "UNIT")
+                                    steps(frm)
                                     frm.btnRecord.PerformClick()
-                                    strNumber = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
+                                    strRecorded = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
                                 End Using
                             End Sub,
                             Function(dlg)
@@ -70,6 +73,18 @@ Namespace Forms
                                 dlg.Close()
                                 Return True
                             End Function)
+            strNumber = strRecorded
+            Return lstMessages
+        End Function
+
+        <Fact>
+        Public Sub ABoxRepackedIntoUnitsLeavesAndComesInUnderOneJournal()
+            Dim strCompany As String = CreateCompany()
+            Dim strNumber As String = Nothing
+            Dim lstMessages As List(Of String) = Repack(Sub(frm)
+                                                            Edit(frm.flxOriginalIItems, 1, 1, "BOX")
+                                                            Edit(frm.flxRepackagedItems, 1, 1, "UNIT")
+                                                        End Sub, strNumber)
             Assert.Empty(lstMessages)
             Assert.NotEqual("", strNumber)
 
@@ -79,6 +94,26 @@ Namespace Forms
                 Assert.Equal({"BOX 0.0000 0.0000", "UNIT 24.0000 24.0000"}, {"BOX", "UNIT"}.Select(Function(p) value("SELECT strPartNumber + ' ' + CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = '" & p & "'")))
                 Assert.Equal("1|24.00|24.00", value("SELECT CAST(COUNT(DISTINCT lngJourID) AS varchar) + '|' + CAST(CAST(SUM(decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
                 Assert.Equal(strNumber & "|2", value("SELECT d.strRepackDocID + '|' + CAST(COUNT(*) AS varchar) FROM tblInvRepackDoc d INNER JOIN tblInvRepackDocDT l ON l.strRepackDocID = d.strRepackDocID GROUP BY d.strRepackDocID"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ALineInsertedAboveTheBoxLeavesTheBoxTakenFromItsBin()
+            Dim strCompany As String = CreateCompany()
+            Dim strNumber As String = Nothing
+            Dim lstMessages As List(Of String) = Repack(Sub(frm)
+                                                            Edit(frm.flxOriginalIItems, 1, 1, "BOX")
+                                                            Edit(frm.flxRepackagedItems, 1, 1, "UNIT")
+                                                            ' The box's line right-clicked: Insert Row Above.
+                                                            frm.flxOriginalIItems.Select(1, 1)
+                                                            frm.InsertRowAboveToolStripMenuItemOI.PerformClick()
+                                                        End Sub, strNumber)
+            Assert.Empty(lstMessages)
+            Assert.NotEqual("", strNumber)
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT l.strPartNumber + ' ' + b.strBinCode + ' ' + CAST(CAST(d.decQty AS int) AS varchar) FROM tblInvRepackDocDTBin d JOIN tblInvRepackDocDT l ON l.strRepackDocID = d.strRepackDocID AND l.intLineNo = d.intLineNo JOIN tblInvLocBin b ON b.lngId = d.lngBinId WHERE l.bitOriginalItem = 1", cn)
+                cn.Open()
+                Assert.Equal("BOX B1 1", CStr(cmd.ExecuteScalar()))
             End Using
         End Sub
 
