@@ -477,6 +477,49 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ItemDescriptionsImportStoresNothingForASheetLineWithoutANumber()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvDescription (strDescription, intOrder) VALUES ('Finish', 1), ('Size', 2)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive) VALUES ('VALVE', 'Valve', 1, 'Each', 1, 0)",
+                "INSERT INTO tblInvDescriptionList (strPartNumber, strDescription, strDescriptionValue, intDescriptionOrder) VALUES ('VALVE', 'Finish', 'Brass', 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30desc" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Dim answer As Func(Of Form, Boolean) =
+                Function(dlg)
+                    If dlg.GetType().Name = "MessageBoxForm" Then
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End If
+                    dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                    dlg.Controls.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                    Return True
+                End Function
+            Try
+                RunItem("ItemDescription", Function(dlg) False)
+                Using frm As frmItemDescriptionImportExport = Application.OpenForms.OfType(Of frmItemDescriptionImportExport)().Single()
+                    Dim grid = frm.flxImportExport
+                    frm.btnGetData.PerformClick()
+                    grid(1, "Size") = "DN50"
+                    grid.Rows.Add()("Size") = "DN80" ' a sheet line whose Number the user left blank
+                    DialogPlay.Play(Sub() frm.btnExport.PerformClick(), answer)
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(), answer)
+                    Using main As New frmMain
+                        mSystemVariables.MainForm = main
+                        DialogPlay.Play(Sub() frm.btnImport.PerformClick(), answer)
+                    End Using
+                End Using
+            Finally
+                mSystemVariables.MainForm = Nothing
+                IO.File.Delete(strFile)
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT ISNULL(i.strDesc, '(none)') + '|' + STRING_AGG(l.strPartNumber + ':' + l.strDescription + '=' + l.strDescriptionValue, ',') WITHIN GROUP (ORDER BY l.strPartNumber, l.intDescriptionOrder) FROM tblInvDescriptionList l LEFT JOIN tblInv i ON i.strPartNumber = 'VALVE' GROUP BY i.strDesc", cn)
+                cn.Open()
+                Assert.Equal("Brass DN50|VALVE:Finish=Brass,VALVE:Size=DN50", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
