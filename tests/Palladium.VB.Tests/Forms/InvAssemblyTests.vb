@@ -127,6 +127,42 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub LoadProductionJobCostsADimensionTrackedItemAtItsComponentsOverTheJobsQuantity()
+            ' A job for two tables, kept by dimension, of which three are on hand: two more in T3,
+            ' the bin the job's two take without the bin picker.
+            CreateCompany("UPDATE tblInv SET intBOMQty = 1, bitUseBOM = 1, strInvSerialType = 'DIM', bitInvSerialType = 1, strBuyUnit = 'Each', decSumOnHand = 3, decSumAvail = 3, decSumValue = 60 WHERE strPartNumber = 'TABLE'",
+                "UPDATE tblInvExt SET decOnHand = 3, decAvail = 3, decValue = 60 WHERE strPartNumber = 'TABLE'",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'T3', 'More tables', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'TABLE', 'MAIN', lngId, 2, 0, 2, 1, 0 FROM tblInvLocBin WHERE strBinCode = 'T3'",
+                "INSERT INTO tblInvSerialTypes (strInvSerialType, intType, bitMethod, bitDimensionExist) VALUES ('DIM', 1, 1, 1)",
+                "INSERT INTO tblInvBOM (strPartNumber, strPartItemNumber, strLocName, intQtyToUse) VALUES ('TABLE', 'LEG', 'MAIN', 4), ('TABLE', 'TOP', 'MAIN', 1)",
+                "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, bitCleared, dteSystemDate, strUserName) VALUES ('PS-000000007', 'TABLE', 2, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, 0, '2026-06-01', 'Administrator')")
+            Dim strLoaded As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Assembly").Tag))
+                                End Using
+                                Using frm As frmInvAssembly = Application.OpenForms.OfType(Of frmInvAssembly)().Single()
+                                    frm.btnLoadProdJob.PerformClick()
+                                    strLoaded = String.Format("{0} {1:0.##} {2:0.00} {3:0.00}", frm.flxAssembly(1, "Number"), frm.flxAssembly(1, "Quantity"), frm.flxAssembly(1, "UnitCost"), frm.flxAssembly(1, "Amount"))
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If TypeOf dlg Is frmSerialNumbers Then ' the tables' dimensions are left for later
+                                    dlg.Close()
+                                    Return True
+                                End If
+                                Dim pick = TryCast(dlg, frmInvWorkOrdersPicker)
+                                If pick Is Nothing OrElse pick.lvwDocs.Items.Count = 0 Then Return False
+                                pick.lvwDocs.Items(0).Selected = True
+                                pick.OK_Button.PerformClick()
+                                Return True
+                            End Function)
+            ' Eight legs at 2.50 and two tops at 10.00 make 40.00, 20.00 a table.
+            Assert.Equal("TABLE 2 20.00 40.00", strLoaded)
+        End Sub
+
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
         Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Assert.True(flx.StartEditing(row, col))
