@@ -6,6 +6,7 @@
 ' tblInv as the company's table, every column filled (the second UPDATE).
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
+Imports ClosedXML.Excel
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Reports
@@ -164,6 +165,58 @@ Namespace Forms
             End Using
             Assert.Equal("1", PurchasesTests.Scalar(strCompany, "SELECT intDept FROM tblInvAdjDoc"))
         End Sub
+
+        <Fact>
+        Public Sub ImportedSheetAddsNoPartCountedAtAnotherLocation()
+            ' The gadgets are kept in MAIN's back room (B1); the count is of shelf A1.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitReceivingBin, bitProductionBin, bitStockingBin, bitInactive) VALUES ('MAIN', 'B1', 'Back room', 0, 1, 0, 1, 0)",
+                "UPDATE tblInvExtBin SET lngBinId = (SELECT lngID FROM tblInvLocBin WHERE strBinCode = 'B1') WHERE strPartNumber = 'GADGET'")
+            ' The sheet holds MAIN's widgets counted as eight and a row counted at BRANCH.
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "count" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using book As New XLWorkbook()
+                Dim put = Sub(strSheet As String, rows As Object()())
+                              Dim ws = book.AddWorksheet(strSheet)
+                              For r As Integer = 0 To rows.Length - 1
+                                  For c As Integer = 0 To rows(r).Length - 1
+                                      ws.Cell(r + 1, c + 1).Value = XLCellValue.FromObject(rows(r)(c))
+                                  Next
+                              Next
+                          End Sub
+                put("Adjustment", {New Object() {"strLocName", "strCategory", "strPartNumber", "strDesc", "decOnHand", "decActual", "strBinLocName"},
+                                   New Object() {"MAIN", "GEN", "WIDGET", "Widget", 10, 8, "A1"},
+                                   New Object() {"BRANCH", "GEN", "GADGET", "Gadget", 4, 4, "B1"}})
+                put("Serial Lot Num", {New Object() {"strLocName", "strCategory", "strPartNumber", "strSerialLotNum", "decQty", "dteExpiryDate", "strBinLocName"}})
+                book.SaveAs(strFile)
+            End Using
+            Try
+                Using main As frmMain = StartSession.Start(server, strCompany)
+                    Dim panel As Form = StartSession.OpenPanel(main, "frmMain_Inventory")
+                    DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Stock Count"), Function(dlg) False)
+                    Using frm As frmInvCountNew = Application.OpenForms.OfType(Of frmInvCountNew)().Single()
+                        frm.cboBin.SelectedItem = "A1"
+                        frm.optActual.Checked = True
+                        DialogPlay.Play(Sub() frm.btnImport.PerformClick(),
+                            Function(dlg)
+                                Dim name = AllControls(dlg).Where(Function(c) c.GetType() Is GetType(ComboBox)).LastOrDefault() ' File name:
+                                Dim open = AllControls(dlg).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open")
+                                If name Is Nothing OrElse open Is Nothing Then Return False
+                                name.Text = strFile
+                                open.PerformClick()
+                                Return True
+                            End Function)
+                        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
+                        Assert.Equal({"WIDGET 8"}, Enumerable.Range(1, flx.Rows.Count - 1).Where(Function(r) Len(CStr(flx(r, 1))) > 0).Select(Function(r) CStr(flx(r, 1)) & " " & CStr(flx(r, 6))).ToArray())
+                    End Using
+                End Using
+            Finally
+                IO.File.Delete(strFile)
+            End Try
+        End Sub
+
+        Private Shared Function AllControls(ByVal ctl As Control) As IEnumerable(Of Control)
+            Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+        End Function
 
     End Class
 
