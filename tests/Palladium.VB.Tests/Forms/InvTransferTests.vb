@@ -131,6 +131,42 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ALineTakesThePartsDefaultFromBinWhenNoBinIsNamedAsItsLocation()
+            ' With bins enforced, WID-1 has 4 in A1 (listed first) and 6 in B2, its default bin at
+            ' MAIN, and 5 in S1 at SHOP.
+            Dim strCompany As String = OpenCompany("UPDATE tblInvExtBin SET decAvail = 4, decOnHand = 4, bitDefault = 0 WHERE lngBinId = 1",
+                                                   "UPDATE tblInvExtBin SET decAvail = 5, decOnHand = 5 WHERE lngBinId = 2",
+                                                   "UPDATE tblInvExt SET decOnHand = 5, decAvail = 5, decValue = 12.5 WHERE strLocName = 'SHOP'",
+                                                   "UPDATE tblInv SET decSumOnHand = 15, decSumAvail = 15, decSumValue = 37.5 WHERE strPartNumber = 'WID-1'",
+                                                   "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'B2', 'Back room', 0)",
+                                                   "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'WID-1', 'MAIN', lngId, 6, 0, 6, 1, 1 FROM tblInvLocBin WHERE strBinCode = 'B2'")
+            mSystemVariables.PL_BinAllow = True
+            Try
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Inventory
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Transfers").Tag))
+                                    End Using
+                                    Using frm As frmInvTransfer = Application.OpenForms.OfType(Of frmInvTransfer)().Single()
+                                        frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("SHOP")
+                                        Edit(frm, 1, 0, "WID-1")
+                                        Edit(frm, 1, 2, "3")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+            Finally
+                mSystemVariables.PL_BinAllow = False
+            End Try
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("B2", value("SELECT b.strBinCode FROM tblInvTrfDocDT l INNER JOIN tblInvLocBin b ON b.lngId = l.lngFromBinId"))
+                Assert.Equal("4.0000|3.0000", value("SELECT CAST(SUM(CASE WHEN lngBinId = 1 THEN decOnHand ELSE 0 END) AS varchar) + '|' + CAST(SUM(CASE WHEN lngBinId <> 1 THEN decOnHand ELSE 0 END) AS varchar) FROM tblInvExtBin WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
+            End Using
+        End Sub
+
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
         Private Shared Sub Edit(ByVal frm As frmInvTransfer, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Dim flx = CType(GetType(frmInvTransfer).GetProperty("flxTransfer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), C1.Win.C1FlexGrid.C1FlexGrid)
