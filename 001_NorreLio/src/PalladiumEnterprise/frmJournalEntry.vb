@@ -175,7 +175,7 @@ Partial Public Class frmJournalEntry
                     Dim oTaxLine As Object = Nothing
                     Select Case CStr(flxImport(intCounter, 1))
                         Case "GL"
-                            If flxImport(intCounter, 10) Is Nothing AndAlso CDec(flxImport(intCounter, 10)) <= 0 Then
+                            If flxImport(intCounter, 10) Is Nothing OrElse CDec(flxImport(intCounter, 10)) <= 0 Then
                                 Exit Select
                             End If
 
