@@ -133,6 +133,7 @@ Public Class frmJournalEntryPicker
             ' This must come before the first row is selected, because that selection re-enables
             ' the button and sets strPickedDocID.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
             If lvwJournalEntries.Items.Count > 0 Then
                 lvwJournalEntries.Items(0).Selected = True
             End If
@@ -167,6 +168,7 @@ Public Class frmJournalEntryPicker
         If lvwJournalEntries.SelectedItems.Count = 0 Then
             DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
 
         DialogResult = Windows.Forms.DialogResult.OK
