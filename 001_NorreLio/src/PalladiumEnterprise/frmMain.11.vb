@@ -41,8 +41,10 @@ Partial Public Class frmMain
                     l_dbOpts.UpgradeDBPremiumCross1Tables() 'This is to add any new tables or fields to the new version
                     ' The home-currency query below needs a row with bitHome = 1. This dialog is
                     ' the only chance to set one up before the read.
-                    Dim fCurr As New frmCurrencies(True) With {.StartPosition = FormStartPosition.CenterScreen}
-                    fCurr.ShowDialog()
+                    Me.Invoke(New Action(Sub()
+                                             Dim fCurr As New frmCurrencies(True) With {.StartPosition = FormStartPosition.CenterScreen}
+                                             fCurr.ShowDialog(Me)
+                                         End Sub))
                     ' The SqlCommands below need an open connection, and the calls and dialog
                     ' above may leave it closed.
                     If mSystemVariables.cn.State <> ConnectionState.Open Then
