@@ -99,6 +99,7 @@ Namespace NorreLio.PalladiumEnterprise
                     ' accounts.
                     If Not String.IsNullOrEmpty(RecObject.strCode) AndAlso Not String.IsNullOrEmpty(RecObject.strDescription) Then
                         Try
+                            transaction = Nothing
                             If cn.State <> ConnectionState.Open Then cn.Open()
                             ' Each segment gets its own transaction, so a failure rolls back only
                             ' that segment's save and account updates, and the loop goes on with
