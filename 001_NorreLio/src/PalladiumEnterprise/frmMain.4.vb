@@ -61,6 +61,7 @@ Partial Public Class frmMain
 
                 Case System.Windows.Forms.DialogResult.Cancel
                     e.Cancel = True
+                    Exit Sub
             End Select
         End If
 
@@ -73,6 +74,7 @@ Partial Public Class frmMain
                     MessageBoxIcon.Question) _
                     = System.Windows.Forms.DialogResult.No Then
                     e.Cancel = True
+                    Exit Sub
                 End If
             End If
         Catch
