@@ -18,6 +18,7 @@ Partial Public Class frmMain
 #Region "User Session Management"
 
     Private Sub CreateUserSession(ByVal Username As String)
+        Dim objPOSConnection As SqlConnection = Nothing
         Try
 
             'no session for offline pos
@@ -42,6 +43,7 @@ Partial Public Class frmMain
                     Throw New Exception(ExceptionMessage._233_2_40SQLMessage)
                 End If
                 SQLConnection = New SqlConnection(strConnectionString)
+                objPOSConnection = SQLConnection
             End If
 
             If SQLConnection.State <> ConnectionState.Open Then SQLConnection.Open()
@@ -237,8 +239,8 @@ Partial Public Class frmMain
                 SystemVariables.UserSessionID = SessionID
             End If
 
-            ' The connection is closed only when every step succeeds. After an exception it is
-            ' left in whatever state it reached.
+            ' The connection is closed here only when every step succeeds. After an exception a
+            ' shared connection is left in whatever state it reached.
             If SQLConnection.State = ConnectionState.Open Then SQLConnection.Close()
         Catch ex As Exception
             Throw ex
@@ -247,6 +249,7 @@ Partial Public Class frmMain
             ' Without this, a stale name from an earlier login would send every later call down
             ' the "already active" branch.
             SessionUserName = String.Empty
+            If objPOSConnection IsNot Nothing Then objPOSConnection.Dispose()
         End Try
     End Sub
 
@@ -462,7 +465,7 @@ startagain:
         Try
             ' Any failure, including a control in the panel that is not a Form, ends the loop
             ' silently and leaves the remaining children open.
-            For Each frm In pnlMain.Controls
+            For Each frm In pnlMain.Controls.Cast(Of Control)().ToList()
                 frm.Close()
             Next
         Catch
