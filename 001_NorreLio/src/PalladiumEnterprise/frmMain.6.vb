@@ -1,4 +1,5 @@
 Imports NorreLio.Palladium.Common.Settings
+Imports System.Linq
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmMain
@@ -287,6 +288,7 @@ Partial Public Class frmMain
                         obj.Dock = DockStyle.Fill
                         Me.pnlMain.Controls.Add(obj)
                         obj.Show()
+                        obj.BringToFront()
                         obj.C1DockingTab1.SelectedIndex = 0
                     Else
                         Dim obj As New frmMain_Permission
@@ -295,6 +297,7 @@ Partial Public Class frmMain
                         obj.Dock = DockStyle.Fill
                         Me.pnlMain.Controls.Add(obj)
                         obj.Show()
+                        obj.BringToFront()
                     End If
 
                 End If
@@ -379,7 +382,7 @@ Partial Public Class frmMain
             ' obj is typed Object, so Text and RefreshForm are resolved at run time. A form
             ' without RefreshForm throws, and the inner Catch lets the loop go on to the next
             ' form.
-            For Each obj As Object In My.Application.OpenForms
+            For Each obj As Object In My.Application.OpenForms.Cast(Of Object)().ToArray()
                 Try
                     ' The journal is matched by its caption, not its Name, and it is closed
                     ' instead of refreshed.
