@@ -131,6 +131,7 @@ Partial Public Class frmMain
                     cuser = New clUsers
                     If cuser.Item(mSystemVariables.PL_oCurrentUser.UserName).IsLockedOut = True Then
                         MessageBox.Show("This user account is locked out. Please contact your administrator.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        RevertCompanyConnection(acon)
                         Exit Sub
                     ElseIf cuser.Item(mSystemVariables.PL_oCurrentUser.UserName).IsMustChange = True Then
                         Dim rpw As New Global.Palladium.LogIn.ResetPassword(mSystemVariables.PL_oCurrentUser.UserName)
@@ -195,6 +196,7 @@ Partial Public Class frmMain
                         mSystemVariables.PL_oCurrentUser = cuser.Item(mSystemVariables.PL_oCurrentUser.UserName)
                         If mSystemVariables.PL_oCurrentUser.IsLockedOut = True Then
                             MessageBox.Show("This user account is locked out. Please contact your administrator.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            RevertCompanyConnection(acon)
                             Exit Sub
                         Else
                             If mSystemVariables.PL_oCurrentUser.IsMustChange = True Then
@@ -258,8 +260,15 @@ Partial Public Class frmMain
             If MessageBox.Show("Would you like to go online and check for software updates now?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 mThreadB.CheckForUpdates(False)
             End If
+            RevertCompanyConnection(acon)
+            Exit Sub
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            ' The evaluation notice only informs; the company still opens after it.
+            If Not TypeOf ex Is EvaluationExpiredException Then
+                RevertCompanyConnection(acon)
+                Exit Sub
+            End If
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
@@ -777,6 +786,13 @@ Partial Public Class frmMain
         Global.Palladium.ViewModels.HelperClasses.SetCommonVariables.GetVariablesValue()
         BindWPFTopMenu(frmWPFLandingPage.MachineName)
 
+    End Sub
+
+    Private Sub RevertCompanyConnection(acon As clServerSet)
+        Dim strNewConnect As String = "Application Name=Palladium;Database=" & mSystemVariables.PL_PCDatabase & ";Server=" & acon.ActiveServer.ServerLocation & acon.ActiveServer.PortString & ";User ID=" & acon.ActiveServer.UserName & ";Password=" & acon.ActiveServer.Password & ";Connection Timeout=90;"
+        mSysVariables.PL_CurrentConnectionString = strNewConnect 'Store this for updating database purposes
+        cn = New SqlClient.SqlConnection(strNewConnect)
+        cn.ConnectionString = mSysVariables.PL_CurrentConnectionString.Replace("Connection Timeout=90;", "Connection Timeout=" & mSystemVariables.PL_ReportTimeout & ";")
     End Sub
 End Class
 End Namespace
