@@ -59,10 +59,9 @@ Partial Public Class frmMain
     End Sub
 
     Function byteArrayToImage(ByVal byteArrayIn As Byte()) As Image
-        Using ms As New MemoryStream(byteArrayIn)
-            Dim returnImage As Image = Image.FromStream(ms)
-            Return returnImage
-        End Using
+        Dim ms As New MemoryStream(byteArrayIn)
+        Dim returnImage As Image = Image.FromStream(ms)
+        Return returnImage
     End Function
 
 #End Region
