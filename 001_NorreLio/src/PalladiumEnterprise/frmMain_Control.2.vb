@@ -353,6 +353,7 @@ Partial Public Class frmMain_Control
                             Catch
                             End Try
                             mSystemVariables.ErrorDialog.Show(ex, Me)
+                            Exit Sub
                         Finally
                             Try
                                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
