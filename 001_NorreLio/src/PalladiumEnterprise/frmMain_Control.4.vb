@@ -149,7 +149,7 @@ Partial Public Class frmMain_Control
                                 ' ExecuteScalar returns the first column of the first row, so a
                                 ' single account tender type name is stored as the paid-by text.
                                 Using cmd As New SqlClient.SqlCommand("SELECT strName FROM tblTenderTypes WHERE bitAccount = 1", mSystemVariables.cn, trnCheck)
-                                    strPaidBySetting = cmd.ExecuteScalar
+                                    strPaidBySetting = If(TryCast(cmd.ExecuteScalar, String), "")
                                 End Using
 
 
@@ -323,11 +323,11 @@ Partial Public Class frmMain_Control
 
                                     If bTradingInForeign = False Then
                                         cmd.Parameters.AddWithValue("@SQstrSubFormated", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtH, strTradingPartner))
-                                        cmd.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtH, strTradingPartner))
+                                        cmd.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0, strTradingPartner))
                                         cmd.Parameters.AddWithValue("@SQstrTotFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtH, strTradingPartner))
                                     Else
                                         cmd.Parameters.AddWithValue("@SQstrSubFormated", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtF, strTradingPartner))
-                                        cmd.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtF, strTradingPartner))
+                                        cmd.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0, strTradingPartner))
                                         cmd.Parameters.AddWithValue("@SQstrTotFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(amtF, strTradingPartner))
                                     End If
                                     ' Show Shipping charges in correct currency and format 
