@@ -64,6 +64,7 @@ Partial Public Class frmMain_Home
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             ' If the view list cannot be loaded, no dialog is shown and the list is not reloaded.
+            frmViews.Dispose()
             Exit Sub
         Finally
             Try
@@ -149,6 +150,7 @@ Partial Public Class frmMain_Home
                             ' Retry is the "Add Another" result. The Finally closes the connection
                             ' before the jump.
                             If (dlgResult = DialogResult.Retry) Then
+                                frmViews.Dispose()
                                 GoTo 99
                             Else
                                 mSystemVariables.MainForm.RefreshAllForms()
@@ -213,9 +215,9 @@ Partial Public Class frmMain_Home
                 With frmViews
                     .cmdPrevious.Visible = True
                     .cmdNext.Visible = True
-                    ' Previous is hidden on the first custom item and Next on the last item. This
-                    ' keeps the Index - 1 and Index + 1 lookups below inside the list.
-                    If lvwBusinessIntelligence.SelectedItems(0).Index = customIndexStart Then .cmdPrevious.Visible = False
+                    ' Previous is hidden on the first custom item or the first item, and Next on the
+                    ' last item. This keeps the Index - 1 and Index + 1 lookups below inside the list.
+                    If lvwBusinessIntelligence.SelectedItems(0).Index = customIndexStart OrElse lvwBusinessIntelligence.SelectedItems(0).Index = 0 Then .cmdPrevious.Visible = False
                     If lvwBusinessIntelligence.SelectedItems(0).Index + 1 = lvwBusinessIntelligence.Items.Count Then .cmdNext.Visible = False
                 End With
 
@@ -240,14 +242,14 @@ Partial Public Class frmMain_Home
                                 cmd2.Parameters.AddWithValue("@SQstrDesc", .txtDescription.Text)
                                 cmd2.Parameters.AddWithValue("@SQbitCustomView", .rdbCustomView.Checked)
                                 cmd2.Parameters.AddWithValue("@SQstrOldName", viewName)
-
-                                ' Reassigned only after @SQstrOldName has taken the old value, so
-                                ' tracking logs the new name.
-                                viewName = .txtName.Text
                             End With
                             cmd2.ExecuteNonQuery()
-                            AmendCudeTracking(trans, viewName, mEnums.PL_CubeType.Edited)
+                            AmendCudeTracking(trans, frmViews.txtName.Text, mEnums.PL_CubeType.Edited)
                             trans.Commit()
+
+                            ' Reassigned only after the commit, so a failed save keeps the stored
+                            ' name. Tracking logs the new name.
+                            viewName = frmViews.txtName.Text
 
                             ' Yes is the Next result and No is the Previous result. The name is
                             ' read before the selection moves, because both lines use the current
@@ -271,7 +273,7 @@ Partial Public Class frmMain_Home
                             End Try
 
                             mSystemVariables.ErrorDialog.Show(ex, Me, False)
-                            ' viewName may already hold the typed name at this point, so the
+                            ' viewName still holds the stored name at this point, so the
                             ' reload looks up that name.
                             Continue Do
                         Finally
@@ -288,6 +290,7 @@ Partial Public Class frmMain_Home
 
 102:
         ' Reached after both the add and the edit loops, so the list shows committed changes.
+        frmViews.Dispose()
         LoadSQLViews()
     End Sub
 
