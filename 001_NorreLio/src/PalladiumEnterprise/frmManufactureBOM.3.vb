@@ -227,98 +227,99 @@ Partial Public Class frmManufactureBOM
     Private Sub btnOpen_Click(sender As Object, e As System.EventArgs) Handles btnOpen.Click, mnuFileOpen.Click
         ' A false result from ClearForm aborts the open and leaves the current form as it was.
         If ClearForm(False) = False Then Exit Sub
-        Dim nFrmInvPick As frmManufactureInvPicker = New frmManufactureInvPicker(False)
-        If nFrmInvPick.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            LoadBOM(nFrmInvPick.lngManBOMID)
-            ' A copy keeps the loaded components but clears the header, so it becomes a new bill
-            ' for a different part.
-            If nFrmInvPick.blnCopyItem = True Then
-                txtPartNumber.Enabled = True
-                cmdFindItem.Enabled = True
-                txtDesc.Enabled = True
-                txtPartNumber.Text = ""
-                txtDesc.Text = ""
-                txtUnit.Text = ""
-                nudQty.Enabled = True
-                nudQty.Value = 1
-                btnGalderexImport.Tag = ""
+        Using nFrmInvPick As frmManufactureInvPicker = New frmManufactureInvPicker(False)
+            If nFrmInvPick.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                LoadBOM(nFrmInvPick.lngManBOMID)
+                ' A copy keeps the loaded components but clears the header, so it becomes a new bill
+                ' for a different part.
+                If nFrmInvPick.blnCopyItem = True Then
+                    txtPartNumber.Enabled = True
+                    cmdFindItem.Enabled = True
+                    txtDesc.Enabled = True
+                    txtPartNumber.Text = ""
+                    txtDesc.Text = ""
+                    txtUnit.Text = ""
+                    nudQty.Enabled = True
+                    nudQty.Value = 1
+                    btnGalderexImport.Tag = ""
 
-                lblBOMID.Text = ""
-                dtpRevDate.Enabled = True
-                dtpRevDate.Value = mSysVariables.dteSessionDate
-                cboLocation.Enabled = True
-                cboLocation.Items.Clear()
-                chkInactive.Checked = False
-                chkInactive.Enabled = True
-                gbPrint.Enabled = True
-                tsOperation.Enabled = True
-                btnCompAdd.Enabled = True
-                btnCompDelete.Enabled = True
-                tcComponent.SelectedTab = tpgInventory
+                    lblBOMID.Text = ""
+                    dtpRevDate.Enabled = True
+                    dtpRevDate.Value = mSysVariables.dteSessionDate
+                    cboLocation.Enabled = True
+                    cboLocation.Items.Clear()
+                    chkInactive.Checked = False
+                    chkInactive.Enabled = True
+                    gbPrint.Enabled = True
+                    tsOperation.Enabled = True
+                    btnCompAdd.Enabled = True
+                    btnCompDelete.Enabled = True
+                    tcComponent.SelectedTab = tpgInventory
 
-                flxWorkCentres.AllowEditing = True
-                flxWorkCentres.AllowDelete = True
-                flxWorkCentres.Redraw = True
-                flxInventory.AllowEditing = True
-                flxInventory.AllowDelete = True
-                flxInventory.Redraw = True
-                flxLabour.AllowEditing = True
-                flxLabour.AllowDelete = True
-                flxLabour.Redraw = True
-                flxMachinery.AllowEditing = True
-                flxMachinery.AllowDelete = True
-                flxMachinery.Redraw = True
-                flxOverheads.AllowEditing = True
-                flxOverheads.AllowDelete = True
-                flxOverheads.Redraw = True
+                    flxWorkCentres.AllowEditing = True
+                    flxWorkCentres.AllowDelete = True
+                    flxWorkCentres.Redraw = True
+                    flxInventory.AllowEditing = True
+                    flxInventory.AllowDelete = True
+                    flxInventory.Redraw = True
+                    flxLabour.AllowEditing = True
+                    flxLabour.AllowDelete = True
+                    flxLabour.Redraw = True
+                    flxMachinery.AllowEditing = True
+                    flxMachinery.AllowDelete = True
+                    flxMachinery.Redraw = True
+                    flxOverheads.AllowEditing = True
+                    flxOverheads.AllowDelete = True
+                    flxOverheads.Redraw = True
 
-                btnAdjust.Enabled = False
-                btnRemove.Enabled = False
-                btnRecord.Enabled = True
-                blnLoadByProducts = True
-                blnLoadComponent = True
+                    btnAdjust.Enabled = False
+                    btnRemove.Enabled = False
+                    btnRecord.Enabled = True
+                    blnLoadByProducts = True
+                    blnLoadComponent = True
 
-                mnuViewImages.Enabled = ImageButtonEnabled(txtPartNumber.Text)
-                SetFocusOnGrids(flxWorkCentres, True)
-                SetFocusOnGrids(flxInventory, True)
-                ' A copy starts with an empty set of authorisations.
-                oAuthorizeTracking = New clAuthorizeTracking
-                Try
-
-                    If cn.State <> ConnectionState.Open Then cn.Open()
-                    ' Shows the next number after the highest existing ID, for example 58 when the
-                    ' highest is 57. An empty table gives 1.
-                    Dim cmd As New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngManBOMID),0) + 1 FROM tblManBOM", cn)
-                    lblBOMID.Text = cmd.ExecuteScalar
-                Catch ex As Exception
-                    Dim objErrDialog As frmErrorDialog = mSystemVariables.ErrorDialog
-                    objErrDialog.Show(ex, Me, False)
-                    Exit Sub
-                Finally
+                    mnuViewImages.Enabled = ImageButtonEnabled(txtPartNumber.Text)
+                    SetFocusOnGrids(flxWorkCentres, True)
+                    SetFocusOnGrids(flxInventory, True)
+                    ' A copy starts with an empty set of authorisations.
+                    oAuthorizeTracking = New clAuthorizeTracking
                     Try
-                        If cn.State <> ConnectionState.Closed Then cn.Close()
-                    Catch
 
+                        If cn.State <> ConnectionState.Open Then cn.Open()
+                        ' Shows the next number after the highest existing ID, for example 58 when the
+                        ' highest is 57. An empty table gives 1.
+                        Dim cmd As New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngManBOMID),0) + 1 FROM tblManBOM", cn)
+                        lblBOMID.Text = cmd.ExecuteScalar
+                    Catch ex As Exception
+                        Dim objErrDialog As frmErrorDialog = mSystemVariables.ErrorDialog
+                        objErrDialog.Show(ex, Me, False)
+                        Exit Sub
+                    Finally
+                        Try
+                            If cn.State <> ConnectionState.Closed Then cn.Close()
+                        Catch
+
+                        End Try
                     End Try
-                End Try
-                cmdFindItem.Focus()
+                    cmdFindItem.Focus()
 
 
 
-                ' Fresh keys stop a copy's attachments and import file from mixing with the source
-                ' bill's files.
-                strTempGuid = Guid.NewGuid().ToString()
-                strGalderexImportGuid = Guid.NewGuid().ToString()
+                    ' Fresh keys stop a copy's attachments and import file from mixing with the source
+                    ' bill's files.
+                    strTempGuid = Guid.NewGuid().ToString()
+                    strGalderexImportGuid = Guid.NewGuid().ToString()
 
+                End If
+                ' Refreshes the paperclip icons for whatever keys are current after the load.
+                Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles,
+                                                My.Resources.Paperclip.ToBitmap(),
+                                                My.Resources.PaperclipHot.ToBitmap())
+                Global.Palladium.Controls.General.SetExistingFilesGalderexImport(strGalderexImportGuid, mSysVariables.PL_CurrentConnectionString, btnGalderexImport,
+                                My.Resources.Paperclip.ToBitmap(),
+                                My.Resources.PaperclipHot.ToBitmap())
             End If
-            ' Refreshes the paperclip icons for whatever keys are current after the load.
-            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles,
-                                            My.Resources.Paperclip.ToBitmap(),
-                                            My.Resources.PaperclipHot.ToBitmap())
-            Global.Palladium.Controls.General.SetExistingFilesGalderexImport(strGalderexImportGuid, mSysVariables.PL_CurrentConnectionString, btnGalderexImport,
-                            My.Resources.Paperclip.ToBitmap(),
-                            My.Resources.PaperclipHot.ToBitmap())
-        End If
+        End Using
 
     End Sub
 
@@ -426,48 +427,49 @@ Partial Public Class frmManufactureBOM
     Private Sub btnGalderexImport_Click(sender As Object, e As EventArgs) Handles btnGalderexImport.Click
 
         Try
-            Dim objFileBrowser As New frmFileBrowser
+            Using objFileBrowser As New frmFileBrowser
 
-            objFileBrowser.TransactionType = frmFileBrowser.eTransactionTypes.MFBillOfMaterial
-            objFileBrowser.TransactionID = strGalderexImportGuid
-            Dim sFile As String
-            If objFileBrowser.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                sFile = objFileBrowser.OpenFileDialog1.FileName
-                Dim lines() As String = IO.File.ReadAllLines(sFile)
+                objFileBrowser.TransactionType = frmFileBrowser.eTransactionTypes.MFBillOfMaterial
+                objFileBrowser.TransactionID = strGalderexImportGuid
+                Dim sFile As String
+                If objFileBrowser.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    sFile = objFileBrowser.OpenFileDialog1.FileName
+                    Dim lines() As String = IO.File.ReadAllLines(sFile)
 
-                Dim lstGalderexImport As New List(Of GalderexImport)
-                ' The Tag holds the imported file's name and is cleared again if the import fails.
-                btnGalderexImport.Tag = IO.Path.GetFileName(sFile)
-
-
+                    Dim lstGalderexImport As New List(Of GalderexImport)
+                    ' The Tag holds the imported file's name and is cleared again if the import fails.
+                    btnGalderexImport.Tag = IO.Path.GetFileName(sFile)
 
 
-                ' Field layout is 0 part number, 1 record type, 2 component part number, 3
-                ' description, 4 quantity.
-                For Each line As String In lines
-                    Dim arr() As String = line.Split("|"c)
-                    ' Only GrossFactor records are kept, and lines of any other type are skipped.
-                    ' A non-numeric type field throws and aborts the whole import.
-                    If Not String.IsNullOrEmpty(IsvalidIndex(arr, 1)) AndAlso CInt(arr(1)) = GalderexImportRecType.GrossFactor Then
-                        ' Leading zeros are stripped from the part number, so "000123" becomes
-                        ' "123". The quantity is parsed with the current culture and defaults to 0
-                        ' when empty.
-                        Dim objGalderexImport As New GalderexImport With
-                        {
-                            .PartNumber = IsvalidIndex(arr, 0).TrimStart("0"c),
-                            .LineNumber = If(Not String.IsNullOrEmpty(IsvalidIndex(arr, 1)), Convert.ToInt32(IsvalidIndex(arr, 1)), 0),
-                            .ComponentPartNumber = IsvalidIndex(arr, 2),
-                            .ComponentPartNumberDesc = IsvalidIndex(arr, 3),
-                            .ComponentQty = If(Not String.IsNullOrEmpty(IsvalidIndex(arr, 4)), Convert.ToDecimal(IsvalidIndex(arr, 4)), 0D)
-                        }
-                        lstGalderexImport.Add(objGalderexImport)
-                    End If
-                Next
-                ' Rows reach the grid only after every line has parsed. A single bad line
-                ' therefore loads nothing.
-                LoadGalderexImportData(lstGalderexImport)
 
-            End If
+
+                    ' Field layout is 0 part number, 1 record type, 2 component part number, 3
+                    ' description, 4 quantity.
+                    For Each line As String In lines
+                        Dim arr() As String = line.Split("|"c)
+                        ' Only GrossFactor records are kept, and lines of any other type are skipped.
+                        ' A non-numeric type field throws and aborts the whole import.
+                        If Not String.IsNullOrEmpty(IsvalidIndex(arr, 1)) AndAlso CInt(arr(1)) = GalderexImportRecType.GrossFactor Then
+                            ' Leading zeros are stripped from the part number, so "000123" becomes
+                            ' "123". The quantity is parsed with the current culture and defaults to 0
+                            ' when empty.
+                            Dim objGalderexImport As New GalderexImport With
+                            {
+                                .PartNumber = IsvalidIndex(arr, 0).TrimStart("0"c),
+                                .LineNumber = If(Not String.IsNullOrEmpty(IsvalidIndex(arr, 1)), Convert.ToInt32(IsvalidIndex(arr, 1)), 0),
+                                .ComponentPartNumber = IsvalidIndex(arr, 2),
+                                .ComponentPartNumberDesc = IsvalidIndex(arr, 3),
+                                .ComponentQty = If(Not String.IsNullOrEmpty(IsvalidIndex(arr, 4)), Convert.ToDecimal(IsvalidIndex(arr, 4)), 0D)
+                            }
+                            lstGalderexImport.Add(objGalderexImport)
+                        End If
+                    Next
+                    ' Rows reach the grid only after every line has parsed. A single bad line
+                    ' therefore loads nothing.
+                    LoadGalderexImportData(lstGalderexImport)
+
+                End If
+            End Using
 
         Catch ex As Exception
             btnGalderexImport.Tag = ""
