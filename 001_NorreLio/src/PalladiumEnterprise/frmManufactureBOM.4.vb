@@ -278,9 +278,10 @@ Partial Public Class frmManufactureBOM
             If btnRecord.Enabled Then Exit Sub
         End If
 
+        Dim ar As crManBOM = Nothing
         Try
 
-            Dim ar As New crManBOM
+            ar = New crManBOM
             Dim ds As dsManufactureBOM = uFillData()
 
             'If no records were returned then cancel the report.
@@ -306,6 +307,11 @@ Partial Public Class frmManufactureBOM
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If Not ar Is Nothing Then ar.Close()
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -332,9 +338,10 @@ Partial Public Class frmManufactureBOM
             If btnRecord.Enabled Then Exit Sub
         End If
 
+        Dim ar As crManBOM = Nothing
         Try
 
-            Dim ar As New crManBOM
+            ar = New crManBOM
             Dim ds As dsManufactureBOM = uFillData()
 
             'If no records were returned then cancel the report.
@@ -362,6 +369,11 @@ Partial Public Class frmManufactureBOM
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If Not ar Is Nothing Then ar.Close()
+            Catch
+            End Try
         End Try
 
     End Sub
