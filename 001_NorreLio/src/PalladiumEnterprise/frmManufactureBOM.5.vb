@@ -11,14 +11,15 @@ Partial Public Class frmManufactureBOM
     'Special Methods to populate sub-component grids on this form.
     Private Sub cmdFindItem_Click(sender As Object, e As EventArgs) Handles cmdFindItem.Click
         Try
-            Dim frmPick As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
-            ' Multiple selection is hidden because only one item is made at a time.
-            frmPick.tssMultipleSelect.Visible = False
-            frmPick.cboMultipleSelect.Visible = False
-            frmPick.ShowList = True
-            If frmPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-            Me.txtPartNumber.Text = frmPick.strPickedPart
-            Me.txtDesc.Text = frmPick.strPickedPartDesc
+            Using frmPick As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
+                ' Multiple selection is hidden because only one item is made at a time.
+                frmPick.tssMultipleSelect.Visible = False
+                frmPick.cboMultipleSelect.Visible = False
+                frmPick.ShowList = True
+                If frmPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                Me.txtPartNumber.Text = frmPick.strPickedPart
+                Me.txtDesc.Text = frmPick.strPickedPartDesc
+            End Using
             Me.txtUnit.Text = FetchStockUnit(Me.txtPartNumber.Text)
             Me.mnuViewImages.Enabled = ImageButtonEnabled(Me.txtPartNumber.Text)
             ' The component area is enabled once an item is chosen.
@@ -360,9 +361,9 @@ Partial Public Class frmManufactureBOM
         End Try
     End Sub
     Private Sub btnCompViewImages_Click(sender As Object, e As EventArgs) Handles btnCompViewImages.Click
-        ' CStr of an empty cell gives an empty string, so the Length test skips blank part
+        ' CStr of an empty cell gives Nothing, so the IsNullOrEmpty test skips blank part
         ' numbers.
-        If CStr(Me.flxInventory(Me.flxInventory.Row, 1)).Length <> 0 Then ImageDisplay(CStr(Me.flxInventory(Me.flxInventory.Row, 1)))
+        If Not String.IsNullOrEmpty(CStr(Me.flxInventory(Me.flxInventory.Row, 1))) Then ImageDisplay(CStr(Me.flxInventory(Me.flxInventory.Row, 1)))
     End Sub
 
     Private Sub flxInventory_BeforeEdit(sender As Object, e As RowColEventArgs) Handles flxInventory.BeforeEdit
