@@ -65,6 +65,7 @@ Partial Public Class frmManufactureBOM
                 If Len(CStr(flxInventory.Item(e.Row, 1))) = 0 Then Exit Sub
 
                 v = New frmInvLocationPicker(CStr(flxInventory.Item(e.Row, 1)), True, 1, False)
+                Try
 
                 If v.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     ' On OK, the picker's first selected item supplies the location text.
@@ -72,6 +73,9 @@ Partial Public Class frmManufactureBOM
                 Else
                     Exit Sub
                 End If
+                Finally
+                    v.Dispose()
+                End Try
 
             End If
         Catch ex As Exception
@@ -190,6 +194,7 @@ Partial Public Class frmManufactureBOM
             If e.Col = 3 Then
 
                 v = New frmCentersPicker(False, False, "")
+                Try
 
                 v.LoadTheForm()
                 If v.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
@@ -200,6 +205,9 @@ Partial Public Class frmManufactureBOM
                     flxOverheads.Item(e.Row, 3) = v.trvCenters.SelectedNode.FullPath
                     flxOverheads.Item(e.Row, 6) = v.trvCenters.SelectedNode.Tag
                 End If
+                Finally
+                    v.Dispose()
+                End Try
 
             End If
 
