@@ -56,6 +56,7 @@ Partial Public Class frmManufactureJobClose
             Next
             Return True
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
             Return False
         End Try
     End Function
