@@ -730,6 +730,7 @@ Partial Public Class frmManufactureJobClose
 
             'Commit Transaction
             tran.Commit()
+            CloseJob = True
 
             'Update Form so that it is no longer editable
             LockDownAfterRecord()
