@@ -143,7 +143,7 @@ Partial Public Class frmManufactureJobClose
                         R.Item(13) = 0D
                     End Try
 
-                    R.Item(14) = CDec(drBOM.Item(9))
+                    R.Item(14) = If(drBOM.IsDBNull(9), 0D, CDec(drBOM.Item(9)))
                     R.Item(15) = PL_ManStandardCost
                     R.Item(16) = CBool(drBOM.Item(12))
 
