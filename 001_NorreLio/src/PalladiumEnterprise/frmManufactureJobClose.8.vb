@@ -140,7 +140,8 @@ Partial Public Class frmManufactureJobClose
                                             "ON DTL.strPartNumber = INV.strPartNumber " & _
                                             "INNER JOIN tblInvSerialTypes TYP " & _
                                             "ON INV.strInvSerialType = TYP.strInvSerialType " & _
-                                            "WHERE SRL.strJBDocID = tblManJobByProdSerial.strJBDocID),''), " & _
+                                            "WHERE SRL.strJBDocID = tblManJobByProdSerial.strJBDocID " & _
+                                            "AND DTL.strPartNumber = tblManJobByProdSerial.strPartNumber),''), " & _
                                             "ISNULL(tblInvLocBin.strBinCode,'') AS strBinCode " & _
                                             "FROM tblManJobByProdSerial " & _
                                             "LEFT OUTER JOIN tblInvLocBin ON tblInvLocBin.lngId = tblManJobByProdSerial.lngBinId " & _
@@ -322,7 +323,8 @@ Partial Public Class frmManufactureJobClose
                                             "ON DTL.strPartNumber = INV.strPartNumber " & _
                                             "INNER JOIN tblInvSerialTypes TYP " & _
                                             "ON INV.strInvSerialType = TYP.strInvSerialType " & _
-                                            "WHERE SRL.strJBDocID = tblManJobByProdSerial.strJBDocID),'') " & _
+                                            "WHERE SRL.strJBDocID = tblManJobByProdSerial.strJBDocID " & _
+                                            "AND DTL.strPartNumber = tblManJobByProdSerial.strPartNumber),'') " & _
                                             "FROM tblManJobByProdSerial " & _
                                             "WHERE strJBDocID = @SQDocNumber AND strPartNumber = @SQPartNumber " & _
                                             "ORDER BY lngID", cn)
