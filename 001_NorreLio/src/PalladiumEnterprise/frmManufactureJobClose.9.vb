@@ -39,27 +39,31 @@ Partial Public Class frmManufactureJobClose
           ' The bin security check only applies when a bin is shown in column 7. A row with no bin
           ' skips it.
           If Not String.IsNullOrEmpty(CStr(flxBOM(i, 7))) Then
-            Dim intCount As Integer
-            Dim cmdBinSec As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
-            cmdBinSec.Parameters.AddWithValue("@SQLocName", CStr(flxBOM(i, 3)))
-            cmdBinSec.Parameters.AddWithValue("@SQBinLocCode", CStr(flxBOM(i, 7)))
-            ' If no security rows exist for this location and bin, any user may use the bin. Once
-            ' any row exists, the current user must be one of the listed users.
-            intCount = CInt(cmdBinSec.ExecuteScalar)
+            Dim strBinCodes As String = CStr(flxBOM(i, 7))
+            If strBinCodes = "<Multiple>" Then strBinCodes = CStr(flxBOM(i, 21))
+            For Each strBinCode As String In strBinCodes.Split(","c)
+              Dim intCount As Integer
+              Dim cmdBinSec As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
+              cmdBinSec.Parameters.AddWithValue("@SQLocName", CStr(flxBOM(i, 3)))
+              cmdBinSec.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+              ' If no security rows exist for this location and bin, any user may use the bin. Once
+              ' any row exists, the current user must be one of the listed users.
+              intCount = CInt(cmdBinSec.ExecuteScalar)
 
-            If intCount > 0 Then
-              Dim cmdBinSecUser As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
-              With cmdBinSecUser
-                .Parameters.AddWithValue("@SQLocName", CStr(flxBOM(i, 3)))
-                .Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
-                .Parameters.AddWithValue("@SQBinLocCode", CStr(flxBOM(i, 7)))
-                intCount = CInt(cmdBinSecUser.ExecuteScalar)
-              End With
+              If intCount > 0 Then
+                Dim cmdBinSecUser As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
+                With cmdBinSecUser
+                  .Parameters.AddWithValue("@SQLocName", CStr(flxBOM(i, 3)))
+                  .Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
+                  .Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                  intCount = CInt(cmdBinSecUser.ExecuteScalar)
+                End With
 
-              If intCount = 0 Then
-                Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & CStr(flxBOM(i, 7)))
+                If intCount = 0 Then
+                  Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & strBinCode)
+                End If
               End If
-            End If
+            Next
           End If
         Else
           If MessageBox.Show(String.Format("Item ({0}) contains a Manufactured Quantity of Zero." & vbCrLf & vbCrLf & PL_MessageDisplay, CStr(flxBOM(i, 1))), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
@@ -406,7 +410,8 @@ Partial Public Class frmManufactureJobClose
               flxBOM(row, 21) = listInvBinExt(intIndex).strBinCode
               flxBOM(row, 7) = listInvBinExt(intIndex).strBinCode
               flxBOM(row, 18) = listInvBinExt(intIndex).lngBinId
-              UpdateBinQtyAssignList(row, strPartNumber, strImmediateMultBinCode, decQty, lngImmediateMultBinId)
+              UpdateBinQtyAssignList(row, strPartNumber, strImmediateMultBinCode, 0, lngImmediateMultBinId)
+              UpdateBinQtyAssignList(row, strPartNumber, listInvBinExt(intIndex).strBinCode, decQty, listInvBinExt(intIndex).lngBinId)
               If CBool(flxBOM(row, 11)) And decQty <> decMOAQty Then flxBOM(row, 10) = "Unassigned"
             Else
               blnBinPickerNeeded = True
