@@ -100,17 +100,21 @@ Partial Public Class frmManufactureJobClose
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim cm As New SqlClient.SqlCommand("SELECT MAX(lngJourID) FROM tblManJobClose WHERE lngJourID < @SQJournalID", cn)
             cm.Parameters.AddWithValue("@SQJournalID", lngJournalID)
-            ' When no closed job has a lower journal ID, MAX returns NULL and CLng of DBNull
-            ' throws. The Catch then shows "No further documents found", so that exception is the
-            ' normal end-of-list path.
-            lngPreviousNumber = CLng(cm.ExecuteScalar)
+            ' When no closed job has a lower journal ID, MAX returns NULL, which is the
+            ' normal end-of-list path and shows "No further documents found".
+            Dim objPrevious As Object = cm.ExecuteScalar
+            If objPrevious Is Nothing OrElse IsDBNull(objPrevious) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            lngPreviousNumber = CLng(objPrevious)
             ' The earlier job is looked up before the form is cleared, so if none exists the
             ' current job stays on screen. If ClearForm returns False, nothing is loaded.
             If Not Me.ClearForm(False) Then Exit Sub
             Me.LoadClosedJob(lngPreviousNumber)
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
-        Catch
-            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
 
         Finally
             Try
