@@ -82,10 +82,10 @@ Partial Public Class frmManufactureJobs
             Dim strWC As String = "%%"
 
             If cboWorkCentreSummary.SelectedIndex > 0 Then
-                ' LIKE with %text% matches any work centre code containing the text, so WC1 also
-                ' picks up WC10, and a % or _ in the code acts as a wildcard. The grid loops above
-                ' use exact StrComp matches instead.
-                strWC = "%" & cboWorkCentreSummary.Text & "%"
+                ' The work centre code is matched whole, and any [, % or _ in it is bracketed so
+                ' LIKE reads it literally, in line with the exact StrComp matches in the grid
+                ' loops above.
+                strWC = cboWorkCentreSummary.Text.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
             End If
 
             ' If a query fails, the error is shown and any actual not read yet stays 0. The labels
