@@ -90,6 +90,7 @@ Partial Public Class frmManufactureJobs
                     Dim rich As New DevExpress.XtraRichEdit.RichEditControl
                     rich.HtmlText = rowInv("strExtendedDesc")
                     rowInv("strExtendedDesc") = rich.Text
+                    rich.Dispose()
                 End If
             Next
 
@@ -210,9 +211,9 @@ Partial Public Class frmManufactureJobs
                         drAsmDTSerial.Item(9) = intInvSerialType
                         dsReportData.Tables("tblInvAsmDocDTSerial").Rows.Add(drAsmDTSerial)
                         lngIndex += 1
-                        ' The loop stops only when the balance is exactly zero. Otherwise it runs
+                        ' The loop stops once the balance reaches zero or below. Otherwise it runs
                         ' until the stock rows end, and any shortfall gets no row.
-                        If decTempQtyBalance = 0 Then Exit While
+                        If decTempQtyBalance <= 0 Then Exit While
                     End While
                     drInvSerial.Close()
                 End Using
