@@ -63,8 +63,8 @@ Partial Public Class frmManufactureJobs
                 flxInventory(Row, 10) = Math.Round(CDec(flxInventory(Row, 6) * decWashValue), 2)
                 flxInventory(Row, 11) = decWashValue
                 CalcSummaryTotals()
-                ' A policy value of zero skips the stock availability check.
-                If Me.SOUnavailableOnHand <> 0 Then
+                ' A policy value of zero, or a reversal, skips the stock availability check.
+                If Not blnReversal AndAlso Me.SOUnavailableOnHand <> 0 Then
                     Try
                         If cn.State <> ConnectionState.Open Then cn.Open()
                         Dim decAvail As Decimal = 0
@@ -87,6 +87,7 @@ Partial Public Class frmManufactureJobs
                                 ' No removes it.
                                 If MessageBox.Show("There is No Stock Available for Item (" & CStr(flxInventory(Row, 2)) & ")." & Environment.NewLine & "Available Stock: " & decAvail.ToString & Environment.NewLine & Environment.NewLine & mSystemVariables.PL_MessageDisplay, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                                     Me.flxInventory.Rows.Remove(Row)
+                                    Return False
                                 End If
                             ElseIf Me.SOUnavailableOnHand = PL_SOUnavailable.Dont_Allow Then
                                 Dim strPartNumber As String = flxInventory(Row, 2)
@@ -122,12 +123,13 @@ Partial Public Class frmManufactureJobs
                 flxInventory(Row, 8) = CDec(flxInventory(Row, Col) * FetchQtyToBuild(flxInventory, Row))
                 flxInventory(Row, 10) = Math.Round(CDec(flxInventory(Row, 8) * flxInventory(Row, 11)), 2)
                 ' A reversal may not exceed the quantity originally manufactured, held in column
-                ' 14. Columns 8 and 10 are reset to that amount before the error. With
+                ' 14. Columns 6, 8 and 10 are reset to match that amount before the error. With
                 ' blnIgnoreRule set, the cap is applied silently.
                 If blnReversal Then
                     Dim decCurrentValue As Decimal = CDec(flxInventory(Row, 8))
                     Dim decOriginalValue As Decimal = CDec(flxInventory(Row, 14))
                     If decCurrentValue > decOriginalValue Then
+                        flxInventory(Row, Col) = decOriginalValue / CDec(FetchQtyToBuild(flxInventory, Row))
                         flxInventory(Row, 8) = decOriginalValue
                         flxInventory(Row, 10) = Math.Round(decOriginalValue * flxInventory(Row, 11), 2)
                         If Not blnIgnoreRule Then
@@ -235,6 +237,7 @@ Partial Public Class frmManufactureJobs
                     End If
                 End If
             End If
+            Return True
         Catch ex As Exception
             ' Every error, including the rule violations above, is shown here and not rethrown to
             ' the caller.
@@ -270,6 +273,7 @@ Partial Public Class frmManufactureJobs
                 End If
                 CalcSummaryTotals()
             End If
+            Return True
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
