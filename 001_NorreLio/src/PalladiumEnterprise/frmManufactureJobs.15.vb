@@ -50,9 +50,10 @@ Partial Public Class frmManufactureJobs
                             ' even when the user sees the error.
                             flxLabour(Row, 5) = decMaxHoursBreak
                             If Not blnIgnoreRule Then
-                                ' The throw is caught below, so the line cost and summary totals
-                                ' are not recalculated after a capped edit unless blnIgnoreRule is
-                                ' set.
+                                ' The line cost and summary totals are recalculated before the
+                                ' throw so that they match the capped hours.
+                                flxLabour(Row, 12) = Math.Round(CDec((flxLabour(Row, 5) * flxLabour(Row, 6)) + (flxLabour(Row, 7) * flxLabour(Row, 8)) + (flxLabour(Row, 9) * flxLabour(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Labour ({2}): The Manufacture Variable Hours ({0}) to Reverse can't be greater than the actual Manufactured Variable Hours ({1}).", Math.Round(decHoursCertify, 2).ToString, Math.Round(decMaxHoursBreak, 2).ToString, CStr(flxLabour(Row, 2))))
                             End If
                         End If
@@ -67,6 +68,8 @@ Partial Public Class frmManufactureJobs
                         If decSetupCert > decSetup Then
                             flxLabour(Row, 7) = decSetup
                             If Not blnIgnoreRule Then
+                                flxLabour(Row, 12) = Math.Round(CDec((flxLabour(Row, 5) * flxLabour(Row, 6)) + (flxLabour(Row, 7) * flxLabour(Row, 8)) + (flxLabour(Row, 9) * flxLabour(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Labour ({2}): The Manufacture Setup Hours ({0}) to Reverse can't be greater than the actual Manufactured Setup Hours ({1}).", Math.Round(decSetupCert, 2).ToString, Math.Round(decSetup, 2).ToString, CStr(flxLabour(Row, 2))))
                             End If
                         End If
@@ -80,6 +83,8 @@ Partial Public Class frmManufactureJobs
                         If decBreakCert > decBreak Then
                             flxLabour(Row, 9) = decBreak
                             If Not blnIgnoreRule Then
+                                flxLabour(Row, 12) = Math.Round(CDec((flxLabour(Row, 5) * flxLabour(Row, 6)) + (flxLabour(Row, 7) * flxLabour(Row, 8)) + (flxLabour(Row, 9) * flxLabour(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Labour ({2}): The Manufacture Breakdown Hours ({0}) to Reverse can't be greater than the actual Manufactured Breakdown Hours ({1}).", Math.Round(decBreakCert, 2).ToString, Math.Round(decBreak, 2).ToString, CStr(flxLabour(Row, 2))))
                             End If
                         End If
@@ -140,6 +145,8 @@ Partial Public Class frmManufactureJobs
                             ' The capped value is kept even if the error is raised.
                             flxMachinery(Row, 5) = decMaxHoursBreak
                             If Not blnIgnoreRule Then
+                                flxMachinery(Row, 12) = Math.Round(CDec((flxMachinery(Row, 5) * flxMachinery(Row, 6)) + (flxMachinery(Row, 7) * flxMachinery(Row, 8)) + (flxMachinery(Row, 9) * flxMachinery(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Machinery ({2}): The Manufacture Variable Hours ({0}) to Reverse can't be greater than the actual Manufactured Variable Hours ({1}).", Math.Round(decHoursCertify, 2).ToString, Math.Round(decMaxHoursBreak, 2).ToString, CStr(flxMachinery(Row, 2))))
                             End If
                         End If
@@ -153,6 +160,8 @@ Partial Public Class frmManufactureJobs
                         If decSetupCert > decSetup Then
                             flxMachinery(Row, 7) = decSetup
                             If Not blnIgnoreRule Then
+                                flxMachinery(Row, 12) = Math.Round(CDec((flxMachinery(Row, 5) * flxMachinery(Row, 6)) + (flxMachinery(Row, 7) * flxMachinery(Row, 8)) + (flxMachinery(Row, 9) * flxMachinery(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Machinery ({2}): The Manufacture Setup Hours ({0}) to Reverse can't be greater than the actual Manufactured Setup Hours ({1}).", Math.Round(decSetupCert, 2).ToString, Math.Round(decSetup, 2).ToString, CStr(flxMachinery(Row, 2))))
                             End If
                         End If
@@ -166,6 +175,8 @@ Partial Public Class frmManufactureJobs
                         If decBreakCert > decBreak Then
                             flxMachinery(Row, 9) = decBreak
                             If Not blnIgnoreRule Then
+                                flxMachinery(Row, 12) = Math.Round(CDec((flxMachinery(Row, 5) * flxMachinery(Row, 6)) + (flxMachinery(Row, 7) * flxMachinery(Row, 8)) + (flxMachinery(Row, 9) * flxMachinery(Row, 10))), 2)
+                                CalcSummaryTotals()
                                 Throw New InvalidUserOperationException(String.Format("Components - Machinery ({2}): The Manufacture Breakdown Hours ({0}) to Reverse can't be greater than the actual Manufactured Breakdown Hours ({1}).", Math.Round(decBreakCert, 2).ToString, Math.Round(decBreak, 2).ToString, CStr(flxMachinery(Row, 2))))
                             End If
                         End If
