@@ -160,9 +160,8 @@ Partial Public Class frmManufactureJobs
                                             End If
                                         Else
                                             ' Serial items always take the whole quantity of each
-                                            ' serial row, so the remainder can drop below zero.
-                                            ' The loop then never meets the zero exit and writes
-                                            ' every remaining serial row.
+                                            ' serial row, so the remainder can drop below zero,
+                                            ' which also ends the loop after this row.
                                             decReqQty = CDec(drg(1))
                                             decQuantity = decQuantity - CDec(drg(1))
                                         End If
@@ -229,10 +228,10 @@ Partial Public Class frmManufactureJobs
                                         PHFile.WriteLine(strRecord1 & strRecord)
                                         intRecCount += 1
                                         decWeight += decReqQty
-                                        ' The loop exits only on an exact zero remainder. If stock
-                                        ' runs out first, fewer lines are written and the unmet
-                                        ' quantity appears nowhere in the file.
-                                        If decQuantity = 0 Then
+                                        ' The loop exits once the remainder reaches zero or
+                                        ' below. If stock runs out first, fewer lines are written
+                                        ' and the unmet quantity appears nowhere in the file.
+                                        If decQuantity <= 0 Then
                                             Exit Do
                                         End If
                                     Loop
