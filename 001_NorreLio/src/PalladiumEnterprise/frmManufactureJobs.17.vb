@@ -18,7 +18,7 @@ Partial Public Class frmManufactureJobs
 
 
         ' A blank key, or a key with no matching row, falls back to 1.
-        If CStr(flxGrid.Item(intRow, 1)).Length = 0 Then
+        If String.IsNullOrEmpty(CStr(flxGrid.Item(intRow, 1))) Then
             FetchQtyToBuild = decQTY
             Exit Function
         End If
