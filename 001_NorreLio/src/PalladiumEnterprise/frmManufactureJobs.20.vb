@@ -82,7 +82,7 @@ Partial Public Class frmManufactureJobs
                 Dim lstPreviousPartSerials As New List(Of KeyValuePair(Of String, String))
                 ' A new list of the bin entries that belong to this grid row.
                 Dim lstInvBinExt As List(Of InvBinExt) = New List(Of InvBinExt)(listInvBinExtRowIdProduct.Where(Function(f) f.intRowId = Row))
-                Dim decAssignedTotal As Decimal = CDec(flxByProducts(Row, 8))
+                Dim decAssignedTotal As Decimal = Abs(CDec(flxByProducts(Row, 8)))
 
                 ' Row 0 is the header. Serials already assigned on other by-product lines are
                 ' passed to the dialog with their part number, so they can be checked against the
