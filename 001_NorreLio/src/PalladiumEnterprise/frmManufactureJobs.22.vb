@@ -16,7 +16,7 @@ Partial Public Class frmManufactureJobs
         Try
             Dim strWorkCenter As String = Me.flxByProducts(row, 4)
             Dim strPartNumber As String = Me.flxByProducts(row, 1)
-            Dim decQty As Decimal = Me.flxByProducts(row, 8)
+            Dim decQty As Decimal = Me.flxByProducts(row, 11)
             Dim decQtyAvail As Decimal = Me.flxByProducts(row, 19)
             Dim strBinCode As String = Me.flxByProducts(row, 18)
             Dim blnBackflush As Boolean = Me.flxByProducts(row, 13)
@@ -53,7 +53,7 @@ Partial Public Class frmManufactureJobs
                     End If
                 End If
             ElseIf strWorkCenter <> CStr(Me.flxByProducts(row, 20)) Then
-                AdjustPreviousLocationQty(row)
+                AdjustPreviousLocationQtyProduct(row)
                 If PL_BinAllow Then
                     index = listInvBinExtProduct.FindIndex(Function(x) x.strPartNumber = strPartNumber AndAlso
                                                            x.strLocName = strWorkCenter)
@@ -425,6 +425,30 @@ Partial Public Class frmManufactureJobs
             Next
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Backs out from product stock availability this by-product row's recorded issues at the
+    ''' location held in column 20. The recorded entries themselves are left in the list.
+    ''' </summary>
+    Private Sub AdjustPreviousLocationQtyProduct(ByVal row As Integer)
+        Dim _strPreviousLocation As String = CStr(Me.flxByProducts(row, 20))
+        Dim _intRowId As Integer = Me.flxByProducts(row, 21)
+        For Each item In listInvBinExtRowIdProduct.Where(Function(x) x.intRowId = _intRowId AndAlso
+                                                                     x.strLocName = _strPreviousLocation).ToList
+            Dim index = listInvBinExtProduct.FindIndex(Function(x) x.intRowId = item.intRowId AndAlso
+                                                       x.strPartNumber = item.strPartNumber AndAlso
+                                                       x.strBinCode = item.strBinCode AndAlso
+                                                       x.strLocName = item.strLocName AndAlso
+                                                       x.lngBinId = item.lngBinId)
+            If index > -1 Then
+                If blnReversal Then
+                    listInvBinExtProduct(index).decAvail += item.decIssueQty
+                Else
+                    listInvBinExtProduct(index).decAvail -= item.decIssueQty
+                End If
+            End If
+        Next
     End Sub
 
     ''' <summary>
