@@ -168,6 +168,8 @@ Partial Public Class frmManufactureJobs
                     ' stay read-only.
                     flxByProducts.Focus()
                     Exit Sub
+                Finally
+                    frmAuthorization.Dispose()
                 End Try
 
                 frmAuthorization = Nothing
@@ -296,8 +298,8 @@ Partial Public Class frmManufactureJobs
             oPreviousCMD.Parameters.AddWithValue("@SQType2", PL_JobCloseType.JC_Cancelled)
             oPreviousCMD.Parameters.AddWithValue("@SQType3", PL_JobCloseType.JC_ClosedProdDontUseDontEven)
             ' When no job qualifies, MAX returns NULL, and converting DBNull to String throws. The
-            ' Catch then reports "No further documents found." Any other error shows the same
-            ' message.
+            ' Catch then reports "No further documents found." Any other error is shown in the
+            ' error dialog.
             strDocumentNumber = CType(oPreviousCMD.ExecuteScalar(), String)
 
             'ClearForm
@@ -308,8 +310,10 @@ Partial Public Class frmManufactureJobs
             'Files
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
-        Catch
+        Catch ex As InvalidCastException When strDocumentNumber Is Nothing
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 ' The shared connection is closed after every lookup, whether it succeeded or not.
@@ -344,8 +348,10 @@ Partial Public Class frmManufactureJobs
             'Files
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
-        Catch
+        Catch ex As InvalidCastException When strDocumentNumber Is Nothing
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
