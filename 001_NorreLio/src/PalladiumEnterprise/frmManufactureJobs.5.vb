@@ -183,7 +183,7 @@ Partial Public Class frmManufactureJobs
             If e.Col = 3 Then
 
                 ' No picker is offered while the revision date cell is empty.
-                If CStr(flxByProducts.Item(e.Row, 3)).Length = 0 Then Exit Sub
+                If Len(CStr(flxByProducts.Item(e.Row, 3))) = 0 Then Exit Sub
 
                 Dim objfrmManufactureRevDate As New frmManufactureRevDate(CStr(flxByProducts.Item(e.Row, 1)), CStr(flxByProducts.Item(e.Row, 4)))
 
@@ -288,6 +288,7 @@ Partial Public Class frmManufactureJobs
             flxByProducts.Redraw = True
 
         Catch ex As Exception
+            flxByProducts.Redraw = True
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             ' After an error, rows copied so far stay, but the BOM check and quantity
             ' recalculation below are skipped.
