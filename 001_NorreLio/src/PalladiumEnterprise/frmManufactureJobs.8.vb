@@ -63,18 +63,19 @@ Partial Public Class frmManufactureJobs
             ' together so they stay paired.
             If e.Col = 4 Then '  Center
 
-                Dim cp As New frmCentersPicker(False, False, "")
+                Using cp As New frmCentersPicker(False, False, "")
 
-                cp.LoadTheForm()
+                    cp.LoadTheForm()
 
-                If cp.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    If cp.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
-                    ' If OK is returned with no node selected, the exception is reported by
-                    ' ErrorDialog and neither column changes.
-                    flxOverheads.Item(e.Row, 4) = cp.trvCenters.SelectedNode.FullPath
-                    flxOverheads.Item(e.Row, 7) = cp.trvCenters.SelectedNode.Tag
+                        ' If OK is returned with no node selected, the exception is reported by
+                        ' ErrorDialog and neither column changes.
+                        flxOverheads.Item(e.Row, 4) = cp.trvCenters.SelectedNode.FullPath
+                        flxOverheads.Item(e.Row, 7) = cp.trvCenters.SelectedNode.Tag
 
-                End If
+                    End If
+                End Using
 
             End If
 
