@@ -22,9 +22,9 @@ Partial Public Class frmManufactureJobs
             If Col = Cols.flxByProducts.ColumnCore.RevDate Then
                 FetchBOMItem_RevDate(CStr(flxByProducts(Row, Cols.flxByProducts.ColumnExtInfo.PartNumber)), _
                                      flxByProducts, _
-                                     flxByProducts.Rows.Count - 1, _
+                                     Row, _
                                      flxByProducts(Row, Cols.flxByProducts.ColumnCore.RevDate))
-                FetchStockUnit_Cost(CStr(flxByProducts(Row, Cols.flxByProducts.ColumnExtInfo.PartNumber)), flxByProducts, flxByProducts.Rows.Count - 1, False)
+                FetchStockUnit_Cost(CStr(flxByProducts(Row, Cols.flxByProducts.ColumnExtInfo.PartNumber)), flxByProducts, Row, False)
 
                 CheckBOMItemExists()
 
