@@ -257,9 +257,6 @@ Public Class frmManufactureLabours
 		If e.KeyCode = Keys.Delete And _
 		   btnDelete.Enabled Then
 			If lvwLabour.SelectedItems.Count <> 0 Then
-				If MessageBox.Show("Are you sure you want to remove this item?", _
-				   Windows.Forms.Application.ProductName, _
-				   MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
 				btnDelete.PerformClick()
 			End If
 		End If
