@@ -92,9 +92,10 @@ Partial Public Class frmManufacturePostWIP
             ' plain text so the report can print them. NULL descriptions are left untouched.
             For Each p As dsManufactureWIP.tblInvRow In ds.tblInv
                 If IsDBNull(p.Item("strExtendedDesc")) = False Then
-                    Dim rtfPreview As New DevExpress.XtraRichEdit.RichEditControl
-                    rtfPreview.HtmlText = p.Item("strExtendedDesc")
-                    p.Item("strExtendedDesc") = rtfPreview.Text
+                    Using rtfPreview As New DevExpress.XtraRichEdit.RichEditControl
+                        rtfPreview.HtmlText = p.Item("strExtendedDesc")
+                        p.Item("strExtendedDesc") = rtfPreview.Text
+                    End Using
                 End If
             Next
 
