@@ -220,7 +220,7 @@ Partial Public Class frmManufacturePostWIP
                         Exit Try
                     End If
 
-                    If CInt(flxInventory.Item(flxInventory.Row, 0)) > 0 And CDec(flxInventory.Item(Row, Col)) > 0 Then
+                    If CInt(flxInventory.Item(Row, 0)) > 0 And CDec(flxInventory.Item(Row, Col)) > 0 Then
                         ' A return may not exceed the amount already issued in column 7.
                         If CDec(flxInventory.Item(Row, Col)) > CDec(flxInventory.Item(Row, 7)) Then
                             MessageBox.Show("Return Quantity cannot be Greater than the Issued Quantity.", _
