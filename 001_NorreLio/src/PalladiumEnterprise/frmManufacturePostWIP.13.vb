@@ -78,13 +78,13 @@ Partial Public Class frmManufacturePostWIP
                     If blnHasDimension = True Then
                         strDimProCode = dtrSearch(10)
                     End If
+                    ' intDaysExpire is carried as intMinMaxType into GetDefaultExpiryDate and the
+                    ' dialog.
+                    intMinMaxType = dtrSearch("intDaysExpire")
+                    bolContainBin = IIf(IsDBNull(dtrSearch("bitAutoCreateLotNumber")), False, CBool(dtrSearch("bitAutoCreateLotNumber")))
+                    intLotNumberStartsFrom = IIf(IsDBNull(dtrSearch("intLotNumberStartsFrom")), 0, CInt(dtrSearch("intLotNumberStartsFrom")))
+                    intNextLotNumber = IIf(IsDBNull(dtrSearch("intNextLotNumber")), 1, CInt(dtrSearch("intNextLotNumber")))
                 End If
-                ' intDaysExpire is carried as intMinMaxType into GetDefaultExpiryDate and the
-                ' dialog.
-                intMinMaxType = dtrSearch("intDaysExpire")
-                bolContainBin = IIf(IsDBNull(dtrSearch("bitAutoCreateLotNumber")), False, CBool(dtrSearch("bitAutoCreateLotNumber")))
-                intLotNumberStartsFrom = IIf(IsDBNull(dtrSearch("intLotNumberStartsFrom")), 0, CInt(dtrSearch("intLotNumberStartsFrom")))
-                intNextLotNumber = IIf(IsDBNull(dtrSearch("intNextLotNumber")), 1, CInt(dtrSearch("intNextLotNumber")))
                 dtrSearch.Close()
             End Using
 
