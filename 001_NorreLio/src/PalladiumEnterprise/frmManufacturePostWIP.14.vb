@@ -69,7 +69,7 @@ Partial Public Class frmManufacturePostWIP
             End If
 
             'Authorize Override
-            If blnAuthorise Then
+            If blnAuthorise AndAlso blnAllow Then
                 ' An administrator skips the dialog, but the approval flag and removals still
                 ' apply.
                 If mSystemVariables.PL_oCurrentUser.IsAdmin = False Then
@@ -151,7 +151,7 @@ Partial Public Class frmManufacturePostWIP
                 End Using
             End If
 
-            ' The approval record and adjustments have already been added when this throws.
+            ' No approval record or adjustments have been added when this throws.
             If blnAllow = False Then Throw New Settings.InvalidUserOperationException(strError)
             Return True
         Catch ex As Exception
@@ -248,7 +248,7 @@ Partial Public Class frmManufacturePostWIP
             End If
 
             'Authorize Override
-            If blnAuthorise Then
+            If blnAuthorise AndAlso blnAllow Then
                 If mSystemVariables.PL_oCurrentUser.IsAdmin = False Then
                     Dim frmAuth As New frmAuthorization(frmAuthorization.AuthType.Manufacture)
                     frmAuth.Text = "Serial / Lot Out Of Sequence - " & frmAuth.Text
@@ -314,7 +314,7 @@ Partial Public Class frmManufacturePostWIP
                 End Using
             End If
 
-            ' Removals and approval are queued before this throw, as in LotNumberAllow.
+            ' Removals and approval are queued only for a valid pick, as in LotNumberAllow.
             If blnAllow = False Then Throw New Settings.InvalidUserOperationException(strError)
             Return True
         Catch ex As Exception
