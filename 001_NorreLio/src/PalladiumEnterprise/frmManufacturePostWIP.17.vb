@@ -34,8 +34,7 @@ Partial Public Class frmManufacturePostWIP
                 binItem.strUserName = PL_oCurrentUser.UserName
             End If
 
-            ' listInvBinExtTemp keeps this result, and CheckQuantityAvailable later takes its
-            ' first bin.
+            ' listInvBinExtTemp keeps this result.
             listInvBinExtTemp = dal.BinExt_Search(binItem, String.Empty)
             ' With bin security on and nothing found, a second search without the user name tells
             ' apart a user kept out of existing bins from a part with no bins at all.
@@ -236,15 +235,14 @@ Partial Public Class frmManufacturePostWIP
                     If listInvBinExtRowId.Where(Function(x) x.intRowId = row).ToList().Count = 1 Then
                         If PL_BinAllow Then
                             If enumCurrentQtyType = EnumQtyType.IssueQty Then
-                                ' Item(0) throws when the last search returned no bins, and the
-                                ' catch below then shows the error and closes the form.
-                                i = listInvBinExt.FindIndex(Function(x) x.strBinCode = listInvBinExtTemp.Item(0).strBinCode AndAlso x.intRowId = row AndAlso x.strDocId = strDocId)
+                                ' The row's own bin code from column 22 is matched.
+                                i = listInvBinExt.FindIndex(Function(x) x.strBinCode = strDefaultBin AndAlso x.intRowId = row AndAlso x.strDocId = strDocId)
                             ElseIf enumCurrentQtyType = EnumQtyType.ReturnQty Then
-                                i = listInvBinExt.FindIndex(Function(x) x.strBinCode = listInvBinExtTemp.Item(0).strBinCode AndAlso x.intRowId = row)
+                                i = listInvBinExt.FindIndex(Function(x) x.strBinCode = strDefaultBin AndAlso x.intRowId = row)
                             End If
 
                         Else
-                            i = listInvBinExt.FindIndex(Function(x) x.strBinCode = listInvBinExtTemp.Item(0).strBinCode AndAlso x.intRowId = row)
+                            i = listInvBinExt.FindIndex(Function(x) x.strBinCode = strDefaultBin AndAlso x.intRowId = row)
                         End If
 
                         If (i > -1) Then
@@ -457,7 +455,8 @@ Partial Public Class frmManufacturePostWIP
 
         ' This local list hides the form field of the same name, so the last bin search result is
         ' left as it was.
-        Dim listInvBinExtTemp = listInvBinExtRowId.Where(Function(x) x.strLocName = strPrevLocName AndAlso x.strPartNumber = strPartNumber).ToList()
+        Dim intRowKey As Integer = CInt(flxInventory(row, 17))
+        Dim listInvBinExtTemp = listInvBinExtRowId.Where(Function(x) x.strLocName = strPrevLocName AndAlso x.strPartNumber = strPartNumber AndAlso x.intRowId = intRowKey).ToList()
         If listInvBinExtTemp IsNot Nothing Then
             For Each binItemEntry As InvBinExt In listInvBinExtTemp
                 Dim k As Integer = listInvBinExt.FindIndex(Function(x) x.strBinCode = binItemEntry.strBinCode AndAlso x.strLocName = binItemEntry.strLocName AndAlso x.strPartNumber = binItemEntry.strPartNumber AndAlso x.intRowId = binItemEntry.intRowId)
