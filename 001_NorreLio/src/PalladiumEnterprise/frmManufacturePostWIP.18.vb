@@ -110,8 +110,8 @@ Partial Public Class frmManufacturePostWIP
         Dim results = listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxInventory.Item(row, 17))).ToList
         If (results IsNot Nothing) Then
             For Each invBinExtRowId As Global.Palladium.DAL.InvBinExt In results
-                ' Matches on bin code and part only, not location.
-                Dim index As Integer = listInvBinExt.FindIndex(Function(x) x.strBinCode = invBinExtRowId.strBinCode AndAlso x.strPartNumber = invBinExtRowId.strPartNumber)
+                ' Matches on location, bin code and part.
+                Dim index As Integer = listInvBinExt.FindIndex(Function(x) x.strLocName = invBinExtRowId.strLocName AndAlso x.strBinCode = invBinExtRowId.strBinCode AndAlso x.strPartNumber = invBinExtRowId.strPartNumber)
                 If (index > -1) Then
                     If enumCurrentQtyType = EnumQtyType.IssueQty Then
                         listInvBinExt.Item(index).decAvail = listInvBinExt.Item(index).decAvail + invBinExtRowId.decIssueQty
@@ -184,7 +184,7 @@ Partial Public Class frmManufacturePostWIP
         Return A + B
     End Function
     Private Function getSum(ByVal A As Integer?, ByVal B As Integer?)
-        Return A
+        Return A + B
     End Function
 
     ''' <summary>
