@@ -184,20 +184,21 @@ Partial Public Class frmManufacturePostWIP
         End If
 
 
-        Dim frmPicker As New frmManufactureWIPPicker(dtePickerStartDate, dtePickerEndDate)
-        ' The picked date range is kept even on cancel, so the picker reopens with it.
-        If frmPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+        Using frmPicker As New frmManufactureWIPPicker(dtePickerStartDate, dtePickerEndDate)
+            ' The picked date range is kept even on cancel, so the picker reopens with it.
+            If frmPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                dtePickerStartDate = frmPicker.dtpStart.Value
+                dtePickerEndDate = frmPicker.dtpEnd.Value
+                Return
+            End If
             dtePickerStartDate = frmPicker.dtpStart.Value
             dtePickerEndDate = frmPicker.dtpEnd.Value
-            Return
-        End If
-        dtePickerStartDate = frmPicker.dtpStart.Value
-        dtePickerEndDate = frmPicker.dtpEnd.Value
 
-        LoadWIP(frmPicker.strPickedDocNumber)
+            LoadWIP(frmPicker.strPickedDocNumber)
 
-        'now check if there are docs
-        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+            'now check if there are docs
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+        End Using
 
 
     End Sub
@@ -267,6 +268,7 @@ Partial Public Class frmManufacturePostWIP
 
             'loop through each doc in the location
             Dim lstScaleImports As New List(Of clScaleImport)
+            Dim lstProcessedDocs As New List(Of String)
 
             Dim aryDocs As String() = Directory.GetFiles(strScaleFolder)
             Dim strDocument As String
@@ -291,9 +293,8 @@ Partial Public Class frmManufacturePostWIP
                         Catch
 
                         End Try
-                        ' This stops the whole import. Files moved to Processed earlier in this
-                        ' run stay there, but none of their lines reach the grid because the grid
-                        ' loop is never reached.
+                        ' This stops the whole import. Files read earlier in this run are not
+                        ' moved to Processed, so they are imported again next time.
                         Throw New IO.FileLoadException("Scale Import File Can't Be Read.")
                     End Try
 
@@ -308,112 +309,108 @@ Partial Public Class frmManufacturePostWIP
                     Dim dteSerialExpiryDate As DateTime
                     Dim decScaleQty As Decimal = 0.0
 
-                    Do While objReader.EndOfStream = False
+                    Try
+                        Do While objReader.EndOfStream = False
 
-                        strRow = objReader.ReadLine
-                        ' The record type is the second character of each row. Rows are fixed
-                        ' width, and the offsets below are zero-based character positions.
-                        strID = strRow.Substring(1, 1)
+                            strRow = objReader.ReadLine
+                            ' The record type is the second character of each row. Rows are fixed
+                            ' width, and the offsets below are zero-based character positions.
+                            strID = strRow.Substring(1, 1)
 
-                        Select Case strID
+                            Select Case strID
 
-                            Case "H"
+                                Case "H"
 
-                                ' Header: the nine characters from position 2 are the job number,
-                                ' which must match the job on screen ignoring case. On any header
-                                ' mismatch the file is not moved, so the next import finds it
-                                ' again.
-                                strJobNumber = "JB-" & strRow.Substring(2, 9)
+                                    ' Header: the nine characters from position 2 are the job number,
+                                    ' which must match the job on screen ignoring case. On any header
+                                    ' mismatch the file is not moved, so the next import finds it
+                                    ' again.
+                                    strJobNumber = "JB-" & strRow.Substring(2, 9)
 
-                                If StrComp(strJobNumber, txtJobNumber.Text, CompareMethod.Text) <> 0 Then
-                                    Throw New InvalidUserOperationException("Job Number is Incorrect (" & strJobNumber & ")")
-                                End If
-
-                                strPartNumber = LTrim(RTrim(strRow.Substring(11, 50)))
-
-                                'check if part number exists in the job & if so, get the work centre
-                                Dim blnPartNumber As Boolean = False
-                                ' Row 0 is the header. The part must appear in column 0 of the
-                                ' job's part list.
-                                For i As Integer = 1 To flxPartNum.Rows.Count - 1
-                                    If StrComp(strPartNumber, flxPartNum(i, 0), CompareMethod.Text) = 0 Then
-                                        blnPartNumber = True
-                                        Exit For
+                                    If StrComp(strJobNumber, txtJobNumber.Text, CompareMethod.Text) <> 0 Then
+                                        Throw New InvalidUserOperationException("Job Number is Incorrect (" & strJobNumber & ")")
                                     End If
-                                Next
-                                If blnPartNumber = False Then
-                                    Throw New InvalidUserOperationException("BOM Item Number is Incorrect (" & strPartNumber & ")")
-                                End If
 
-                                ' The work centre is 40 characters from position 61 and must match
-                                ' the selected centre ignoring case.
-                                strWorkCentre = LTrim(RTrim(strRow.Substring(61, 40)))
-                                If StrComp(strWorkCentre, cboWorkCentre.Text, CompareMethod.Text) <> 0 Then
-                                    Throw New InvalidUserOperationException("Work Centre is Incorrect (" & strWorkCentre & ")")
-                                End If
+                                    strPartNumber = LTrim(RTrim(strRow.Substring(11, 50)))
 
-                            Case "L"
+                                    'check if part number exists in the job & if so, get the work centre
+                                    Dim blnPartNumber As Boolean = False
+                                    ' Row 0 is the header. The part must appear in column 0 of the
+                                    ' job's part list.
+                                    For i As Integer = 1 To flxPartNum.Rows.Count - 1
+                                        If StrComp(strPartNumber, flxPartNum(i, 0), CompareMethod.Text) = 0 Then
+                                            blnPartNumber = True
+                                            Exit For
+                                        End If
+                                    Next
+                                    If blnPartNumber = False Then
+                                        Throw New InvalidUserOperationException("BOM Item Number is Incorrect (" & strPartNumber & ")")
+                                    End If
 
-                                ' Line: the part number is at 4 (25 characters), the lot or serial
-                                ' at 99 (50), the expiry at 158 (10) and the quantity at 189 (9).
-                                strLinePartNumber = LTrim(RTrim(strRow.Substring(4, 25)))
-                                strSerialLotNumber = LTrim(RTrim(strRow.Substring(99, 50)))
+                                    ' The work centre is 40 characters from position 61 and must match
+                                    ' the selected centre ignoring case.
+                                    strWorkCentre = LTrim(RTrim(strRow.Substring(61, 40)))
+                                    If StrComp(strWorkCentre, cboWorkCentre.Text, CompareMethod.Text) <> 0 Then
+                                        Throw New InvalidUserOperationException("Work Centre is Incorrect (" & strWorkCentre & ")")
+                                    End If
 
-                                ' A blank expiry becomes the current date. Otherwise the text is
-                                ' converted to a date using the current culture.
-                                If LTrim(RTrim(strRow.Substring(158, 10))) = "" Then
-                                    dteSerialExpiryDate = Date.Now
-                                Else
-                                    dteSerialExpiryDate = strRow.Substring(158, 10)
-                                End If
-                                ' The quantity is nine characters with two implied decimals, so
-                                ' "000012345" becomes 123.45. A non-numeric value throws and stops
-                                ' the whole import.
-                                decScaleQty = CDec(strRow.Substring(189, 9)) / 100
+                                Case "L"
+
+                                    ' Line: the part number is at 4 (25 characters), the lot or serial
+                                    ' at 99 (50), the expiry at 158 (10) and the quantity at 189 (9).
+                                    strLinePartNumber = LTrim(RTrim(strRow.Substring(4, 25)))
+                                    strSerialLotNumber = LTrim(RTrim(strRow.Substring(99, 50)))
+
+                                    ' A blank expiry becomes the current date. Otherwise the text is
+                                    ' converted to a date using the current culture.
+                                    If LTrim(RTrim(strRow.Substring(158, 10))) = "" Then
+                                        dteSerialExpiryDate = Date.Now
+                                    Else
+                                        dteSerialExpiryDate = strRow.Substring(158, 10)
+                                    End If
+                                    ' The quantity is nine characters with two implied decimals, so
+                                    ' "000012345" becomes 123.45. A non-numeric value throws and stops
+                                    ' the whole import.
+                                    decScaleQty = CDec(strRow.Substring(189, 9)) / 100
 
 
-                                Dim im As New clScaleImport
-                                im.strPartNumber = strLinePartNumber
-                                im.strSerialLotNum = strSerialLotNumber
-                                im.dteExpiryDate = dteSerialExpiryDate
-                                im.decScaleQty = decScaleQty
-                                Dim cmd As New SqlCommand("SELECT tblInv.strBuyUnit, tblInv.bitInvSerialType, ISNULL(tblInvSerialTypes.intType,0), ISNULL(tblInvSerialTypes.bitTrackExpiryDate,0) FROM tblInv LEFT JOIN tblInvSerialTypes ON tblInv.strInvSerialType = tblInvSerialTypes.strInvSerialType WHERE tblInv.strPartNumber = @SQPart", mSystemVariables.cn)
-                                cmd.Parameters.AddWithValue("@SQPart", strLinePartNumber)
-                                Using rd As SqlDataReader = cmd.ExecuteReader
-                                    rd.Read()
-                                    im.strUnit = rd.Item(0)
-                                    im.blnInvSerialType = rd.Item(1)
-                                    im.intSerialLotType = rd.Item(2)
-                                    im.blnExpiryDate = rd.Item(3)
-                                    rd.Close()
-                                End Using
-                                lstScaleImports.Add(im)
+                                    Dim im As New clScaleImport
+                                    im.strPartNumber = strLinePartNumber
+                                    im.strSerialLotNum = strSerialLotNumber
+                                    im.dteExpiryDate = dteSerialExpiryDate
+                                    im.decScaleQty = decScaleQty
+                                    Dim cmd As New SqlCommand("SELECT tblInv.strBuyUnit, tblInv.bitInvSerialType, ISNULL(tblInvSerialTypes.intType,0), ISNULL(tblInvSerialTypes.bitTrackExpiryDate,0) FROM tblInv LEFT JOIN tblInvSerialTypes ON tblInv.strInvSerialType = tblInvSerialTypes.strInvSerialType WHERE tblInv.strPartNumber = @SQPart", mSystemVariables.cn)
+                                    cmd.Parameters.AddWithValue("@SQPart", strLinePartNumber)
+                                    Using rd As SqlDataReader = cmd.ExecuteReader
+                                        rd.Read()
+                                        im.strUnit = rd.Item(0)
+                                        im.blnInvSerialType = rd.Item(1)
+                                        im.intSerialLotType = rd.Item(2)
+                                        im.blnExpiryDate = rd.Item(3)
+                                        rd.Close()
+                                    End Using
+                                    lstScaleImports.Add(im)
 
-                            ' The footer ends reading. Rows with any other type character are
-                            ' skipped.
-                            Case "F"
+                                ' The footer ends reading. Rows with any other type character are
+                                ' skipped.
+                                Case "F"
 
-                                Exit Do
+                                    Exit Do
 
-                        End Select
+                            End Select
 
-                    Loop
-                    objReader.Close()
-                    objReader.Dispose()
+                        Loop
+                    Finally
+                        objReader.Close()
+                        objReader.Dispose()
+                    End Try
 
                     ' This is set once any matching file has been read, so the message below
                     ' appears only when no file matched.
                     blnProcessed = True
 
-                    'rename file
-                    Try
-                        Dim co As New Microsoft.VisualBasic.Devices.Computer
-                        ' If the move fails, the file stays in the scale folder and is imported
-                        ' again next time.
-                        co.FileSystem.MoveFile(strDocument, strScaleFolder & "\Processed\" & Path.GetFileName(strDocument))
-                    Catch
-
-                    End Try
+                    'rename file once its lines have reached the grid
+                    lstProcessedDocs.Add(strDocument)
 
                 End If
 
@@ -518,6 +515,18 @@ Partial Public Class frmManufacturePostWIP
                     flxInventory.Item(i, 8) = 0D
                 End Try
 
+            Next
+
+            'rename files
+            For Each strProcessed As String In lstProcessedDocs
+                Try
+                    Dim co As New Microsoft.VisualBasic.Devices.Computer
+                    ' If the move fails, the file stays in the scale folder and is imported
+                    ' again next time.
+                    co.FileSystem.MoveFile(strProcessed, strScaleFolder & "\Processed\" & Path.GetFileName(strProcessed))
+                Catch
+
+                End Try
             Next
 
         Catch ex As Exception
