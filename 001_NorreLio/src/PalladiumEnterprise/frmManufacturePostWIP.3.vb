@@ -46,6 +46,7 @@ Partial Public Class frmManufacturePostWIP
             ' enabled, the record failed and nothing is printed.
             If btnRecord.Enabled Then Exit Sub
         End If
+        Dim rptManufactureWIP As ReportDocument = Nothing
         Try
             Dim strFilename As String = ""
             Dim datFormSets As New clFormsSets
@@ -53,7 +54,7 @@ Partial Public Class frmManufacturePostWIP
             ' An empty ManWIP setting stops the report before any file is loaded.
             If Len(strFilename) = 0 Then Throw New FileNotFoundException("Manufacture Work In Progress Form Not Found.")
 
-            Dim rptManufactureWIP As New ReportDocument
+            rptManufactureWIP = New ReportDocument
             ' The report is opened from a temporary copy of the file, so the file on disk is not
             ' held open.
             rptManufactureWIP.Load(strFilename, OpenReportMethod.OpenReportByTempCopy)
@@ -148,6 +149,8 @@ Partial Public Class frmManufacturePostWIP
             Catch
             End Try
         Catch ex As Exception
+            Try : If rptManufactureWIP IsNot Nothing Then rptManufactureWIP.Close()
+            Catch : End Try
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
@@ -179,13 +182,14 @@ Partial Public Class frmManufacturePostWIP
             If btnRecord.Enabled Then Exit Sub
         End If
 
+        Dim rptManufactureWIP As ReportDocument = Nothing
         Try
             Dim strFilename As String = ""
             Dim datFormSets As New clFormsSets
             strFilename = datFormSets.ManWIP
             If Len(strFilename) = 0 Then Throw New FileNotFoundException("Manufacture Work In Progress Form Not Found.")
 
-            Dim rptManufactureWIP As New ReportDocument
+            rptManufactureWIP = New ReportDocument
             rptManufactureWIP.Load(strFilename, OpenReportMethod.OpenReportByTempCopy)
 
             '** Fill Report Data **
@@ -269,6 +273,8 @@ Partial Public Class frmManufacturePostWIP
             Catch
             End Try
         Catch ex As Exception
+            Try : If rptManufactureWIP IsNot Nothing Then rptManufactureWIP.Close()
+            Catch : End Try
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
