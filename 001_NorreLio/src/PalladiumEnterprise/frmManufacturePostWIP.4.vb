@@ -29,7 +29,7 @@ Partial Public Class frmManufacturePostWIP
                 If Len(CStr(flxInventory(e.Row, 2))) = 0 Then
                     Exit Sub
                 End If
-                Dim vObjInvPicker As New frmInvLocationPicker(flxInventory(e.Row, 2), True, 1, False)
+                Using vObjInvPicker As New frmInvLocationPicker(flxInventory(e.Row, 2), True, 1, False)
                 If vObjInvPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     ' The current location is copied to column 20 before column 4 is overwritten,
                     ' so the previous location is still available after the pick.
@@ -38,6 +38,7 @@ Partial Public Class frmManufacturePostWIP
                     getAllBinItems(flxInventory(e.Row, 2), flxInventory(e.Row, 4), e.Row, txtDocNumber.Text)
                     CheckQuantityAvailable(e.Row)
                 End If
+                End Using
             End If
 
             If e.Col = 14 Then
@@ -82,7 +83,7 @@ Partial Public Class frmManufacturePostWIP
     Private Sub btnInvAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvAdd.Click
         Try
             flxInventory.FinishEditing()
-            Dim vObjInvPickerNew As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
+            Using vObjInvPickerNew As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", "", False, "REGULAR", "", False, False, "", False, "")
             vObjInvPickerNew.ShowList = True
             If vObjInvPickerNew.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
@@ -126,6 +127,7 @@ Partial Public Class frmManufacturePostWIP
                     CheckQuantityAvailable(flxInventory.Rows.Count - 1)
                 End If
             Next
+            End Using
             SetFocusOnGrids(flxInventory, True)
 
         Catch Ex As Exception
