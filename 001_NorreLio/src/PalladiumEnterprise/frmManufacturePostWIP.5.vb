@@ -10,7 +10,7 @@ Partial Public Class frmManufacturePostWIP
             Try
                 ' A row whose column 0 converts to a value above zero has posted hours and is
                 ' locked; if column 0 cannot be converted, the edit is allowed.
-                If CInt(Me.flxLabour.Item(Me.flxLabour.Row, 0)) > 0 Then
+                If CInt(Me.flxLabour.Item(e.Row, 0)) > 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -23,7 +23,7 @@ Partial Public Class frmManufacturePostWIP
                 ' Forecast columns lock only for a posted row whose plan columns 10 to 12 are all
                 ' zero. And evaluates every conversion, so any unconvertible cell lets the edit
                 ' through.
-                If CInt(Me.flxLabour.Item(Me.flxLabour.Row, 0)) > 0 And CDec(Me.flxLabour.Item(Me.flxLabour.Row, 10)) = 0 And CDec(Me.flxLabour.Item(Me.flxLabour.Row, 11)) = 0 And CDec(Me.flxLabour.Item(Me.flxLabour.Row, 12)) = 0 Then
+                If CInt(Me.flxLabour.Item(e.Row, 0)) > 0 And CDec(Me.flxLabour.Item(e.Row, 10)) = 0 And CDec(Me.flxLabour.Item(e.Row, 11)) = 0 And CDec(Me.flxLabour.Item(e.Row, 12)) = 0 Then
                     e.Cancel = True
                 End If
             Catch
