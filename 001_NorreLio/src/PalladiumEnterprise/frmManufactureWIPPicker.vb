@@ -82,6 +82,7 @@ Public Class frmManufactureWIPPicker
         If lvwWIP.SelectedItems.Count = 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Return
         End If
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -179,9 +180,10 @@ Public Class frmManufactureWIPPicker
                 End While
                 dr.Close()
             End Using
+            OK_Button.Visible = True
 
         Catch ex As Exception
-            ' Nothing makes OK visible again, so after a failed load no document can be confirmed.
+            ' OK stays hidden until a later refresh succeeds.
             OK_Button.Visible = False
             ErrorDialog.Show(ex, Me, False)
         Finally
