@@ -71,7 +71,7 @@ Public Class frmManufactureWorkCentre
         ' Commits any open cell edit first, so AfterEdit corrects the sign before rows are added.
         flxLabour.FinishEditing()
 
-        Dim frmPickLab As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Labour, Nothing)
+        Using frmPickLab As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Labour, Nothing)
         If frmPickLab.ShowDialog(Me) = DialogResult.OK Then
 
             Dim intCount As Integer
@@ -115,6 +115,7 @@ Public Class frmManufactureWorkCentre
             SetFocusOnGrids(flxLabour)
 
         End If
+        End Using
 
     End Sub
 
@@ -176,7 +177,7 @@ Public Class frmManufactureWorkCentre
 
         flxMachinery.FinishEditing()
 
-        Dim frmPickMach As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Machinery, Nothing)
+        Using frmPickMach As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Machinery, Nothing)
         If frmPickMach.ShowDialog(Me) = DialogResult.OK Then
 
             Dim intCount As Integer
@@ -214,6 +215,7 @@ Public Class frmManufactureWorkCentre
             SetFocusOnGrids(flxMachinery)
 
         End If
+        End Using
 
     End Sub
 
