@@ -52,9 +52,9 @@ Start:
 
             tslCoName.Text = Settings.mSysVariables.PL_CurrentCompanyName
 
-            ' The WHERE clause groups as (decOnHand < 0 AND bitOtherCmp = 0) OR decValue < 0, so
-            ' negative-value rows appear whatever bitOtherCmp holds.
-            Dim com As New SqlClient.SqlCommand("SELECT tblInv.strPartNumber, tblInv.strDesc, tblInvExt.strLocName, tblInvExt.decAvail, tblInvExt.decAlloc, tblInvExt.decOnHand, tblInvExt.decValue, tblInv.bitInactive, tblInvExt.decManuf FROM tblInv INNER JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber WHERE tblInvExt.decOnHand < 0 AND bitOtherCmp = 0 OR tblInvExt.decValue < 0", cn)
+            ' The WHERE clause groups as (decOnHand < 0 OR decValue < 0) AND bitOtherCmp = 0, so
+            ' only rows of the current company appear.
+            Dim com As New SqlClient.SqlCommand("SELECT tblInv.strPartNumber, tblInv.strDesc, tblInvExt.strLocName, tblInvExt.decAvail, tblInvExt.decAlloc, tblInvExt.decOnHand, tblInvExt.decValue, tblInv.bitInactive, tblInvExt.decManuf FROM tblInv INNER JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber WHERE (tblInvExt.decOnHand < 0 OR tblInvExt.decValue < 0) AND bitOtherCmp = 0", cn)
             Using dr As SqlClient.SqlDataReader = com.ExecuteReader
 
                 While dr.Read
