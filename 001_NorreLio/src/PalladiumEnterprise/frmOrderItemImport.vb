@@ -147,23 +147,26 @@ Public Class frmOrderItemImport
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Try
             If optChooseFile.Checked = True And Not String.IsNullOrEmpty(strFileName) Then
-                Me.DialogResult = DialogResult.OK
-                Me.Close()
-
                 If String.IsNullOrEmpty(strFileName) Then Throw New ImportArgumentException("You have not selected any mail to import order.")
                 If System.IO.Path.GetExtension(strFileName).ToLower <> ".txt" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xls" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xlsx" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xlsm" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".csv" Then Throw New ImportArgumentException("Attachment must contains Text, Excel, CSV, XLSM Files")
+
+                Me.DialogResult = DialogResult.OK
+                Me.Close()
 
             ElseIf optMailBox.Checked = True Then
 
                 If lvwMails.SelectedItems IsNot Nothing And lvwMails.SelectedItems.Count > 0 Then
                     ' Tag holds the temp path of the attachment saved for this mail.
                     strFileName = CType(lvwMails.SelectedItems.Item(0).Tag, String)
-                    Me.DialogResult = DialogResult.OK
-                    Me.Close()
                 End If
 
                 If String.IsNullOrEmpty(strFileName) Then Throw New ImportArgumentException("You have not selected any mail to import order.")
-                If System.IO.Path.GetExtension(strFileName).ToLower <> ".txt" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xls" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xlsx" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".csv" Then Throw New ImportArgumentException("Attachment must contains Text, Excel, CSV Files")
+                If System.IO.Path.GetExtension(strFileName).ToLower <> ".txt" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xls" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xlsx" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".xlsm" And Not System.IO.Path.GetExtension(strFileName).ToLower = ".csv" Then Throw New ImportArgumentException("Attachment must contains Text, Excel, CSV, XLSM Files")
+
+                If lvwMails.SelectedItems IsNot Nothing And lvwMails.SelectedItems.Count > 0 Then
+                    Me.DialogResult = DialogResult.OK
+                    Me.Close()
+                End If
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
@@ -433,7 +436,7 @@ Public Class frmOrderItemImport
                         oListItem.SubItems.Add(popMessage.Headers.Subject)
 
                         ' Only the first attachment of each mail is saved.
-                        Dim strPath As String = GetTempAttachmentPath(popMessage.FindAllAttachments.Item(0).FileName)
+                        Dim strPath As String = GetTempAttachmentPath(Guid.NewGuid().ToString("N") & "_" & popMessage.FindAllAttachments.Item(0).FileName)
                         If File.Exists(strPath) Then File.Delete(strPath)
                         Dim fileinfo2 As New FileInfo(strPath)
                         popMessage.FindAllAttachments.Item(0).Save(fileinfo2)
@@ -489,7 +492,7 @@ Public Class frmOrderItemImport
     Private Sub LoadMailsFromTreeNode(strNode As String)
         lvwMails.Items.Clear()
         OK_Button.Enabled = False
-        If dicMailItems IsNot Nothing AndAlso dicMailItems.ContainsKey(strNode) = True Then
+        If dicMailItems IsNot Nothing AndAlso strNode IsNot Nothing AndAlso dicMailItems.ContainsKey(strNode) = True Then
             Dim mailItems = dicMailItems.Item(strNode)
             If mailItems IsNot Nothing Then
                 For Each mailitem In mailItems
@@ -501,9 +504,9 @@ Public Class frmOrderItemImport
                             If (mailitem.Attachments IsNot Nothing) AndAlso (mailitem.Attachments.Count() > 0) AndAlso (mailitem.Subject IsNot Nothing) AndAlso (mailitem.Subject.ToLower.Contains(txtSearchMail.Text.ToLower.Trim) = True) Then
                                 Dim oListItem As ListViewItem = lvwMails.Items.Add(mailitem.SenderName)
                                 oListItem.SubItems.Add(mailitem.Subject)
-                                Dim strPath As String = GetTempAttachmentPath(mailitem.Attachments.Item(1).FileName)
-                                ' Attachments with the same file name share one temp path, so a
-                                ' later save replaces the earlier file.
+                                Dim strPath As String = GetTempAttachmentPath(Guid.NewGuid().ToString("N") & "_" & mailitem.Attachments.Item(1).FileName)
+                                ' Each mail gets its own temp path, so attachments with the same
+                                ' file name do not replace one another.
                                 If File.Exists(strPath) Then File.Delete(strPath)
                                 mailitem.Attachments.Item(1).SaveAsFile(strPath)
                                 lstFilesPath.Add(strPath)
