@@ -183,6 +183,7 @@ Partial Public Class frmPOAppSetup
         Dim Dlg As New frmPQApprover(mSystemVariables.PL_NeworEdit, 0, 0)
         Dlg.txtGroupName.Focus()
         Dlg.ShowDialog(Me)
+        Dlg.Dispose()
 
     End Sub
 
@@ -203,6 +204,7 @@ Partial Public Class frmPOAppSetup
             Dim Dlg As New frmPQApprover("Edit", dataTreeApprovers.Item(dataTreeApprovers.Row, "ID"), 0)
             Dlg.txtGroupName.Focus()
             Dlg.ShowDialog(Me)
+            Dlg.Dispose()
         End If
     End Sub
 
@@ -218,8 +220,8 @@ Partial Public Class frmPOAppSetup
                 mSystemVariables.lastclicked = Nothing
             End If
 
-            ' PL_ApproverEdit is stored as "name | description". The vendor delete splits it on "
-            ' | " and uses the first part, so this format must stay in step with that split.
+            ' PL_ApproverEdit is stored as "name | description". The edit form splits it on " | "
+            ' and uses the first part, so this format must stay in step with that split.
             mSystemVariables.PL_ApproverEdit = VendorView.GetRowCellValue(mSystemVariables.lastclicked, "strVendorEmpName") & " | " & VendorView.GetRowCellValue(mSystemVariables.lastclicked, "strVendDesc")
             mSystemVariables.PL_Setuptype = "Vendor"
             mSystemVariables.PL_NeworEdit = "Edit"
@@ -237,6 +239,7 @@ Partial Public Class frmPOAppSetup
             End If
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
     End Sub
@@ -264,6 +267,7 @@ Partial Public Class frmPOAppSetup
             End If
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
     End Sub
@@ -313,6 +317,7 @@ Partial Public Class frmPOAppSetup
             End If
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
     End Sub
@@ -416,6 +421,7 @@ Partial Public Class frmPOAppSetup
 
                 Catch ex As Exception
                     transaction.Rollback()
+                    Throw
                 Finally
                     If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
                 End Try
@@ -447,9 +453,8 @@ Partial Public Class frmPOAppSetup
     Private Sub btnDeleteVendors_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteVendors.Click
 
         Dim mstrStringArray() As String
-        ' The name to delete comes from PL_ApproverEdit, which was last set when a vendor row was
-        ' opened for editing and is cleared on load.
-        mstrStringArray = Split(mSystemVariables.PL_ApproverEdit, " | ")
+        ' The name to delete comes from the focused vendor row, the same row the grid removes.
+        mstrStringArray = New String() {CStr(VendorView.GetRowCellValue(VendorView.FocusedRowHandle, "strVendorEmpName"))}
         If mstrStringArray.Length > 0 Then
             ' Single quotes are doubled so the name stays inside the SQL literal. For example,
             ' it's becomes 'it''s'. Only rows with intApproverType = 0 are removed.
