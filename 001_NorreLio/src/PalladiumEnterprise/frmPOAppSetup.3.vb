@@ -93,7 +93,7 @@ Partial Public Class frmPOAppSetup
         With returnDs.Tables("Groups")
             'Use (*, N) to automatically format the data according to the user's locale setting.
 
-            If (approverType = PL_ApproverType.PO Or approverType = PL_ApproverType.CreditNote Or PL_ApproverType.GeneralLedger) Then
+            If (approverType = PL_ApproverType.PO Or approverType = PL_ApproverType.CreditNote Or approverType = PL_ApproverType.GeneralLedger) Then
                 ' Each entry is "column, caption[, format]". SetupColumns splits it on commas, so
                 ' a caption must not contain a comma. The entry order is the display order.
                 .ExtendedProperties.Add("ShowColumns", New String() {"ID, ID", "strGroupName, Group Name",
@@ -475,7 +475,7 @@ Partial Public Class frmPOAppSetup
         ' "E100 | Name" strArray(0) is "E100".
         strArray = Split(mSystemVariables.PL_ApproverEdit, " | ")
         oPOapprovers.ExecuteNonQuery("delete from tblApproversVendEmpLimits where strVendorEmpName = '" & Replace(strArray(0), "'", "''") & "'" & "and intApproverType = 1")
-        VendorView.DeleteSelectedRows()
+        GridView2.DeleteSelectedRows()
         mSystemVariables.PL_Setuptype = "Employee"
         rebindandcheckVendors()
     End Sub
