@@ -26,7 +26,7 @@ Partial Public Class frmPOAppSetup
 
             DeleteApprovalData(intID, strGroupName)
         Catch ex As Exception
-            ErrorDialog.Show(ex, New frmPOAppSetup, False)
+            ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
 
@@ -72,7 +72,7 @@ Partial Public Class frmPOAppSetup
 
             DeleteApprovalData(intID, strGroupName)
         Catch ex As Exception
-            ErrorDialog.Show(ex, New frmPOAppSetup, False)
+            ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
 
