@@ -77,10 +77,12 @@ Public Class frmPOSDrawer
     Private Sub lvwTenderTypes_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwTenderTypes.ItemChecked
         Try
             ' ItemChecked fires after the check has been applied, so reaching 13 means the 13th
-            ' item was just checked. It is unchecked again, which fires this handler again and
+            ' item was just checked. It is unchecked again without running this handler, which
             ' leaves at most 12 checked.
             If Me.lvwTenderTypes.CheckedItems.Count = 13 Then
+                RemoveHandler lvwTenderTypes.ItemChecked, AddressOf lvwTenderTypes_ItemChecked
                 e.Item.Checked = False
+                AddHandler lvwTenderTypes.ItemChecked, AddressOf lvwTenderTypes_ItemChecked
                 Throw New InvalidUserOperationException("The Maximum Amount Of Tender Types Have Been Selected.")
             Else
                 If e.Item.Checked = True Then
