@@ -252,6 +252,7 @@ Partial Public Class frmPOSSales
                             ' Calls the button handler directly, with no sender, to open the item
                             ' search for this row.
                             flxSales_CellButtonClick(Nothing, RowColE)
+                            decSaleQty = 1
                             Exit Function
                         End If
                         dr.Close()
@@ -309,6 +310,7 @@ Partial Public Class frmPOSSales
                     flxSales.Rows(Row).Clear(ClearFlags.Content)
                     flxSales.Select(Row, 1, True)
                     ErrorDialog.Show(ex, Me, False)
+                    decSaleQty = 1
                     Exit Function
                 Finally
                     Try
@@ -391,7 +393,7 @@ Partial Public Class frmPOSSales
 
                         Else
                             ' user canceled
-                            flxSales(Row, 4) = CDec(flxSales.GetData(Row, 22))
+                            If CDec(flxSales.GetData(Row, 24)) <> 0 Then flxSales(Row, 4) = Math.Round(CDec(flxSales.GetData(Row, 22)) / CDec(flxSales.GetData(Row, 24)), intDecPlaces) Else flxSales(Row, 4) = CDec(flxSales.GetData(Row, 22))
                             flxSales.Focus()
                             Exit Function
                         End If
@@ -402,6 +404,8 @@ Partial Public Class frmPOSSales
                         ErrorDialog.Show(ex, Me, False)
                         flxSales.Focus()
                         Exit Function
+                    Finally
+                        objReturnAuth.Dispose()
                     End Try
                 End If
 
@@ -419,9 +423,9 @@ Partial Public Class frmPOSSales
                 Dim DecPrice As Decimal
                 DecPrice = CDec(flxSales(Row, 6))
                 Dim decDocTot As Decimal
-                ' Line total is price times grid quantity, rounded to cents. For example, 3.3333 ×
+                ' Line total is price times the quantity chosen above, rounded to cents. For example, 3.3333 ×
                 ' 3 gives 10.00.
-                decDocTot = Math.Round(DecPrice * CDec(flxSales(Row, 4)), 2)
+                decDocTot = Math.Round(DecPrice * decQty, 2)
                 Dim decNewDiscTot As Decimal = Nothing
                 Dim decDiscTot As Decimal = Nothing
 
@@ -539,6 +543,8 @@ Partial Public Class frmPOSSales
                             ErrorDialog.Show(ex, Me, False)
                             flxSales.Focus()
                             Exit Function
+                        Finally
+                            objAuth.Dispose()
                         End Try
                     End If
 100:
@@ -635,6 +641,8 @@ Partial Public Class frmPOSSales
                             ErrorDialog.Show(ex, Me, False)
                             flxSales.Focus()
                             Exit Function
+                        Finally
+                            objAuth.Dispose()
                         End Try
                     End If
                 End If
