@@ -91,9 +91,10 @@ Partial Public Class frmPOSSales
                 If IsDBNull(rowINVDT.Item("strExtendedDesc")) = False Then
                     ' A RichEditControl turns the HTML into plain text; one instance is created
                     ' per row that has a description.
-                    Dim oRichEditControlExtDesc As New DevExpress.XtraRichEdit.RichEditControl
-                    oRichEditControlExtDesc.HtmlText = rowINVDT.Item("strExtendedDesc")
-                    rowINVDT.Item("strExtendedDesc") = oRichEditControlExtDesc.Text
+                    Using oRichEditControlExtDesc As New DevExpress.XtraRichEdit.RichEditControl
+                        oRichEditControlExtDesc.HtmlText = rowINVDT.Item("strExtendedDesc")
+                        rowINVDT.Item("strExtendedDesc") = oRichEditControlExtDesc.Text
+                    End Using
                 End If
             Next
 
@@ -111,6 +112,7 @@ Partial Public Class frmPOSSales
 
     End Function
     Private Sub Print()
+        Dim rptPOS As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             ' One open connection serves the adapter fills and the company reader; Finally closes
             ' it.
@@ -121,7 +123,7 @@ Partial Public Class frmPOSSales
             Dim oClFormsSets As New clFormsSets
             strRptN = oClFormsSets.POS
 
-            Dim rptPOS As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            rptPOS = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             ' The report is loaded from a temporary copy of the file named in the forms settings.
             rptPOS.Load(strRptN, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
@@ -222,6 +224,10 @@ Partial Public Class frmPOSSales
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
+            Try
+                If rptPOS IsNot Nothing Then rptPOS.Close()
+            Catch
+            End Try
             Try
                 If (cn.State <> ConnectionState.Closed) Then cn.Close()
             Catch
@@ -329,6 +335,11 @@ Partial Public Class frmPOSSales
             SerialPort1.Close()
         Catch
             'Do nothing on error, either means no port not functioning...
+        Finally
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
         End Try
     End Sub
     Private Sub PoleDisplayDoIdle()
@@ -341,6 +352,11 @@ Partial Public Class frmPOSSales
             SerialPort1.Close()
         Catch
             'Do nothing on error, either means no port not functioning...
+        Finally
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
         End Try
     End Sub
     Private Sub PoleDisplayDoLastLine()
@@ -348,7 +364,7 @@ Partial Public Class frmPOSSales
         Dim strFirstLine, strSecondLine, strRightAmount, strAmount As String
         Dim endPos As Integer
         Try
-            Dim iLastLine As Integer = 1
+            Dim iLastLine As Integer = 0
             ' Scans upward from the bottom, stopping above header row 0. It takes the last row
             ' that has column 1 set and non-empty text in column 3.
             For x As Integer = flxSales.Rows.Count - 1 To 1 Step -1
@@ -419,6 +435,11 @@ Partial Public Class frmPOSSales
             SerialPort1.Close()
 
         Catch
+        Finally
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
         End Try
     End Sub
     Private Sub PoleDisplayDoTenderedChange(ByVal ChangeAmount As Decimal)
@@ -441,6 +462,11 @@ Partial Public Class frmPOSSales
             SerialPort1.Write("CHANGE:" & vbCrLf & strChangeDue)
             SerialPort1.Close()
         Catch
+        Finally
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
         End Try
     End Sub
 #End Region
