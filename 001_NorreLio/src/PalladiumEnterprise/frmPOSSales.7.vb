@@ -554,7 +554,9 @@ Partial Public Class frmPOSSales
             If frmPT IsNot Nothing Then
 
                 'Show pick ticket information
-                If frmPT.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Dim drPT As DialogResult = frmPT.ShowDialog(Me)
+                frmPT.Dispose()
+                If drPT = Windows.Forms.DialogResult.OK Then
 
                     'Load Dictionary with information on what do we actually have on the sales order
                     Dim oCompare As New clWHOrders
@@ -689,6 +691,7 @@ Partial Public Class frmPOSSales
 
                         'Open Form
                         frmComp.ShowDialog(Me)
+                        frmComp.Dispose()
 
                     Catch ex As Exception
                         ' A failure here only shows the error. Loading continues with the quantity
@@ -712,8 +715,8 @@ Partial Public Class frmPOSSales
                     'Open the Connection
                     If cn.State <> ConnectionState.Open Then cn.Open()
 
-                    ' Keys are "line|part". If two picked tickets hold the same line and part, Add
-                    ' throws, and the handler below shows the error and exits.
+                    ' Keys are "line|part". If two picked tickets hold the same line and part, their
+                    ' picked quantities are added together.
                     Dim objCommand2 As New SqlCommand("SELECT intLineNo, strPartNumber, decQtyPicked FROM tblPickTicketsDT " &
                                                      "WHERE strPkTkDocID IN (SELECT strPkTkDocID FROM tblPickTickets WHERE strOrdDocID = @SQDocID " &
                                                      "AND bitCleared = 0 AND bitPicked = 1) ORDER BY strPartNumber", cn)
@@ -727,7 +730,8 @@ Partial Public Class frmPOSSales
                         While SDR.Read()
 
                             'Add Record
-                            dic.Add(String.Format("{0}|{1}", CStr(SDR.Item(0)), CStr(SDR.Item(1))), SDR.Item(2))
+                            Dim strKey As String = String.Format("{0}|{1}", CStr(SDR.Item(0)), CStr(SDR.Item(1)))
+                            If dic.ContainsKey(strKey) Then dic(strKey) += CDec(SDR.Item(2)) Else dic.Add(strKey, SDR.Item(2))
 
                         End While
 
