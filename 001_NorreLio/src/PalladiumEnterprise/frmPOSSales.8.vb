@@ -107,7 +107,7 @@ Partial Public Class frmPOSSales
 
         Dim llKeyboardLayoutBase As DevComponents.DotNetBar.Keyboard.LinearKeyboardLayout = New DevComponents.DotNetBar.Keyboard.LinearKeyboardLayout()
 
-        llKeyboardLayoutBase.AddKey("_")
+        llKeyboardLayoutBase.AddKey("NumLock", Nothing, , , , , 1)
         llKeyboardLayoutBase.AddKey("/", "{DIVIDE}")
         llKeyboardLayoutBase.AddKey("*", "{MULTIPLY}")
         llKeyboardLayoutBase.AddKey("-", "{SUBTRACT}")
@@ -283,6 +283,7 @@ Partial Public Class frmPOSSales
             strReturn = cmdX.ExecuteScalar
 
         Catch ex As Exception
+            Throw
         Finally
             Try
                 If blnAlreadyOpen = False Then
@@ -426,11 +427,12 @@ Partial Public Class frmPOSSales
                 listInvBinExt(intCountForBinExt).decAvail -= decQty
 
 
-                ' The tracking entry uses the same location, part and bin code key, so rows for
-                ' the same bin also share one issued quantity.
+                ' The tracking entry is also keyed by grid row, so each row drawing on the same
+                ' bin keeps its own issued quantity.
                 Dim intCountForBinExtCurrentRowSelected As Integer = listInvBinExtRowId.FindIndex(Function(ByVal x As PalladiumDAL.InvBinExt) x.strLocName.Equals(tblInvBinExtSearch.strLocName) _
                                                                                  And x.strPartNumber.Equals(tblInvBinExtSearch.strPartNumber) _
-                                                                                 And x.strBinCode.Equals(tblInvBinExtSearch.strBinCode))
+                                                                                 And x.strBinCode.Equals(tblInvBinExtSearch.strBinCode) _
+                                                                                 And x.intRowId = tblInvBinExtSearch.intRowId)
                 ' Re-entering a quantity must replace the earlier issue, not add to it, so the
                 ' previous issue qty is given back first. Example: bin has 10, the first entry of
                 ' 3 left 7, a new entry of 5 gives 7 - 5 + 3 = 5, the same as 10 - 5.
