@@ -217,7 +217,7 @@ Public Class frmPOSSalesPayment
         If POSAllowAcctSales = True Then
             CalcTotals()
 
-            If TotalOrderAmount > 0 Then
+            If TotalOrderAmount >= 0 Then
                 ' The remainder is filled only into an empty tender while the order is underpaid.
                 ' For a total of 100 with cash at 60, entering this field fills 40. For a refund
                 ' of -100 with cash at -60, it fills -40.
@@ -239,7 +239,7 @@ Public Class frmPOSSalesPayment
 
         CalcTotals()
 
-        If TotalOrderAmount > 0 Then
+        If TotalOrderAmount >= 0 Then
             If nudCash.Value = 0 And decPayTotal < TotalOrderAmount Then
                 nudCash.Value = TotalOrderAmount - decPayTotal
             End If
@@ -257,7 +257,7 @@ Public Class frmPOSSalesPayment
 
         CalcTotals()
 
-        If TotalOrderAmount > 0 Then
+        If TotalOrderAmount >= 0 Then
             If nudCheque.Value = 0 And decPayTotal < TotalOrderAmount Then
                 nudCheque.Value = TotalOrderAmount - decPayTotal
             End If
@@ -276,7 +276,7 @@ Public Class frmPOSSalesPayment
 
         CalcTotals()
 
-        If TotalOrderAmount > 0 Then
+        If TotalOrderAmount >= 0 Then
             If nudCreditCard.Value = 0 And decPayTotal < TotalOrderAmount Then
                 nudCreditCard.Value = TotalOrderAmount - decPayTotal
             End If
@@ -294,7 +294,7 @@ Public Class frmPOSSalesPayment
 
         CalcTotals()
 
-        If TotalOrderAmount > 0 Then
+        If TotalOrderAmount >= 0 Then
             If nudGiftCoupon.Value = 0 And decPayTotal < TotalOrderAmount Then
                 nudGiftCoupon.Value = TotalOrderAmount - decPayTotal
             End If
