@@ -114,9 +114,9 @@ Public Class frmPQApprover
                     ' their grid order.
                     flxApprovers.Item(flxApprovers.Rows.Count - 1, "intPriority") = intCount + 1
                 Else
-                    flxApprovers.Item(intCount + 1, "strGroup") = txtGroupName.Text.Trim
-                    flxApprovers.Item(intCount + 1, "decDocLimitFrom") = numDocLimitFrom.Value
-                    flxApprovers.Item(intCount + 1, "decDocLimitTo") = numDocLimitTo.Value
+                    flxApprovers.Item(builderId(0).Index, "strGroup") = txtGroupName.Text.Trim
+                    flxApprovers.Item(builderId(0).Index, "decDocLimitFrom") = numDocLimitFrom.Value
+                    flxApprovers.Item(builderId(0).Index, "decDocLimitTo") = numDocLimitTo.Value
                 End If
             Next
 
@@ -277,6 +277,7 @@ Public Class frmPQApprover
                 tran.Commit()
             Catch ex As Exception
                 tran.Rollback()
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Finally
                 ' mSystemVariables.cn is shared and left closed, so each user of it opens it
                 ' first.
@@ -338,6 +339,7 @@ Public Class frmPQApprover
                 tran.Commit()
             Catch ex As Exception
                 tran.Rollback()
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Finally
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then
                     mSystemVariables.cn.Close()
