@@ -177,7 +177,7 @@ Public Class frmPaymentPlan
         If blnSalesQuote Then
             deposit = Windows.Forms.DialogResult.OK
         Else
-            mPaymentPlanDeposit.LoadTheForm(nudDeposit.Value, total + paymentplan.decInterestRate, True, True, rptInvNumber, rptCustName, False, True, strCurrency, "", False)
+            mPaymentPlanDeposit.LoadTheForm(nudDeposit.Value, total, True, True, rptInvNumber, rptCustName, False, True, strCurrency, "", False)
             deposit = mPaymentPlanDeposit.ShowDialog(Me)
 
         End If
@@ -286,6 +286,9 @@ Public Class frmPaymentPlan
                 ' The screen is locked and the form marked as saved only after the commit
                 ' succeeds.
                 trnRecord.Commit()
+                paymentplan.strInvoiceNr = rptInvNumber
+                paymentplan.decTotal = total
+                paymentplan.decOverdueInterest = decArrPenalty
 
                 btnRecord.Enabled = False
                 nudDeposit.ReadOnly = True
@@ -465,24 +468,22 @@ Public Class frmPaymentPlan
 #Region "Paymentplan"
 
     ''' <summary>
-    ''' Order matters: balance first, then instalments, then the finance charge portions, then the
+    ''' Order matters: balance first, then the finance charge portions, then instalments, then the
     ''' display.
     ''' </summary>
     Private Sub Recalculate()
         Try
             balance = total + paymentplan.decInsurance - paymentplan.decDeposit
 
-            ' GetInstalment and GetLastInstalment read decFcPrtn and decFcLastPrtn through
-            ' TotalContractVal. These two stored values therefore use the portions held before the
-            ' next two lines replace them. SetDisplayFields runs after the portions are set, so
-            ' the figures on screen use the new ones.
-            paymentplan.decInstalmentAmount = GetInstalment()
-            paymentplan.decLastInstalmentAmount = GetLastInstalment()
             ' The charge is split into equal portions rounded to cents. The last portion takes the
             ' remainder, so the portions always add back to the full charge. Example: 1,304.10
             ' over 12 gives 108.68 eleven times and 108.62 last.
             paymentplan.decFcPrtn = Math.Round(GetProcessedInterest() / paymentplan.intInstalmentPeriod, 2)
             paymentplan.decFcLastPrtn = Math.Round(GetProcessedInterest() - (paymentplan.decFcPrtn * (paymentplan.intInstalmentPeriod - 1)), 2)
+            ' GetInstalment and GetLastInstalment read decFcPrtn and decFcLastPrtn through
+            ' TotalContractVal, so they run after the portions are set.
+            paymentplan.decInstalmentAmount = GetInstalment()
+            paymentplan.decLastInstalmentAmount = GetLastInstalment()
             SetDisplayFields()
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
@@ -498,11 +499,11 @@ Public Class frmPaymentPlan
         Try
             nudInvoiceTotal.Value = total
             nudInsurancePerc.Value = (paymentplan.decInsurance / total) * 100
+            nudDeposit.Value = paymentplan.decDeposit
             nudInsurance.Value = paymentplan.decInsurance
             ' nudDepositPerc has no Minimum set, so it keeps the control's default of 0. A
             ' negative deposit throws here.
             nudDepositPerc.Value = (paymentplan.decDeposit / (total + paymentplan.decInsurance)) * 100
-            nudDeposit.Value = paymentplan.decDeposit
 
             nudFinancing.Value = balance
             nudFinChargePerc.Value = paymentplan.decInterestRate
@@ -687,10 +688,11 @@ Public Class frmPaymentPlan
 
         'run reports
 
+        Dim crRptHeader As ReportDocument = Nothing
         Try
             Dim strReportPath As String = ""
             Dim objClFormSets As New clFormsSets
-            Dim crRptHeader As New ReportDocument
+            crRptHeader = New ReportDocument
 
             strReportPath = objClFormSets.HP
             ' The report path comes from objClFormSets.HP. Crystal opens a temporary copy of that
@@ -858,6 +860,10 @@ Public Class frmPaymentPlan
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
+                If Not crRptHeader Is Nothing Then crRptHeader.Close()
+            Catch
+            End Try
+            Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
 
@@ -891,10 +897,11 @@ Public Class frmPaymentPlan
 
         If blnRecorded = False Then Return
 
+        Dim crRptHeader As ReportDocument = Nothing
         Try
             Dim strReportPath As String = ""
             Dim objClFormSets As New clFormsSets
-            Dim crRptHeader As New ReportDocument
+            crRptHeader = New ReportDocument
 
             strReportPath = objClFormSets.HP
             crRptHeader.Load(strReportPath, OpenReportMethod.OpenReportByTempCopy)
@@ -1043,6 +1050,10 @@ Public Class frmPaymentPlan
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
+                If Not crRptHeader Is Nothing Then crRptHeader.Close()
+            Catch
+            End Try
+            Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
 
@@ -1101,10 +1112,11 @@ Public Class frmPaymentPlan
 
         If blnRecorded = False Then Return
 
+        Dim crRptHeader As ReportDocument = Nothing
         Try
             Dim strReportPath As String = ""
             Dim objClFormSets As New clFormsSets
-            Dim crRptHeader As New ReportDocument
+            crRptHeader = New ReportDocument
 
             strReportPath = objClFormSets.HP
             crRptHeader.Load(strReportPath, OpenReportMethod.OpenReportByTempCopy)
@@ -1279,6 +1291,10 @@ Public Class frmPaymentPlan
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
+            Try
+                If Not crRptHeader Is Nothing Then crRptHeader.Close()
+            Catch
+            End Try
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
             Catch
