@@ -510,9 +510,9 @@ Partial Public Class frmPayments
                         End If
 
                         If blnAutoMatchClick Then    '29 DEC 2010 No auto-match option
-                            ' Auto-match fills column 11 with the full invoice amount, not the
-                            ' outstanding amount in column 7.
-                            flxPaymentsRow(11) = CDec(rdrOutstandingTrans(4))
+                            ' Auto-match fills column 11 with the outstanding amount, as in
+                            ' column 7.
+                            flxPaymentsRow(11) = CDec(rdrOutstandingTrans(6))
                         End If
 
                     Else
@@ -525,7 +525,7 @@ Partial Public Class frmPayments
 
                         End If
                         If blnAutoMatchClick Then    '29 DEC 2010 No auto-match option
-                            flxPaymentsRow(11) = CDec(rdrOutstandingTrans(5))
+                            flxPaymentsRow(11) = CDec(rdrOutstandingTrans(7))
                         End If
                     End If
 
