@@ -115,6 +115,7 @@ Partial Public Class frmPayments
         nudBankAmount.Increment = 100
 
         nudBankExchange.Enabled = True
+        cmdBankExchange.Enabled = True
         nudPayUnmatched.Value = 0
 
         nudPayment.Value = 0
@@ -209,10 +210,12 @@ Partial Public Class frmPayments
         ' account in txtAcct1 before the rate lookup.
         If Len(strBankCurrencyCode) = 0 Then Exit Sub
 
-        ' A connection opened here is not recorded in blnWasClosed, so the Finally block below
-        ' leaves it open.
+        ' A connection opened here is recorded in blnWasClosed, so it is closed before the
+        ' method returns.
+        Dim blnWasClosed As Boolean = False
         If mSystemVariables.cn.State = ConnectionState.Closed Then
             mSystemVariables.cn.Open()
+            blnWasClosed = True
         End If
 
         Dim cmdCurrency As SqlCommand = New SqlCommand("SELECT strCurrency FROM tblAccounts WHERE intGLNumber = @SQintGLNumber", mSystemVariables.cn)
@@ -222,10 +225,10 @@ Partial Public Class frmPayments
         ' Home currency needs no lookup; the compare ignores case.
         If StrComp(strBankCurrencyCode, mSystemVariables.PL_HomeCurrencyCode, CompareMethod.Text) = 0 Then
             nudBankExchange.Value = 1
+            If blnWasClosed Then mSystemVariables.cn.Close()
             Exit Sub
         End If
 
-        Dim blnWasClosed As Boolean = False
         Try
 
             If mSystemVariables.cn.State <> ConnectionState.Open Then
