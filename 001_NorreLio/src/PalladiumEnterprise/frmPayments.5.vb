@@ -139,7 +139,7 @@ Partial Public Class frmPayments
                     End If
                 Else
                     If decOtherDisc + nudPrePayment.Value < decReceiptAmtWHT Then
-                        flxPayments(e.Row, 11) = decReceiptAmtWHT + (decOtherPay + nudPrePayment.Value)
+                        flxPayments(e.Row, 11) = decReceiptAmtWHT - (decOtherPay + nudPrePayment.Value)
                     End If
                 End If
             End If
