@@ -50,6 +50,7 @@ Partial Public Class frmPayments
                 'object is not in DB anymore // payment has bee reversed
                 MessageBox.Show("No Drill-Down is Available on this Document as the Payment has been Reversed.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Close()
+                Return
             End If
 
             ' Lists the transactions this payment settled. A transaction with a type 1 detail row
@@ -184,7 +185,7 @@ Partial Public Class frmPayments
 
 
 
-                        If CInt(sdr.Item(9)) = 2 Then
+                        If CInt(sdr.Item(14)) = 2 Then
                             .Style = oCellStyle
                         End If
                     End With
