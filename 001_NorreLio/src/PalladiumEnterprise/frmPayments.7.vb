@@ -97,7 +97,7 @@ Partial Public Class frmPayments
             'set with holding amount
             If strTaxName.Length > 0 Then
                 'find tax name in index (will be same in both items collections)
-                cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strTaxName)
+                cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strTaxName)
             End If
 
             ' Column ordinals read below follow this select order (0 to 19). Only unpaid approval
