@@ -165,7 +165,7 @@ Public Class frmPaymentsVATTrans
                         strSQL = strSQL & " AND ISNULL(tblTaxAllocations.decUnAllocatedAmt, -1) = 0"
                     ElseIf cboShowTrans.SelectedIndex = 2 Then
                         'Unallocated
-                        strSQL = strSQL & " AND ISNULL(tblTaxAllocations.decUnAllocatedAmt, 0) <> 0"
+                        strSQL = strSQL & " AND ISNULL(tblTaxAllocations.decUnAllocatedAmt, -1) <> 0"
                     End If
                 End If
 
