@@ -46,6 +46,22 @@ Public Class frmPriceCheck
             optCustPrices.Checked = True
             LoadCustomer()
         End If
+
+        Dim dpi_x As Integer
+        Dim dpi_y As Integer
+        Using gr = Me.CreateGraphics
+            dpi_x = gr.DpiX
+            dpi_y = gr.DpiY
+
+        End Using
+        ' Only DPIs strictly between 100 and 125 are rescaled, e.g. 120; 96 and 144 are left
+        ' untouched.
+        If dpi_x > 100 And dpi_x < 125 Then
+            Dim lstFonts As New List(Of String)
+            Dim objResize As New FontResize
+            objResize.ChangeFontSize(Me, lstFonts)
+        End If
+
         If Len(txtInvNumber.Text) = 0 Then Exit Sub
 
         Try
@@ -87,21 +103,6 @@ Public Class frmPriceCheck
         End Try
         RefreshItemDesc()
         RefreshForm()
-
-        Dim dpi_x As Integer
-        Dim dpi_y As Integer
-        Using gr = Me.CreateGraphics
-            dpi_x = gr.DpiX
-            dpi_y = gr.DpiY
-
-        End Using
-        ' Only DPIs strictly between 100 and 125 are rescaled, e.g. 120; 96 and 144 are left
-        ' untouched.
-        If dpi_x > 100 And dpi_x < 125 Then
-            Dim lstFonts As New List(Of String)
-            Dim objResize As New FontResize
-            objResize.ChangeFontSize(Me, lstFonts)
-        End If
     End Sub
 
 
