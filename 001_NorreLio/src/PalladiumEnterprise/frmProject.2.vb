@@ -7,7 +7,7 @@ Partial Public Class frmProject
     Private Sub btnFODelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFODelete.Click
         ' Must run before the item is removed, because the filter reads SelectedItem. Every row of
         ' the selected group is dropped, and the rest stay sorted by Row.
-        dtFO = New DataView(dtFO, "OtherType <>'" & cboFO.SelectedItem & "'", "Row ASC", DataViewRowState.CurrentRows).ToTable
+        dtFO = New DataView(dtFO, "OtherType <>'" & Replace(CStr(cboFO.SelectedItem), "'", "''") & "'", "Row ASC", DataViewRowState.CurrentRows).ToTable
         cboFO.Items.Remove(cboFO.SelectedItem)
         LoadFOtherGrid(cboFO.SelectedItem)
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class frmProject
     Private Sub LoadFOtherGrid(ByVal Type As String)
         ' The filter works on a copy, so the form's dtFO is never changed here.
         Dim dtFO As DataTable = Me.dtFO.Copy
-        Dim dvFOOthers As New DataView(dtFO, "OtherType='" & Type & "'", "Row ASC", DataViewRowState.CurrentRows)
+        Dim dvFOOthers As New DataView(dtFO, "OtherType='" & Replace(CStr(Type), "'", "''") & "'", "Row ASC", DataViewRowState.CurrentRows)
         ' Clears everything except the header row and column 0, so the grid is rebuilt from
         ' scratch for each group.
         flxFO.Rows.RemoveRange(1, flxFO.Rows.Count - 1)
@@ -166,7 +166,7 @@ Partial Public Class frmProject
 
         'Create dt for combobox
         Dim dt As DataTable = Me.dtFO.Copy
-        Dim dv As New DataView(dt, "OtherType='" & cboFO.SelectedItem & "'", "Row ASC", DataViewRowState.CurrentRows)
+        Dim dv As New DataView(dt, "OtherType='" & Replace(CStr(cboFO.SelectedItem), "'", "''") & "'", "Row ASC", DataViewRowState.CurrentRows)
 
         Dim dtCombo As New DataTable
         ' Distinct field names of the selected group fill the field combo.
@@ -235,6 +235,7 @@ Partial Public Class frmProject
                             For x As Integer = i - 1 To 1 Step -1
                                 If flxParentStages.Item(x, 1) = RowText Then
                                     flxParentStages.Rows.Remove(i)
+                                    Exit For
                                 End If
                             Next
                         Next
@@ -254,7 +255,7 @@ Partial Public Class frmProject
                             Continue For
                         End If
                         If Not r.Item(2) Is Nothing Then
-                            If Not strComboList.Contains(r.Item(2)) Then
+                            If Array.IndexOf(strComboList.Split("|"c), CStr(r.Item(2))) < 0 Then
                                 r.Item(2) = ""
                             End If
                         Else
@@ -305,6 +306,7 @@ Partial Public Class frmProject
                             For x As Integer = i - 1 To 1 Step -1
                                 If flxStages.Item(x, 1) = strTemp Then
                                     flxStages.Rows.Remove(i)
+                                    Exit For
                                 End If
                             Next
                         Next
@@ -446,7 +448,7 @@ Recheck:
             Try
                 flxStageBudgeting.Item(Row, Col + 1) = 100 - Tot
             Catch ex As Exception
-                flxStageBudgeting.Item(Row, Col) += flxStageBudgeting.Item(Row, Col) + 100 - Tot
+                flxStageBudgeting.Item(Row, Col) += 100 - Tot
             End Try
         End If
 
