@@ -102,6 +102,7 @@ Partial Public Class frmProject
                     End If
                     CType(flxChecklist.Cols(CCol.Answer), C1.Win.C1FlexGrid.RowCol).Editor = Editor
                 Case PL_DocLineOptType.Tick
+                    CType(flxChecklist.Cols(CCol.Answer), C1.Win.C1FlexGrid.RowCol).Editor = Nothing
                 Case PL_DocLineOptType.Date
                     Dim Editor As New DateTimePicker()
                     CType(flxChecklist.Cols(CCol.Answer), C1.Win.C1FlexGrid.RowCol).Editor = Editor
