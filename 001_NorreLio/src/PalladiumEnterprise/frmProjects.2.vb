@@ -26,7 +26,7 @@ Partial Public Class frmProjects
             cmSelect.Connection = cn
             ' Rows with intStatus 20 or above are left out unless inactive projects are requested.
             If btnInactive.Checked = False Then
-                ' Each project's customer needs one matching customer row with a description;
+                ' Each project's customer must match at most one customer row;
                 ' otherwise the read fails and the error dialog shows only the rows read so far.
                 cmSelect.CommandText = "SELECT strProjNumber, strProjName,strCustName,(SELECT strCustDesc FROM tblCustomers WHERE strCustName = tblProjects.strCustName),dteBegins, dteActComplete, intStatus FROM tblProjects WHERE intStatus < 20 ORDER BY strProjNumber"
             Else
@@ -42,7 +42,7 @@ Partial Public Class frmProjects
                     ' Add the second element to the listview
                     itmX.SubItems.Add(CStr(dr(1)))
                     ' Fix the custname to be actaul customer...
-                    itmX.SubItems.Add(CStr(dr(2)) & " " & CStr(dr(3)))
+                    itmX.SubItems.Add(CStr(dr(2)) & " " & If(dr.IsDBNull(3), "", CStr(dr(3))))
                     ' A NULL date shows " --- " instead of failing in CDate.
                     If dr.IsDBNull(4) = False Then
                         itmX.SubItems.Add(Format(CDate(dr(4)), "SHORT DATE"))
