@@ -19,7 +19,7 @@ Partial Public Class frmProjects
     Friend Sub btnNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNew.Click
         ' Fired off when the 'New' button is clicked
 
-99:     Dim oForm As New frmProject
+99:     Using oForm As New frmProject
 
         With oForm
 
@@ -853,6 +853,7 @@ Partial Public Class frmProjects
 
         oForm.blnIsloading = False
 
+        End Using
     End Sub
 #End Region
 
