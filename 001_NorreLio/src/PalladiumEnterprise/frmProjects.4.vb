@@ -21,6 +21,7 @@ Partial Public Class frmProjects
 
 99:     strID = lvwProjects.SelectedItems(0).Text
         Dim frm As New frmProject
+        Dim blnLoadFailed As Boolean = False
 
         Try
 
@@ -65,8 +66,9 @@ Partial Public Class frmProjects
                         .cboSalesPerson.SelectedIndex = 0
                     Else
                         ' FindStringExact returns -1 when the stored name is not in the list,
-                        ' which leaves no selection. Only active sales persons who are not
-                        ' workshop technicians are listed.
+                        ' so the stored name is added before it is selected. Only active sales
+                        ' persons who are not workshop technicians are listed otherwise.
+                        If .cboSalesPerson.FindStringExact(CStr(rdrMain.Item(33))) < 0 Then .cboSalesPerson.Items.Add(CStr(rdrMain.Item(33)))
                         .cboSalesPerson.SelectedIndex = .cboSalesPerson.FindStringExact(CStr(rdrMain.Item(33)))
                     End If
 
@@ -353,7 +355,7 @@ Partial Public Class frmProjects
             ' T2.lngID lists them in budget line order. Rows for one stage must arrive together
             ' for the grouping below to put them on one grid row.
             Dim cmdStageBudgeting As New SqlCommand("SELECT T1.strStage, T1.intMonth, T1.intPercentage FROM tblProjectsStageBudgeting " & _
-                                                    "T1 INNER JOIN tblProjectsBudgets T2 ON T1.strProjNumber = T2.strProjNumber AND " & _
+                                                    "T1 INNER JOIN (SELECT strStage, MIN(lngID) AS lngID FROM tblProjectsBudgets WHERE strProjNumber = @SQProjID GROUP BY strStage) T2 ON " & _
                                                     "T1.strStage = T2.strStage WHERE T1.strProjNumber = @SQProjID " & _
                                                     "ORDER BY T2.lngID, T1.strStage, T1.intMonth", cn)
             cmdStageBudgeting.Parameters.AddWithValue("@SQProjID", strID)
@@ -650,6 +652,7 @@ Partial Public Class frmProjects
             ' The Finally block still runs before Exit Sub, and the dialog is not shown after a
             ' load error.
             ErrorDialog.Show(ex, Me, False)
+            blnLoadFailed = True
             Exit Sub
         Finally
             frm.flxBudget.Redraw = True
@@ -665,6 +668,7 @@ Partial Public Class frmProjects
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
+            If blnLoadFailed Then frm.Dispose()
         End Try
 
         frm.blnIsloading = False
@@ -673,7 +677,7 @@ Partial Public Class frmProjects
         ' same form with the user's edits still in it, so the loop ends only on Cancel or after a
         ' successful commit.
         Do
-200:        If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+200:        If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then frm.Dispose() : Exit Sub
             Dim sqltran As SqlClient.SqlTransaction = Nothing
 
             Try
@@ -1111,7 +1115,7 @@ Partial Public Class frmProjects
                             cmdAdd.Parameters.AddWithValue("@SQstrPartNumber", r(1))
                             cmdAdd.Parameters.AddWithValue("@SQstrReference", r(3))
                             cmdAdd.Parameters.AddWithValue("@SQdteAssignedDate", CDate(r(4)).Date)
-                            cmdAdd.Parameters.AddWithValue("@SQdteLeftDate", IIf(IsNothing(r(5)), DBNull.Value, CDate(r(5)).Date))
+                            cmdAdd.Parameters.AddWithValue("@SQdteLeftDate", If(IsNothing(r(5)) OrElse IsDBNull(r(5)), DBNull.Value, CObj(CDate(r(5)).Date)))
                             cmdAdd.ExecuteNonQuery()
 
                         End If
@@ -1259,6 +1263,7 @@ Partial Public Class frmProjects
         Loop
 
         frm.blnIsloading = False
+        frm.Dispose()
 
     End Sub
 
