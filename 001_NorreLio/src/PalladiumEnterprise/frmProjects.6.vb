@@ -24,6 +24,9 @@ Partial Public Class frmProjects
         Dim strOldProjID As String = lvwProjects.SelectedItems(0).Text
 
         Dim CopiedPro As New frmProject
+        Dim NewPro As New frmProjectCopy
+
+        Try
 
         ' The flag is set while the copy's controls are filled below.
         CopiedPro.blnIsloading = True
@@ -32,8 +35,6 @@ Partial Public Class frmProjects
         CopiedPro.TabControl1.TabPages.Remove(CopiedPro.tpgFiles)
 
         Try
-
-            Dim NewPro As New frmProjectCopy
 
             ' Cancelling the options dialog returns before the connection is opened. The Finally
             ' block still runs.
@@ -246,6 +247,9 @@ Partial Public Class frmProjects
                             .dtpField12.Value = mSysVariables.dteSessionDate
                             .chkField12.Checked = True
                         End If
+                    Else
+                        .chkField11.Checked = True
+                        .chkField12.Checked = True
                     End If
 
                     If NewPro.chkNotes.Checked = True Then
@@ -379,7 +383,7 @@ Partial Public Class frmProjects
                     While pdr.Read
                         With CopiedPro.flxBudget.Rows.Add
                             .Item(2) = CStr(pdr(0))
-                            .Item(3) = CStr(pdr(1))
+                            .Item(3) = IIf(pdr.IsDBNull(1), "", pdr(1))
                             .Item(4) = CDec(pdr(2))
                             .Item(5) = CDec(pdr(3))
                             .Item(6) = CDec(pdr(4))
@@ -1169,6 +1173,10 @@ Partial Public Class frmProjects
         ' This is reached only through Exit Do after a commit.
         CopiedPro.blnIsloading = False
 
+        Finally
+            NewPro.Dispose()
+            CopiedPro.Dispose()
+        End Try
 
     End Sub
 
