@@ -32,14 +32,14 @@ Partial Public Class frmProjects
 		Dim table = New DataTable()
 		Dim fields = GetType(T).GetProperties()
 		For Each field In fields
-			' DataTable rejects Nullable property types, so this throws for them.
-			table.Columns.Add(field.Name, field.PropertyType)
+			' DataTable rejects Nullable property types, so their underlying type is used.
+			table.Columns.Add(field.Name, If(Nullable.GetUnderlyingType(field.PropertyType), field.PropertyType))
 		Next
 		For Each item In list
 			Dim row = table.NewRow()
 			For Each field In fields
 				' Indexed properties throw here, since no index arguments are passed.
-				row(field.Name) = field.GetValue(item, Nothing)
+				row(field.Name) = If(field.GetValue(item, Nothing), DBNull.Value)
 			Next
 			table.Rows.Add(row)
 		Next
