@@ -204,6 +204,11 @@ Public Class frmProjectsPicker
             Catch
             End Try
         End Try
+
+        ' Reapply any search text still in the box to the newly loaded rows.
+        If Len(txtSearch.Text) > 0 Then
+            DoSearch()
+        End If
     End Sub
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
