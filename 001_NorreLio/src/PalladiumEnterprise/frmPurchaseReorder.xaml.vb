@@ -108,7 +108,7 @@ Partial Public Class winPurchaseReorder
                             " ,INV.decSumOnHand decOnHand" & _
                             " ,INV.decSumAlloc SalesOrder" & _
                             " ,INV.decSumOnOrder PurchaseOrder" & _
-                            " ,tblReOrderDocDT.decToOrderStockUnit" & _
+                            " ,tblReOrderDocDT.decBuyToStock AS ToOrder" & _
                             " ,Isnull(Isnull(decEconomicOrderQty, 0) * ceiling(((((decSumOnHand + decSumOnOrder)" & _
                             " - (intReorderQty + decSumAlloc + decSumManuf)) * - 1))) / INV.decBuyToStock / ( SELECT CASE" & _
                             " WHEN decEconomicOrderQty = 0 THEN NULL ELSE decEconomicOrderQty END ) * INV.decBuyToStock, 0) ToOrderBuy" & _
@@ -180,7 +180,7 @@ Partial Public Class winPurchaseReorder
             btnRecord.IsEnabled = False 
 
             mnuFileRecord.IsEnabled = False 
-            Me.dgDetails.Columns.Item("strVendName").View.IsEnabled = False
+            Me.dgDetails.Columns.Item("strVendName").ReadOnly = True
             Me.txtDocNumber.Text = DocNumber
             tableView1.AllowEditing = True
             txtNote.IsReadOnly = True
@@ -219,8 +219,8 @@ Partial Public Class winPurchaseReorder
             Dim cmdReKey As New SqlClient.SqlCommand("select MAX(strOrdDocID) from tblReOrderDoc where strOrdDocID<@SQDocNumber  AND bitCleared = 0 ", cn)
             cmdReKey.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
             ' When nothing matches, MAX returns NULL and ExecuteScalar gives DBNull rather than
-            ' Nothing. Converting that to String throws, and the Catch shows the same message. Any
-            ' other error in this block shows it too.
+            ' Nothing. Converting that to String throws, and the Catch shows the same message. Other
+            ' errors in this block are reported as errors.
             strOrderNumber = cmdReKey.ExecuteScalar
 
             If IsNothing(strOrderNumber) Then
@@ -233,8 +233,12 @@ Partial Public Class winPurchaseReorder
             blnPosted = True
             closeflag = True
 
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            Dim frmTemp As New Windows.Forms.Form
+            ErrorDialog.StartPosition = Windows.Forms.FormStartPosition.CenterScreen
+            ErrorDialog.Show(ex, frmTemp, False)
         Finally
             Try
                 If cn.State <> System.Data.ConnectionState.Closed Then cn.Close()
@@ -262,8 +266,12 @@ Partial Public Class winPurchaseReorder
             LoadDocument(strOrderNumber)
             blnPosted = True
             closeflag = True
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            Dim frmTemp As New Windows.Forms.Form
+            ErrorDialog.StartPosition = Windows.Forms.FormStartPosition.CenterScreen
+            ErrorDialog.Show(ex, frmTemp, False)
         Finally
             Try
                 If cn.State <> System.Data.ConnectionState.Closed Then cn.Close()
@@ -302,7 +310,8 @@ Partial Public Class winPurchaseReorder
             Dim dt As DataTable = dgDetails.ItemsSource
             Dim dr As DataRow = dt.NewRow()
             ' The new row has every field null. A position past the last row appends it.
-            dt.Rows.InsertAt(dr, tableView1.FocusedRowHandle)
+            Dim focused As DataRowView = TryCast(dgDetails.GetRow(tableView1.FocusedRowHandle), DataRowView)
+            dt.Rows.InsertAt(dr, If(focused Is Nothing, dt.Rows.Count, dt.Rows.IndexOf(focused.Row)))
 
             ' Clearing ItemsSource before assigning the same table again makes the grid rebind and
             ' show the inserted row.
