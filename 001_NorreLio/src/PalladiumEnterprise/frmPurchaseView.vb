@@ -811,7 +811,8 @@ Partial Public Class frmPurchaseView
 
             ' LoadDocument stays last in the Try because its Finally closes the shared connection.
             LoadDocument(docnum, intModule)
-        Catch
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             Try
 
@@ -976,7 +977,7 @@ Partial Public Class frmPurchaseView
                     ' Under the default CONCAT_NULL_YIELDS_NULL setting, a vendor missing from
                     ' tblVendors, or any NULL address part, makes column 57 NULL. Each char(13)
                     ' starts a new line in the wrapping box.
-                    txtVendorInfo.Text = sdr(57) 'VendorInfo
+                    If Not sdr.IsDBNull(57) Then txtVendorInfo.Text = sdr(57) 'VendorInfo
 
                     txtShipTo.Text = sdr(7) 'sdr("strShipTo")
 
@@ -1165,9 +1166,9 @@ Partial Public Class frmPurchaseView
                     End If
 
                     txtAddInfo.Text = sdr(24)
-                    txtReference.Text = sdr("strReference")
+                    txtReference.Text = If(IsDBNull(sdr("strReference")), "", CStr(sdr("strReference")))
 
-                    If IsDBNull(sdr("strReference")) AndAlso sdr("strReference") Then
+                    If Not IsDBNull(sdr("strReference")) AndAlso Len(CStr(sdr("strReference"))) > 0 Then
                         txtARRef.Text = sdr("strReference")
                     End If
 
