@@ -165,6 +165,7 @@ Partial Class frmPurchases
             blnDiscountLine = False
 
         Catch ex As Exception
+            blnDiscountLine = False
             ErrorDialog.Show(ex, Me, False)
         End Try
 
