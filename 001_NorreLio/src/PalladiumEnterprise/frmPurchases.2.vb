@@ -128,6 +128,7 @@ Partial Friend Class frmPurchases
                     entKenyaLineEntity.Amount = flxGrid(iRowEnd, 14)  'amount exluding TAx
                     entKenyaLineEntity.Price = flxGrid(iRowEnd, 10)
                     entKenyaLineEntity.LineTaxAmount = flxGrid(iRowEnd, 13)
+                    entKenyaLineEntity.LineDiscPer = flxGrid(iRowEnd, 11)
                     entKenyaLineEntity.LineDiscAmount = flxGrid(iRowEnd, 42)
                 End If
 
@@ -184,6 +185,7 @@ Partial Friend Class frmPurchases
                 If Not resultESD Is Nothing Then
                     resultCode = resultESD.resultCd
                     If (resultCode <> "000") Then
+                        Throw New Exception("Tax submission returned result code " & resultCode & ".")
                     End If
                 End If
             End If
