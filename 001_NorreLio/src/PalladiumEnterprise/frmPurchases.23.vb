@@ -134,12 +134,13 @@ Partial Class frmPurchases
                     ' The path joins level 1 with each non-null later level, separated by
                     ' backslashes. Levels "North" and "Sales" with the rest null give
                     ' "North\Sales".
-                    rs.Read()
-                    strCenter = rs(0)
-                    If Not rs.IsDBNull(1) Then strCenter &= "\" & rs(1)
-                    If Not rs.IsDBNull(2) Then strCenter &= "\" & rs(2)
-                    If Not rs.IsDBNull(3) Then strCenter &= "\" & rs(3)
-                    If Not rs.IsDBNull(4) Then strCenter &= "\" & rs(4)
+                    If rs.Read() Then
+                        strCenter = rs(0)
+                        If Not rs.IsDBNull(1) Then strCenter &= "\" & rs(1)
+                        If Not rs.IsDBNull(2) Then strCenter &= "\" & rs(2)
+                        If Not rs.IsDBNull(3) Then strCenter &= "\" & rs(3)
+                        If Not rs.IsDBNull(4) Then strCenter &= "\" & rs(4)
+                    End If
                     rs.Close()
                 End Using
                 myForm.ucAsset.txtCostCenters.Text = strCenter
@@ -201,7 +202,8 @@ Partial Class frmPurchases
             Dim dblProfitOrLoss As Decimal = asset.decProfitOrLossOnSale
 
         Catch excp As Exception
-
+            myForm.ucAsset.blnLoading = False
+            ErrorDialog.Show(excp, Me, False)
         End Try
     End Sub
 
@@ -325,7 +327,7 @@ Partial Class frmPurchases
                             Next
                         End If
                         'Save new records
-                        Dim lstAll = TryCast(objfrmAssetRepairs.ucAssetRepairs.dgItems.ItemsSource, List(Of Asset))
+                        Dim lstAll = lstAsset
                         ' Only assets with a non-zero repair cost are saved. Negative costs are
                         ' kept, and zero-cost rows are dropped, so clearing a cost removes its
                         ' record.
