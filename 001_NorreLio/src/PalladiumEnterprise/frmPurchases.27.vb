@@ -154,7 +154,9 @@ Partial Friend Class frmPurchases
                                 End If
                                 sqlReaderPValues.Close()
                             End Using
-                        Catch
+                        Catch ex As Exception
+                            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+                            blnEntryInadvertantlyPosted = False
                         Finally
                             Try
                                 If mSystemVariables.cn.State <> ConnectionState.Closed Then
