@@ -19,8 +19,8 @@ Partial Public Class frmManufacturePostWIP
             flxMachinery.Item(e.Row, 13) = 0D
             flxMachinery.Item(e.Row, 19) = 0D
 
-            ' With the issue now zero, the rerun can hit the under-issue rejection. That is caught
-            ' and leaves zero, so its main effect is the recalculated cost.
+            ' With the issue now zero, the rerun can hit the under-issue rejection. That is shown
+            ' and leaves zero, and the cost is recalculated.
             Dim eRow As New C1.Win.C1FlexGrid.RowColEventArgs(e.Row, 13)
             flxMachinery_AfterEdit(Nothing, eRow)
         End If
@@ -175,7 +175,7 @@ Partial Public Class frmManufacturePostWIP
                 End If
 
             Catch ex As Exception
-                ' Unlike the issue branches, failures here are reported before the value is
+                ' As in the issue branches, failures here are reported before the value is
                 ' cleared.
                 mSystemVariables.ErrorDialog.Show(ex, Me, False)
                 flxMachinery.Item(e.Row, e.Col) = 0D
