@@ -567,7 +567,7 @@ Partial Class frmManufacturePostWIP
         '
         Me.mnuFileImportScale.Image = My.Resources.Resources.Import
         Me.mnuFileImportScale.Name = "mnuFileImportScale"
-        Me.mnuFileImportScale.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
+        Me.mnuFileImportScale.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
         Me.mnuFileImportScale.Size = New System.Drawing.Size(211, 26)
         Me.mnuFileImportScale.Text = "&Import Scale"
         '
