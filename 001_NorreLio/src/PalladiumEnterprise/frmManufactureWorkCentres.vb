@@ -28,7 +28,7 @@ Public Class frmManufactureWorkCentres
 	
 	Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
 
-		Dim LocalForm As New frmManufactureWorkCentre
+		Using LocalForm As New frmManufactureWorkCentre
 		Dim SQLCommand As SqlClient.SqlCommand
 		Dim Trans As SqlClient.SqlTransaction
         Dim ErrCount As Integer = 100
@@ -127,12 +127,13 @@ RestartAdd:
         DoSearch(LocalForm.txtCode.Text)
 		
 		PickedCodeAdded = LocalForm.txtCode.Text
+		End Using
 		
 	End Sub
 	
 	Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
 
-		Dim LocalForm As New frmManufactureWorkCentre
+		Using LocalForm As New frmManufactureWorkCentre
 		Dim DA As SqlClient.SqlDataAdapter
 		Dim SQLCommand As SqlClient.SqlCommand
 		Dim DT As DataTable
@@ -297,17 +298,17 @@ RestartEdit:
 			SQLCommand.Parameters.AddWithValue("@SQOldWCCode", lvwWorkCentres.SelectedItems(0).Text)
 			SQLCommand.ExecuteNonQuery()
 			
-			' Rates are rebuilt rather than compared: rows stored under the saved code are deleted
+			' Rates are rebuilt rather than compared: rows stored under the old code are deleted
 			' and every grid row is inserted again.
 			SQLCommand = New SqlClient.SqlCommand("DELETE FROM tblManWorkCentreLab " & "WHERE strWCCode = @SQWCCode", cn, Trans)
 			
-			SQLCommand.Parameters.AddWithValue("@SQWCCode", LocalForm.txtCode.Text)
+			SQLCommand.Parameters.AddWithValue("@SQWCCode", lvwWorkCentres.SelectedItems(0).Text)
 			
 			SQLCommand.ExecuteNonQuery()
 			
 			SQLCommand = New SqlClient.SqlCommand("DELETE FROM tblManWorkCentreMach " & "WHERE strWCCode = @SQWCCode", cn, Trans)
 			
-			SQLCommand.Parameters.AddWithValue("@SQWCCode", LocalForm.txtCode.Text)
+			SQLCommand.Parameters.AddWithValue("@SQWCCode", lvwWorkCentres.SelectedItems(0).Text)
 			
 			SQLCommand.ExecuteNonQuery()
 			
@@ -362,6 +363,7 @@ RestartEdit:
 			Catch ex As Exception
 			End Try
 		End Try
+		End Using
 		
 	End Sub
 	
