@@ -432,12 +432,17 @@ Public Class frmPaymentsVAT
             ' boolean flag. Zero amounts post no line. With sales 1,500.00 and purchases 400.00,
             ' the sales line is 1,500.00 with flag False. Purchases is 400.00 and the bank is
             ' 1,100.00, both with flag True, and 400.00 + 1,100.00 = 1,500.00, so the journal
-            ' balances.
+            ' balances. When one account serves both sales and purchases, RefreshForm leaves
+            ' lblSalesAcct blank, so the sales line goes to the purchases account.
+            Dim strSalesAcct As String = lblSalesAcct.Text
+            If Len(strSalesAcct) = 0 Then
+                strSalesAcct = lblPurchAcct.Text
+            End If
             If nudSalesVAT.Value < 0 Then
                 Dim nAmount As Decimal = nudSalesVAT.Value * -1
-                clGL.AddEntry(mSysFunctions.GetAccountNumber(lblSalesAcct.Text), nAmount, True, "Tax Payment", intDept, 0D, "", False, "", 0D, False, False, "", False)
+                clGL.AddEntry(mSysFunctions.GetAccountNumber(strSalesAcct), nAmount, True, "Tax Payment", intDept, 0D, "", False, "", 0D, False, False, "", False)
             ElseIf nudSalesVAT.Value > 0 Then
-                clGL.AddEntry(mSysFunctions.GetAccountNumber(lblSalesAcct.Text), nudSalesVAT.Value, False, "Tax Payment", intDept, 0D, "", False, "", 0D, False, False, "", False)
+                clGL.AddEntry(mSysFunctions.GetAccountNumber(strSalesAcct), nudSalesVAT.Value, False, "Tax Payment", intDept, 0D, "", False, "", 0D, False, False, "", False)
             End If
 
             If nudPurchasesVAT.Value < 0 Then
