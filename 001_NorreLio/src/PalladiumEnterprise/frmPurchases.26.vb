@@ -316,8 +316,8 @@ Partial Friend Class frmPurchases
         ' Templates are read once and used for every row. Unless exactly one template row comes
         ' back, both texts stay empty and no message is sent.
         Dim dtNotificationMessage As DataTable = clPOApps.GetNotificationMessages(ClPOApprovers.ApproverType.PurchaseOrder, ClPOApprovers.ApproverNotificationType.Response_Message)
-        Dim strNotificationSMS As String = CType(IIf(Not IsNothing(dtNotificationMessage) AndAlso dtNotificationMessage.Rows.Count = 1, dtNotificationMessage.Rows(0)("NotificationSMS"), String.Empty), String)
-        Dim strNotificationEMAIL As String = CType(IIf(Not IsNothing(dtNotificationMessage) AndAlso dtNotificationMessage.Rows.Count = 1, dtNotificationMessage.Rows(0)("NotificationEMAIL"), String.Empty), String)
+        Dim strNotificationSMS As String = If(Not IsNothing(dtNotificationMessage) AndAlso dtNotificationMessage.Rows.Count = 1, dtNotificationMessage.Rows(0)("NotificationSMS").ToString(), String.Empty)
+        Dim strNotificationEMAIL As String = If(Not IsNothing(dtNotificationMessage) AndAlso dtNotificationMessage.Rows.Count = 1, dtNotificationMessage.Rows(0)("NotificationEMAIL").ToString(), String.Empty)
 
 
         For rowCount As Integer = 0 To dt.Rows.Count - 1 Step 1
