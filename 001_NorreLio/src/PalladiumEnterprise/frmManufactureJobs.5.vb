@@ -201,10 +201,11 @@ Partial Public Class frmManufactureJobs
                 If Len(CStr(flxByProducts.Item(e.Row, 1))) = 0 Then Exit Sub
 
 
-                Dim objfrmLocationPicker As New frmInvLocationPicker(CStr(flxByProducts.Item(e.Row, 1)), True, 1, False)
+                Using objfrmLocationPicker As New frmInvLocationPicker(CStr(flxByProducts.Item(e.Row, 1)), True, 1, False)
                 If objfrmLocationPicker.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
                 ' The first selected entry supplies the location.
                 flxByProducts.Item(e.Row, 4) = objfrmLocationPicker.lvwInventory.SelectedItems.Item(0).Text
+                End Using
 
                 ' A picked location goes through the same after-edit handling as a typed one.
                 FlxAfterEdit_ByProducts(e.Col, e.Row, False)

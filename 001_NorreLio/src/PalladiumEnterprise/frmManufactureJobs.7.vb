@@ -419,12 +419,13 @@ Partial Public Class frmManufactureJobs
                 ' The location picker needs an item code on the row.
                 If Len(CStr(flxInventory(e.Row, 2))) = 0 Then Exit Sub
 
-                Dim frmIWP As New frmInvLocationPicker(CStr(flxInventory(e.Row, 2)), True, 1, False)
+                Using frmIWP As New frmInvLocationPicker(CStr(flxInventory(e.Row, 2)), True, 1, False)
 
                 If frmIWP.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
                 ' Only the first selected location is taken.
                 flxInventory(e.Row, 4) = frmIWP.lvwInventory.SelectedItems(0).Text
+                End Using
             End If
 
             If e.Col = 12 Then Call RefreshSerialNumbers_Inventory(e.Row)

@@ -263,13 +263,14 @@ Partial Public Class frmManufacturePostWIP
     Private Sub flxOverheads_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxOverheads.CellButtonClick
         Try
             If e.Col = 4 Then
-                Dim frmPicker As New frmCentersPicker(False, False, "")
+                Using frmPicker As New frmCentersPicker(False, False, "")
                 frmPicker.LoadTheForm()
                 If frmPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 ' Column 4 shows the centre's tree path, and column 6 keeps the node's Tag as the
                 ' value behind it.
                 flxOverheads.Item(e.Row, 4) = frmPicker.trvCenters.SelectedNode.FullPath
                 flxOverheads.Item(e.Row, 6) = frmPicker.trvCenters.SelectedNode.Tag
+                End Using
 
             End If
         Catch ex As Exception
