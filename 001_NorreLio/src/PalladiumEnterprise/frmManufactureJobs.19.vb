@@ -83,23 +83,27 @@ Partial Public Class frmManufactureJobs
                         Throw New InvalidUserOperationException("Bill Of Materials: Line #" & i & " Does Not Have Serial / Lot Numbers Assigned.")
                     ElseIf Not String.IsNullOrEmpty(CStr(flxByProducts(i, 9))) Then
                         '//Check valid bin selection on mismatched location vs bin location
-                        Dim SQcommand As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
-                        SQcommand.Parameters.AddWithValue("@SQLocName", CStr(flxByProducts(i, 4)))
-                        SQcommand.Parameters.AddWithValue("@SQBinLocCode", CStr(flxByProducts(i, 9)))
-                        Dim intCount As Integer = CInt(SQcommand.ExecuteScalar())
-                        ' Bin security applies only when tblInvLocBinSec has at least one entry
-                        ' for this location and bin. If it has none, the bin is open to every
-                        ' user. If it has some, the current user must be one of them.
-                        If intCount > 0 Then
-                            Dim SQcommand2 As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
-                            SQcommand2.Parameters.AddWithValue("@SQLocName", CStr(flxByProducts(i, 4)))
-                            SQcommand2.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
-                            SQcommand2.Parameters.AddWithValue("@SQBinLocCode", CStr(flxByProducts(i, 9)))
-                            Dim intCount2 As Integer = CInt(SQcommand2.ExecuteScalar())
-                            If intCount2 = 0 Then
-                                Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & CStr(flxByProducts(i, 9)))
+                        Dim strBinCodes As String = CStr(flxByProducts(i, 9))
+                        If strBinCodes = "<Multiple>" Then strBinCodes = CStr(flxByProducts(i, 18))
+                        For Each strBinCode As String In strBinCodes.Split(","c)
+                            Dim SQcommand As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
+                            SQcommand.Parameters.AddWithValue("@SQLocName", CStr(flxByProducts(i, 4)))
+                            SQcommand.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                            Dim intCount As Integer = CInt(SQcommand.ExecuteScalar())
+                            ' Bin security applies only when tblInvLocBinSec has at least one entry
+                            ' for this location and bin. If it has none, the bin is open to every
+                            ' user. If it has some, the current user must be one of them.
+                            If intCount > 0 Then
+                                Dim SQcommand2 As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
+                                SQcommand2.Parameters.AddWithValue("@SQLocName", CStr(flxByProducts(i, 4)))
+                                SQcommand2.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
+                                SQcommand2.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                                Dim intCount2 As Integer = CInt(SQcommand2.ExecuteScalar())
+                                If intCount2 = 0 Then
+                                    Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & strBinCode)
+                                End If
                             End If
-                        End If
+                        Next
                     End If
                 Next
                 For i As Integer = 1 To flxInventory.Rows.Count - 1
@@ -107,20 +111,24 @@ Partial Public Class frmManufactureJobs
                         Throw New InvalidUserOperationException("Components: Line #" & i & " Does Not Have Serial / Lot Numbers Assigned.")
                     ElseIf Not String.IsNullOrEmpty(CStr(flxInventory(i, 9))) Then
                         '//Check valid bin selection on mismatched location vs bin location
-                        Dim SQcommand As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
-                        SQcommand.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(i, 4)))
-                        SQcommand.Parameters.AddWithValue("@SQBinLocCode", CStr(flxInventory(i, 9)))
-                        Dim intCount As Integer = CInt(SQcommand.ExecuteScalar())
-                        If intCount > 0 Then
-                            Dim SQcommand2 As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
-                            SQcommand2.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(i, 4)))
-                            SQcommand2.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
-                            SQcommand2.Parameters.AddWithValue("@SQBinLocCode", CStr(flxInventory(i, 9)))
-                            Dim intCount2 As Integer = CInt(SQcommand2.ExecuteScalar())
-                            If intCount2 = 0 Then
-                                Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & CStr(flxInventory(i, 9)))
+                        Dim strBinCodes As String = CStr(flxInventory(i, 9))
+                        If strBinCodes = "<Multiple>" Then strBinCodes = CStr(flxInventory(i, 18))
+                        For Each strBinCode As String In strBinCodes.Split(","c)
+                            Dim SQcommand As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
+                            SQcommand.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(i, 4)))
+                            SQcommand.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                            Dim intCount As Integer = CInt(SQcommand.ExecuteScalar())
+                            If intCount > 0 Then
+                                Dim SQcommand2 As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
+                                SQcommand2.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(i, 4)))
+                                SQcommand2.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
+                                SQcommand2.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                                Dim intCount2 As Integer = CInt(SQcommand2.ExecuteScalar())
+                                If intCount2 = 0 Then
+                                    Throw New UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & strBinCode)
+                                End If
                             End If
-                        End If
+                        Next
                     End If
                 Next
             Else

@@ -97,7 +97,9 @@ Partial Public Class frmManufactureJobs
                         Me.flxByProducts(row, 9) = listInvBinExtProduct(index).strBinCode
                         Me.flxByProducts(row, 17) = listInvBinExtProduct(index).lngBinId
 
-                        UpdateBinQtyAssignListProduct(row, strPartNumber, strBinCode, decQty, lngRowId)
+                        UpdateBinQtyAssignListProduct(row, strPartNumber, strBinCode, 0, lngRowId)
+                        listInvBinExtRowIdProduct.RemoveAll(Function(x) x.intRowId = lngBinId)
+                        UpdateBinQtyAssignListProduct(row, strPartNumber, listInvBinExtProduct(index).strBinCode, decQty, listInvBinExtProduct(index).lngBinId)
 
                         If CBool(Me.flxByProducts(row, 13)) And decQty <> decQtyAvail Then
                             Me.flxByProducts(row, 12) = "Unassigned"

@@ -72,19 +72,23 @@ Partial Public Class frmManufacturePostWIP
                         ' Two-step check. If no user is listed for this location (column 4) and
                         ' bin (column 13), the bin is unrestricted. Once any user is listed, the
                         ' current user must be one of them.
-                        Dim cmdBinLocCheck As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
-                        cmdBinLocCheck.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(I, 4)))
-                        cmdBinLocCheck.Parameters.AddWithValue("@SQBinLocCode", CStr(flxInventory(I, 13)))
-                        If CInt(cmdBinLocCheck.ExecuteScalar()) > 0 Then
-                            'Now perform the Normal Security Check - Bin Loc Sec is Applicable
-                            Dim cmdBinLocSec As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
-                            cmdBinLocSec.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(I, 4)))
-                            cmdBinLocSec.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
-                            cmdBinLocSec.Parameters.AddWithValue("@SQBinLocCode", CStr(flxInventory(I, 13)))
-                            If CInt(cmdBinLocSec.ExecuteScalar()) = 0 Then
-                                Throw New NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & CStr(flxInventory(I, 13)))
+                        Dim strBinCodes As String = CStr(flxInventory(I, 13))
+                        If strBinCodes = "<Multiple>" Then strBinCodes = CStr(flxInventory(I, 22))
+                        For Each strBinCode As String In strBinCodes.Split(","c)
+                            Dim cmdBinLocCheck As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strBinCode = @SQBinLocCode", cn)
+                            cmdBinLocCheck.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(I, 4)))
+                            cmdBinLocCheck.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                            If CInt(cmdBinLocCheck.ExecuteScalar()) > 0 Then
+                                'Now perform the Normal Security Check - Bin Loc Sec is Applicable
+                                Dim cmdBinLocSec As New SqlCommand("SELECT COUNT(strUserName) FROM tblInvLocBinSec WHERE strLocName = @SQLocName AND strUserName = @SQUserID AND strBinCode = @SQBinLocCode", cn)
+                                cmdBinLocSec.Parameters.AddWithValue("@SQLocName", CStr(flxInventory(I, 4)))
+                                cmdBinLocSec.Parameters.AddWithValue("@SQUserID", PL_oCurrentUser.UserName)
+                                cmdBinLocSec.Parameters.AddWithValue("@SQBinLocCode", strBinCode)
+                                If CInt(cmdBinLocSec.ExecuteScalar()) = 0 Then
+                                    Throw New NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & strBinCode)
+                                End If
                             End If
-                        End If
+                        Next
                     End If
                     'Check On Locked Out Fields - End
                 ElseIf Me.blnScaleRead Then
