@@ -23,10 +23,15 @@ Partial Public Class frmManufactureJobClose
 
             Dim cm As New SqlClient.SqlCommand("SELECT MIN(lngJourID) FROM tblManJobClose WHERE lngJourID > @SQJournalID", cn)
             cm.Parameters.AddWithValue("@SQJournalID", lngJournalID)
-            ' MIN over no later journal returns NULL, so CLng throws and the catch reports that no
-            ' further documents exist. This lookup runs before ClearForm, so the current document
-            ' stays on screen in that case.
-            Dim lngNextJournalId As Long = CLng(cm.ExecuteScalar)
+            ' MIN over no later journal returns NULL, which is the normal end-of-list path and
+            ' shows "No further documents found". This lookup runs before ClearForm, so the
+            ' current document stays on screen in that case.
+            Dim objNext As Object = cm.ExecuteScalar
+            If objNext Is Nothing OrElse IsDBNull(objNext) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim lngNextJournalId As Long = CLng(objNext)
 
             If Not ClearForm(False) Then Exit Sub
 
@@ -35,7 +40,7 @@ Partial Public Class frmManufactureJobClose
             SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
 
         Catch ex As Exception
-            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try : If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch : End Try
