@@ -135,6 +135,7 @@ Partial Public Class frmManufactureJobs
                         If Not blnIgnoreRule Then
                             ' This is caught by the outer Catch and shown there. The capped values
                             ' stay in the grid.
+                            CalcSummaryTotals()
                             Throw New InvalidUserOperationException(String.Format("Components - Inventory ({2}): The Manufacture Quantity ({0}) to Reverse can't be greater than the actual Manufactured Quantity ({1}).", decCurrentValue, decOriginalValue, CStr(flxInventory(Row, 2))))
                         End If
                     End If
@@ -267,6 +268,7 @@ Partial Public Class frmManufactureJobs
                         flxOverheads(Row, 8) = decOriginalValue
                         If Not blnIgnoreRule Then
                             ' Both values are shown rounded to 2 places.
+                            CalcSummaryTotals()
                             Throw New InvalidUserOperationException(String.Format("Components - Recovery Costs ({2}): The Manufacture Value ({0}) to Reverse can't be greater than the actual Manufactured Value ({1}).", Math.Round(decCurrentValue, 2).ToString, Math.Round(decOriginalValue, 2).ToString, GetAccountNumber(flxOverheads(Row, 2))))
                         End If
                     End If
