@@ -172,6 +172,8 @@ Partial Public Class frmManufactureBOM
                     objErrDialog.Show(ex, Me, False)
                     nudQty.Focus()
                     Exit Sub
+                Finally
+                    frmNew1.Dispose()
                 End Try
             End If
 

@@ -113,6 +113,7 @@ Partial Public Class frmManufacturePostWIP
 #Region "Navigation"
 
     Private Sub mnuNavPreviousNumber_Click(sender As Object, e As System.EventArgs) Handles btnPrev.Click, mnuNavPreviousNumber.Click
+        Dim strDoc As String
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then
                 mSystemVariables.cn.Open()
@@ -122,7 +123,6 @@ Partial Public Class frmManufacturePostWIP
             Dim cmdMax As New SqlClient.SqlCommand("SELECT MAX(strWIPDocID) FROM tblManWIP WHERE strWIPDocID < @SQDocNumber AND intType <> @SQType", mSystemVariables.cn)
             cmdMax.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
             cmdMax.Parameters.AddWithValue("@SQType", mEntEnums.PL_JobCloseType.Operation)
-            Dim strDoc As String
             strDoc = cmdMax.ExecuteScalar
 
             'now lets clear the form if possible
@@ -135,8 +135,10 @@ Partial Public Class frmManufacturePostWIP
             'now check if there are docs
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
-        Catch
+        Catch ex As InvalidCastException When strDoc Is Nothing
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
@@ -145,6 +147,7 @@ Partial Public Class frmManufacturePostWIP
         End Try
     End Sub
     Private Sub mnuNavNextNumber_Click(sender As Object, e As System.EventArgs) Handles btnNext.Click, mnuNavNextNumber.Click
+        Dim strDoc As String
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then
                 mSystemVariables.cn.Open()
@@ -154,7 +157,6 @@ Partial Public Class frmManufacturePostWIP
             Dim cmdMin As New SqlClient.SqlCommand("SELECT MIN(strWIPDocID) FROM tblManWIP WHERE strWIPDocID > @SQDocNumber AND intType <> @SQType", mSystemVariables.cn)
             cmdMin.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
             cmdMin.Parameters.AddWithValue("@SQType", mEntEnums.PL_JobCloseType.Operation)
-            Dim strDoc As String
             strDoc = cmdMin.ExecuteScalar
 
             'now lets clear the form if possible
@@ -167,8 +169,10 @@ Partial Public Class frmManufacturePostWIP
             'now check if there are docs
             Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
-        Catch
+        Catch ex As InvalidCastException When strDoc Is Nothing
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
