@@ -74,9 +74,10 @@ Partial Public Class frmWHStockPick
             'Convert the HTML in tblInv ExtDesc to plain text
             For Each row As DataRow In DS.tblInv
                 If Not IsDBNull(row("strExtendedDesc")) Then
-                    Dim rtextDocumentPL As New DevExpress.XtraRichEdit.RichEditControl
-                    rtextDocumentPL.HtmlText = CStr(row("strExtendedDesc"))
-                    row("strExtendedDesc") = rtextDocumentPL.Text
+                    Using rtextDocumentPL As New DevExpress.XtraRichEdit.RichEditControl
+                        rtextDocumentPL.HtmlText = CStr(row("strExtendedDesc"))
+                        row("strExtendedDesc") = rtextDocumentPL.Text
+                    End Using
                 End If
             Next
 
