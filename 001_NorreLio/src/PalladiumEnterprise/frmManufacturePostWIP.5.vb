@@ -64,7 +64,7 @@ Partial Public Class frmManufacturePostWIP
             Dim WorkCentres As New List(Of String)
             WorkCentres.Add(Me.cboWorkCentre.Text)
 
-            Dim frmPick As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Labour, WorkCentres)
+            Using frmPick As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Labour, WorkCentres)
             If frmPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             For i As Integer = 1 To (frmPick.flxPicker.Rows.Count - 1)
@@ -115,6 +115,7 @@ Partial Public Class frmManufacturePostWIP
                     Me.flxLabour_AfterEdit(Nothing, FakeArgs)
                 End If
             Next
+            End Using
             SetFocusOnGrids(Me.flxLabour, False)
 
         Catch ex As Exception

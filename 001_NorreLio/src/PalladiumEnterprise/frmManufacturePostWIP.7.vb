@@ -59,7 +59,7 @@ Partial Public Class frmManufacturePostWIP
 
             Dim lstStrings As New List(Of String)
             lstStrings.Add(cboWorkCentre.Text)
-            Dim frmName As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Machinery, lstStrings)
+            Using frmName As New frmManufacturePicker(frmManufacturePicker.TypeToFind.Machinery, lstStrings)
 
             If frmName.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -108,6 +108,7 @@ Partial Public Class frmManufacturePostWIP
                     End If
                 End If
             Next
+            End Using
 
             Call SetFocusOnGrids(flxMachinery, False)
         Catch ex As Exception
@@ -299,7 +300,7 @@ Partial Public Class frmManufacturePostWIP
         Try
             flxOverheads.FinishEditing()
 
-            Dim frmName As New frmAccountPicker(frmAccountPicker.AcctToFind.All, False, True, "", "", mEnums.PL_DepartmentReq.None, Date.MinValue, False, "", Nothing, False)
+            Using frmName As New frmAccountPicker(frmAccountPicker.AcctToFind.All, False, True, "", "", mEnums.PL_DepartmentReq.None, Date.MinValue, False, "", Nothing, False)
 
             If frmName.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
             Dim blnGoAhead As Boolean = False
@@ -329,6 +330,7 @@ Partial Public Class frmManufacturePostWIP
                 rowC1.Item(10) = CDec(0)
                 Call SetFocusOnGrids(flxOverheads, False)
             End If
+            End Using
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
