@@ -524,7 +524,7 @@ Partial Public Class frmManufacturePostWIP
             Try
                 ' Column 4 cannot be edited once column 0 holds a positive value. If the
                 ' conversion fails, the cell stays editable.
-                If CInt(flxInventory.Item(flxInventory.Row, 0)) > 0 Then
+                If CInt(flxInventory.Item(e.Row, 0)) > 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -535,7 +535,7 @@ Partial Public Class frmManufacturePostWIP
             Try
                 ' Column 9 is locked only when column 0 is positive and column 7 is zero. Both
                 ' values are converted, and a failure in either leaves the cell editable.
-                If CInt(flxInventory.Item(flxInventory.Row, 0)) > 0 And CDec(flxInventory.Item(flxInventory.Row, 7)) = 0 Then
+                If CInt(flxInventory.Item(e.Row, 0)) > 0 And CDec(flxInventory.Item(e.Row, 7)) = 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -545,7 +545,7 @@ Partial Public Class frmManufacturePostWIP
         If e.Col = 14 Then
             Try
                 ' Column 14 stays locked until column 8 or column 9 is non-zero.
-                If CDec(flxInventory.Item(flxInventory.Row, 8)) = 0 And CDec(flxInventory.Item(flxInventory.Row, 9)) = 0 Then
+                If CDec(flxInventory.Item(e.Row, 8)) = 0 And CDec(flxInventory.Item(e.Row, 9)) = 0 Then
                     e.Cancel = True
                 End If
             Catch

@@ -16,7 +16,7 @@ Partial Public Class frmManufacturePostWIP
     Private Sub flxMachinery_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxMachinery.BeforeEdit
         If e.Col = 4 Or e.Col = 6 Or e.Col = 8 Then
             Try
-                If CInt(flxMachinery.Item(flxMachinery.Row, 0)) > 0 Then
+                If CInt(flxMachinery.Item(e.Row, 0)) > 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -28,7 +28,7 @@ Partial Public Class frmManufacturePostWIP
         ' and any failure allows the edit.
         If e.Col = 19 Or e.Col = 20 Or e.Col = 21 Then
             Try
-                If CInt(flxMachinery.Item(flxMachinery.Row, 0)) > 0 And CDec(flxMachinery.Item(flxMachinery.Row, 10)) = 0 And CDec(flxMachinery.Item(flxMachinery.Row, 11)) = 0 And CDec(flxMachinery.Item(flxMachinery.Row, 12)) = 0 Then
+                If CInt(flxMachinery.Item(e.Row, 0)) > 0 And CDec(flxMachinery.Item(e.Row, 10)) = 0 And CDec(flxMachinery.Item(e.Row, 11)) = 0 And CDec(flxMachinery.Item(e.Row, 12)) = 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -241,7 +241,7 @@ Partial Public Class frmManufacturePostWIP
         ' Account and amount are locked once the overhead line is saved.
         If e.Col = 4 Or e.Col = 5 Then
             Try
-                If CInt(flxOverheads.Item(flxOverheads.Row, 0)) > 0 Then
+                If CInt(flxOverheads.Item(e.Row, 0)) > 0 Then
                     e.Cancel = True
                 End If
             Catch
@@ -252,7 +252,7 @@ Partial Public Class frmManufacturePostWIP
             Try
                 ' A saved line with nothing issued has nothing to return, so editing column 9 is
                 ' blocked.
-                If CInt(flxOverheads.Item(flxOverheads.Row, 0)) > 0 And CDec(flxOverheads.Item(flxOverheads.Row, 7)) = 0 Then
+                If CInt(flxOverheads.Item(e.Row, 0)) > 0 And CDec(flxOverheads.Item(e.Row, 7)) = 0 Then
                     e.Cancel = True
                 End If
             Catch
