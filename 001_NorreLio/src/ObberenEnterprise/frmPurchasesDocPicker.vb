@@ -542,14 +542,14 @@ Friend Class frmPurchasesDocPicker
             ' raises SelectedIndexChanged, which enables it again. In multi mode it stays disabled
             ' until a row is checked.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
 
             If lvwPurchDocs.Items.Count > 0 And blnAllowMultiple = False Then
                 lvwPurchDocs.Items(0).Selected = True
             End If
 
         Catch ex As Exception
-            ' Nothing here shows OK again, so after a failed load the dialog can only be
-            ' cancelled.
+            ' OK stays hidden until a later refresh succeeds.
             OK_Button.Visible = False
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
@@ -586,6 +586,7 @@ Friend Class frmPurchasesDocPicker
             If lvwPurchDocs.SelectedItems.Count = 0 Then
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
+                Return
             End If
         Else
             ' In multi mode strPickedDocNumber is set only when exactly one document is checked.

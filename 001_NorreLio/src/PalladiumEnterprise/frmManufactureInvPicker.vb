@@ -32,6 +32,7 @@ Public Class frmManufactureInvPicker
         If lvwBOM.SelectedItems.Count = 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Return
         End If
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -152,6 +153,7 @@ Public Class frmManufactureInvPicker
 
                 rs.Close()
             End Using
+            OK_Button.Visible = True
 
         Catch ex As Exception
             ' Hiding OK means no id can be returned after a failed load.

@@ -97,6 +97,7 @@ Public Class frmManufactureJobPicker
         If Me.lvwJobs.SelectedItems.Count = 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Return
         End If
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -292,6 +293,7 @@ Public Class frmManufactureJobPicker
 
                 rs.Close()
             End Using
+            Me.OK_Button.Visible = True
         Catch ex As Exception
             ' OK is hidden after a failed load, so nothing can be picked from a partly filled
             ' list.

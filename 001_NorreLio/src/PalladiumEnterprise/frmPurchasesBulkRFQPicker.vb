@@ -64,6 +64,7 @@ Public Class frmPurchasesBulkRFQPicker
         If lvwPurchaseRFQ.SelectedItems.Count = 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
+            Return
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -155,6 +156,7 @@ Public Class frmPurchasesBulkRFQPicker
             ' The selection of the first row below enables OK again through the
             ' SelectedIndexChanged handler.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
             If lvwPurchaseRFQ.Items.Count > 0 Then lvwPurchaseRFQ.Items(0).Selected = True
         Catch ex As Exception
             OK_Button.Visible = False
