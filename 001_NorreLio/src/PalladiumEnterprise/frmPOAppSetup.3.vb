@@ -381,8 +381,8 @@ Partial Public Class frmPOAppSetup
     Private Sub VendorView_FocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles VendorView.FocusedRowChanged
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         mSystemVariables.lastclicked = view.FocusedRowHandle
-        ' The selection is stored as "name | description". The delete handlers split on " | " and
-        ' keep only the first part, so a name containing " | " would be cut short.
+        ' The selection is stored as "name | description". The edit form splits on " | " and
+        ' keeps only the first part, so a name containing " | " would be cut short.
         mSystemVariables.PL_ApproverEdit = view.GetRowCellValue(mSystemVariables.lastclicked, "strVendorEmpName") & " | " & view.GetRowCellValue(mSystemVariables.lastclicked, "strVendDesc")
     End Sub
 
@@ -471,9 +471,8 @@ Partial Public Class frmPOAppSetup
 
     Private Sub btnDeleteEmployee_Click(sender As Object, e As EventArgs) Handles btnDeleteEmployee.Click
         Dim strArray() As String
-        ' PL_ApproverEdit holds "number | name" from the employee grid's FocusedRowChanged, so for
-        ' "E100 | Name" strArray(0) is "E100".
-        strArray = Split(mSystemVariables.PL_ApproverEdit, " | ")
+        ' The number to delete comes from the focused employee row, the same row the grid removes.
+        strArray = New String() {CStr(GridView2.GetRowCellValue(GridView2.FocusedRowHandle, "strEmpNumber"))}
         oPOapprovers.ExecuteNonQuery("delete from tblApproversVendEmpLimits where strVendorEmpName = '" & Replace(strArray(0), "'", "''") & "'" & "and intApproverType = 1")
         GridView2.DeleteSelectedRows()
         mSystemVariables.PL_Setuptype = "Employee"
@@ -659,6 +658,7 @@ Partial Public Class frmPOAppSetup
         obj.txtGroupName.Focus()
 
         obj.ShowDialog(Me)
+        obj.Dispose()
     End Sub
 
     Private Sub btnEditGL_Click(sender As Object, e As EventArgs) Handles btnEditGL.Click
@@ -668,6 +668,7 @@ Partial Public Class frmPOAppSetup
             Dim obj As New frmPQApprover("Edit", dataTreeApproversGL.Item(dataTreeApproversGL.Row, "ID"), PL_ApproverType.GeneralLedger)
             obj.txtGroupName.Focus()
             obj.ShowDialog(Me)
+            obj.Dispose()
         End If
 
     End Sub

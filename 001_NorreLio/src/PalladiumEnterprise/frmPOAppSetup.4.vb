@@ -50,6 +50,7 @@ Partial Public Class frmPOAppSetup
         Dim newapprover As New frmPQApprover(PL_NeworEdit, 0, mEntEnums.PL_ApproverType.CTR_Company_Reroute)
         newapprover.txtGroupName.Focus()
         newapprover.ShowDialog(Me)
+        newapprover.Dispose()
 
     End Sub
 
@@ -60,6 +61,7 @@ Partial Public Class frmPOAppSetup
             Dim newapprover As New frmPQApprover("Edit", CInt(dataTreeApproversCR.Item(dataTreeApproversCR.Row, "ID")), mEntEnums.PL_ApproverType.CTR_Company_Reroute)
             newapprover.txtGroupName.Focus()
             newapprover.ShowDialog(Me)
+            newapprover.Dispose()
         End If
     End Sub
 
