@@ -430,7 +430,7 @@ Partial Public Class frmPOAppSetup
                 MessageBox.Show("Can not remove " + groupName + ", because it has already been selected for Purchase Requisition Approval.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         Catch ex As Exception
-            mSystemVariables.ErrorDialog.Show(ex, New frmPOAppSetup, False)
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
         End Try
@@ -445,7 +445,7 @@ Partial Public Class frmPOAppSetup
             DeleteApprovalData(groupId, groupName)
 
         Catch ex As Exception
-            mSystemVariables.ErrorDialog.Show(ex, New frmPOAppSetup, False)
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
 
     End Sub
