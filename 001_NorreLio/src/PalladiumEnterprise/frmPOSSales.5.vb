@@ -214,6 +214,8 @@ Partial Public Class frmPOSSales
                 mSystemVariables.ErrorDialog.Show(ex, Me, False)
                 Me.txtInput.Focus()
                 Exit Sub
+            Finally
+                frmNewfrmAuthorization.Dispose()
             End Try
         End If
 
