@@ -332,9 +332,9 @@ Partial Public Class frmPaymentApprovals
             If strWTTaxCode.Length > 0 Then
                 ' The index comes from the hidden combo but is applied to the visible one. This
                 ' works only because both were filled from the same query in the same order.
-                ' FindString matches by prefix and returns -1 when nothing matches, which leaves
-                ' no selection.
-                cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWTTaxCode)
+                ' FindStringExact matches the whole code and returns -1 when nothing matches,
+                ' which leaves no selection.
+                cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWTTaxCode)
             End If
 
             intAdjusted = 0

@@ -166,7 +166,7 @@ Partial Public Class frmPaymentApprovals
             End Try
         End Try
 
-        If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWHT)
+        If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWHT)
         CalcIT()
 
     End Sub

@@ -155,8 +155,8 @@ Partial Public Class frmPayments
             flxPayments.Cols(8).Visible = False
 
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
-            ' Both combos are filled in the same order so their indexes match. FindString on the
-            ' hidden combo gives the index used on the visible one.
+            ' Both combos are filled in the same order so their indexes match. FindStringExact on
+            ' the hidden combo gives the index used on the visible one.
             Dim sqlCommand As New SqlCommand("SELECT strTaxCode FROM tblTaxCodes WHERE intAllowedJournals = 0 OR intAllowedJournals = 2 ORDER BY strTaxCode", mSystemVariables.cn)
             Using sqlReader As SqlDataReader = sqlCommand.ExecuteReader
 
@@ -366,7 +366,7 @@ Partial Public Class frmPayments
             cmdChangeWT.Enabled = blnWithHoldTaxEnabled And blnWithHoldTaxVendor
             flxPayments.Cols(8).Visible = False
             ' The vendor's default withholding code is selected through the hidden combo's index.
-            If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWHT)
+            If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWHT)
 
             ' This grosses up the payment for withholding. For example, a payment of 900 at a 10%
             ' rate gives 900 / 0.9 = 1000. A 100% rate divides by zero and ends in the Catch
@@ -577,7 +577,7 @@ Partial Public Class frmPayments
         End Try
 
         ' The vendor's withholding code is applied again only after a successful load.
-        If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWHT)
+        If strWHT.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWHT)
 
     End Sub
 

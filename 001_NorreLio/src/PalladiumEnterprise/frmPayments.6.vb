@@ -274,7 +274,7 @@ Partial Public Class frmPayments
             Me.cboWTTaxCode.Enabled = (blnWithHoldTaxEnabled And blnWithHoldTaxVendor)
             ' The index found in the hidden list is applied to the visible one, so both lists must
             ' hold the codes in the same order.
-            If strWTCode.Length > 0 Then Me.cboWTTaxCode.SelectedIndex = Me.cboWTTaxCodeHidden.FindString(strWTCode)
+            If strWTCode.Length > 0 Then Me.cboWTTaxCode.SelectedIndex = Me.cboWTTaxCodeHidden.FindStringExact(strWTCode)
             'Add Vendor Name to Name
             cmdGetVAccNumDetails = New SqlCommand("SELECT strVendDesc FROM tblVendors WHERE strVendName = @SQVendName", cn)
             cmdGetVAccNumDetails.Parameters.AddWithValue("@SQVendName", Me.txtVendNumber.Text)

@@ -99,10 +99,10 @@ Partial Public Class frmReceipts
             cboWTTaxCode.Enabled = (blnWithHoldTaxEnabled And blnWithHoldTaxCust)
             cmdChangeWT.Enabled = (blnWithHoldTaxEnabled And blnWithHoldTaxCust)
             flxReceipts.Cols.Item(9).Visible = (blnWithHoldTaxEnabled And blnWithHoldTaxCust)
-            ' FindString searches the hidden combo and uses the index it returns on the visible
-            ' one. Both combos must therefore hold the same items in the same order. A code that
-            ' is not found returns -1, which clears the selection.
-            If strWithholdTaxCodeCust.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWithholdTaxCodeCust)
+            ' FindStringExact searches the hidden combo and uses the index it returns on the
+            ' visible one. Both combos must therefore hold the same items in the same order. A
+            ' code that is not found returns -1, which clears the selection.
+            If strWithholdTaxCodeCust.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWithholdTaxCodeCust)
             Try
                 ' The receipt amount is treated as net of withholding tax and grossed up. A
                 ' receipt of 950 at 5% gives 950 / 0.95 = 1000. A rate of 100% divides a Decimal

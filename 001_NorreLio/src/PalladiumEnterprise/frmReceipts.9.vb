@@ -151,7 +151,7 @@ Partial Public Class frmReceipts
 			' The index is found in the hidden combo and applied to the visible one, so both must
 			' list codes in the same order. A code that is not found gives -1, which leaves
 			' nothing selected.
-			If strWHTaxCode.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindString(strWHTaxCode)
+			If strWHTaxCode.Length > 0 Then cboWTTaxCode.SelectedIndex = cboWTTaxCodeHidden.FindStringExact(strWHTaxCode)
 			' Gross receipt before withholding tax, e.g. 95 received at 5% gives 95 / 0.95 = 100.
 			' A rate of 100 divides by zero and ends in the error handler below.
 			decReceiptAmtWHT = nudReceiptAmt.Value / (1 - (nudWithholdTax.Value / 100))
