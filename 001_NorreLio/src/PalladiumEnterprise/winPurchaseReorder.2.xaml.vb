@@ -147,7 +147,7 @@ Partial Public Class winPurchaseReorder
         If cn.State Then cn.Close()
         btnRecord.IsEnabled = True
         mnuFileRecord.IsEnabled = True
-        dgDetails.Columns("strVendName").View.IsEnabled = True
+        dgDetails.Columns("strVendName").ReadOnly = False
         dgDetails.View.AllowDrop = True
         btnLoad.IsEnabled = True
         cmbCompanyLocation.IsEnabled = True
