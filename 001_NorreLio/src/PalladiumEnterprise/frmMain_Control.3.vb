@@ -166,8 +166,8 @@ Partial Public Class frmMain_Control
             Throw ex
         End Try
 
-        If receiptStatus IsNot Nothing AndAlso receiptStatus.resultCd = "000" Then
-
+        If receiptStatus IsNot Nothing AndAlso receiptStatus.resultCd <> "000" Then
+            Throw New Exception("Tax submission returned result code " & receiptStatus.resultCd & ".")
         End If
     End Sub
 
