@@ -40,8 +40,8 @@ Partial Public Class frmSales
         Dim dtEmailNotification As DataTable = objPOApprovers.GetNotificationMessages(ClPOApprovers.ApproverType.PurchaseOrder, ClPOApprovers.ApproverNotificationType.Response_Message)
         ' A template is used only when exactly one row comes back. Zero or several rows leave both
         ' templates empty, and then no SMS or e-mail is sent.
-        Dim strSMSMessage As String = If(Not IsNothing(dtEmailNotification) AndAlso dtEmailNotification.Rows.Count = 1, dtEmailNotification.Rows(0).Item("NotificationSMS"), String.Empty)
-        Dim strEMAILMessage As String = If(Not IsNothing(dtEmailNotification) AndAlso dtEmailNotification.Rows.Count = 1, dtEmailNotification.Rows(0).Item("NotificationEMAIL"), String.Empty)
+        Dim strSMSMessage As String = If(Not IsNothing(dtEmailNotification) AndAlso dtEmailNotification.Rows.Count = 1, dtEmailNotification.Rows(0).Item("NotificationSMS").ToString(), String.Empty)
+        Dim strEMAILMessage As String = If(Not IsNothing(dtEmailNotification) AndAlso dtEmailNotification.Rows.Count = 1, dtEmailNotification.Rows(0).Item("NotificationEMAIL").ToString(), String.Empty)
 
         For i As Integer = 0 To dt.Rows.Count - 1
             ' A blank preference or any casing of "none" becomes "NONE". That value contains

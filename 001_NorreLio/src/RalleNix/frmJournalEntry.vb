@@ -312,8 +312,8 @@ Partial Public Class frmJournalEntry
         Dim dtMsg As DataTable = Approver.GetNotificationMessages(3, ClPOApprovers.ApproverNotificationType.Response_Message)
         ' Unless exactly one template row comes back, both templates are empty and no message is
         ' sent.
-        Dim strMsgSMS As String = If(Not IsNothing(dtMsg) AndAlso dtMsg.Rows.Count = 1, dtMsg.Rows(0).Item("NotificationSMS"), String.Empty)
-        Dim strMsgEmail As String = If(Not IsNothing(dtMsg) AndAlso dtMsg.Rows.Count = 1, dtMsg.Rows(0).Item("NotificationEMAIL"), String.Empty)
+        Dim strMsgSMS As String = If(Not IsNothing(dtMsg) AndAlso dtMsg.Rows.Count = 1, dtMsg.Rows(0).Item("NotificationSMS").ToString(), String.Empty)
+        Dim strMsgEmail As String = If(Not IsNothing(dtMsg) AndAlso dtMsg.Rows.Count = 1, dtMsg.Rows(0).Item("NotificationEMAIL").ToString(), String.Empty)
 
         For index As Integer = 0 To dt.Rows.Count - 1
             ' Blank values and "none" in any case become NONE, which matches neither channel.
