@@ -326,6 +326,9 @@ Public Class frmJournalEntryREPicker
                     If lvi.SubItems.Count > 3 Then
                         lviNew.SubItems.Add(lvi.SubItems(3).Text)
                     End If
+                    If lvi.SubItems.Count > 4 Then
+                        lviNew.SubItems.Add(lvi.SubItems(4).Text)
+                    End If
                 End If
             Next
         Catch
