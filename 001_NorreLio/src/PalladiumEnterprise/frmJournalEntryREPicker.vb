@@ -126,6 +126,7 @@ Public Class frmJournalEntryREPicker
             End Using
             ' OK stays disabled until a row is selected or a name is typed.
             Me.OK_Button.Enabled = False
+            Me.OK_Button.Visible = True
         Catch Ex As Exception
             ' After a load failure OK is hidden, so the dialog can only be cancelled.
             OK_Button.Visible = False
