@@ -379,7 +379,7 @@ Partial Public Class frmManufactureJobs
 
         If flxInventory.Rows.Count - 1 = 0 Then Exit Sub
         ' Rows with no item code have no images to show.
-        If CStr(flxInventory(flxInventory.Row, 2)).Length = 0 Then Exit Sub
+        If String.IsNullOrEmpty(CStr(flxInventory(flxInventory.Row, 2))) Then Exit Sub
 
         Call ImageDisplay(CStr(flxInventory(flxInventory.Row, 2)))
 
