@@ -22,7 +22,7 @@ Public Class frmPaymentPlan
         Friend decFcPrtn As Decimal
         Friend decFcLastPrtn As Decimal
         Friend decOverdueInterest As Decimal
-        Friend strISTaxCode As Decimal
+        Friend strISTaxCode As String
     End Class
     Private paymentplan As New clPaymentPlan
     Private mPaymentPlanDeposit As frmPaymentPlanDeposit
@@ -124,9 +124,7 @@ Public Class frmPaymentPlan
     Public Sub SetCategoryParameters(ByVal decDepositRate As Decimal, ByVal decInsuranceRate As Decimal, ByVal decInterestRate As Decimal, _
                                      strISTaxCode As String)
 
-        ' The tax code must be numeric text. CDec throws on anything else, before any amount below
-        ' is set.
-        paymentplan.strISTaxCode = CDec(strISTaxCode)
+        paymentplan.strISTaxCode = strISTaxCode
         ' Insurance is a percentage of the invoice total. The deposit is a percentage of total
         ' plus insurance. Example: total 10,000 at 5% gives 500, and 10% of 10,500 gives a deposit
         ' of 1,050.
