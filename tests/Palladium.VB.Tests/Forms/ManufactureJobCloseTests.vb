@@ -1,9 +1,10 @@
 ' 001's job close (frmManufactureJobClose, the Manufacturing panel's Close Jobs): a job whose work in
 ' progress (100) equals what it makes (one table at its average cost of 100) is picked in
 ' frmManufactureJobPicker and closed: the table enters stock at that cost, the job is marked closed
-' and its work in progress is credited in one journal; a job with work in progress that none of its
-' items carries is refused and left open, against the sample company (CreateDB + InstallCompany) on
-' the SQL Server stand-in.
+' and its work in progress is credited in one journal; a line whose raised quantity moves it to
+' another bin is booked to that bin; a job with work in progress that none of its items carries is
+' refused and left open, against the sample company (CreateDB + InstallCompany) on the SQL Server
+' stand-in.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -55,8 +56,8 @@ Namespace Forms
             Return strCompany
         End Function
 
-        ''' <summary>Picks the job in the job picker and records the close; returns the titles of the message boxes shown.</summary>
-        Private Function CloseTheJob() As List(Of String)
+        ''' <summary>Picks the job in the job picker, types strQty (if given) as the first line's quantity and records the close; returns the titles of the message boxes shown.</summary>
+        Private Function CloseTheJob(Optional ByVal strQty As String = Nothing) As List(Of String)
             Dim lstMessages As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -65,6 +66,11 @@ Namespace Forms
                                         frm.Show()
                                         frm.btnNew.PerformClick()
                                         frm.optClose.Checked = True
+                                        If strQty IsNot Nothing Then
+                                            Assert.True(frm.flxBOM.StartEditing(1, 6))
+                                            frm.flxBOM.Editor.Text = strQty
+                                            frm.flxBOM.FinishEditing(False)
+                                        End If
                                         frm.btnRecord.PerformClick()
                                     End Sub,
                                     Function(dlg)
@@ -119,6 +125,31 @@ Namespace Forms
                 Using cmd As New SqlCommand("SELECT (SELECT intType FROM tblManJob WHERE strJBDocID = 'JB1'), (SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'TABLE'), (SELECT COUNT(*) FROM tblJournalEnt)", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
                     Assert.Equal(String.Format("{0}|1|0", CInt(PL_JobCloseType.WIP)), String.Format("{0}|{1:0.##}|{2}", dr(0), dr(1), dr(2)))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ARaisedQuantityIsBookedToTheBinTheLineShows()
+            ' The table has 1 available in the shelf A1, a stocking bin, and 5 in B1, its default bin.
+            Dim strCompany As String = CreateJobCompany(
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitReceivingBin, bitProductionBin, bitStockingBin, bitInactive) VALUES ('MAIN', 'B1', 'Floor', 0, 0, 0, 0, 0)",
+                "UPDATE tblInvExtBin SET bitDefault = 0 WHERE strPartNumber = 'TABLE'",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'TABLE', 'MAIN', lngId, 5, 0, 5, 1, 1 FROM tblInvLocBin WHERE strBinCode = 'B1'")
+            mSystemVariables.PL_BinAllow = True
+            Try
+                ' The one table planned is put in A1; raised to three, the line moves to B1.
+                Assert.Empty(CloseTheJob("3"))
+            Finally
+                mSystemVariables.PL_BinAllow = False
+            End Try
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT b.strBinCode, c.decQty FROM tblManJobCloseBin c INNER JOIN tblInvLocBin b ON b.lngId = c.lngBinId", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("B1|3", String.Format("{0}|{1:0.##}", dr(0), dr(1)))
+                    Assert.False(dr.Read())
                 End Using
             End Using
         End Sub
