@@ -60,6 +60,23 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ProjectOfACustomerWithoutACustomerCardIsListedWithTheOthers()
+            Dim strCompany As String = server.CreateCompany(
+                "INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('ACME', 'Acme Builders')",
+                "INSERT INTO tblProjects (strProjNumber, strProjName, strCustName, intProjType, intStatus, dteSubmitted) VALUES ('P1', 'Shop fit', 'GONE', 1, 0, '2026-01-05'), ('P2', 'New warehouse', 'ACME', 1, 0, '2026-01-05')")
+            mSystemVariables.cn = New SqlConnection(strCompany)
+
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Using frm As New frmProjects
+                    DialogPlay.Play(AddressOf frm.Show, Function(dialog As Form) False)
+                    Assert.Equal({"P1", "P2"}, frm.lvwProjects.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
