@@ -77,6 +77,46 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub CopyOfTheProjectDetailsWithoutTheOptionalFieldsLeavesTheOptionalDatesEmpty()
+            Dim strCompany As String = server.CreateCompany(
+                "INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('ACME', 'Acme Builders')",
+                "INSERT INTO tblProjects (strProjNumber, strProjName, strCustName, intProjType, intStatus, dteSubmitted, dteField11, dteField12) VALUES ('PRJ1', 'New warehouse', 'ACME', 1, 0, '2026-01-05', '2026-03-02', '2026-04-01')")
+            mSystemVariables.cn = New SqlConnection(strCompany)
+
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Using frm As New frmProjects
+                    frm.Show()
+                    frm.lvwProjects.Items(0).Selected = True
+                    DialogPlay.Play(AddressOf frm.btnCopyProject.PerformClick,
+                        Function(dialog As Form)
+                            If TypeOf dialog Is frmProjectCopy Then
+                                Dim options As frmProjectCopy = DirectCast(dialog, frmProjectCopy)
+                                options.chkProjectInfo.Checked = True
+                                options.cmdOk.PerformClick()
+                                Return True
+                            End If
+                            Dim project As frmProject = TryCast(dialog, frmProject)
+                            If project Is Nothing OrElse project.txtNumber.Text <> "" Then Return False
+                            project.txtNumber.Text = "PRJ2"
+                            project.txtName.Text = "Second warehouse"
+                            project.cmdOk.PerformClick()
+                            Return True
+                        End Function)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT dteField11, dteField12 FROM tblProjects WHERE strProjNumber = 'PRJ2'", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("|", String.Join("|", dr(0), dr(1)))
+                End Using
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
