@@ -20,8 +20,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        ''' <summary>The sample company owing Acme Supplies 230.00 on its invoice SUP-77.</summary>
-        Private Function CreateSample() As String
+        ''' <summary>The sample company owing Acme Supplies 230.00 on its invoice SUP-77, with any further set-up rows.</summary>
+        Private Function CreateSample(ByVal ParamArray extra As String()) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -32,6 +32,7 @@ Namespace Forms
                         "VALUES (1, 'Acme Supplies', '2026-06-01', '2026-06-01', 'Administrator', 'PI-000000001', 'SUP-77', '', 1, 230, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-01', '2026-07-01')")
             batches.Add("INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 230, 1, 0, 0, 0, 230)")
             batches.Add("UPDATE tblVendors SET decBalDue = 230 WHERE strVendName = 'Acme Supplies'")
+            batches.AddRange(extra)
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
@@ -228,6 +229,31 @@ Namespace Forms
                 End Using
             End Using
             Assert.Equal({"0.00|True"}, Rows(strCompany, "SELECT V.decBalDue, T.bitSettled FROM tblVendors V INNER JOIN tblVendTrans T ON T.strVendName = V.strVendName WHERE V.strVendName = 'Acme Supplies'"))
+        End Sub
+
+        <Fact>
+        Public Sub RefundOverTwoCreditNotesAllocatesToTheSecondOnlyWhatIsLeftOfTheRefund()
+            ' City Power's two open credit notes of 80.00 and 50.00; the refund of 100.00 takes all of the first.
+            CreateSample("INSERT INTO tblVendTrans (lngVendTrID, strVendName, dteSystemDate, dteJournalDate, strUserName, strInvPDocID, strInvDepNumber, strPoNumber, intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitSettled, decDiscAvail, decDiscAvailF, dteDiscExpires, dteDueDate) " &
+                         "VALUES (2, 'City Power', '2026-06-01', '2026-06-01', 'Administrator', 'PI-000000002', 'CN-1', '', 4, -80, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-01', '2026-07-01'), (3, 'City Power', '2026-06-02', '2026-06-02', 'Administrator', 'PI-000000003', 'CN-2', '', 4, -50, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-02', '2026-07-02')",
+                         "INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 2, -80, 1, 0, 0, 0, -80), ('2026-06-02', 3, -50, 1, 0, 0, 0, -50)",
+                         "UPDATE tblVendors SET decBalDue = -130 WHERE strVendName = 'City Power'")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Dim frm As frmPayments = OpenPayments("City Power")
+                Try
+                    Assert.Equal("CN-1|-80.00|CN-2|-50.00", CStr(frm.flxPayments(1, 0)) & "|" & CDec(frm.flxPayments(1, 7)).ToString("0.00") & "|" & CStr(frm.flxPayments(2, 0)) & "|" & CDec(frm.flxPayments(2, 7)).ToString("0.00"))
+                    frm.nudPayAmt.Value = -100
+                    Edit(frm.flxPayments, 1, 11, "-80")
+                    Edit(frm.flxPayments, 2, 11, "-50")
+                    Assert.Equal(-20D, CDec(frm.flxPayments(2, 11)))
+                    Assert.Equal(-100D, frm.nudPayment.Value)
+                    Assert.Equal(0D, frm.nudPayUnmatched.Value)
+                Finally
+                    frm.Dispose()
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
         End Sub
 
     End Class
