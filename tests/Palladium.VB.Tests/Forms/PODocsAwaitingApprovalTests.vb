@@ -99,5 +99,54 @@ Namespace Forms
             Assert.Equal("1", PurchasesTests.Scalar(strCompany, "SELECT intApprovalStatus FROM tblPQApprovalsUserTracking WHERE strOrdPDocID = '" & strReq & "' AND strUserName = 'Administrator'"))
             Assert.Equal("Acme Supplies|5.0000", PurchasesTests.Scalar(strCompany, "SELECT P.strVendName + '|' + CAST(D.decBuyQty AS varchar) FROM tblOrderDocP P INNER JOIN tblOrderDocPDT D ON P.strOrdPDocID = D.strOrdPDocID WHERE P.intDocType = 1"))
         End Sub
+
+        <Fact>
+        Public Sub RequisitionIsApprovedIntoAnOrderInACompanyWithoutNotificationTemplates()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
+                "UPDATE tblCoOpts SET blnPOApprovalsEnable = 1, blnPOApprovalsDocLimitEnable = 1, decPODefaultDocLimit = 5000",
+                "INSERT INTO tblPQApprovalsGroup (bitInactive, intApproverType, strGroupName, intNotificationOrder, docLimitIncFrom, docLimitIncTo) VALUES (0, 0, 'Buyers', 1, 0, 5000)",
+                "INSERT INTO tblApprovalsDocLimit (intApproverGroupId, strUserName, intApproverType, DocLimitIncl, priorityLevel) VALUES (1, 'Administrator', 0, '5000', '1')"})
+            PurchasesTests.SignIn()
+            mSystemVariables.PL_oCurrentUser.UserName = "Clerk"
+            mSystemVariables.PL_oCurrentUser.APPurchaseRequisitions = True
+            mSystemVariables.PL_oCurrentUser.ApprovePurchaseOrders = True
+            mSystemVariables.blnUsingPOApprovals = True ' as the main panel sets it when approvals are on
+
+            Dim strReq As String
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                ' The clerk's requisition for Acme: five widgets, the Buyers group as its approver, then Record.
+                Using pq As New frmPurchases(frmPurchases.PurchaseType.Requisition, False)
+                    DialogPlay.Play(Sub() pq.Show(), Function(dlg) False)
+                    PurchasesTests.PickAcme(pq)
+                    DialogPlay.Play(Sub() PurchasesTests.Edit(pq.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
+                    DialogPlay.Play(Sub() PurchasesTests.Edit(pq.flxPurchases, 1, 4, "5"), Function(dlg) False)
+                    pq.txtShipTo.Text = "Main store"
+                    DialogPlay.Play(Sub() pq.btnRecord.PerformClick(), Function(dlg) False)
+                    strReq = pq.txtDocNumber.Text
+                End Using
+
+                ' The administrator, the group's approver, opens it from the list and clicks Approve.
+                mSystemVariables.PL_oCurrentUser.UserName = "Administrator"
+                Using docs As New FrmPODocsAwaitingApproval
+                    DialogPlay.Play(Sub() docs.Show(), Function(dlg) False)
+                    DialogPlay.Play(Sub() docs.GetType().GetMethod("showthedoc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(docs, {strReq, CStr(docs.DocsView.GetRowCellValue(0, "docType"))}),
+                        Function(dlg)
+                            Dim approve = TryCast(dlg, frmPurchases)
+                            If approve Is Nothing Then Return False
+                            If approve.txtDocNumber.Text = strReq Then approve.btnApprove.PerformClick()
+                            Return True
+                        End Function)
+                End Using
+                For Each po As frmPurchases In Application.OpenForms.OfType(Of frmPurchases)().ToArray()
+                    po.Dispose()
+                Next
+                mSystemVariables.MainForm = Nothing
+            End Using
+            mSystemVariables.blnUsingPOApprovals = False
+
+            Assert.Equal("1", PurchasesTests.Scalar(strCompany, "SELECT intApprovalStatus FROM tblPQApprovalsUserTracking WHERE strOrdPDocID = '" & strReq & "' AND strUserName = 'Administrator'"))
+            Assert.Equal("Acme Supplies|5.0000", PurchasesTests.Scalar(strCompany, "SELECT P.strVendName + '|' + CAST(D.decBuyQty AS varchar) FROM tblOrderDocP P INNER JOIN tblOrderDocPDT D ON P.strOrdPDocID = D.strOrdPDocID WHERE P.intDocType = 1"))
+        End Sub
     End Class
 End Namespace
