@@ -632,5 +632,54 @@ Namespace Forms
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
         End Sub
 
+        ''' <summary>
+        ''' The sample company, with Blue Bay Traders in a category whose instalment sales take a 10 %
+        ''' deposit, 5 % insurance and 12 % interest (the finance charge exempt), on a twelve-instalment
+        ''' term:
+        ''' Record of a 10,000.00 sales order (where instalment sales are made) shows the payment plan
+        ''' with the insurance and the deposit on the order and insurance, the rest financed.
+        ''' </summary>
+        <Fact>
+        Public Sub InstalmentSalesOrderShowsItsPaymentPlanWithTheCategorysDepositAndInsurance()
+            StockedCompany(server,
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive) VALUES ('FINCHG', 'Finance charge', 4, 'Each', 0)",
+                "INSERT INTO tblCustomerCat (strCustCategory, strDesc, bitInactive, bitIsHP, decISDefDep, decISDefIns, decISDefFinChrge, strInstallSaleFC, strInstallSaleTaxCode, decArrPenalty, dteSystemDate) VALUES ('HP', 'Instalment sales', 0, 1, 10, 5, 12, 'FINCHG', 'E', 2, GETDATE())",
+                "INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, decSettleDisc, intSettleDays, intSettleCalcBy, intStatCalculated, bitCOD, bitDefCustomers, bitDefVendors, intTermType, intCalCalcBy, intISMonths, bitIsHP) VALUES ('12 Instalments', 0, 0, 0, 0, 0, 0, 24, 0, 0, 0, 2, 0, 12, 1)",
+                "UPDATE tblCustomers SET strCustCategory = 'HP', strTerm = '12 Instalments' WHERE strCustName = 'Blue Bay Traders'",
+                "UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'")
+            Dim strPlan As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    ' A sales order, as the pending sales orders report opens one.
+                                    Using frm As New frmSales(frmSales.SalesType.SalesOrder, False, False, False, "", "")
+                                        frm.Show()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        Edit(frm.flxSales, 1, 1, "INSTALL")
+                                        Edit(frm.flxSales, 1, 4, "4")
+                                        Edit(frm.flxSales, 1, 8, "2500")
+                                        Edit(frm.flxSales, 1, 11, "E")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim plan As frmPaymentPlan = TryCast(dlg, frmPaymentPlan)
+                                    If plan IsNot Nothing Then
+                                        strPlan = String.Join("|", {plan.nudInvoiceTotal, plan.nudInsurance, plan.nudDeposit, plan.nudFinancing}.Select(Function(n) n.Value.ToString("0.00", Globalization.CultureInfo.InvariantCulture)))
+                                        plan.Close() ' the order is left unrecorded
+                                        Return True
+                                    End If
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' Order, 5 % insurance, 10 % of 10,500.00 as deposit, and 9,450.00 financed.
+            Assert.Equal("10000.00|500.00|1050.00|9450.00", strPlan)
+        End Sub
+
     End Class
 End Namespace
