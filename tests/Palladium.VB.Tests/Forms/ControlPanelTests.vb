@@ -420,6 +420,20 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub OpeningBalancesImportsACustomersInvoiceWithNoVATInItsVATText()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCustomers SET strTerm = '30 Days'")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            frmMain.LoadSessionDates()
+            ImportOpeningSheet(Function(frm) frm.optCustAged, {"Blue Bay Traders", "OB-1002", #12/15/2025#, "Invoice", 100D, 0D})
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(decVAT AS int) AS varchar) + ' ' + strVATFormatted + ' ' + strTotFormatted FROM tblInvoiceDoc WHERE strInvDocID = 'OB-1002'", cn)
+                cn.Open()
+                Assert.Equal("0 R 0.00 R 100.00", CStr(cmd.ExecuteScalar())) ' the VAT text shows the stored VAT, not the amount
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub OpeningBalancesImportsASuppliersOpenInvoiceIntoItsBalance()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
