@@ -162,6 +162,89 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub RetypingTheTablesToReverseBringsItsLegsPerTableDownToThoseIssued()
+            ' Only three of the table's four legs were issued to JB1's work in progress; the table has a bill of materials.
+            Dim strCompany As String = Nothing
+            Dim lstErrors As List(Of String) = ReverseJB1(strCompany,
+                                                          Sub(frm)
+                                                              Assert.True(frm.flxByProducts.StartEditing(1, 8))
+                                                              frm.flxByProducts.Editor.Text = "1"
+                                                              frm.flxByProducts.FinishEditing(False)
+                                                          End Sub,
+                                                          "UPDATE tblManWIPCompInv SET decPostQty = 3, decPostAmount = 75",
+                                                          "UPDATE tblManWIPCompInvBin SET decQty = 3",
+                                                          "INSERT INTO tblManBOM (lngManBOMID, strPartNumber, strDesc, strLocation, dteRevDate, decQty, bitInactive, bitPrintInv, bitPrintSO, bitPrintDN) VALUES (1, 'TABLE', 'Table', 'MAIN', '2026-06-01', 1, 0, 0, 0, 0)")
+            Assert.Empty(lstErrors)
+            ' One table reversed, its three legs back: three a table.
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT decQty, decManQty FROM tblManJobCompInv WHERE strJBDocID = 'JB-000000008'", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("3|3", String.Format("{0:0.##}|{1:0.##}", dr(0), dr(1)))
+                End Using
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' Reverses JB1 as AClosedJobReversedTakesItsItemOutOfStockAndPutsItsComponentsBack sets it up
+        ''' (strExtraSql run after), opened from the Process Jobs item by a user who may edit what a
+        ''' reversal reverses; edit is what the user enters before Record. Returns the errors shown, each
+        ''' dismissed.
+        ''' </summary>
+        Private Function ReverseJB1(ByRef strCompany As String, ByVal edit As Action(Of frmManufactureJobs), ParamArray strExtraSql() As String) As List(Of String)
+            strCompany = AccountsTests.CreateSampleCompany(server, {
+                "UPDATE tblLastIDs SET lngJBNumber = 7",
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkWIP, bitIsLinkedAccount) VALUES ('1350', 'Work in progress', 1, 1, 5, 'ZAR', 1, 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('TABLE', 'Table', 1, 'STOCK', 'Each', 1, 0, 1, 1, 100), ('LEG', 'Table leg', 1, 'STOCK', 'Each', 1, 0, 0, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 'STOCK', 1, 0, 1, 0, 100, 0, 1), ('LEG', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 1)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('TABLE', 'MAIN', 1, 1, 0, 1, 1, 1), ('LEG', 'MAIN', 1, 0, 0, 0, 1, 1)",
+                "INSERT INTO tblManWorkCentre (strWCCode, strDesc, bitInactive) VALUES ('WC1', 'Assembly', 0)",
+                "INSERT INTO tblManJob (strJBDocID, intType, strReference, dteJournalDate, dteRequired, strWCCode) VALUES ('JB1', 1, 'Order 7', '2026-06-10', '2026-06-20', 'WC1')",
+                "INSERT INTO tblManJobByProd (strJBDocID, strPartNumber, strDesc, strLocation, decManQty, decQty) VALUES ('JB1', 'TABLE', 'Table', 'MAIN', 1, 1)",
+                "INSERT INTO tblManJobOp (strWCCode, strNotes, strJBDocID) VALUES ('WC1', '', 'JB1')",
+                "INSERT INTO tblManJobCompInv (intLineNo, strPartNumber, strDesc, strLocation, decManQty, decManAmount, strBOMNumber, strJBDocID, strWCCode, decQty, decPPUnit) VALUES (1, 'LEG', 'Table leg', 'MAIN', 4, 100, 'TABLE', 'JB1', 'WC1', 4, 25)",
+                "INSERT INTO tblManWIP (strWIPDocID, strJBDocID, strWCCode, dteJournalDate, intType) VALUES ('WP1', 'JB1', 'WC1', '2026-06-12', 1)",
+                "INSERT INTO tblManWIPCompInv (strWIPDocID, intLineNo, strPartNumber, strLocation, decPostQty, decPostAmount, strBOMNumber) VALUES ('WP1', 1, 'LEG', 'MAIN', 4, 100, 'TABLE')",
+                "INSERT INTO tblManWIPCompInvBin (strWIPDocId, intLineNo, lngBinId, decQty) VALUES ('WP1', 1, 1, 4)",
+                "INSERT INTO tblManJobClose (strJBDocID, strPartNumber, decManQtyClosed, decManAmount, decManUnitCost, intType, lngJourID, dteJournalDate, dteSystemDate) VALUES ('JB1', 'TABLE', 1, 100, 100, 1, 1, '2026-06-14', '2026-06-14')",
+                "INSERT INTO tblManJobCloseBin (strInvDocID, intLineNo, lngBinID, decQty) VALUES ('JB1', 1, 1, 1)"}.Concat(strExtraSql).ToArray())
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .MFReverseJobEditQty = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
+
+            Dim lstErrors As New List(Of String)
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Manufacture
+                                        panel.Show()
+                                        panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Process Jobs").Selected = True
+                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel.lvwMenu, {EventArgs.Empty})
+                                    End Using
+                                    Using frm As frmManufactureJobs = Application.OpenForms.OfType(Of frmManufactureJobs)().Single()
+                                        frm.LoadJob("JB1") ' as the production schedule opens a job
+                                        frm.btnReverse.PerformClick()
+                                        edit(frm)
+                                        frm.btnRecord.PerformClick()
+                                        Assert.Equal("JB-000000008|REVERSED", frm.txtDocNumber.Text & "|" & frm.lblStatus.Text)
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    If TypeOf dlg IsNot frmErrorDialog Then Return False
+                                    lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                    dlg.Close()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Return lstErrors
+        End Function
+
     End Class
 
 End Namespace
