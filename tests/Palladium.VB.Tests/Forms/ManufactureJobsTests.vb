@@ -186,6 +186,31 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ReversedLabourHoursCutToThoseWorkedAreRecordedAtTheCostOfTheCutHours()
+            ' JB1's assembler worked four hours on the table at 10 an hour; two hours are entered to reverse, then ten.
+            Dim strCompany As String = Nothing
+            Dim lstErrors As List(Of String) = ReverseJB1(strCompany,
+                                                          Sub(frm)
+                                                              For Each strHours As String In {"2", "10"}
+                                                                  Assert.True(frm.flxLabour.StartEditing(1, 5))
+                                                                  frm.flxLabour.Editor.Text = strHours
+                                                                  frm.flxLabour.FinishEditing(False)
+                                                              Next
+                                                          End Sub,
+                                                          "INSERT INTO tblManLabour (strLabCode, strDesc, decVariableHourly, bitInactive) VALUES ('ASSY', 'Assembler', 10, 0)",
+                                                          "INSERT INTO tblManJobCompLab (strLabCode, strJBDocID, strWCCode, strBOMNumber, intLineNo, decVariableHours, decManVariableHours, decVariableRate, decManAmount) VALUES ('ASSY', 'JB1', 'WC1', 'TABLE', 1, 4, 4, 10, 40)",
+                                                          "INSERT INTO tblManWIPCompLab (strWIPDocID, intLineNo, strLabCode, strBOMNumber, decPostVariableHours, decPostAmount) VALUES ('WP1', 1, 'ASSY', 'TABLE', 4, 40)")
+            Assert.Single(lstErrors) ' told that only four hours were worked
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT decManVariableHours, decManAmount FROM tblManJobCompLab WHERE strJBDocID = 'JB-000000008'", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("4|40", String.Format("{0:0.##}|{1:0.##}", dr(0), dr(1)))
+                End Using
+            End Using
+        End Sub
+
         ''' <summary>
         ''' Reverses JB1 as AClosedJobReversedTakesItsItemOutOfStockAndPutsItsComponentsBack sets it up
         ''' (strExtraSql run after), opened from the Process Jobs item by a user who may edit what a
