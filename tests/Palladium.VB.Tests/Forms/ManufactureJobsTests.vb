@@ -211,6 +211,54 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ChangingTheFirstBillsRevisionDateLeavesTheSecondBillsQuantityAndCost()
+            ' A table is made one at a time, chairs two at a time; each has its own standard cost.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive, decStandardCost) VALUES ('TABLE', 'Table', 1, 'Each', 0, 50), ('CHAIR', 'Chair', 1, 'Each', 0, 30)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 0, 0, 0, 0, 1), ('CHAIR', 'MAIN', 0, 0, 0, 0, 1)",
+                "INSERT INTO tblManBOM (lngManBOMID, strPartNumber, strDesc, strLocation, dteRevDate, decQty, bitInactive, bitPrintInv, bitPrintSO, bitPrintDN) VALUES (1, 'TABLE', 'Table', 'MAIN', '2026-06-01', 1, 0, 0, 0, 0), (2, 'CHAIR', 'Chair', 'MAIN', '2026-06-01', 2, 0, 0, 0, 0)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            frmMain.LoadSessionDates()
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
+
+            Dim queParts As New Queue(Of String)({"TABLE", "CHAIR"})
+            Dim strShown As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Manufacture
+                                        panel.Show()
+                                        panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Process Jobs").Selected = True
+                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel.lvwMenu, {EventArgs.Empty})
+                                    End Using
+                                    Using frm As frmManufactureJobs = Application.OpenForms.OfType(Of frmManufactureJobs)().Single()
+                                        frm.btnBOMAdd.PerformClick()
+                                        frm.btnBOMAdd.PerformClick()
+                                        ' The table's revision date is opened and confirmed.
+                                        Assert.True(frm.flxByProducts.StartEditing(1, 3))
+                                        frm.flxByProducts.FinishEditing(False)
+                                        strShown = String.Format("{0}|{1:0.##}|{2:0.##}", frm.flxByProducts(2, 1), frm.flxByProducts(2, 7), frm.flxByProducts(2, 6))
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    If TypeOf dlg IsNot frmInvItemBOM Then Return False
+                                    Dim pick = DirectCast(dlg, frmInvItemBOM)
+                                    pick.txtPartNumber.Text = queParts.Peek() ' as the item picker hands it back
+                                    pick.txtDesc.Text = StrConv(queParts.Dequeue(), VbStrConv.ProperCase)
+                                    pick.LoadLocations()
+                                    pick.nudQty.Value = 2
+                                    pick.btnOK.PerformClick()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("CHAIR|2|30", strShown)
+        End Sub
+
         ''' <summary>
         ''' Reverses JB1 as AClosedJobReversedTakesItsItemOutOfStockAndPutsItsComponentsBack sets it up
         ''' (strExtraSql run after), opened from the Process Jobs item by a user who may edit what a
