@@ -13,8 +13,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.Inventory;
-using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -7,7 +7,6 @@ using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using System;

@@ -24,7 +24,6 @@ using Application = System.Windows.Forms.Application;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Repository;
 using Palladium.ViewModels.ViewModels.PointOfSale;
 
 namespace Palladium.ViewModels

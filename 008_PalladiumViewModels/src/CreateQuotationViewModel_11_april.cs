@@ -15,7 +15,6 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

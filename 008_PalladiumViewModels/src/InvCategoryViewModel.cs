@@ -14,10 +14,8 @@ using Palladium.CustomControls;
 using Palladium.Entities.AccountsPayable;
 using System.Windows;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities.Sales;
 using Palladium.Reports;
-using System.Windows;
 using Palladium.ViewModels.Summary;
 namespace Palladium.ViewModels
 {

@@ -9,7 +9,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;

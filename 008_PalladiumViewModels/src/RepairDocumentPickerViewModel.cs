@@ -7,7 +7,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Common;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

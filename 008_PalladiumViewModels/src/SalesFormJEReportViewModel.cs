@@ -8,7 +8,6 @@ using Palladium.Model;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Reports;
 using Palladium.CustomControls;
 

@@ -9,7 +9,6 @@ using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Entities.Workshop;
 using Palladium.Report.CS.Reports.Workshop;
-using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

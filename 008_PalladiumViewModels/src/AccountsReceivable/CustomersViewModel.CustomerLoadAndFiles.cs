@@ -16,7 +16,6 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Forms;
 using System.Threading.Tasks;
-using Palladium.Common.Enums;
 
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -9,7 +9,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -14,7 +14,6 @@ using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using DevExpress.Xpf.Core;
 using Palladium.Common;

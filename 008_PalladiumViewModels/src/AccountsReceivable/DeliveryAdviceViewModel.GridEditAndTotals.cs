@@ -15,7 +15,6 @@ using Palladium.BusinessService;
 using Palladium.Entities;
 using Palladium.ViewModels.Inventory;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.Model;

@@ -20,7 +20,6 @@ using Palladium.Entities.AccountsPayable;
 using System.Web.UI;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.Common;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -16,9 +16,6 @@ using Palladium.Entities;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
 using System.Windows.Forms;
 using Palladium.DataAccess.Repository;
-using NorreLio.Palladium.Common.Settings;
-using Palladium.Common.Shared;
-using Palladium.Common.Helpers;
 using ExpressionObjectModel = GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
 
 namespace Palladium.ViewModels.AccountsReceivable

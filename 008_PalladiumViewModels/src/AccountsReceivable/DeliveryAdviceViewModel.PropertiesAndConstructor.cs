@@ -17,7 +17,6 @@ using Palladium.Entities.ControlPanel;
 using Palladium.Report;
 using System.Windows.Forms;
 using GalaSoft.MvvmLight.Command;
-using NorreLio.Palladium.Common.Tax;
 using Keys = System.Windows.Forms.Keys;
 using MessageBox = System.Windows.Forms.MessageBox;
 using Panel = System.Windows.Forms.Panel;

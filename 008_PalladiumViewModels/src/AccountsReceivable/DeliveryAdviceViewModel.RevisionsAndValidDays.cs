@@ -6,7 +6,6 @@ using System.Linq;
 using System.Windows.Forms;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common;
 

@@ -15,7 +15,6 @@ using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 

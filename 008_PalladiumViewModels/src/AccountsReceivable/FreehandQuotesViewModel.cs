@@ -12,7 +12,6 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Xml.Serialization;
-using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities.CommonEntity;
 using Palladium.Report;

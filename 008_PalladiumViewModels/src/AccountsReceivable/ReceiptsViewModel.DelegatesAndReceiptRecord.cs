@@ -13,7 +13,6 @@ using Palladium.Reports;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using System.Xml.Serialization;
-using Palladium.Common.Helpers;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using Palladium.Common;

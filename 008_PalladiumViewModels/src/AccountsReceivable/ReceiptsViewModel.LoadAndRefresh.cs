@@ -14,7 +14,6 @@ using Palladium.ViewModels.Properties;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;

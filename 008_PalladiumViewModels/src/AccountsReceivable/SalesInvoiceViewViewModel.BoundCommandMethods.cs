@@ -17,7 +17,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
-using Palladium.Common;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -35,7 +35,6 @@ using Palladium.Common.Enums;
 
 using Palladium.CustomControls;
 using NorreLio.Palladium.Common.Tax;
-using NorreLio.Palladium.Common.Tax;
 using System.Data.Odbc;
 
 using MessageBox = System.Windows.Forms.MessageBox;

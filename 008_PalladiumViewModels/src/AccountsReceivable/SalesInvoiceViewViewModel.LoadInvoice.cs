@@ -22,7 +22,6 @@ using System.Windows;
 using System.Windows.Forms;
 using Microsoft.CSharp.RuntimeBinder;
 using Newtonsoft.Json;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Model;
 #endregion
 

@@ -10,7 +10,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Common.Enums;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 

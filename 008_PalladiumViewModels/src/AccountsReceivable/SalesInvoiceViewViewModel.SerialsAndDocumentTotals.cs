@@ -22,7 +22,6 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Tax;
 using CommonSystVar = Palladium.Common.Shared.SystemVariables;
 using GalaSoft.MvvmLight.Messaging;
 

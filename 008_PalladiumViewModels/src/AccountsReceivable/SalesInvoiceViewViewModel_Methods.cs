@@ -9,7 +9,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

@@ -18,7 +18,6 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Tax;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Threading;
 

@@ -13,7 +13,6 @@ using System.Linq;
 using Palladium.Common.Shared;
 using System.Threading.Tasks;
 using Palladium.DataAccess.Repository;
-using Palladium.Common;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Reports;
 using Palladium.Model;

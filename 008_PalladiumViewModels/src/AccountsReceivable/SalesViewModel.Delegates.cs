@@ -12,7 +12,6 @@ using System.Data.SqlClient;
 using System.Windows;
 using System.Windows.Threading;
 using OpenPop.Pop3;
-using Palladium.Common;
 using GalaSoft.MvvmLight.Messaging;
 using System.Net.Http;
 using MimeKit;

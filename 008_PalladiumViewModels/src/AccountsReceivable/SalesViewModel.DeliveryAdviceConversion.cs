@@ -20,8 +20,6 @@ using System.Data;
 using System.Linq;
 using System.Runtime.Serialization;
 using System.Windows;
-using Palladium.Common.Enums;
-using Palladium.Common.Shared;
 using System.Collections;
 using Newtonsoft.Json;
 using System.Collections.Concurrent;

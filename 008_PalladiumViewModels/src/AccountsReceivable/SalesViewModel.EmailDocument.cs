@@ -30,7 +30,6 @@ using System.Linq.Expressions;
 using GrapeCity.ActiveReports.Extensibility;
 using GrapeCity.ActiveReports.Export.Excel.Section;
 using Newtonsoft.Json;
-using NorreLio.Palladium.Common.Settings;
 using MessageBox = System.Windows.Forms.MessageBox;
 using MessageBoxButtons = System.Windows.Forms.MessageBoxButtons;
 using MessageBoxIcon = System.Windows.Forms.MessageBoxIcon;

@@ -15,7 +15,6 @@ using Palladium.Common.Enums;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Reports;
-using Palladium.Common;
 using GrapeCity.ActiveReports.Document.Extensibility;
 using Palladium.Common.Shared;
 using GrapeCity.ActiveReports;

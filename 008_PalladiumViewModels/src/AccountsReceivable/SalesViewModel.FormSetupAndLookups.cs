@@ -14,7 +14,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Common.Shared;
 using modTxFunctions = NorreLio.Palladium.Common.Tax.modTxFunctions;
 
 namespace Palladium.ViewModels.AccountsReceivable

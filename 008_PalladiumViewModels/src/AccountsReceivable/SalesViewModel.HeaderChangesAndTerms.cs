@@ -15,7 +15,6 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using DevExpress.Xpf.Grid;
-using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
 using DevExpress.XtraRichEdit.Model;
 using System.Collections.ObjectModel;

@@ -10,7 +10,6 @@ using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;

@@ -30,7 +30,6 @@ namespace Palladium.ViewModels.AccountsReceivable
     using Palladium.Reports;
     using Palladium.ViewModels.HelperClasses;
     using Palladium.ViewModels.ReportViewer;
-    using NorreLio.Palladium.Common.Settings;
     using DataSet = System.Data.DataSet;
     using WF = System.Windows.Forms;
     using ExcelExport = DevExpress.XtraPrinting.ExcelExport;

@@ -41,7 +41,6 @@ using Palladium.ViewModels.Workshop;
 
 using Palladium.ViewModels.HelperClasses;
 
-using NorreLio.Palladium.Common.Settings;
 
 
 #endregion

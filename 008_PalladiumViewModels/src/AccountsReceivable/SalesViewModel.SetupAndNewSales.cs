@@ -12,7 +12,6 @@ using Palladium.DataAccess.Repository.Inventory;
 using Palladium.Entities;
 using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

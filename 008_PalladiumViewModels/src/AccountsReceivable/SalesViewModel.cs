@@ -32,7 +32,6 @@ using NorreLio.Palladium.Common.Settings;
 using static NorreLio.Palladium.Common.Settings.mEnums;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.Entities.Workshop;
-using Palladium.ViewModels.Workshop;
 using ARPartialBackordersEnum = Palladium.Common.Enums.ARPartialBackordersEnum;
 using ARSalesType = Palladium.Common.Enums.ARSalesType;
 using DelMethodEnum = Palladium.Common.Enums.DelMethodEnum;

@@ -15,7 +15,6 @@ using Palladium.Common.Shared;
 using Microsoft.Win32;
 using Palladium.Common;
 using Palladium.CustomControls;
-using Palladium.Common.Helpers;
 
 namespace Palladium.ViewModels.ControlPanel
 {

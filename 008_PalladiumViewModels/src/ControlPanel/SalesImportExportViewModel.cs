@@ -28,7 +28,6 @@ using System.Xml.Linq;
 using DevExpress.Spreadsheet;
 using Palladium.Common;
 using System.Windows.Threading;
-using Palladium.Common;
 using static Palladium.Common.Shared.SystemVariables;
 
 #endregion

@@ -13,7 +13,6 @@ using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
 using Palladium.Common;
-using Palladium.Common;
 using Palladium.CustomControls;
 using Palladium.ViewModels.ViewModels.Home;
 using System.ComponentModel;

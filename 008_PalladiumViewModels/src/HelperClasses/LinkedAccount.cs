@@ -13,7 +13,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.Common.Enums;
 using System.Threading.Tasks;
 using Palladium.CustomControls;
-using NorreLio.Palladium.Common.Settings;
 namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>

@@ -7,7 +7,6 @@ using Palladium.Common.Shared;
 using Process = System.Diagnostics.Process;
 using System.Diagnostics;
 using System.ServiceModel;
-using System.Reflection;
 using Palladium.Common.Helpers;
 using Palladium.BusinessService;
 using Palladium.DataAccess.Repository.ControlPanel;

@@ -18,7 +18,6 @@ using Palladium.Entities.PointOfSale;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.Report.CS;
 using Palladium.Common.Enums;
 using System.Data;
 using GalaSoft.MvvmLight.Command;

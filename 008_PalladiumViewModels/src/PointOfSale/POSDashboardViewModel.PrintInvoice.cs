@@ -14,7 +14,6 @@ using Palladium.Entities.PointOfSale;
 using Palladium.Model;
 using Palladium.ViewModels;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -32,11 +32,9 @@ using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using GrapeCity.ActiveReports.PageReportModel;
 using Palladium.Common;
-using Palladium.Common.Shared;
 using DevExpress.Mvvm.Native;
 using Palladium.DataAccess;
 using Palladium.Common.Enums.ModuleBased.PointOfSale;
-using NorreLio.Palladium.Common.Settings;
 using ParameterValue = GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue;
 
 namespace Palladium.ViewModels.PointOfSale

@@ -23,7 +23,6 @@ using Palladium.Entities.PointOfSale;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings;
 using Newtonsoft.Json;
 using OpenPop.Mime;
 

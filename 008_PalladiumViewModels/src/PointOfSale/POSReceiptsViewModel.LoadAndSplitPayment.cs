@@ -5,7 +5,6 @@ using Microsoft.Win32;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.Common;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

@@ -7,7 +7,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using NorreLio.Palladium.Common.Settings;
 using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.AccountsReceivable;

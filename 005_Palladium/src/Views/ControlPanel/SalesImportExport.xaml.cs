@@ -6,7 +6,6 @@ using Palladium.Common.Helpers;
 using DevExpress.Xpf.Bars;
 using Palladium.CustomControls;
 using DevExpress.Xpf.Editors;
-using Palladium.Common.Helpers;
 using Palladium.ViewModels.ControlPanel;
 using DevExpress.Xpf.Spreadsheet;
 using DevExpress.Spreadsheet;

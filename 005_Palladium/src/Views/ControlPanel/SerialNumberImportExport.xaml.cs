@@ -6,7 +6,6 @@ using Palladium.CustomControls;
 using DevExpress.Xpf.Grid;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.Common.Enums;
-using Palladium.Common.Helpers;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -1,6 +1,5 @@
 using DevExpress.DataAccess.ConnectionParameters;
 using DevExpress.XtraPrinting;
-using DevExpress.XtraPrinting;
 using Palladium.Entities;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Warehouse;

@@ -7,7 +7,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Home.TabPages;
 using Palladium.Entities.CommonEntity;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Common;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
