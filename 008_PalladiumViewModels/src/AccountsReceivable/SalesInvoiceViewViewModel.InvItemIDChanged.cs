@@ -29,8 +29,8 @@ using System.Windows.Controls;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
-    // A fragment of another version of the sales screen: nothing calls it, and the members it uses
-    // (GetInvUnitPrice, SerialGrid, SaleType, IsAddRowEnabled …) are not in this class. Out of the build.
+    // Not compiled: nothing calls this method, and the members it uses (GetInvUnitPrice,
+    // SerialGrid, SaleType, IsAddRowEnabled …) are not in this class.
 
     public partial class SalesInvoiceViewViewModel : BaseViewModel, IDataErrorInfo
     {

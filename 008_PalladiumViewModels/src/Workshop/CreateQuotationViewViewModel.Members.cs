@@ -9,8 +9,8 @@ using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels.Workshop
 {
-    // Members the other pieces of the workshop document view call that none of them declares,
-    // written from their callers (the grid edit in piece 5) with the class's own line helpers.
+    // Members the other parts of the workshop document view call (chiefly the grid edit), built on
+    // the class's own line helpers.
     public partial class CreateQuotationViewViewModel
     {
         public delegate void DlgtOpenWorkshopInventoryItemPicker(InventoryPickerViewModel inventoryPickerViewModel, bool isMultiSelect, string fieldName, string searchText);
