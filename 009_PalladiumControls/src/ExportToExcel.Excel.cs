@@ -1,4 +1,4 @@
-// The part of ExportToExcel that talks to Excel (not in the repository): it starts Excel with a
+// The part of ExportToExcel that talks to Excel: it starts Excel with a
 // new workbook and writes the header and data cells that GenerateReport asks for.
 using Microsoft.Office.Interop.Excel;
 using System.Collections.ObjectModel;

@@ -1,5 +1,5 @@
 // TwofishBase and TwofishEncryption: the Twofish transform that VoucherCrypt's Twofish algorithm
-// creates (not in the repository). The block cipher itself is BouncyCastle's TwofishEngine.
+// creates. The block cipher itself is BouncyCastle's TwofishEngine.
 using System;
 using System.Security.Cryptography;
 using Org.BouncyCastle.Crypto;

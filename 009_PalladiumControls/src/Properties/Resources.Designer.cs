@@ -1,4 +1,4 @@
-// The Resources class of Palladium.Controls (its generated file was not in the repository):
+// The Resources class of Palladium.Controls:
 // the entries that the controls read, from Resources.resx.
 namespace Palladium.Controls.Properties
 {
