@@ -173,10 +173,6 @@ namespace Palladium.ViewModels.HelperClasses
         public string PrinterWSSI { get { return Printer("WSSI"); } set { _printers["WSSI"] = value; } }
         public string PrinterWSWIP { get { return Printer("WSWIP"); } set { _printers["WSWIP"] = value; } }
 
-        /// <summary>
-        /// Writes the set back: the global row (bitGlobal = 1) or this machine's row and its printers,
-        /// in one transaction. Columns the screen does not edit keep their stored values.
-        /// </summary>
         // The values as read: saving writes only what the screen changed, so a value this machine
         // takes over from the global set stays unset here (it keeps following the global one) and
         // the columns the screen does not edit keep their stored values.
