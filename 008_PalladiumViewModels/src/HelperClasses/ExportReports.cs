@@ -80,7 +80,8 @@ namespace Palladium.ViewModels.HelperClasses
                 }
             }
         }
-            /// <summary>
+
+        /// <summary>
         /// Writes the report as a PDF named after the title into the export folder; for an e-mail
         /// (isEmail) the file goes as the attachment of a mail to emailTo, else it is opened.
         /// isEncrypt protects the file with the password of the customer named by accountNumber.
