@@ -106,17 +106,17 @@ namespace Palladium.ViewModels
         /// </summary>
         public void CalcAmountsInEachObject()
         {
-            decimal total = Total, counter = 0;
+            decimal total = Total, allocated = 0;
             for (int i = 0; i < CenterLineList.Count; i++)
             {
                 if (i != CenterLineList.Count - 1)
                 {
                     decimal amount = Math.Round(CenterLineList[i].Percent / 100 * total, 2);
-                    counter += amount;
+                    allocated += amount;
                     CenterLineList[i].Amount = amount;
                 }
                 else
-                    CenterLineList[i].Amount = total - counter;
+                    CenterLineList[i].Amount = total - allocated;
             }
         }
     }
