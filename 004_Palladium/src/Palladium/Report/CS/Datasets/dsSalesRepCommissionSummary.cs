@@ -1,4 +1,4 @@
-// Typed data set that arSalesPerRepCommissionSummary read (DataMember "dsSalesRepCommissionSummary"): one table of the same name.
+// Typed data set that arSalesPerRepCommissionSummary reads (DataMember "dsSalesRepCommissionSummary"): one table of the same name.
 // SalesPersonsViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

@@ -1,4 +1,4 @@
-// Typed data set that arJEReports read (DataMember "dsWorkshopJournalEntry"): one table of the same name.
+// Typed data set that arJEReports reads (DataMember "dsWorkshopJournalEntry"): one table of the same name.
 // FormJEReportViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

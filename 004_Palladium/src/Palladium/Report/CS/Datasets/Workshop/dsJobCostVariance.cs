@@ -1,4 +1,4 @@
-// Typed data set that arJobCostVarianceReport read (DataMember "dsJobCostVariance"): one table of the same name.
+// Typed data set that arJobCostVarianceReport reads (DataMember "dsJobCostVariance"): one table of the same name.
 // JobProfitabilityViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

@@ -1,4 +1,4 @@
-// Typed data set that arResourceUsageReport read (DataMember "dsResourceUsage"): one table of the same name.
+// Typed data set that arResourceUsageReport reads (DataMember "dsResourceUsage"): one table of the same name.
 // WSResourceUsageViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

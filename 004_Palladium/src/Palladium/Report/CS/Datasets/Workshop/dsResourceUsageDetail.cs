@@ -1,4 +1,4 @@
-// Typed data set that arResourceUsageDetailReport read (DataMember "dsResourceUsageDetail"): one table of the same name.
+// Typed data set that arResourceUsageDetailReport reads (DataMember "dsResourceUsageDetail"): one table of the same name.
 // WSResourceUsageViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

@@ -1,4 +1,4 @@
-// Typed data set that arWorkshopWIP read (DataMember "dsWorkInProgress"): one table of the same name.
+// Typed data set that arWorkshopWIP reads (DataMember "dsWorkInProgress"): one table of the same name.
 // WSWorkInProgressViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;

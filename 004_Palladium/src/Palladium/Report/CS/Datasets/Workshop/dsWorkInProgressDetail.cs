@@ -1,4 +1,4 @@
-// Typed data set that arWorkshopWIPDetailReport read (DataMember "dsWorkInProgressDetail"): one table of the same name.
+// Typed data set that arWorkshopWIPDetailReport reads (DataMember "dsWorkInProgressDetail"): one table of the same name.
 // WSWorkInProgressViewModel adds its rows and merges it into the report's own copy.
 using System;
 using System.Data;
