@@ -7,7 +7,7 @@ using Palladium.Entities;
 
 namespace Palladium.ViewModels
 {
-    // Members the other pieces of the quotation screen call that none of them declares; the sales
+    // Members the other parts of the quotation screen call; the sales
     // screen holds the same jobs for its documents.
     public partial class CreateQuotationViewModel
     {

@@ -14,7 +14,7 @@ using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
-    // Members the other pieces of the delivery advice screen call that none of them declares; the
+    // Members the other parts of the delivery advice screen call; the
     // sales screen holds the same jobs for its documents.
     public partial class DeliveryAdviceViewModel
     {

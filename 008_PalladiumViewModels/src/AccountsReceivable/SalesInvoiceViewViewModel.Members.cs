@@ -13,7 +13,7 @@ using NorreLio.Palladium.Common.Tax;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
-    // Members the other pieces of the sales invoice view call that none of them declares; the
+    // Members the other parts of the sales invoice view call; the
     // sales screen (SalesViewModel.Members.cs) holds the same jobs.
     public partial class SalesInvoiceViewViewModel
     {

@@ -13,7 +13,7 @@ using NorreLio.Palladium.Common.Tax;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
-    // Members the other pieces of the sales screen call that none of them declares; the sales
+    // Members the other parts of the sales screen call; the sales
     // invoice view and the free-hand quote screens hold the same jobs for their documents.
     public partial class SalesViewModel
     {

@@ -12,7 +12,7 @@ using Palladium.Entities;
 namespace Palladium.ViewModels.ControlPanel
 {
     /// <summary>
-    /// The members the other pieces of the company options call and none of them declares: the WA and
+    /// The members the other parts of the company options call: the WA and
     /// project document line fields (the same flow as the AP and AR ones), the item description labels
     /// and the user-tracking key check.
     /// </summary>

@@ -12,7 +12,7 @@ using Palladium.ViewModels.HelperClasses;
 namespace Palladium.ViewModels.PointOfSale
 {
     /// <summary>
-    /// The members of the POS sale screen that its other pieces call and none of them declares:
+    /// The members of the POS sale screen that its other parts call:
     /// the load steps of a new sale and the item lookup.
     /// </summary>
     public partial class POSDashboardViewModel : BaseViewModel
