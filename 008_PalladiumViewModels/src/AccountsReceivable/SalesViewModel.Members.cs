@@ -211,7 +211,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         /// <summary>
         /// The next receipt number for a deposit taken with the sale: "RC-", the user's receipt
-        /// prefix and the counter padded to eight digits (the counter is moved on by addIncrement).
+        /// prefix and the counter padded with zeros to nine digits (the counter is moved on by addIncrement).
         /// </summary>
         private Task<string> GetNextDocNumberReceipts(long addIncrement = 0)
         {
