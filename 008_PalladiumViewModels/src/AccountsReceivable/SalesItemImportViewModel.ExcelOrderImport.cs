@@ -136,8 +136,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     throw new ImportArgumentException(ExceptionMessage.ImportBlankFileMessage);
                 }
 
-                var invData = await _salesItemImportDB.GetInvDataForSalesImport();
-                _inventoryList = new List<InvEntity>(invData);
+                _inventoryList = new List<InvEntity>(await _salesItemImportDB.GetInvDataForSalesImport());
                 ImportData = new ObservableCollection<SalesItemImportEntity>();
                 decimal qtyData;
                 int lineNumber = 0;
