@@ -72,7 +72,7 @@ namespace Palladium.BusinessService
 
         public string AddUpdateEFDRegisterConfig(EFDRegisterSettingsEntity eFDRegisterSettingsEntity)
         {
-            var values = new { SQRequired = eFDRegisterSettingsEntity.IsZambiaCustomerVATRequired, SQLength = (int)eFDRegisterSettingsEntity.ZambiaCustomerVATLength };
+            var values = new { SQRequired = eFDRegisterSettingsEntity.IsZambiaCustomerVATRequired, SQLength = eFDRegisterSettingsEntity.ZambiaCustomerVATLength };
             using (var db = Open(true))
             {
                 if (db.Execute("UPDATE tblEFDRegisterSettings SET bitZambiaCustomerVATRequired = @SQRequired, intZambiaCustomerVATLength = @SQLength", values) == 0)
