@@ -98,7 +98,7 @@ namespace Palladium.BusinessService.ControlPanel
             {
                 foreach (OpeningBalanceInvEntity entry in openingBalanceInvList)
                 {
-                    var p = new { SQQty = entry.AdjQty, SQVal = (decimal)entry.AdjVal, SQPart = entry.PartNumber, SQLoc = entry.Location };
+                    var p = new { SQQty = entry.AdjQty, SQVal = entry.AdjVal, SQPart = entry.PartNumber, SQLoc = entry.Location };
                     if (db.Execute("UPDATE tblInv SET decSumAvail = ISNULL(decSumAvail, 0) + @SQQty, decSumOnHand = ISNULL(decSumOnHand, 0) + @SQQty, decSumValue = ISNULL(decSumValue, 0) + @SQVal, " +
                         "decSumOpenQty = ISNULL(decSumOpenQty, 0) + @SQQty, decSumOpenValue = ISNULL(decSumOpenValue, 0) + @SQVal, dteLastUpdated = GETDATE() WHERE strPartNumber = @SQPart", p) == 0)
                         return "Inventory item not found:" + entry.PartNumber;
