@@ -110,8 +110,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     {
         public IEnumerable<SalesOrderEDIEntity> GetSalesOrderEDI()
         {
-            var partners = Query<SalesOrderEDIEntity>("SELECT strEDI AS EDI, strEDIDescription AS EDIDescription, strFTPAddress AS FTPAddress, strFTPUser AS FTPUser, strFTPPassword AS FTPPassword, strGLN AS GLN, ISNULL(bitInactive, 0) AS IsInactive, strEDISwitch FROM tblSalesOrderEDIs ORDER BY strEDI");
-            return partners;
+            return Query<SalesOrderEDIEntity>("SELECT strEDI AS EDI, strEDIDescription AS EDIDescription, strFTPAddress AS FTPAddress, strFTPUser AS FTPUser, strFTPPassword AS FTPPassword, strGLN AS GLN, ISNULL(bitInactive, 0) AS IsInactive, strEDISwitch FROM tblSalesOrderEDIs ORDER BY strEDI");
         }
 
         /// <summary>Adds or saves (renamed from oldEDI) the partner with its customers and files.</summary>
