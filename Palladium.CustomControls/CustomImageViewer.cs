@@ -29,16 +29,15 @@ namespace Palladium.CustomControls
         public CustomImageViewer()
         {
             MultipleImageValue = new ObservableCollection<ImageDataEntity>();
-            var buttons = _buttons;
-            buttons.Children.Add(Button("<", (s, e) => Show(_current - 1)));
-            buttons.Children.Add(Button(">", (s, e) => Show(_current + 1)));
-            buttons.Children.Add(Button("Add", (s, e) => AddImage()));
-            buttons.Children.Add(Button("Remove", (s, e) => RemoveImage()));
+            _buttons.Children.Add(Button("<", (s, e) => Show(_current - 1)));
+            _buttons.Children.Add(Button(">", (s, e) => Show(_current + 1)));
+            _buttons.Children.Add(Button("Add", (s, e) => AddImage()));
+            _buttons.Children.Add(Button("Remove", (s, e) => RemoveImage()));
             _defaultImage.Click += (s, e) => SetDefault();
             var panel = new DockPanel();
-            DockPanel.SetDock(buttons, Dock.Bottom);
+            DockPanel.SetDock(_buttons, Dock.Bottom);
             DockPanel.SetDock(_defaultImage, Dock.Bottom);
-            panel.Children.Add(buttons);
+            panel.Children.Add(_buttons);
             panel.Children.Add(_defaultImage);
             panel.Children.Add(_image);
             Content = panel;
