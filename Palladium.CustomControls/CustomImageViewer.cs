@@ -115,8 +115,7 @@ namespace Palladium.CustomControls
             if (dialog.ShowDialog() != true) return;
             if (!IsMultipleImageAllow) MultipleImageValue.Clear();
             var item = new ImageDataEntity { IsDefaultImage = MultipleImageValue.Count == 0 };
-            object bytes = File.ReadAllBytes(dialog.FileName);
-            typeof(ImageDataEntity).GetProperty(nameof(ImageDataEntity.ImageByte)).SetValue(item, bytes);
+            item.ImageByte = File.ReadAllBytes(dialog.FileName);
             MultipleImageValue.Add(item);
             Show(MultipleImageValue.Count - 1);
             eventDisplayLogo?.Invoke();
