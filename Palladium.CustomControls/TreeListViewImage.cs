@@ -57,10 +57,9 @@ namespace Palladium.CustomControls
                     Margin = new Thickness(entity.Level * 16, 1, 0, 1),
                     HorizontalAlignment = HorizontalAlignment.Left
                 };
-                var item = entity;
                 row.Click += (s, e) =>
                 {
-                    item.IsChecked = row.IsChecked == true;
+                    entity.IsChecked = row.IsChecked == true;
                     eventTreeViewCheckChanged?.Invoke();
                 };
                 _rows.Children.Add(row);
