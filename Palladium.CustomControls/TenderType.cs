@@ -40,7 +40,7 @@ namespace Palladium.CustomControls
             _amount = new TextBox { Width = 120, FontSize = size, TextAlignment = TextAlignment.Right };
             _amount.SetBinding(TextBox.TextProperty, new Binding(nameof(MethodAmount)) { Mode = BindingMode.OneWay, StringFormat = "N2" });
             _amount.SetBinding(IsEnabledProperty, new Binding(nameof(IsTextEditEnabled)));
-            _amount.SetBinding(TextBoxBase_IsReadOnly, new Binding(nameof(ValueEnabled)) { Converter = new NotConverter() });
+            _amount.SetBinding(TextBox.IsReadOnlyProperty, new Binding(nameof(ValueEnabled)) { Converter = new NotConverter() });
             _amount.GotFocus += (s, e) => MethodGotFocus?.Invoke(this, EventArgs.Empty);
             _amount.LostFocus += (s, e) =>
             {
@@ -64,8 +64,6 @@ namespace Palladium.CustomControls
             PreviewKeyDown += (s, e) => MethodShortcutKeyPressed?.Invoke(this, e);
             Content = row;
         }
-
-        private static readonly DependencyProperty TextBoxBase_IsReadOnly = System.Windows.Controls.Primitives.TextBoxBase.IsReadOnlyProperty;
 
         public string MethodName { get; set; }
         public string MethodAccount { get; set; }
