@@ -27,18 +27,18 @@ Public Class clServerSet
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(KeyName)
             If key IsNot Nothing Then
                 For Each strName As String In key.GetSubKeyNames()
-                    Using sub1 As RegistryKey = key.OpenSubKey(strName)
+                    Using serverKey As RegistryKey = key.OpenSubKey(strName)
                         lstServers.Add(New clServerSetDT With {
-                            .ServerName = CStr(sub1.GetValue("ServerName", strName)),
-                            .ServerLocation = CStr(sub1.GetValue("ServerLocation", "")),
-                            .Port = CStr(sub1.GetValue("Port", "")),
-                            .UserName = CStr(sub1.GetValue("UserName", "")),
-                            .Password = Unprotect(CStr(sub1.GetValue("Password", ""))),
-                            .CloudUsername = CStr(sub1.GetValue("CloudUsername", "")),
-                            .CloudPassword = Unprotect(CStr(sub1.GetValue("CloudPassword", ""))),
-                            .SerialNumber = CStr(sub1.GetValue("SerialNumber", "")),
-                            .ActiveServer = CStr(sub1.GetValue("ActiveServer", "False")) = "True",
-                            .VPNMode = CStr(sub1.GetValue("VPNMode", "False")) = "True"})
+                            .ServerName = CStr(serverKey.GetValue("ServerName", strName)),
+                            .ServerLocation = CStr(serverKey.GetValue("ServerLocation", "")),
+                            .Port = CStr(serverKey.GetValue("Port", "")),
+                            .UserName = CStr(serverKey.GetValue("UserName", "")),
+                            .Password = Unprotect(CStr(serverKey.GetValue("Password", ""))),
+                            .CloudUsername = CStr(serverKey.GetValue("CloudUsername", "")),
+                            .CloudPassword = Unprotect(CStr(serverKey.GetValue("CloudPassword", ""))),
+                            .SerialNumber = CStr(serverKey.GetValue("SerialNumber", "")),
+                            .ActiveServer = CStr(serverKey.GetValue("ActiveServer", "False")) = "True",
+                            .VPNMode = CStr(serverKey.GetValue("VPNMode", "False")) = "True"})
                     End Using
                 Next
             End If
@@ -87,17 +87,17 @@ Public Class clServerSet
         Registry.CurrentUser.DeleteSubKeyTree(KeyName, False)
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(KeyName)
             For Each s As clServerSetDT In lstServers
-                Using sub1 As RegistryKey = key.CreateSubKey(s.ServerName)
-                    sub1.SetValue("ServerName", s.ServerName)
-                    sub1.SetValue("ServerLocation", s.ServerLocation)
-                    sub1.SetValue("Port", If(s.Port, ""))
-                    sub1.SetValue("UserName", If(s.UserName, ""))
-                    sub1.SetValue("Password", Protect(s.Password))
-                    sub1.SetValue("CloudUsername", If(s.CloudUsername, ""))
-                    sub1.SetValue("CloudPassword", Protect(s.CloudPassword))
-                    sub1.SetValue("SerialNumber", If(s.SerialNumber, ""))
-                    sub1.SetValue("ActiveServer", s.ActiveServer.ToString())
-                    sub1.SetValue("VPNMode", s.VPNMode.ToString())
+                Using serverKey As RegistryKey = key.CreateSubKey(s.ServerName)
+                    serverKey.SetValue("ServerName", s.ServerName)
+                    serverKey.SetValue("ServerLocation", s.ServerLocation)
+                    serverKey.SetValue("Port", If(s.Port, ""))
+                    serverKey.SetValue("UserName", If(s.UserName, ""))
+                    serverKey.SetValue("Password", Protect(s.Password))
+                    serverKey.SetValue("CloudUsername", If(s.CloudUsername, ""))
+                    serverKey.SetValue("CloudPassword", Protect(s.CloudPassword))
+                    serverKey.SetValue("SerialNumber", If(s.SerialNumber, ""))
+                    serverKey.SetValue("ActiveServer", s.ActiveServer.ToString())
+                    serverKey.SetValue("VPNMode", s.VPNMode.ToString())
                 End Using
             Next
         End Using
