@@ -704,7 +704,7 @@ namespace Palladium.Common.Helpers
             new XDocument(new XElement("InventoryImages", new XElement("SyncDate", DateTime.Now.ToString("o", CultureInfo.InvariantCulture)))).Save(InventoryImageSyncFile);
         }
 
-        /// <summary>When the inventory images were last copied; never gives null.</summary>
+        /// <summary>When the inventory images were last copied; null when they never were.</summary>
         public static DateTime? ReadInvetoryImageSyncDate()
         {
             if (!File.Exists(InventoryImageSyncFile))
