@@ -8,7 +8,7 @@ Public Module mEnums
     ''' <summary>
     ''' The document frmInvAdjustments keeps: 1 adjustment (tblInvAdjDoc, IAJ), 2 internal requisition
     ''' (tblInvIntReqDoc, ICR), 3 issue of a requisition (tblInvIssReqDoc, IIR), 4 branch transfer order
-    ''' (tblInvTrfOrdDoc, BTO); each name stands where 001 uses it for that document. DataValid asks a
+    ''' (tblInvTrfOrdDoc, BTO); each name stands where Palladium Enterprise uses it for that document. DataValid asks a
     ''' bin of each line of types 1 and 3, the two that move stock from bins.
     ''' </summary>
     Public Enum PL_AdjustmentDocType
@@ -664,7 +664,7 @@ Public Module mEnums
         Misc = 5
     End Enum
 
-    ''' <summary>tblInvSerialTypes.intType: 1 lots, 0 serial numbers (001's serial dialogs treat type 1 as lot tracking).</summary>
+    ''' <summary>tblInvSerialTypes.intType: 1 lots, 0 serial numbers (Palladium Enterprise's serial dialogs treat type 1 as lot tracking).</summary>
     Public Enum InvSerialLotType
         Lot = 1
     End Enum
