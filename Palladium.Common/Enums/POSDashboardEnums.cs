@@ -3,7 +3,7 @@ using NorreLio.Palladium.Common.Settings;
 namespace Palladium.Common.Enums
 {
     /// <summary>
-    /// tblInv.intType as the POS sale screen reads it: 001's frmPOSSales prices types 1 and 11 on the
+    /// tblInv.intType as the POS sale screen reads it: Palladium Enterprise's frmPOSSales prices types 1 and 11 on the
     /// grid quantity (others on the stock quantity), treats 11 as a buy-out item and costs type 4 at
     /// standard cost.
     /// </summary>
@@ -16,7 +16,7 @@ namespace Palladium.Common.Enums
 
     /// <summary>
     /// The status digit a serial number keeps of its last document (tblInvSerialExt): 1 after a credit
-    /// or negative line, 2 after an invoice (001's frmSales serial adjust).
+    /// or negative line, 2 after an invoice (Palladium Enterprise's frmSales serial adjust).
     /// </summary>
     public enum InventoryDocTypeEnum
     {
@@ -24,7 +24,7 @@ namespace Palladium.Common.Enums
         CreditMemo = 2
     }
 
-    /// <summary>tblInvSerialTypes.intType: 0 is serial-numbered (001's frmDataCheck checks serial numbers where intType = 0).</summary>
+    /// <summary>tblInvSerialTypes.intType: 0 is serial-numbered (Palladium Enterprise's frmDataCheck checks serial numbers where intType = 0).</summary>
     public enum PartSerialType
     {
         Serial = 0
@@ -61,7 +61,7 @@ namespace Palladium.Common.Enums
         Sales = mEntEnums.AuthType.Sales
     }
 
-    /// <summary>Document type of a sales order / lay-by authorisation (001's frmPOSSales uses PL_AuthID.SalesOrder).</summary>
+    /// <summary>Document type of a sales order / lay-by authorisation (Palladium Enterprise's frmPOSSales uses PL_AuthID.SalesOrder).</summary>
     public enum ARTransactionsType
     {
         SalesOrder = mEntEnums.PL_AuthID.SalesOrder

@@ -1,7 +1,7 @@
 namespace Palladium.Common.Enums
 {
     /// <summary>
-    /// tblPricelists.intPricelistType: the kinds 001's price list screen stores (clPricelist.PricelistType),
+    /// tblPricelists.intPricelistType: the kinds Palladium Enterprise's price list screen stores (clPricelist.PricelistType),
     /// and the special sales-order list that is kept as a child of another list (uidLinkPricelistId) and so is
     /// not imported on its own.
     /// </summary>
