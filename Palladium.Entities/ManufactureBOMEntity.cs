@@ -3,7 +3,7 @@ using System;
 namespace Palladium.Entities
 {
     /// <summary>
-    /// One row of the manufacturing BOM import/export sheet (001's frmManufactureBOMImportExport
+    /// One row of the manufacturing BOM import/export sheet (Palladium Enterprise's frmManufactureBOMImportExport
     /// columns): Type 0 the BOM itself, 1 an operation, 2 a component or by-product item, 3 labour,
     /// 4 a machine, 5 an overhead.
     /// </summary>

@@ -1,6 +1,6 @@
 namespace Palladium.Entities
 {
-    // Columns of the warehouse lists (001's pick ticket, shipment picker and stock pick grids)
+    // Columns of the warehouse lists (Palladium Enterprise's pick ticket, shipment picker and stock pick grids)
     // that the warehouse services fill.
 
     public partial class PickTicketsPartialEntity

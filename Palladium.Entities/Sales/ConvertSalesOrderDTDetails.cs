@@ -5,8 +5,8 @@ namespace Palladium.Entities
     /// <summary>
     /// A line of a sales order offered for conversion to an invoice (SPGetSalesOrderConvertDetails):
     /// what was ordered, what remains, what the invoice is to take and whether the line is ticked.
-    /// The same shape as 010's Palladium.DAL.Models.Tables.ConvertSalesOrderDTDetails, which the
-    /// 012 repositories and 008's sales doc picker do not reference.
+    /// The same shape as Palladium.DAL.Models.Tables.ConvertSalesOrderDTDetails, which the
+    /// data access repositories and the view models' sales doc picker do not reference.
     /// </summary>
     public class ConvertSalesOrderDTDetails
     {
