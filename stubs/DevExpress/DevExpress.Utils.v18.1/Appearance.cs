@@ -195,7 +195,6 @@ namespace DevExpress.Utils.Text
 namespace DevExpress.LookAndFeel
 {
     using DevExpress.Utils;
-    using System.Drawing;
 
     public class UserLookAndFeel
     {
@@ -221,7 +220,6 @@ namespace DevExpress.LookAndFeel
 namespace DevExpress.XtraEditors.ViewInfo
 {
     using DevExpress.Utils;
-    using System.Drawing;
 
     public class BaseEditViewInfo
     {
