@@ -1317,7 +1317,7 @@ sealed partial class Session
     /// <summary>Runs a scalar user function (called from SQLite through tsql_udf).</summary>
     public object CallFunction(string name, object[] args)
     {
-        var (type, st) = FindObject(BaseName(name));
+        var (_, st) = FindObject(BaseName(name));
         if (st is not FunctionStatementBody fn || fn.ReturnType is not ScalarFunctionReturnType ret)
             throw new SqlError(4121, $"Cannot find either column \"dbo\" or the user-defined function or aggregate \"dbo.{name}\", or the name is ambiguous.");
         var frame = BindFunction(fn, args);
@@ -1346,7 +1346,7 @@ sealed partial class Session
     /// <summary>A table-valued function in a FROM clause: its rows land in a temporary table.</summary>
     public Source TableFunction(string name, List<object> args, Frame caller)
     {
-        var (type, st) = FindObject(name);
+        var (_, st) = FindObject(name);
         if (st is not FunctionStatementBody fn) throw new SqlError(208, $"Invalid object name '{name}'.");
         var frame = BindFunction(fn, args);
         string table = $"{name}#{Spid}_{++_tableVarCounter}";
