@@ -187,7 +187,7 @@ sealed partial class Session
                 if (t.ErrorNumber == null) throw f.LastError ?? new SqlError(10704, "To rethrow an error, a THROW statement must be used inside a CATCH block.");
                 throw new SqlError(Convert.ToInt32(Eval(t.ErrorNumber, f)), Convert.ToString(Eval(t.Message, f)), 16, (byte)Convert.ToInt32(Eval(t.State, f)));
             case PrintStatement p: Info(Convert.ToString(Eval(p.Expression, f), CultureInfo.InvariantCulture)); break;
-            case ExecuteStatement e: Execute(e.ExecuteSpecification, f, null); break;
+            case ExecuteStatement e: Execute(e.ExecuteSpecification, f); break;
             case CreateTableStatement c:
             {
                 string name = c.SchemaObjectName.BaseIdentifier.Value;
@@ -587,7 +587,7 @@ sealed partial class Session
                 var rows = new List<object[]>();
                 var saved = Capture;
                 Capture = rows;
-                try { Execute(e.Execute, f, null); }
+                try { Execute(e.Execute, f); }
                 finally { Capture = saved; }
                 long count = 0;
                 foreach (var row in rows)
@@ -1120,7 +1120,7 @@ sealed partial class Session
     }
 
     /// <summary>EXEC / EXECUTE from T-SQL.</summary>
-    void Execute(ExecuteSpecification spec, Frame f, object unused)
+    void Execute(ExecuteSpecification spec, Frame f)
     {
         switch (spec.ExecutableEntity)
         {
