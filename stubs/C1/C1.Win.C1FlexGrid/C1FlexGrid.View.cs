@@ -955,7 +955,6 @@ namespace C1.Win.C1FlexGrid
                     var ve = new ValidateEditEventArgs(row, col, value);
                     ValidateEdit?.Invoke(this, ve);
                     if (ve.Cancel) { ed.Focus(); return false; }
-                    var before = GetData(row, col);
                     SetData(row, col, value);
                 }
                 CloseEditor();
