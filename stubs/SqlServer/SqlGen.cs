@@ -286,9 +286,8 @@ sealed class SqlGen
             sb.Append(" GROUP BY ").Append(string.Join(", ", g));
         }
         if (qs.HavingClause != null) sb.Append(" HAVING ").Append(Bool(qs.HavingClause.SearchCondition, sc));
-        var scope2 = sc;
-        if (qs.ForClause == null) AppendOrder(sb, qs.OrderByClause, scope2);
-        AppendLimit(sb, qs.TopRowFilter, qs.OffsetClause, scope2);
+        if (qs.ForClause == null) AppendOrder(sb, qs.OrderByClause, sc);
+        AppendLimit(sb, qs.TopRowFilter, qs.OffsetClause, sc);
         return sb.ToString();
     }
 
