@@ -54,10 +54,10 @@ namespace C1.Win.C1FlexGrid
         /// <summary>True when the value passes the active conditions.</summary>
         public bool Apply(object value)
         {
-            bool a1 = Condition1.IsActive, a2 = Condition2.IsActive;
-            if (!a1 && !a2) return true;
-            if (!a2) return Condition1.Apply(value);
-            if (!a1) return Condition2.Apply(value);
+            bool active1 = Condition1.IsActive, active2 = Condition2.IsActive;
+            if (!active1 && !active2) return true;
+            if (!active2) return Condition1.Apply(value);
+            if (!active1) return Condition2.Apply(value);
             return AndConditions ? Condition1.Apply(value) && Condition2.Apply(value)
                                  : Condition1.Apply(value) || Condition2.Apply(value);
         }
