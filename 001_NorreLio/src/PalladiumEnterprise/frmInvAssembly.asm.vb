@@ -93,7 +93,7 @@ Partial Public Class frmInvAssembly
             End Using
             Dim IsChecked As Boolean = CBool(flx(Row, 15))
             Dim decQuantity As Decimal = CDec(flx(Row, 6))
-            Dim frm As New frmSerialNumbers(False, CStr(lblDocNumber.Text), Row, CStr(flx(Row, 0)), CStr(flx(Row, 2)), decQuantity, intMin, intMax, intFormat, bitAssignFIFO, intSerialType, bitTrackExpiry, intExpiryAuth, Type, "", "", strDim, IsChecked, False, False, False, False, CStr(flx(Row, 17)), False, Nothing, False, False, False, "", 0, False, 1, dtpBuildDate.Value)
+            Dim frm As New frmSerialNumbers(False, lblDocNumber.Text, Row, CStr(flx(Row, 0)), CStr(flx(Row, 2)), decQuantity, intMin, intMax, intFormat, bitAssignFIFO, intSerialType, bitTrackExpiry, intExpiryAuth, Type, "", "", strDim, IsChecked, False, False, False, False, CStr(flx(Row, 17)), False, Nothing, False, False, False, "", 0, False, 1, dtpBuildDate.Value)
             Dim grp As clSerialNumbers = flx.Rows(Row).UserData
             If grp IsNot Nothing Then
                 For index As Integer = 1 To grp.Count
