@@ -904,7 +904,7 @@ Partial Public Class frmSales
                 & " ORDER BY tblInvUpsell.strPartItemNumber", cn)
             cmdUpsell.Parameters.AddWithValue("@SQstrPartNumber", strPartNumber)
             cmdUpsell.Parameters.AddWithValue("@SQstrCustName", txtCustNumber.Text)
-            cmdUpsell.Parameters.AddWithValue("@SQdteDocDate", CDate(dtpDocDate.Value))
+            cmdUpsell.Parameters.AddWithValue("@SQdteDocDate", dtpDocDate.Value)
 
             Dim oUpsellItems As New List(Of Tuple(Of String, String, Decimal, Decimal))
             Using reader As SqlDataReader = cmdUpsell.ExecuteReader()
