@@ -1,7 +1,7 @@
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The delivery costs of a sales document, written from its callers (the sales form and the sales
-''' quote): they fill one row per cost (included, item, description, billing method, cost, tax
+''' The delivery costs of a sales document. Its callers (the sales form and the sales quote) fill
+''' one row per cost (included, item, description, billing method, cost, tax
 ''' code) and, on OK, take back the included rows' costs; only the Include tick and the cost are
 ''' edited here.
 ''' </summary>

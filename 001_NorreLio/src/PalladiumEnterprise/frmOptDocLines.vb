@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The optional line fields of a document's lines, written from its callers (the sales form, the
-''' contract billing invoices, the warehouse receiving): column 1 is the line's item, columns 2 to
+''' The optional line fields of a document's lines, as its callers (the sales form, the contract
+''' billing invoices, the warehouse receiving) fill them: column 1 is the line's item, columns 2 to
 ''' 13 its twelve line fields, captioned by the company's optional fields (tblOptFields strRecLine
 ''' for sales, strPayLine for purchases); a field without a caption is hidden, one flagged
 ''' (bitRecLine/bitPayLine) must be filled when the dialog is mandatory.

@@ -4,8 +4,8 @@ Imports NorreLio.Palladium.Common.Tax
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
 
-    ' Written after the same members of the sales quote form (frmSalesQuote), which this form's
-    ' pieces call the same way.
+    ' These members work as the same members of the sales quote form (frmSalesQuote) do, and this
+    ' form's other parts call them the same way.
 
     ''' <summary>
     ''' The form's setup: the company's sales options from tblCoOpts (as the sales invoice view reads

@@ -7,10 +7,10 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
-    ' The print, delivery note, voucher, preview and e-mail handlers did not come with the form, though the print and e-mail
+    ' The print, delivery note, voucher, preview and e-mail handlers, which the print and e-mail
     ' batches (frmPrintBatchesREC, frmEmailBatchesREC) and the recurring entries (frmSalesREBulk)
-    ' click them. They are written from the form's own data sets (uFillDataInvoice, uFillData),
-    ' its form set, the delivery advice's print and the e-mail batch's GenerateInvoice. In frmSales
+    ' click too. They use the form's own data sets (uFillDataInvoice, uFillData) and its form
+    ' set. In frmSales
     ' blnRecordInProgress stays set from a record until the form is cleared, so it guards nothing here.
 
     ''' <summary>An unrecorded document is recorded first, once confirmed; False when it is not recorded.</summary>
