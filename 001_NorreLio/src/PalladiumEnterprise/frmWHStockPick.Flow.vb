@@ -5,9 +5,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHStockPick
     Inherits System.Windows.Forms.Form
 
-    ' The record, adjust and grid-edit handlers and FlxAfterEdit did not come with the form. They
-    ' are written from their callers (FileRecord, ProcessDocument's adjustment, RefreshSerialNumbers)
-    ' and from the form's WPF sibling, the stock pick view model, which does the same jobs.
+    ' The record, adjust and grid-edit handlers and FlxAfterEdit do the same jobs as the form's WPF
+    ' sibling, the stock pick view model.
 
     Private Sub mnuFileRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecord.Click, mnuFileRecord.Click
         ' A second click while a record is running is ignored.

@@ -5,9 +5,9 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHStockPick
     Inherits System.Windows.Forms.Form
 
-    ' The Remove and print handlers did not come with the form. They are written from the form's
-    ' own code (ProcessDocument's adjustment, uFillData, the SP form set) and from the stock pick
-    ' view model's RemoveStockPick, PrintData, PreviewData and EmailData, which do the same jobs.
+    ' The Remove and print handlers use the form's own code (ProcessDocument's adjustment,
+    ' uFillData, the SP form set) and do the same jobs as the stock pick view model's
+    ' RemoveStockPick, PrintData, PreviewData and EmailData.
 
     ''' <summary>
     ''' Removes a recorded pick for a user with the stock-pick remove right, once confirmed: the pick
