@@ -3,7 +3,7 @@ Imports DAL = Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' Members of ucAsset that its pieces call and that no file held: adding a file to the asset's
+''' Members of ucAsset that its other parts call: adding a file to the asset's
 ''' files tab, and editing one of its locations (the grid's double-click and the Edit menu item).
 ''' </summary>
 Partial Public Class ucAsset

@@ -2,7 +2,7 @@ Imports System.Windows
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The asset list's New and Edit (the grid's double-click goes to Edit), which no file held: the
+''' The asset list's New and Edit (the grid's double-click goes to Edit): the
 ''' asset card frmAsset opens empty or with the selected asset, and what it holds is saved when it
 ''' closes with OK (its own OK only closes it).
 ''' </summary>
