@@ -1,9 +1,9 @@
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' An employee's authorisation by fingerprint or PIN, written from its caller (the inventory
+''' An employee's authorisation by fingerprint or PIN, as its caller uses it (the inventory
 ''' issue's ApproveTransaction, which hands it the employee's stored PIN and titles it "Pin Number
-''' Authorization"): OK closes it only when the PIN typed matches. No fingerprint reader can be
-''' had here, so a stored fingerprint is never matched and the dialog refuses it.
+''' Authorization"): OK closes it only when the PIN typed matches. No fingerprint is read, so a
+''' stored fingerprint is never matched and the dialog refuses it.
 ''' </summary>
 Public Class frmFingerprintAuth
 

@@ -5,7 +5,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvImportExport
     Inherits System.Windows.Forms.Form
 
-    ' Get Data, Export and Import, which did not come with the form's code: the items are read into
+    ' Get Data, Export and Import: the items are read into
     ' the grid in the Standard Inventory layout (StdInvColumns, the headers Load File checks), saved
     ' to an Excel file, and a loaded sheet is written back to tblInv by part number.
 

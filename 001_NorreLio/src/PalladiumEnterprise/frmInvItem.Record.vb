@@ -3,8 +3,8 @@ Imports System.IO
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The item card's own filling and filing, written from what the card's other parts call and the
-''' private fields they read (blnIsNew, blnLoadForm, blnLoadingForm, strPartNumberInDB, oFileList):
+''' The item card's own filling and filing, and the private fields the card's other parts read
+''' (blnIsNew, blnLoadForm, blnLoadingForm, strPartNumberInDB, oFileList):
 ''' the lists the card chooses from, the location matrix, one item loaded from tblInv, and the
 ''' item filed to tblInv, tblInvExt (one row per location), tblInvPrice (the price grid) and tblInvF
 ''' when OK is pressed.
