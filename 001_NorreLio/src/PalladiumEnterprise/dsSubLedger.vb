@@ -1,6 +1,6 @@
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' Data set of the subsidiary ledger (arSubLedger), which did not come: table tblSubLedger, one row
+''' Data set of the subsidiary ledger (arSubLedger): table tblSubLedger, one row
 ''' per entry with the fields the report binds (entry date, source, comment, asset number,
 ''' description, debits, credits and amount).
 ''' </summary>

@@ -1,6 +1,6 @@
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The comparative balance sheet's setup (frmRptBalSheetComp's OptionsForm), which did not come:
+''' The comparative balance sheet's setup (frmRptBalSheetComp's OptionsForm):
 ''' for each of the two columns the balance sheet setup's year (current, previous or an archived
 ''' year, whose uidYearID is kept) and as-at date, and below them the currency and exchange-rate
 ''' choices of the departmental setups, which are all frmRptBalSheetComp reads.
