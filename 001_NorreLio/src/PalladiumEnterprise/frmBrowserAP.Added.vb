@@ -6,8 +6,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmBrowserAP
     Inherits System.Windows.Forms.Form
 
-    ' What this file holds, the vendor browser's pieces that did not come, mirrors the receivables
-    ' browser (frmBrowserAR): the tab loaders, totals, grid sizing and the saved column and filter
+    ' What this file holds mirrors the receivables browser (frmBrowserAR): the tab loaders, totals,
+    ' grid sizing and the saved column and filter
     ' settings, over the vendor's tables.
 
     ''' <summary>

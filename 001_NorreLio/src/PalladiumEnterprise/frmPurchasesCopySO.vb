@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' Picks lines to copy, written from its callers: the lines of the sales orders in a date range
+''' Picks lines to copy for its callers: the lines of the sales orders in a date range
 ''' (CopySO; the purchase form copies them onto an order for the vendor, whose items the list
 ''' keeps to those the vendor supplies, tblInvVend; the manufacturing job copies them as
 ''' by-products) or of one invoice (CopyINV, strDocNumber; the sales form copies them negated with

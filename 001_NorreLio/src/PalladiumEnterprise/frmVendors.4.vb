@@ -4,7 +4,7 @@ Imports NorreLio.Palladium.Common.Settings
 Namespace NorreLio.PalladiumEnterprise
 
 ''' <summary>
-''' The vendor list's missing pieces: the list itself (RefreshForm), the toolbar and list handlers
+''' The vendor list itself (RefreshForm), the toolbar and list handlers
 ''' that start cmdNew_Click/cmdEdit_Click, the description of the last vendor added (read by the
 ''' vendor picker) and the per-account vendor counts the saves use for the account link flags.
 ''' </summary>
