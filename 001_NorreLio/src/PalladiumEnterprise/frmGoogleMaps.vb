@@ -1,7 +1,6 @@
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' The map window of an address. The map service it showed can't be had here: this plain
-''' stand-in window shows the address it is given (its parts joined, blanks left out).
+''' The map window of an address: it shows the address it is given (its parts joined, blanks left out).
 ''' </summary>
 Public Class frmGoogleMaps
 

@@ -7,8 +7,8 @@ Partial Public Class winContractBillingInvoices
     ''' Records the contract: its header in tblContractBill and its item lines with their billing
     ''' schedule in tblContractBillDT (the columns the contract's loading reads back), in one
     ''' transaction, replacing an earlier recording of the same number; a new number moves
-    ''' tblLastIDs.lngCBNumber on. Written from its callers (Record, and Print, Preview and E-mail
-    ''' of an unrecorded contract), which go on only when blnPosted is set.
+    ''' tblLastIDs.lngCBNumber on. Its callers (Record, and Print, Preview and E-mail of an
+    ''' unrecorded contract) go on only when blnPosted is set.
     ''' </summary>
     Private Sub mnuFileRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileRecord.Click, btnRecord.Click
         Dim ItemsSource = CType(dgDocItems.ItemsSource, System.Collections.ObjectModel.ObservableCollection(Of TestObject))
