@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' The production schedule report (crInvProductionSchedule.rpt, which frmInvProductionJob prints and
 ''' previews from dsInvProductionSchedule with the CoName, StartDate and EndDate parameters), in the form of the other cr* report
-''' classes. The .rpt is not here, so loading it fails and the form's own error handling shows it.
+''' classes. No .rpt is embedded for it, so loading it fails and the form's own error handling shows it.
 ''' </summary>
 Public Class crInvProductionSchedule
     Inherits ReportClass

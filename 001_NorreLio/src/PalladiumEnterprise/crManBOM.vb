@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' The bill of materials report (crManBOM.rpt, which frmManufactureBOM prints and previews from
 ''' dsManufactureBOM with the CoName parameter), in the form of the other cr* report
-''' classes. The .rpt is not here, so loading it fails and the form's own error handling shows it.
+''' classes. No .rpt is embedded for it, so loading it fails and the form's own error handling shows it.
 ''' </summary>
 Public Class crManBOM
     Inherits ReportClass

@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' The pro forma pick list of a bill of materials (crManPickList.rpt, which frmManufactureBOM and
 ''' frmManufactureJobs print from dsInvAssblyStockPick), in the form of the other cr* report
-''' classes. The .rpt is not here, so loading it fails and the form's own error handling shows it.
+''' classes. No .rpt is embedded for it, so loading it fails and the form's own error handling shows it.
 ''' </summary>
 Public Class crManPickList
     Inherits ReportClass

@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' The stock count sheet report (crStockCount.rpt, which frmInvCountNew prints and previews from
 ''' dsStockCount with the CoName and ShowCost parameters), in the form of the other cr* report
-''' classes. The .rpt is not here, so loading it fails and the form's own error handling shows it.
+''' classes. No .rpt is embedded for it, so loading it fails and the form's own error handling shows it.
 ''' </summary>
 Public Class crStockCount
     Inherits ReportClass
