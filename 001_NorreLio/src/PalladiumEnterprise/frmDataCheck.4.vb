@@ -19,8 +19,8 @@ Partial Public Class frmDataCheck
             Dim lstAccounts As List(Of AccountEntity) = oDB.GetAccountList().GetAwaiter().GetResult().ToList()
             isBalanced = True
 
-            lblTotalDebits.Text = lstAccounts.Where(Function(a) a.AccType = 1 Or a.AccType = 5).Sum(Function(a) a.Balance).ToString("#,##0.00")
-            lblTotalCredits.Text = lstAccounts.Where(Function(a) a.AccType = 2 Or a.AccType = 4 Or (a.AccType = 3 And Not a.LinkCEarnings)).Sum(Function(a) a.Balance).ToString("#,##0.00")
+            lblTotalDebits.Text = lstAccounts.Where(Function(a) a.AccType = mEnums.PL_AccountType.Asset Or a.AccType = mEnums.PL_AccountType.Expenditure).Sum(Function(a) a.Balance).ToString("#,##0.00")
+            lblTotalCredits.Text = lstAccounts.Where(Function(a) a.AccType = mEnums.PL_AccountType.Liability Or a.AccType = mEnums.PL_AccountType.Income Or (a.AccType = mEnums.PL_AccountType.Equity And Not a.LinkCEarnings)).Sum(Function(a) a.Balance).ToString("#,##0.00")
             If lblTotalDebits.Text <> lblTotalCredits.Text Then isBalanced = False
 
             ' Receivables: the AR account against the open customer documents; a deposit account of
@@ -28,7 +28,7 @@ Partial Public Class frmDataCheck
             lblARBal.Text = lstAccounts.Where(Function(a) a.LinkAR).Select(Function(a) a.Balance).FirstOrDefault().ToString("#,##0.00")
             Dim oDeposit As AccountEntity = lstAccounts.FirstOrDefault(Function(a) a.LinkDeposit)
             If oDeposit IsNot Nothing AndAlso Not oDeposit.LinkAR Then
-                lblDepositBalance.Text = If(oDeposit.AccType = 1, -oDeposit.Balance, oDeposit.Balance).ToString("#,##0.00")
+                lblDepositBalance.Text = If(oDeposit.AccType = mEnums.PL_AccountType.Asset, -oDeposit.Balance, oDeposit.Balance).ToString("#,##0.00")
                 lblOpenRecInv.Text = oDB.GetOpenRecInvSeparate().GetAwaiter().GetResult().ToString("#,##0.00")
                 lblSalesDeposits.Text = oDB.GetSalesDeposite().GetAwaiter().GetResult().ToString("#,##0.00")
                 If lblDepositBalance.Text <> lblSalesDeposits.Text Then isBalanced = False
@@ -43,7 +43,7 @@ Partial Public Class frmDataCheck
             lblAPBal.Text = lstAccounts.Where(Function(a) a.LinkAP).Select(Function(a) a.Balance).FirstOrDefault().ToString("#,##0.00")
             Dim oPrePay As AccountEntity = lstAccounts.FirstOrDefault(Function(a) a.LinkPrePay)
             If oPrePay IsNot Nothing AndAlso Not oPrePay.LinkAP Then
-                lblPrePayBalance.Text = If(oPrePay.AccType = 1, oPrePay.Balance, -oPrePay.Balance).ToString("#,##0.00")
+                lblPrePayBalance.Text = If(oPrePay.AccType = mEnums.PL_AccountType.Asset, oPrePay.Balance, -oPrePay.Balance).ToString("#,##0.00")
                 lblOpenPayInv.Text = oDB.GetOpenPayInvSeparate().GetAwaiter().GetResult().ToString("#,##0.00")
                 lblPurchasePrepayments.Text = oDB.GetPurchasePrepayments().GetAwaiter().GetResult().ToString("#,##0.00")
                 If lblPrePayBalance.Text <> lblPurchasePrepayments.Text Then isBalanced = False
@@ -82,7 +82,7 @@ Partial Public Class frmDataCheck
             Next
             lvwAcct2.Items.Clear()
             If lstAccounts.Any(Function(a) a.LYOpenBalance <> 0D) Then
-                For Each oAcc As AccountEntity In lstAccounts.Where(Function(a) a.OpenBalance <> a.LYEndBalance And a.AccClass <> 27 And a.AccClass <> 28 And a.AccType < 4)
+                For Each oAcc As AccountEntity In lstAccounts.Where(Function(a) a.OpenBalance <> a.LYEndBalance And a.AccClass <> 27 And a.AccClass <> 28 And a.AccType < mEnums.PL_AccountType.Income)
                     AddAccountRow(lvwAcct2, oAcc.GLNumber, oAcc.Description, oAcc.OpenBalance, oAcc.LYEndBalance, oAcc.OpenBalance - oAcc.LYEndBalance)
                 Next
             End If
