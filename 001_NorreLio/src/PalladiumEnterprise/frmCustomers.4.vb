@@ -81,8 +81,7 @@ Partial Public Class frmCustomers
 
     ''' <summary>Ticks and fills the card's delivery and trading hours from the customer's saved days.</summary>
     Private Sub LoadCustomerEnquiryDayAndTimeInformation(ByVal strAcct As String, ByVal frmCust As frmCustomer)
-        Dim rows = New CustomerTradingTimesDB().FindCustomerTradingTimes(strAcct).GetAwaiter().GetResult()
-        For Each oRow As CustomerTradingTimesEntity In rows
+        For Each oRow As CustomerTradingTimesEntity In New CustomerTradingTimesDB().FindCustomerTradingTimes(strAcct).GetAwaiter().GetResult()
             Dim i As Integer = Array.IndexOf(EnquiryDayNames, oRow.Day)
             If i < 0 Then Continue For
             Dim strPrefix As String = If(oRow.EnqType = "Delivery", "Del", "Trad")
