@@ -412,8 +412,7 @@ Partial Public Class frmImportPastelConvWizard
             Application.DoEvents()
 
             Dim strImportResults As String = ""
-            Dim dtImportData As DataTable = dal.Conversion_ImportVendors(Trans, cn)
-            For Each drCvs As DataRow In dtImportData.Rows
+            For Each drCvs As DataRow In dal.Conversion_ImportVendors(Trans, cn).Rows
                 strImportResults = "Imported (" & drCvs("intVENDCATRecCount") & ") of (" & intVendCatTotCount & ") " & PL_NameVendors & " Categories" & vbNewLine
                 strImportResults += "Imported (" & drCvs("intVENDRecCount") & ") of (" & intVendTotCount & ") " & PL_NameVendors & "s" & vbNewLine
             Next
