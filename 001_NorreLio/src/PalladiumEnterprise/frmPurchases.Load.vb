@@ -119,19 +119,19 @@ Partial Friend Class frmPurchases
             Dim cmd As New SqlCommand(If(cboDelLocations.SelectedIndex = 0, "SELECT strName, strStreet1, strStreet2, strCity, strProvince, strPostal, strCountry FROM tblCompany",
                                       "SELECT strLocName, strStreet1, strStreet2, strCity, strProvince, strPostal, strCountry FROM tblCompanyLoc WHERE strLocName = @SQLocName"), cn)
             cmd.Parameters.AddWithValue("@SQLocName", cboDelLocations.Text)
-            Dim strMyTemp As String = ""
+            Dim strShipTo As String = ""
             Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
-                    If Len(CStr(dr(0))) > 0 Then strMyTemp = CStr(dr(0)) & vbNewLine
-                    If Len(CStr(dr(1))) > 0 Then strMyTemp = strMyTemp & CStr(dr(1)) & vbNewLine
-                    If Len(CStr(dr(2))) > 0 Then strMyTemp = strMyTemp & CStr(dr(2)) & vbNewLine
-                    If Len(CStr(dr(3))) > 0 Then strMyTemp = strMyTemp & CStr(dr(3)) & "  "
-                    If Len(CStr(dr(4))) > 0 Then strMyTemp = strMyTemp & CStr(dr(4)) & "  "
-                    If Len(CStr(dr(5))) > 0 Then strMyTemp = strMyTemp & CStr(dr(5))
-                    If Len(CStr(dr(6))) > 0 Then strMyTemp = strMyTemp & vbNewLine & CStr(dr(6))
+                    If Len(CStr(dr(0))) > 0 Then strShipTo = CStr(dr(0)) & vbNewLine
+                    If Len(CStr(dr(1))) > 0 Then strShipTo = strShipTo & CStr(dr(1)) & vbNewLine
+                    If Len(CStr(dr(2))) > 0 Then strShipTo = strShipTo & CStr(dr(2)) & vbNewLine
+                    If Len(CStr(dr(3))) > 0 Then strShipTo = strShipTo & CStr(dr(3)) & "  "
+                    If Len(CStr(dr(4))) > 0 Then strShipTo = strShipTo & CStr(dr(4)) & "  "
+                    If Len(CStr(dr(5))) > 0 Then strShipTo = strShipTo & CStr(dr(5))
+                    If Len(CStr(dr(6))) > 0 Then strShipTo = strShipTo & vbNewLine & CStr(dr(6))
                 End While
             End Using
-            txtShipTo.Text = strMyTemp
+            txtShipTo.Text = strShipTo
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
