@@ -404,13 +404,13 @@ Partial Public Class frmInvItem
         Try
             lvwFiles.Items.Clear()
             For Each f As clFile In oFileList.Where(Function(p) cboDocTypes.SelectedIndex <= 0 OrElse p.intAttachOn = cboDocTypes.SelectedIndex).OrderBy(Function(p) p.strFileName)
-                Dim x As ListViewItem = lvwFiles.Items.Add(f.strFileName)
-                x.SubItems.Add(Format(f.dteModified, "GENERAL DATE"))
-                x.SubItems.Add(f.strType)
-                x.SubItems.Add(Format(CLng(f.intSize / 1024), "#,##0") & " KB")
-                x.SubItems.Add(f.strUserName)
-                x.ImageIndex = If(f.bitEnc, 1, 0)
-                x.SubItems.Add(System.Enum.GetName(GetType(Settings.mEntEnums.PL_AttachInvFilesOn), f.intAttachOn).Replace("_", " "))
+                Dim li As ListViewItem = lvwFiles.Items.Add(f.strFileName)
+                li.SubItems.Add(Format(f.dteModified, "GENERAL DATE"))
+                li.SubItems.Add(f.strType)
+                li.SubItems.Add(Format(CLng(f.intSize / 1024), "#,##0") & " KB")
+                li.SubItems.Add(f.strUserName)
+                li.ImageIndex = If(f.bitEnc, 1, 0)
+                li.SubItems.Add(System.Enum.GetName(GetType(Settings.mEntEnums.PL_AttachInvFilesOn), f.intAttachOn).Replace("_", " "))
             Next
         Finally
             lvwFiles.EndUpdate()
