@@ -60,12 +60,12 @@ Partial Public Class frmSales
                 Dim CurrentListBin As List(Of InvBinExt) = (From p In listInvBinExtRowId Where p.intRowId = Row).ToList
                 Dim strBinId As String = CStr(.Item(Row, 84))
                 Dim blnOneBin As Boolean = strBinId IsNot Nothing AndAlso strBinId.Length > 0 AndAlso Not strBinId.Contains(",")
-                Dim cn1 As New frmSerialNumbers(blnPosted, txtDocNumber.Text, Row, .Item(Row, 1), .Item(Row, 3), decStockQty, intSerialLength, intStartsFrom, intSerialType, blnSerialNumberTracking, intTranType, blnExpiryDate, intAutDA, frmSerialNumbers.TranType.SalesInvoice, CStr(.Item(Row, 66)), strInvSerialType, StrDimProCode, rwIsDimensional, False, blnDimPosInd, False, TransactionType = SalesType.SalesOrder, strBinId, False, CurrentListBin, TransactionType = SalesType.Invoice, False, blnAutoLot, "", intAutoLotFrom, False, intNextLotNumber, dtpDocDate.Value, intDaysExpire)
-                cn1.blnCreditBtnSelected = blnCreditBtnSelected Or TransactionType = SalesType.CreditNote
-                cn1.lstSerialNum = lstLots
-                cn1.decUnassigned = decStockQty
-                cn1.decConvertionFactorValue = decCF
-                cn1.flxSerialNumbers.Redraw = False
+                Dim frmSerials As New frmSerialNumbers(blnPosted, txtDocNumber.Text, Row, .Item(Row, 1), .Item(Row, 3), decStockQty, intSerialLength, intStartsFrom, intSerialType, blnSerialNumberTracking, intTranType, blnExpiryDate, intAutDA, frmSerialNumbers.TranType.SalesInvoice, CStr(.Item(Row, 66)), strInvSerialType, StrDimProCode, rwIsDimensional, False, blnDimPosInd, False, TransactionType = SalesType.SalesOrder, strBinId, False, CurrentListBin, TransactionType = SalesType.Invoice, False, blnAutoLot, "", intAutoLotFrom, False, intNextLotNumber, dtpDocDate.Value, intDaysExpire)
+                frmSerials.blnCreditBtnSelected = blnCreditBtnSelected Or TransactionType = SalesType.CreditNote
+                frmSerials.lstSerialNum = lstLots
+                frmSerials.decUnassigned = decStockQty
+                frmSerials.decConvertionFactorValue = decCF
+                frmSerials.flxSerialNumbers.Redraw = False
                 Dim oSaved As clSerialNumbers = .Rows(Row).UserData
                 ' A new line gets one row per unit (one row per bin for lot-per-bin entry or a
                 ' dimensional line); a line with saved numbers shows them, plus blank rows for
@@ -81,38 +81,38 @@ Partial Public Class frmSales
                     Next
                     intNew = If(decStockQty > decAssigned And Not rwIsDimensional, If(intTranType = 1, 1, CInt(decStockQty) - intSaved), 0)
                 End If
-                cn1.flxSerialNumbers.Rows.Count = intSaved + Math.Max(intNew, 0) + 1 'first row is header
-                For i As Integer = 1 To cn1.flxSerialNumbers.Rows.Count - 1
-                    cn1.flxSerialNumbers.Item(i, 1) = CStr(.Item(Row, 3))
-                    cn1.flxSerialNumbers.Item(i, 5) = CStr(.Item(Row, 40))
+                frmSerials.flxSerialNumbers.Rows.Count = intSaved + Math.Max(intNew, 0) + 1 'first row is header
+                For i As Integer = 1 To frmSerials.flxSerialNumbers.Rows.Count - 1
+                    frmSerials.flxSerialNumbers.Item(i, 1) = CStr(.Item(Row, 3))
+                    frmSerials.flxSerialNumbers.Item(i, 5) = CStr(.Item(Row, 40))
                     If i <= intSaved Then
                         Dim oSN As clSerialNumber = oSaved.Item(i - 1)
                         If oSN.LastDoc IsNot Nothing AndAlso oSN.LastDoc.Length > 0 Then
-                            cn1.flxSerialNumbers.Item(i, 0) = oSN.LastDoc
-                            cn1.flxSerialNumbers.Item(i, 11) = oSN.LastStatus
+                            frmSerials.flxSerialNumbers.Item(i, 0) = oSN.LastDoc
+                            frmSerials.flxSerialNumbers.Item(i, 11) = oSN.LastStatus
                         End If
-                        cn1.flxSerialNumbers.Item(i, 2) = oSN.Bin
-                        cn1.flxSerialNumbers.Item(i, 3) = oSN.SerialNumber
-                        cn1.flxSerialNumbers.Item(i, 4) = oSN.Quantity
-                        cn1.flxSerialNumbers.Item(i, 7) = If(blnExpiryDate, oSN.ExpiryDate, Now)
-                        cn1.flxSerialNumbers.Item(i, 8) = oSN.SerialNumber
-                        cn1.flxSerialNumbers.Item(i, 9) = oSN.Quantity
-                        cn1.flxSerialNumbers.Item(i, 10) = cn1.flxSerialNumbers.Item(i, 7)
-                        cn1.flxSerialNumbers.Item(i, 12) = oSN.SerialLotType
-                        cn1.flxSerialNumbers.Item(i, 13) = oSN.LineNumber
-                        cn1.flxSerialNumbers.Item(i, 17) = oSN.BinID
-                        If oSN.DimensionExists Then cn1.flxSerialNumbers.Item(i, 15) = oSN.Dimension
+                        frmSerials.flxSerialNumbers.Item(i, 2) = oSN.Bin
+                        frmSerials.flxSerialNumbers.Item(i, 3) = oSN.SerialNumber
+                        frmSerials.flxSerialNumbers.Item(i, 4) = oSN.Quantity
+                        frmSerials.flxSerialNumbers.Item(i, 7) = If(blnExpiryDate, oSN.ExpiryDate, Now)
+                        frmSerials.flxSerialNumbers.Item(i, 8) = oSN.SerialNumber
+                        frmSerials.flxSerialNumbers.Item(i, 9) = oSN.Quantity
+                        frmSerials.flxSerialNumbers.Item(i, 10) = frmSerials.flxSerialNumbers.Item(i, 7)
+                        frmSerials.flxSerialNumbers.Item(i, 12) = oSN.SerialLotType
+                        frmSerials.flxSerialNumbers.Item(i, 13) = oSN.LineNumber
+                        frmSerials.flxSerialNumbers.Item(i, 17) = oSN.BinID
+                        If oSN.DimensionExists Then frmSerials.flxSerialNumbers.Item(i, 15) = oSN.Dimension
                     Else
-                        cn1.flxSerialNumbers.Item(i, 2) = If(blnOneBin, CStr(.Item(Row, 5)), "")
-                        cn1.flxSerialNumbers.Item(i, 3) = ""
-                        cn1.flxSerialNumbers.Item(i, 4) = If(intTranType = 1 Or rwIsDimensional, 0D, 1D)
-                        cn1.flxSerialNumbers.Item(i, 7) = If(blnExpiryDate, clInvLotNumber.GetDefaultExpiryDate(dtpDocDate.Value, intDaysExpire), Now)
-                        cn1.flxSerialNumbers.Item(i, 8) = ""
-                        cn1.flxSerialNumbers.Item(i, 9) = 0D
-                        cn1.flxSerialNumbers.Item(i, 10) = Now
-                        cn1.flxSerialNumbers.Item(i, 12) = intTranType
-                        cn1.flxSerialNumbers.Item(i, 13) = Row
-                        cn1.flxSerialNumbers.Item(i, 17) = If(blnOneBin, strBinId, "0")
+                        frmSerials.flxSerialNumbers.Item(i, 2) = If(blnOneBin, CStr(.Item(Row, 5)), "")
+                        frmSerials.flxSerialNumbers.Item(i, 3) = ""
+                        frmSerials.flxSerialNumbers.Item(i, 4) = If(intTranType = 1 Or rwIsDimensional, 0D, 1D)
+                        frmSerials.flxSerialNumbers.Item(i, 7) = If(blnExpiryDate, clInvLotNumber.GetDefaultExpiryDate(dtpDocDate.Value, intDaysExpire), Now)
+                        frmSerials.flxSerialNumbers.Item(i, 8) = ""
+                        frmSerials.flxSerialNumbers.Item(i, 9) = 0D
+                        frmSerials.flxSerialNumbers.Item(i, 10) = Now
+                        frmSerials.flxSerialNumbers.Item(i, 12) = intTranType
+                        frmSerials.flxSerialNumbers.Item(i, 13) = Row
+                        frmSerials.flxSerialNumbers.Item(i, 17) = If(blnOneBin, strBinId, "0")
                     End If
                 Next
                 ' A new line drawn from several bins: each bin fills as many rows as it issues
@@ -122,42 +122,42 @@ Partial Public Class frmSales
                     For Each oBin As InvBinExt In CurrentListBin
                         Dim intRows As Integer = If(intTranType = 1 Or rwIsDimensional, 1, CInt(oBin.decIssueQty * decCF))
                         For k As Integer = 1 To intRows
-                            If r > cn1.flxSerialNumbers.Rows.Count - 1 Then Exit For
-                            cn1.flxSerialNumbers.Item(r, 2) = oBin.strBinCode
-                            cn1.flxSerialNumbers.Item(r, 17) = CStr(oBin.lngBinId)
+                            If r > frmSerials.flxSerialNumbers.Rows.Count - 1 Then Exit For
+                            frmSerials.flxSerialNumbers.Item(r, 2) = oBin.strBinCode
+                            frmSerials.flxSerialNumbers.Item(r, 17) = CStr(oBin.lngBinId)
                             r += 1
                         Next
                     Next
                 End If
-                cn1.flxSerialNumbers.Redraw = True
-                If cn1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                frmSerials.flxSerialNumbers.Redraw = True
+                If frmSerials.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     blnSNLotCancelled = False
                     Dim decAssigned As Decimal = 0
                     Dim oSerialNumbers As New clSerialNumbers
-                    For i As Integer = 1 To cn1.flxSerialNumbers.Rows.Count - 1
-                        decAssigned += CDec(cn1.flxSerialNumbers.Item(i, 4))
+                    For i As Integer = 1 To frmSerials.flxSerialNumbers.Rows.Count - 1
+                        decAssigned += CDec(frmSerials.flxSerialNumbers.Item(i, 4))
                         Dim oSerialNumber As New clSerialNumber
-                        If cn1.flxSerialNumbers.Item(i, 0) IsNot Nothing Then
-                            oSerialNumber.LastDoc = cn1.flxSerialNumbers.Item(i, 0)
-                            oSerialNumber.LastStatus = cn1.flxSerialNumbers.Item(i, 11)
+                        If frmSerials.flxSerialNumbers.Item(i, 0) IsNot Nothing Then
+                            oSerialNumber.LastDoc = frmSerials.flxSerialNumbers.Item(i, 0)
+                            oSerialNumber.LastStatus = frmSerials.flxSerialNumbers.Item(i, 11)
                         End If
-                        oSerialNumber.SerialNumber = cn1.flxSerialNumbers.Item(i, 3)
-                        oSerialNumber.Bin = cn1.flxSerialNumbers.Item(i, 2)
-                        oSerialNumber.BinID = cn1.flxSerialNumbers.Item(i, 17)
-                        oSerialNumber.Location = cn1.flxSerialNumbers.Item(i, 1)
-                        oSerialNumber.Quantity = cn1.flxSerialNumbers.Item(i, 4)
-                        oSerialNumber.Unit = cn1.flxSerialNumbers.Item(i, 5)
+                        oSerialNumber.SerialNumber = frmSerials.flxSerialNumbers.Item(i, 3)
+                        oSerialNumber.Bin = frmSerials.flxSerialNumbers.Item(i, 2)
+                        oSerialNumber.BinID = frmSerials.flxSerialNumbers.Item(i, 17)
+                        oSerialNumber.Location = frmSerials.flxSerialNumbers.Item(i, 1)
+                        oSerialNumber.Quantity = frmSerials.flxSerialNumbers.Item(i, 4)
+                        oSerialNumber.Unit = frmSerials.flxSerialNumbers.Item(i, 5)
                         oSerialNumber.ExpiryDateExists = blnExpiryDate
-                        oSerialNumber.ExpiryDate = cn1.flxSerialNumbers.Item(i, 7)
-                        oSerialNumber.SerialLotType = cn1.flxSerialNumbers.Item(i, 12)
-                        oSerialNumber.LineNumber = cn1.flxSerialNumbers.Item(i, 13)
+                        oSerialNumber.ExpiryDate = frmSerials.flxSerialNumbers.Item(i, 7)
+                        oSerialNumber.SerialLotType = frmSerials.flxSerialNumbers.Item(i, 12)
+                        oSerialNumber.LineNumber = frmSerials.flxSerialNumbers.Item(i, 13)
                         oSerialNumber.DimensionExists = rwIsDimensional
-                        oSerialNumber.Dimension = cn1.flxSerialNumbers.Item(i, 15)
+                        oSerialNumber.Dimension = frmSerials.flxSerialNumbers.Item(i, 15)
                         ' A loaded number that was changed keeps its old values.
-                        If CStr(cn1.flxSerialNumbers.Item(i, 8)).Length > 0 And StrComp(cn1.flxSerialNumbers.Item(i, 3), cn1.flxSerialNumbers.Item(i, 8), CompareMethod.Text) <> 0 Then
-                            oSerialNumber.OldSerialNumber = cn1.flxSerialNumbers.Item(i, 8)
-                            oSerialNumber.OldQuantity = CType(cn1.flxSerialNumbers.Item(i, 9), String)
-                            oSerialNumber.OldExpiryDate = cn1.flxSerialNumbers.Item(i, 10)
+                        If CStr(frmSerials.flxSerialNumbers.Item(i, 8)).Length > 0 And StrComp(frmSerials.flxSerialNumbers.Item(i, 3), frmSerials.flxSerialNumbers.Item(i, 8), CompareMethod.Text) <> 0 Then
+                            oSerialNumber.OldSerialNumber = frmSerials.flxSerialNumbers.Item(i, 8)
+                            oSerialNumber.OldQuantity = CType(frmSerials.flxSerialNumbers.Item(i, 9), String)
+                            oSerialNumber.OldExpiryDate = frmSerials.flxSerialNumbers.Item(i, 10)
                         Else
                             oSerialNumber.OldSerialNumber = ""
                             oSerialNumber.OldQuantity = 0
