@@ -3,7 +3,7 @@ Friend Module mModulePanels
     ''' <summary>
     ''' Opens the form a module panel's menu or report item names in its Tag. The form is found by
     ''' name in this program, as the landing page finds the panels; a form that is not part of the
-    ''' program yet is named in a message. The arguments go to the form's constructor.
+    ''' program is named in a message. The arguments go to the form's constructor.
     ''' </summary>
     Friend Sub OpenModuleForm(ByVal strForm As String, ByVal ParamArray args() As Object)
         Dim t As Type = GetType(mModulePanels).Assembly.GetType("NorreLio.PalladiumEnterprise." & strForm)
