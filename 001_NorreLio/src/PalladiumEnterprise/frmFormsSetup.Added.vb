@@ -3,8 +3,8 @@ Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
-''' Members of frmFormsSetup that LoadTheForm and the label documents' Save call and no piece held,
-''' and its OK and Cancel, which no piece held.
+''' Members of frmFormsSetup that LoadTheForm and the label documents' Save call, and its OK and
+''' Cancel.
 ''' </summary>
 Partial Public Class frmFormsSetup
 
