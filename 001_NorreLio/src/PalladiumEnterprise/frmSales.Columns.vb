@@ -1,7 +1,7 @@
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
 
-    ' The item grid has one layout, SalesGridCols (frmSales.61). The pieces of this form name its
+    ' The item grid has one layout, SalesGridCols (frmSales.61). The parts of this form name its
     ' columns in several ways (COL_ constants, ColIndex, SalesColumnNo, PL_FlexColumns, GridProp,
     ' mCols); each name below is the SalesGridCols column that holds what its readers put there.
 

@@ -2,7 +2,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHDelivery
 
     ''' <summary>
-    ''' The controls that InitializeComponent (frmWHDelivery.Designer.vb) makes and no other piece
+    ''' The controls that InitializeComponent (frmWHDelivery.Designer.vb) makes and no other part
     ''' declares.
     ''' </summary>
     Private components As System.ComponentModel.IContainer
