@@ -394,9 +394,9 @@ Partial Public Class frmPOSSales
                 If Len(CStr(flxSales(intRow, flx_ColumnID.Part))) = 0 Then Continue For
                 Dim objTax As NorreLio.Palladium.Common.Tax.clTaxLine = TryCast(flxSales(intRow, flx_ColumnID.TaxObject), NorreLio.Palladium.Common.Tax.clTaxLine)
                 Dim oLine As New Global.Palladium.Entities.SalesEntity With {
-                    .LineNumber = oSale.SalesEntities.Count + 1, .Number = CStr(flxSales(intRow, 1)), .Location = CStr(flxSales(intRow, 2)), .Description = CStr(flxSales(intRow, 3)),
-                    .Qty = CDec(Val(flxSales(intRow, 4))), .StockQty = CDec(Val(flxSales(intRow, 22))), .Unit = CStr(flxSales(intRow, 5)), .Price = CDec(Val(flxSales(intRow, 6))),
-                    .DiscountPercentage = CDec(Val(flxSales(intRow, 7))), .Discount = CDec(Val(flxSales(intRow, 26))), .TaxCode = CStr(flxSales(intRow, 8)), .Type = CInt(Val(flxSales(intRow, 12))), .TaxObject = objTax}
+                    .LineNumber = oSale.SalesEntities.Count + 1, .Number = CStr(flxSales(intRow, flx_ColumnID.Part)), .Location = CStr(flxSales(intRow, 2)), .Description = CStr(flxSales(intRow, 3)),
+                    .Qty = CDec(Val(flxSales(intRow, flx_ColumnID.Qty))), .StockQty = CDec(Val(flxSales(intRow, 22))), .Unit = CStr(flxSales(intRow, 5)), .Price = CDec(Val(flxSales(intRow, flx_ColumnID.Price))),
+                    .DiscountPercentage = CDec(Val(flxSales(intRow, 7))), .Discount = CDec(Val(flxSales(intRow, 26))), .TaxCode = CStr(flxSales(intRow, flx_ColumnID.TaxCode)), .Type = CInt(Val(flxSales(intRow, flx_ColumnID.ItemType))), .TaxObject = objTax}
                 If objTax IsNot Nothing AndAlso Not oTaxCodes.TaxNotSetup Then
                     oLine.Tax = objTax.ReturnTotalTax
                     oLine.Amount = objTax.ReturnSubTotal + oLine.Tax
