@@ -187,16 +187,16 @@ Partial Friend Class frmPurchases
             Next
             cmdFields.ExecuteNonQuery()
             For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
-                If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
+                If Len(CStr(flxPurchases(intRow, GridColumn.PartNumber))) = 0 Then Continue For
                 Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPDT (strPartNumber, strLocation, decStockQtyRemain, strOrdPDocID, decLineTotExc, decLineTaxAmt, decBuyQty, decBuyQtyRemain, decLineTotExcF, decLineTaxAmtF, intLineNo, bitDiscountTax, strPartDesc, decStockQty, strCurrency, strBuyUnit, decPriceEaExc, intType, decEaIncTax, strTaxCode, strStockUnit, decTotIncTax) VALUES (@SQPart, @SQLocation, @SQStockQty, @SQDocNumber, @SQTotExc, @SQTax, @SQBuyQty, @SQBuyQty, @SQTotExcF, @SQTaxF, @SQLine, 0, @SQDesc, @SQStockQty, @SQCurrency, @SQBuyUnit, @SQPriceExc, @SQType, @SQPrice, @SQTaxCode, @SQStockUnit, @SQTotInc)", cn, trn)
                 cmdLine.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
                 AddLineParameters(cmdLine, intRow)
-                cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, 7)))
-                cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, 12)))
-                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, 9)))
-                cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, 14)))
+                cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, GridColumn.Unit)))
+                cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, GridColumn.TaxCodes)))
+                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, GridColumn.StockUnit)))
+                cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, GridColumn.Total)))
                 cmdLine.Parameters.AddWithValue("@SQTotExcF", If(IsForeignDocument(), LineTotalExc(intRow), 0D))
-                cmdLine.Parameters.AddWithValue("@SQTaxF", If(IsForeignDocument(), CDec(flxPurchases(intRow, 13)), 0D))
+                cmdLine.Parameters.AddWithValue("@SQTaxF", If(IsForeignDocument(), CDec(flxPurchases(intRow, GridColumn.TaxAmount)), 0D))
                 cmdLine.ExecuteNonQuery()
             Next
             trn.Commit()
@@ -269,15 +269,15 @@ Partial Friend Class frmPurchases
             Dim strComment As String = If(blnReturn, "Purchase Return - ", "Purchase Invoice - ") & strDocNumber
 
             For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
-                If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
+                If Len(CStr(flxPurchases(intRow, GridColumn.PartNumber))) = 0 Then Continue For
                 Dim cmdLine As New SqlCommand("INSERT INTO tblInvoiceDocPDT (strPartNumber, strInvPDocID, strPartDesc, decStockQty, decLineTotExc, intLineNo, strCurrency, decBuyQty, intType, strLocation, decPriceEaExc, bitDiscountTax, decEaIncTax, decLineDiscAmt, decLineTaxAmt, decTotIncTax, strTaxCode, strBuyUnit, strStockUnit, decBuyToStock) VALUES (@SQPart, @SQDocNumber, @SQDesc, @SQStockQty, @SQTotExc, @SQLine, @SQCurrency, @SQBuyQty, @SQType, @SQLocation, @SQPriceExc, 0, @SQPrice, 0, @SQTax, @SQTotInc, @SQTaxCode, @SQBuyUnit, @SQStockUnit, @SQBuyToStock)", cn, trn)
                 cmdLine.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
-                cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, 12)))
-                cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, 7)))
-                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, 9)))
-                cmdLine.Parameters.AddWithValue("@SQBuyToStock", CDec(Val(flxPurchases(intRow, 16))))
+                cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, GridColumn.TaxCodes)))
+                cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, GridColumn.Unit)))
+                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, GridColumn.StockUnit)))
+                cmdLine.Parameters.AddWithValue("@SQBuyToStock", CDec(Val(flxPurchases(intRow, GridColumn.BuyToStock))))
                 AddLineParameters(cmdLine, intRow)
-                cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, 14)))
+                cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, GridColumn.Total)))
                 cmdLine.ExecuteNonQuery()
 
                 Dim decHomeExc As Decimal = Math.Round(LineTotalExc(intRow) * If(IsForeignDocument(), nudExchange.Value, 1D), 2)
@@ -285,14 +285,14 @@ Partial Friend Class frmPurchases
                     GL.AddEntry(GL.LinkedAccounts.GRV, Math.Abs(decHomeExc), blnReturn, strComment, intDepartment)
                     Dim cmdGRV As New SqlCommand("UPDATE tblOrderDocPGDT SET decBuyGRVQtyRemain = decBuyGRVQtyRemain - @SQBuyQty, decStockGRVQtyRemain = decStockGRVQtyRemain - @SQStockQty WHERE strOrdPGDocID = @SQGRV AND intLineNo = @SQLine; UPDATE tblOrderDocPG SET bitCleared = 1 WHERE strOrdPGDocID = @SQGRV AND NOT EXISTS (SELECT 1 FROM tblOrderDocPGDT WHERE strOrdPGDocID = @SQGRV AND decBuyGRVQtyRemain > 0)", cn, trn)
                     cmdGRV.Parameters.AddWithValue("@SQGRV", CStr(flxPurchases(intRow, 54)))
-                    cmdGRV.Parameters.AddWithValue("@SQLine", CInt(flxPurchases(intRow, 60)))
-                    cmdGRV.Parameters.AddWithValue("@SQBuyQty", CDec(flxPurchases(intRow, 4)))
+                    cmdGRV.Parameters.AddWithValue("@SQLine", CInt(flxPurchases(intRow, GridColumn.LineNumber)))
+                    cmdGRV.Parameters.AddWithValue("@SQBuyQty", CDec(flxPurchases(intRow, GridColumn.UnitQty)))
                     cmdGRV.Parameters.AddWithValue("@SQStockQty", StockQty(intRow))
                     cmdGRV.ExecuteNonQuery()
                 Else
-                    objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), StockQty(intRow), intRow, True, decHomeExc, CDec(flxPurchases(intRow, 10)))
+                    objInv.Add(CStr(flxPurchases(intRow, GridColumn.PartNumber)), CStr(flxPurchases(intRow, GridColumn.LocationID)), StockQty(intRow), intRow, True, decHomeExc, CDec(flxPurchases(intRow, GridColumn.UnitPrice)))
                     ' The bins the line's stock goes into (its receiving bin), kept with the invoice so a return issues them again.
-                    For Each binRow In listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxPurchases(intRow, 60)) AndAlso x.strPartNumber = CStr(flxPurchases(intRow, 1)))
+                    For Each binRow In listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxPurchases(intRow, GridColumn.LineNumber)) AndAlso x.strPartNumber = CStr(flxPurchases(intRow, GridColumn.PartNumber)))
                         Dim cmdBin As New SqlCommand("INSERT INTO tblInvoiceDocPDTBin (strInvPDocID, intLineNo, lngBinId, decQty) VALUES (@SQDocNumber, @SQLine, @SQBin, @SQQty)", cn, trn)
                         cmdBin.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
                         cmdBin.Parameters.AddWithValue("@SQLine", intRow)
@@ -302,7 +302,7 @@ Partial Friend Class frmPurchases
                     Next
                 End If
 
-                Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)
+                Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, GridColumn.TaxSummary), clTaxLine)
                 If oTax IsNot Nothing Then
                     For intTax As Integer = 0 To oTax.Count - 1
                         GL.AddEntry(oTax.DetailLine(intTax).LinkedAccount, Math.Abs(oTax.DetailLine(intTax).ReturnTaxAmount), blnReturn, strComment, intDepartment)
@@ -312,9 +312,9 @@ Partial Friend Class frmPurchases
                 If OrderNumber.Length > 0 AndAlso Not blnConvertingGV Then
                     Dim cmdRemain As New SqlCommand("UPDATE tblOrderDocPDT SET decBuyQtyRemain = decBuyQtyRemain - @SQBuyQty, decStockQtyRemain = decStockQtyRemain - @SQStockQty WHERE strOrdPDocID = @SQOrder AND strPartNumber = @SQPart AND intLineNo = @SQLine", cn, trn)
                     cmdRemain.Parameters.AddWithValue("@SQOrder", OrderNumber)
-                    cmdRemain.Parameters.AddWithValue("@SQPart", CStr(flxPurchases(intRow, 1)))
-                    cmdRemain.Parameters.AddWithValue("@SQLine", CInt(flxPurchases(intRow, 60)))
-                    cmdRemain.Parameters.AddWithValue("@SQBuyQty", CDec(flxPurchases(intRow, 4)))
+                    cmdRemain.Parameters.AddWithValue("@SQPart", CStr(flxPurchases(intRow, GridColumn.PartNumber)))
+                    cmdRemain.Parameters.AddWithValue("@SQLine", CInt(flxPurchases(intRow, GridColumn.LineNumber)))
+                    cmdRemain.Parameters.AddWithValue("@SQBuyQty", CDec(flxPurchases(intRow, GridColumn.UnitQty)))
                     cmdRemain.Parameters.AddWithValue("@SQStockQty", StockQty(intRow))
                     cmdRemain.ExecuteNonQuery()
                 End If
@@ -439,26 +439,26 @@ Partial Friend Class frmPurchases
 
     ''' <summary>The line values both document tables share, read from the grid's row.</summary>
     Private Sub AddLineParameters(ByVal cmd As SqlCommand, ByVal intRow As Integer)
-        Dim decBuyQty As Decimal = CDec(flxPurchases(intRow, 4))
+        Dim decBuyQty As Decimal = CDec(flxPurchases(intRow, GridColumn.UnitQty))
         With cmd.Parameters
-            .AddWithValue("@SQPart", CStr(flxPurchases(intRow, 1)))
-            .AddWithValue("@SQDesc", CStr(flxPurchases(intRow, 2)))
-            .AddWithValue("@SQLocation", CStr(flxPurchases(intRow, 3)))
+            .AddWithValue("@SQPart", CStr(flxPurchases(intRow, GridColumn.PartNumber)))
+            .AddWithValue("@SQDesc", CStr(flxPurchases(intRow, GridColumn.Description)))
+            .AddWithValue("@SQLocation", CStr(flxPurchases(intRow, GridColumn.LocationID)))
             .AddWithValue("@SQBuyQty", decBuyQty)
             .AddWithValue("@SQStockQty", StockQty(intRow))
             .AddWithValue("@SQTotExc", LineTotalExc(intRow))
-            .AddWithValue("@SQTax", CDec(flxPurchases(intRow, 13)))
+            .AddWithValue("@SQTax", CDec(flxPurchases(intRow, GridColumn.TaxAmount)))
             .AddWithValue("@SQLine", intRow)
             .AddWithValue("@SQCurrency", If(IsForeignDocument(), strVendCurrencyCode, PL_HomeCurrencyCode))
             .AddWithValue("@SQPriceExc", If(decBuyQty = 0, 0D, Math.Round(LineTotalExc(intRow) / decBuyQty, 4)))
-            .AddWithValue("@SQType", CInt(Val(flxPurchases(intRow, 22))))
-            .AddWithValue("@SQPrice", CDec(flxPurchases(intRow, 10)))
+            .AddWithValue("@SQType", CInt(Val(flxPurchases(intRow, GridColumn.intType))))
+            .AddWithValue("@SQPrice", CDec(flxPurchases(intRow, GridColumn.UnitPrice)))
         End With
     End Sub
 
     ''' <summary>A line's stock quantity (column 8), its buy quantity when none is set.</summary>
     Private Function StockQty(ByVal intRow As Integer) As Decimal
-        Return If(CDec(Val(flxPurchases(intRow, 8))) = 0, CDec(flxPurchases(intRow, 4)), CDec(flxPurchases(intRow, 8)))
+        Return If(CDec(Val(flxPurchases(intRow, GridColumn.StockQty))) = 0, CDec(flxPurchases(intRow, GridColumn.UnitQty)), CDec(flxPurchases(intRow, GridColumn.StockQty)))
     End Function
 
     ''' <summary>
@@ -466,8 +466,8 @@ Partial Friend Class frmPurchases
     ''' subtotal, else column 14.
     ''' </summary>
     Private Function LineTotalExc(ByVal intRow As Integer) As Decimal
-        Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)
-        Return If(oTax IsNot Nothing, oTax.ReturnSubTotal, CDec(flxPurchases(intRow, 14)))
+        Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, GridColumn.TaxSummary), clTaxLine)
+        Return If(oTax IsNot Nothing, oTax.ReturnSubTotal, CDec(flxPurchases(intRow, GridColumn.Total)))
     End Function
 
     ''' <summary>
@@ -538,7 +538,7 @@ Partial Friend Class frmPurchases
         blnCreditBtnSelected = True
         TransactionType = PurchaseType.PurchaseReturns
         For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
-            If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
+            If Len(CStr(flxPurchases(intRow, GridColumn.PartNumber))) = 0 Then Continue For
             For Each intCol As Integer In {4, 8, 17, 13, 14}
                 flxPurchases(intRow, intCol) = -Math.Abs(CDec(Val(flxPurchases(intRow, intCol))))
             Next
