@@ -229,17 +229,17 @@ Partial Public Class frmJournalEntry
                                           "VALUES (@SQDocID, @SQLine, @SQModule, @SQAcct, @SQDept, @SQDesc, @SQRef, @SQComment, @SQDebit, @SQCredit, @SQContra, @SQContraDept, @SQContraDesc, @SQTaxType, @SQExc, @SQTax, @SQInc, @SQTaxCode, @SQTaxObj, @SQCurrency, @SQRate, @SQForeign, @SQDebitF, @SQCreditF, @SQFormula, @SQVerified)", cn, tr)
             Dim intLine As Integer = 0
             For i As Integer = 1 To flxEntries.Rows.Count - 1
-                If String.IsNullOrWhiteSpace(CStr(flxEntries(i, 2))) Then Continue For
-                Dim strModule As String = CStr(flxEntries(i, 1))
-                Dim decDebit As Decimal = CDec(flxEntries(i, 8))
-                Dim decCredit As Decimal = CDec(flxEntries(i, 9))
+                If String.IsNullOrWhiteSpace(CStr(flxEntries(i, MainTotalColumns.GLNumber))) Then Continue For
+                Dim strModule As String = CStr(flxEntries(i, MainTotalColumns.TransType))
+                Dim decDebit As Decimal = CDec(flxEntries(i, MainTotalColumns.Debit))
+                Dim decCredit As Decimal = CDec(flxEntries(i, MainTotalColumns.Credit))
                 If decDebit = 0 AndAlso decCredit = 0 Then Continue For
                 Dim blnCredit As Boolean = decCredit <> 0
                 Dim decAmount As Decimal = If(blnCredit, decCredit, decDebit)
-                Dim strComment As String = If(CStr(flxEntries(i, 5)), "")
+                Dim strComment As String = If(CStr(flxEntries(i, MainTotalColumns.Narration)), "")
                 Dim blnVerified As Boolean = CBool(If(flxEntries(i, 27), False))
                 Dim strFormula As String = If(CStr(flxEntries(i, 7)), "")
-                Dim strAcct As String = CStr(flxEntries(i, 2))
+                Dim strAcct As String = CStr(flxEntries(i, MainTotalColumns.GLNumber))
                 If strModule.Contains("GL") Then
                     gl.AddEntry(GetAccountNumber(strAcct), Math.Round(decAmount * decRate, 2), blnCredit, strComment, GetDepartmentNumber(strAcct), If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
                 Else
@@ -254,7 +254,7 @@ Partial Public Class frmJournalEntry
                 Dim strContra As String = CStr(flxEntries(i, 13))
                 Dim blnTaxed As Boolean = Not String.IsNullOrEmpty(CStr(flxEntries(i, 14))) AndAlso TypeOf flxEntries(i, 18) Is clTaxLine
                 If Not String.IsNullOrWhiteSpace(strContra) Then
-                    Dim decContra As Decimal = If(blnTaxed, CDec(flxEntries(i, 16)), decAmount)
+                    Dim decContra As Decimal = If(blnTaxed, CDec(flxEntries(i, tcTAX)), decAmount)
                     gl.AddEntry(GetAccountNumber(strContra), Math.Round(decContra * decRate, 2), Not blnCredit, strComment, GetDepartmentNumber(strContra), If(blnForeign, decContra, 0D), "", False, "", 0, False, blnVerified, strFormula)
                     If blnTaxed AndAlso decAmount <> decContra Then
                         Dim strTaxAcct As String = CType(flxEntries(i, 18), clTaxLine).DetailLine(0).LinkedAccount
@@ -270,7 +270,7 @@ Partial Public Class frmJournalEntry
                 cmdLine.Parameters.AddWithValue("@SQAcct", If(strModule.Contains("GL"), GetAccountNumber(strAcct), strAcct))
                 cmdLine.Parameters.AddWithValue("@SQDept", If(strModule.Contains("GL") AndAlso GetDepartmentNumber(strAcct) <> 0, CObj(GetDepartmentNumber(strAcct)), DBNull.Value))
                 cmdLine.Parameters.AddWithValue("@SQDesc", If(CStr(flxEntries(i, 3)), ""))
-                cmdLine.Parameters.AddWithValue("@SQRef", If(CStr(flxEntries(i, 4)), ""))
+                cmdLine.Parameters.AddWithValue("@SQRef", If(CStr(flxEntries(i, MainTotalColumns.TransNumber)), ""))
                 cmdLine.Parameters.AddWithValue("@SQComment", strComment)
                 cmdLine.Parameters.AddWithValue("@SQDebit", Math.Round(decDebit * decRate, 2))
                 cmdLine.Parameters.AddWithValue("@SQCredit", Math.Round(decCredit * decRate, 2))
@@ -278,8 +278,8 @@ Partial Public Class frmJournalEntry
                 cmdLine.Parameters.AddWithValue("@SQContraDept", If(String.IsNullOrWhiteSpace(strContra) OrElse GetDepartmentNumber(strContra) = 0, DBNull.Value, CObj(GetDepartmentNumber(strContra))))
                 cmdLine.Parameters.AddWithValue("@SQContraDesc", If(String.IsNullOrWhiteSpace(strContra), DBNull.Value, CObj(If(CStr(flxEntries(i, 21)), ""))))
                 cmdLine.Parameters.AddWithValue("@SQTaxType", CInt(If(flxEntries(i, 19), 0)))
-                cmdLine.Parameters.AddWithValue("@SQExc", If(blnTaxed, CDec(flxEntries(i, 15)), 0D))
-                cmdLine.Parameters.AddWithValue("@SQTax", If(blnTaxed, CDec(flxEntries(i, 16)), 0D))
+                cmdLine.Parameters.AddWithValue("@SQExc", If(blnTaxed, CDec(flxEntries(i, tcBASEAMOUNT)), 0D))
+                cmdLine.Parameters.AddWithValue("@SQTax", If(blnTaxed, CDec(flxEntries(i, tcTAX)), 0D))
                 cmdLine.Parameters.AddWithValue("@SQInc", If(blnTaxed, CDec(flxEntries(i, 20)), 0D))
                 cmdLine.Parameters.AddWithValue("@SQTaxCode", If(blnTaxed, CObj(CStr(flxEntries(i, 14))), DBNull.Value))
                 cmdLine.Parameters.AddWithValue("@SQTaxObj", If(blnTaxed, CObj(TaxObjectSerialize(CType(flxEntries(i, 18), clTaxLine))), DBNull.Value)).SqlDbType = SqlDbType.Image
@@ -464,10 +464,10 @@ Partial Public Class frmJournalEntry
                                           "VALUES (@SQName, @SQModule, @SQAcct, @SQDept, @SQDesc, @SQRef, @SQComment, @SQDebit, @SQCredit, @SQContra, @SQContraDept, @SQContraDesc, @SQCurrency, @SQRate, 0, 0, 0, @SQVerified, @SQLine)", cn, tr)
             Dim intLine As Integer = 0
             For i As Integer = 1 To flxEntries.Rows.Count - 1
-                If String.IsNullOrWhiteSpace(CStr(flxEntries(i, 2))) Then Continue For
+                If String.IsNullOrWhiteSpace(CStr(flxEntries(i, MainTotalColumns.GLNumber))) Then Continue For
                 intLine += 1
-                Dim strModule As String = CStr(flxEntries(i, 1))
-                Dim strAcct As String = CStr(flxEntries(i, 2))
+                Dim strModule As String = CStr(flxEntries(i, MainTotalColumns.TransType))
+                Dim strAcct As String = CStr(flxEntries(i, MainTotalColumns.GLNumber))
                 Dim strContra As String = CStr(flxEntries(i, 13))
                 cmdLine.Parameters.Clear()
                 cmdLine.Parameters.AddWithValue("@SQName", strName)
@@ -475,10 +475,10 @@ Partial Public Class frmJournalEntry
                 cmdLine.Parameters.AddWithValue("@SQAcct", If(strModule.Contains("GL"), GetAccountNumber(strAcct), strAcct))
                 cmdLine.Parameters.AddWithValue("@SQDept", If(strModule.Contains("GL") AndAlso GetDepartmentNumber(strAcct) <> 0, CObj(GetDepartmentNumber(strAcct)), DBNull.Value))
                 cmdLine.Parameters.AddWithValue("@SQDesc", If(CStr(flxEntries(i, 3)), ""))
-                cmdLine.Parameters.AddWithValue("@SQRef", If(CStr(flxEntries(i, 4)), ""))
-                cmdLine.Parameters.AddWithValue("@SQComment", If(CStr(flxEntries(i, 5)), ""))
-                cmdLine.Parameters.AddWithValue("@SQDebit", CDec(flxEntries(i, 8)))
-                cmdLine.Parameters.AddWithValue("@SQCredit", CDec(flxEntries(i, 9)))
+                cmdLine.Parameters.AddWithValue("@SQRef", If(CStr(flxEntries(i, MainTotalColumns.TransNumber)), ""))
+                cmdLine.Parameters.AddWithValue("@SQComment", If(CStr(flxEntries(i, MainTotalColumns.Narration)), ""))
+                cmdLine.Parameters.AddWithValue("@SQDebit", CDec(flxEntries(i, MainTotalColumns.Debit)))
+                cmdLine.Parameters.AddWithValue("@SQCredit", CDec(flxEntries(i, MainTotalColumns.Credit)))
                 cmdLine.Parameters.AddWithValue("@SQContra", If(String.IsNullOrWhiteSpace(strContra), DBNull.Value, CObj(GetAccountNumber(strContra))))
                 cmdLine.Parameters.AddWithValue("@SQContraDept", If(String.IsNullOrWhiteSpace(strContra) OrElse GetDepartmentNumber(strContra) = 0, DBNull.Value, CObj(GetDepartmentNumber(strContra))))
                 cmdLine.Parameters.AddWithValue("@SQContraDesc", If(String.IsNullOrWhiteSpace(strContra), DBNull.Value, CObj(If(CStr(flxEntries(i, 21)), ""))))
