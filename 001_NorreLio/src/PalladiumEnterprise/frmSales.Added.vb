@@ -834,7 +834,7 @@ Partial Public Class frmSales
     Private Function ZeroCostBOItems() As Boolean
         For intRow As Integer = 1 To flxSales.Rows.Count - 1
             If Len(CStr(flxSales(intRow, COL_PARTNO))) = 0 Then Continue For
-            If CInt(Val(flxSales(intRow, COL_TYPE))) = 11 AndAlso CDec(Val(flxSales(intRow, COL_UNIT_COST))) <= 0 Then Return True
+            If CInt(Val(flxSales(intRow, COL_TYPE))) = mEnums.PL_InvItemType.Buyout AndAlso CDec(Val(flxSales(intRow, COL_UNIT_COST))) <= 0 Then Return True
         Next
         Return False
     End Function

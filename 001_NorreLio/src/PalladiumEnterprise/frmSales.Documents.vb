@@ -527,7 +527,7 @@ Partial Public Class frmSales
                     Using drInv As SqlClient.SqlDataReader = cmdInv.ExecuteReader()
                         If drInv.Read() Then flxSales(r, COL_TYPE) = CInt(drInv(0)) : flxSales(r, COL_UNIT_BACKUP) = NullText(drInv(1))
                     End Using
-                    flxSales(r, COL_DOC_QTY) = If(CInt(flxSales(r, COL_TYPE)) = 1, Math.Round(CDec(flxSales(r, COL_QTY)) * CDec(flxSales(r, decSellFromStockCol)), 4), flxSales(r, COL_QTY))
+                    flxSales(r, COL_DOC_QTY) = If(CInt(flxSales(r, COL_TYPE)) = mEnums.PL_InvItemType.Stock, Math.Round(CDec(flxSales(r, COL_QTY)) * CDec(flxSales(r, decSellFromStockCol)), 4), flxSales(r, COL_QTY))
                 End If
                 If oTaxCodes.TaxNotSetup OrElse Len(CStr(flxSales(r, COL_TAX_CODE))) = 0 Then Continue For
                 Dim oExemptions As New clTaxExemptions
@@ -567,7 +567,7 @@ Partial Public Class frmSales
             For r As Integer = 1 To flxSales.Rows.Count - 1
                 If TransactionType <> SalesType.Invoice OrElse Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
                 flxSales(r, intId) = r
-                If CInt(flxSales(r, COL_TYPE)) <> 5 Then getAllBinItems(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), r, CInt(flxSales(r, COL_TYPE)), txtDocNumber.Text)
+                If CInt(flxSales(r, COL_TYPE)) <> mEnums.PL_InvItemType.Journal Then getAllBinItems(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), r, CInt(flxSales(r, COL_TYPE)), txtDocNumber.Text)
                 CheckQuantityAvailable(r)
             Next
         End If
