@@ -184,7 +184,7 @@ Partial Public Class frmWHReceiving
             ' quantity, as frmPurchases assigns the bins of the GRVs it converts.
             For r As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(r, GRVGrid.TaxCode))) > 0 Then ReCalcuateTaxObject(r, GRVGrid.PartNumber, GRVGrid.TaxCode, GRVGrid.TaxObj, GRVGrid.Amount, GRVGrid.Tax)
-                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 5 Then Continue For
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = mEnums.PL_InvItemType.Journal Then Continue For
                 Dim intRowId As Integer = CInt(flxPurchases(r, GRVGrid.RowId))
                 getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), intRowId, PONumber)
                 Dim intBin As Integer = listInvBinExt.FindIndex(Function(y) y.intRowId = intRowId AndAlso y.bitDefault AndAlso y.intOrder = 0)
@@ -193,7 +193,7 @@ Partial Public Class frmWHReceiving
                 flxPurchases(r, GRVGrid.Bin) = listInvBinExt(intBin).strBinCode
                 flxPurchases(r, GRVGrid.BinCode) = listInvBinExt(intBin).strBinCode
                 flxPurchases(r, GRVGrid.BinId) = listInvBinExt(intBin).lngBinId
-                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 1 Then UpdateBinQtyAssignList(r, CStr(flxPurchases(r, GRVGrid.PartNumber)), listInvBinExt(intBin).strBinCode, CDec(flxPurchases(r, GRVGrid.ReceivedQty)), listInvBinExt(intBin).lngBinId)
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = mEnums.PL_InvItemType.Stock Then UpdateBinQtyAssignList(r, CStr(flxPurchases(r, GRVGrid.PartNumber)), listInvBinExt(intBin).strBinCode, CDec(flxPurchases(r, GRVGrid.ReceivedQty)), listInvBinExt(intBin).lngBinId)
             Next
             If flxPurchases.Rows.Count = 1 Then Throw New InvalidUserOperationException("Purchase order " & PONumber & " has nothing left to receive.")
         Catch ex As Exception
@@ -567,7 +567,7 @@ Partial Public Class frmWHReceiving
             Exit Sub
         End Try
         For r As Integer = 1 To flxPurchases.Rows.Count - 1
-            If CInt(flxPurchases(r, GRVGrid.ItemType)) <> 5 Then getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), CInt(flxPurchases(r, GRVGrid.RowId)), txtDocNumber.Text)
+            If CInt(flxPurchases(r, GRVGrid.ItemType)) <> mEnums.PL_InvItemType.Journal Then getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), CInt(flxPurchases(r, GRVGrid.RowId)), txtDocNumber.Text)
         Next
         PrepareBinForAdjust()
         dteAdjJournalDate = dtpDocDate.Value
