@@ -97,8 +97,8 @@ Partial Public Class frmDataCheck
             Dim lstInv As List(Of InvEntity) = oDB.GetInvEntity().GetAwaiter().GetResult().ToList()
             Dim blnNegInvMovingAvg As Boolean = oDB.GetNegInvMovingAvg().GetAwaiter().GetResult()
             lblCheck1.Text = CheckStatus(oDB.GetUnbalancedInvCount().GetAwaiter().GetResult() = 0)
-            lblCheck2.Text = If(blnNegInvMovingAvg, SystemText.StatusNA, CheckStatus(Not lstInv.Any(Function(i) i.SumValue < 0 And i.Type = 1)))
-            lblCheck3.Text = CheckStatus(Not lstInv.Any(Function(i) i.Type <> 1 And i.Type <> 11 And i.SumValue <> 0))
+            lblCheck2.Text = If(blnNegInvMovingAvg, SystemText.StatusNA, CheckStatus(Not lstInv.Any(Function(i) i.SumValue < 0 And i.Type = mEnums.PL_InvItemType.Stock)))
+            lblCheck3.Text = CheckStatus(Not lstInv.Any(Function(i) i.Type <> mEnums.PL_InvItemType.Stock And i.Type <> mEnums.PL_InvItemType.Buyout And i.SumValue <> 0))
             lblCheck5.Text = If(blnNegInvMovingAvg, SystemText.StatusNA, CheckStatus(oDB.GetOrphanedValuesCount().GetAwaiter().GetResult() = 0))
             If PL_NonIntegratedStock Then
                 lblCheck6.Text = SystemText.StatusNA
