@@ -1773,13 +1773,11 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                         return;
                                     }
-                                    //Added authorization check for sales person change to check AIR username
-                                    if (_airInfo.AirUsername.Length > 0)
-                                        break;
                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password,
                                         _authorizationViewModel.SelectedUser.Password))
                                     {
-                                        _airInfo.AirUsername = _authorizationViewModel.SelectedUser.UserName;
+                                        if (_airInfo.AirUsername.Length == 0)
+                                            _airInfo.AirUsername = _authorizationViewModel.SelectedUser.UserName;
                                         break;
                                     }
                                     MessageBox.Show(SystemVariables.PasswordFailure,
