@@ -103,15 +103,15 @@ namespace Palladium.DataAccess.Repository.PointOfSale
         }
 
         /// <summary>
-        /// In API mode the connection string becomes a route segment and is not encoded, so
-        /// characters such as ';' or '/' in it reach the URL as they are.
+        /// In API mode the connection string becomes one route segment, escaped so that characters
+        /// such as '\' or '/' in it stay within that segment.
         /// </summary>
         public async Task<string> DeleteTerminalSetup(int TerminalId, string connectionString)
         {
             try
             {
                 return SharedConstants.IsApiAvail
-                    ? await ServiceManager<string>.DeleteResponseAsync("TerminalSetup/DeleteTerminalSetup/" + TerminalId + "/" + connectionString)
+                    ? await ServiceManager<string>.DeleteResponseAsync("TerminalSetup/DeleteTerminalSetup/" + TerminalId + "/" + Uri.EscapeDataString(connectionString))
                     : _terminalSetupService.DeleteTerminalSetups(TerminalId,connectionString);
             }
             catch (Exception ex)

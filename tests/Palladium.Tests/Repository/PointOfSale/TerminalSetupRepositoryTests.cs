@@ -4,8 +4,12 @@ using System;
 using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Text;
 using System.Text.RegularExpressions;
 using System.Threading.Tasks;
+using Palladium.Common;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository.PointOfSale;
@@ -102,6 +106,47 @@ namespace Palladium.Tests.Repository.PointOfSale
             await dashboard.UpdateOfflineInvoiceDTSyncStatus(1, (int)kept.Id);
             Assert.False(await terminal.IsSyncInvoicePending());
             Assert.Empty(dashboard.GetOfflineInvoiceData());
+        }
+
+        [Fact]
+        public async Task ApiDeleteSendsTheTerminalsConnectionStringAsOneRouteSegment()
+        {
+            var probe = new TcpListener(IPAddress.Loopback, 0);
+            probe.Start();
+            int port = ((IPEndPoint)probe.LocalEndpoint).Port;
+            probe.Stop();
+            var listener = new HttpListener();
+            listener.Prefixes.Add("http://localhost:" + port + "/api/");
+            listener.Start();
+            string savedBase = SharedConstants.APIBaseAddress;
+            try
+            {
+                SharedConstants.APIBaseAddress = "http://localhost:" + port + "/api";
+                SharedConstants.IsApiAvail = true;
+                string seenUrl = null;
+                Task server = Task.Run(async () =>
+                {
+                    var context = await listener.GetContextAsync();
+                    seenUrl = context.Request.RawUrl;
+                    byte[] bytes = Encoding.UTF8.GetBytes("\"Success\"");
+                    context.Response.OutputStream.Write(bytes, 0, bytes.Length);
+                    context.Response.Close();
+                });
+                string connection = @"data source=OFFICE\SQLEXPRESS;initial catalog=paldbOfflinePOS;user id=sa;password=Till7";
+
+                Assert.Equal("Success", await new TerminalSetupDB().DeleteTerminalSetup(7, connection));
+                await server;
+                string[] route = seenUrl.Split('/');
+                Assert.Equal(6, route.Length);
+                Assert.Equal("7", route[4]);
+                Assert.Equal(connection, Uri.UnescapeDataString(route[5]));
+            }
+            finally
+            {
+                SharedConstants.IsApiAvail = false;
+                SharedConstants.APIBaseAddress = savedBase;
+                listener.Stop();
+            }
         }
     }
 }
