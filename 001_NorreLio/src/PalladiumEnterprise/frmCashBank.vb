@@ -95,7 +95,7 @@ Public Class frmCashBank
                     Dim bytAmount As Decimal = Decimal.Multiply(Amount, 100)
                 Again:
                     'Cash Register mode set to sending by bills
-                    Dim b3 As Byte() = System.Text.Encoding.ASCII.GetBytes("" + Chr(2) + "BEGINPAY" + Convert.ToInt32(bytAmount).ToString + ";1;" + Chr(3) + " [02 42 45 47 49 4E 50 41 59 3B 31 30 3B 31 3B 03]")
+                    Dim b3 As Byte() = System.Text.Encoding.ASCII.GetBytes("" + Chr(2) + "BEGINPAY;" + Convert.ToInt32(bytAmount).ToString + ";1;" + Chr(3) + " [02 42 45 47 49 4E 50 41 59 3B 31 30 3B 31 3B 03]")
                     clientStream.Write(b3, 0, b3.Length)
                     'Read response
                     Dim i3(tcpClient.ReceiveBufferSize) As Byte
