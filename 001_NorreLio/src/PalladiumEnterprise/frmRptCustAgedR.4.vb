@@ -18,23 +18,13 @@ Partial Public Class frmRptCustAgedR
 
     ''' <summary>
     ''' The Excel export sends a separately built layout, not the document shown in Viewer1. Each
-    ''' aReport*Export field read here is assigned only by LoadReportToExport. That method must
-    ''' already have run with the same summary, foreign and sort choices, or the chosen field is
-    ''' Nothing or still holds an earlier run.
+    ''' aReport*Export field read here is assigned only by LoadReportToExport, and the summary,
+    ''' foreign and sort choices it was built with pick it, so changes made in the options form
+    ''' since, and then cancelled, do not apply.
     ''' </summary>
     Private Sub tsmEmail_Excel_Click(sender As System.Object, e As System.EventArgs) Handles tsmEmail_Excel.Click
 
         Dim _subject As String = String.Format("{0} - {1}", Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
-
-        ' Only the three choices that pick the layout are re-read here. The period, as-at and wrap
-        ' options come from the last LoadReportToExport call.
-        If blnDrillDown = False Then
-
-            blnSummaryDD = OptionsForm.optSummary.Checked
-            blnShowForeignDD = OptionsForm.chkShowForeign.Checked
-            blnSortNumberDD = OptionsForm.optSortNumber.Checked
-
-        End If
 
         ' This eight-way branch must stay in step with the one in LoadReportToExport. Foreign,
         ' then summary, then sort order select the same report field in both places.
@@ -103,9 +93,7 @@ Partial Public Class frmRptCustAgedR
             blnCalcAgeDD = OptionsForm.chkUseCalAge.Checked
             dtAsAtDD = OptionsForm.dtpAsAt.Value
             blnShowDocDD = OptionsForm.optShowDoc.Checked
-            ' These three fields also decide which export field the Excel click reads. If they
-            ' change between this call and the click, the click may read a report that was never
-            ' built.
+            ' These three fields also decide which export field the Excel clicks read.
             blnSummaryDD = OptionsForm.optSummary.Checked
             blnShowForeignDD = OptionsForm.chkShowForeign.Checked
             blnSortNumberDD = OptionsForm.optSortNumber.Checked

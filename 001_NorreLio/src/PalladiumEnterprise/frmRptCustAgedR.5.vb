@@ -127,16 +127,10 @@ Partial Public Class frmRptCustAgedR
         Dim strTitle As String = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
 
 
-        ' A drill-down form keeps the flags passed to its constructor. Only the top-level form
-        ' rereads them from the options form at export time.
-        If Not blnDrillDown Then
-            blnSummaryDD = OptionsForm.optSummary.Checked
-            blnShowForeignDD = OptionsForm.chkShowForeign.Checked
-            blnSortNumberDD = OptionsForm.optSortNumber.Checked
-        End If
-
         ' Excel uses the separate export report instances, not Viewer1.Document as PDF and Word
-        ' do. The chosen field must already be set or .Document throws.
+        ' do. The flags LoadReportToExport built one with pick it (a drill-down form keeps those
+        ' passed to its constructor), so changes made in the options form since, and then
+        ' cancelled, do not apply.
         If Not blnShowForeignDD Then
             If blnSummaryDD Then
                 If blnSortNumberDD Then
@@ -247,8 +241,8 @@ Partial Public Class frmRptCustAgedR
             End If
         ElseIf aReportG IsNot Nothing Or aReportGByName IsNot Nothing Or aReportGF IsNot Nothing Or aReportGFByName IsNot Nothing Then
 
-            ' This also marks the current form as drill-down, so its later Excel exports stop
-            ' rereading the options form.
+            ' This also marks the current form as drill-down until the next Redo; the new form
+            ' gets the flag and runs from the DD fields.
             blnDrillDown = True
 
             strCustomerDD = e.HyperLink

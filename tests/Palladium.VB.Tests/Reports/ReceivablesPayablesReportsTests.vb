@@ -119,6 +119,42 @@ Namespace Reports
         End Sub
 
         <Fact>
+        Public Sub AgedExcelExportKeepsToTheReportShownWhenARedoIsCancelled()
+            CreateSample(server)
+            Using main As New frmMain, ar As New frmMain_AR
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = OpenReport(Of frmRptCustAgedR, frmRptCustAgedRSet)(ar, "Aged", Sub(s) s.optSummary.Checked = True)
+                        ' Redo, the detail layout chosen, then Cancel: the summary stays on screen.
+                        Palladium.VB.Tests.Forms.DialogPlay.Play(Sub() frm.btnRedo.PerformClick(),
+                            Function(dlg)
+                                Dim setup = TryCast(dlg, frmRptCustAgedRSet)
+                                If setup Is Nothing Then Return False
+                                setup.optDetail.Checked = True
+                                setup.Cancel_Button.PerformClick()
+                                Return True
+                            End Function)
+                        ' The summary is exported to the temp folder, then handed to the desktop to
+                        ' open, which this machine has none of (its error is shown and closed).
+                        Dim dteExport As Date = Date.Now.AddSeconds(-1)
+                        Palladium.VB.Tests.Forms.DialogPlay.Play(Sub() frm.tsmExport_Excel.PerformClick(),
+                            Function(dlg)
+                                Dim err As frmErrorDialog = TryCast(dlg, frmErrorDialog)
+                                If err Is Nothing OrElse err.txtErrorResolve.Text <> GetType(System.ComponentModel.Win32Exception).FullName Then Return False
+                                err.DialogResult = DialogResult.OK
+                                Return True
+                            End Function)
+                        Dim files = New DirectoryInfo(Path.GetTempPath()).GetFiles("* Aged_*.xlsx").Where(Function(f) f.LastWriteTime >= dteExport).ToList()
+                        Assert.True(files.Single().Length > 0)
+                        files.ForEach(Sub(f) f.Delete())
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub CustomerStatementsRunUpToTheCrystalLoad()
             CreateSample(server)
             Using main As New frmMain, ar As New frmMain_AR
