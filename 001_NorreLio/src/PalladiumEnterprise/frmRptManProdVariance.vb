@@ -149,7 +149,8 @@ Public Class frmRptManProdVariance
             ' The inner query gives one row per job and by-product part. The closed quantity and
             ' amount are summed from the job close records. The actual amount adds four WIP cost
             ' sums, each wrapped in ISNULL so that a job with, say, no labour still totals. The
-            ' WIP sums are keyed by job only, so every part row of the same job carries the same
+            ' WIP sums are keyed by job and by the part the WIP lines were posted for
+            ' (strBOMNumber), as the job close costs each part, so each part row carries its own
             ' decManAmount. Inner joins drop parts with no close record, work centre or inventory
             ' item. Variance is actual minus closed: a quantity of 105 against 100 closed gives 5,
             ' and WIP of 1250 against 1200 closed gives 50.
@@ -160,13 +161,13 @@ Public Class frmRptManProdVariance
                      "MJP.strPartNumber, MJP.strDesc AS strPartDesc, MJP.strLocation, " & _
                      "SUM(MJC.decManQtyClosed) AS decManQtyClosed, SUM(MJC.decManAmount) AS decManAmountClosed, " & _
                      "MJP.decManQty, ISNULL((SELECT SUM(INV.decAmount) AS decAmount " & _
-                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompInv INV ON WIP.strWIPDocID = INV.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID)), 0) " & _
+                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompInv INV ON WIP.strWIPDocID = INV.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID) AND (INV.strBOMNumber = MJP.strPartNumber)), 0) " & _
                      "+ ISNULL((SELECT SUM(LAB.decAmount) AS decAmount " & _
-                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompLab LAB ON WIP.strWIPDocID = LAB.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID)), 0) " & _
+                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompLab LAB ON WIP.strWIPDocID = LAB.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID) AND (LAB.strBOMNumber = MJP.strPartNumber)), 0) " & _
                      "+ ISNULL((SELECT SUM(MACH.decAmount) AS decAmount " & _
-                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompMach MACH ON WIP.strWIPDocID = MACH.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID)), 0) " & _
+                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompMach MACH ON WIP.strWIPDocID = MACH.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID) AND (MACH.strBOMNumber = MJP.strPartNumber)), 0) " & _
                      "+ ISNULL((SELECT SUM(OH.decAmount) AS decAmount " & _
-                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompOverhead OH ON WIP.strWIPDocID = OH.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID)), 0) AS decManAmount " & _
+                     "FROM tblManWIP WIP INNER JOIN tblManWIPCompOverhead OH ON WIP.strWIPDocID = OH.strWIPDocID WHERE (WIP.strJBDocID = MJ.strJBDocID) AND (OH.strBOMNumber = MJP.strPartNumber)), 0) AS decManAmount " & _
                      "FROM tblManJob MJ INNER JOIN tblManJobByProd MJP ON MJ.strJBDocID = MJP.strJBDocID INNER JOIN " & _
                      "tblManJobClose MJC ON MJ.strJBDocID = MJC.strJBDocID AND MJP.strPartNumber = MJC.strPartNumber " & _
                      "INNER JOIN tblManWorkCentre WC ON MJ.strWCCode = WC.strWCCode INNER JOIN " & _

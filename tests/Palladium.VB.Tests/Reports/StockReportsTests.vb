@@ -229,6 +229,25 @@ Namespace Reports
         End Sub
 
         <Fact>
+        Public Sub ProductionVarianceCostsEachPartWithItsOwnWorkInProgress()
+            ' Job JB1 made 6 widgets and 4 gadgets: 60.00 of its work in progress was posted for the
+            ' widgets and 40.00 for the gadgets, and each closed at that.
+            CreateStock(
+                "INSERT INTO tblManWorkCentre (strWCCode, strDesc, bitInactive) VALUES ('WC1', 'Assembly', 0)",
+                "INSERT INTO tblManJob (strJBDocID, intType, strReference, dteJournalDate, strWCCode) VALUES ('JB1', 1, 'Order 7', '2026-06-10', 'WC1')",
+                "INSERT INTO tblManJobByProd (strJBDocID, strPartNumber, strDesc, strLocation, decManQty, decQty) VALUES ('JB1', 'WIDGET', 'Widget', 'MAIN', 6, 6), ('JB1', 'GADGET', 'Gadget', 'MAIN', 4, 4)",
+                "INSERT INTO tblManJobClose (strJBDocID, intType, strPartNumber, decManQtyClosed, decManAmount, dteJournalDate) VALUES ('JB1', 1, 'WIDGET', 6, 60, '2026-06-12'), ('JB1', 1, 'GADGET', 4, 40, '2026-06-12')",
+                "INSERT INTO tblManWIP (strWIPDocID, strJBDocID, strWCCode, dteJournalDate, intType) VALUES ('WP1', 'JB1', 'WC1', '2026-06-11', 0)",
+                "INSERT INTO tblManWIPCompInv (strWIPDocID, intLineNo, strBOMNumber, strPartNumber, strLocation, decAmount, decPostAmount) VALUES ('WP1', 1, 'WIDGET', 'STEEL', 'MAIN', 60, 60), ('WP1', 2, 'GADGET', 'STEEL', 'MAIN', 40, 40)")
+            Dim rows = Run(Of frmRptManProdVariance, frmRptManProdVarianceSetup)(New frmRptManProdVariance,
+                Sub(s)
+                    s.dtpStart.Value = #6/1/2026#
+                    s.dtpFinish.Value = #6/30/2026#
+                End Sub, Function(f) ReportSetupRun.Field(Of arManProdVariance)(f, "aReport").DsManProdVariance1.Tables("tblManProdVariance"))
+            Assert.Equal({"GADGET 40.00 40.00 0.00", "WIDGET 60.00 60.00 0.00"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00}", "strPartNumber", "decManAmount", "decManAmountClosed", "decManAmountVar"))
+        End Sub
+
+        <Fact>
         Public Sub PendingApprovalsShowWhatAwaitsPayingAndApproving()
             ' Acme's invoice PI1 (230.00 owing) is approved for 200.00 less a 5.00 discount, not yet
             ' paid; order PO1 (115.00) waits for the Administrator in the Managers group.
