@@ -6,12 +6,12 @@ Public Class frmRptPendingPOSetup
 #Region "  Form Events  "
 
 	Private Sub frmRptPendingPOSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-		' Defaults to Summary only when the caller set neither option, and Load fills the vendor
-		' list only on this path.
+		' Defaults to Summary only when the caller set neither option. The vendor list is filled
+		' either way.
 		If optDetail.Checked = False And optSummary.Checked = False Then
 			optSummary.Checked = True
-			RefreshForm()
 		End If
+		RefreshForm()
 
 		Dim intDPI_X As Integer
 		Dim intDPI_Y As Integer

@@ -277,6 +277,22 @@ Namespace Reports
         End Sub
 
         <Fact>
+        Public Sub PendingOrdersSetupListsTheVendorsWhenItsLayoutIsPreset()
+            ' Acme's order PO1 is still open; the detail layout is chosen before the setup shows.
+            CreateStock("INSERT INTO tblOrderDocP (strOrdPDocID, intDocType, bitCleared, strVendName, dteJournalDate, dteRequired, decTotal) VALUES ('PO-000000001', 1, 0, 'Acme Supplies', '2026-06-03', '2026-06-20', 115)")
+            Using main As New frmMain, setup As New frmRptPendingPOSetup
+                mSystemVariables.MainForm = main
+                Try
+                    setup.optDetail.Checked = True
+                    setup.Show()
+                    Assert.Equal({"Acme Supplies"}, setup.lvwNames.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub RequisitionsShowWhatIsOpenAndWhatWasIssued()
             ' REQ1 asks the main store for 5 widgets (50.00); REQ2 is cleared. ISS1 issued 4 of the
             ' 5 budgeted (40.00).
