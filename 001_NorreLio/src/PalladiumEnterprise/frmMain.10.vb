@@ -98,10 +98,16 @@ Partial Public Class frmMain
         _frmProgressDialog.Show()
         Application.DoEvents()
 
-        Dim _thread As New System.Threading.Thread(
-                Sub() _SyncOfflinePos.ApplyManualSync()
-                )
         Dim _exception As Exception = Nothing
+        Dim _thread As New System.Threading.Thread(
+                Sub()
+                    Try
+                        _SyncOfflinePos.ApplyManualSync()
+                    Catch ex As Exception
+                        _exception = ex
+                    End Try
+                End Sub
+                )
         ' Must be set before Start, which throws otherwise.
         _thread.SetApartmentState(ApartmentState.STA)
         _thread.Start()
