@@ -115,9 +115,6 @@ Partial Public Class frmInvSerialNumberType
         ElseIf optSerial.Checked Then
             gbSerialType.Enabled = True
             optIssue.Enabled = True
-            ' This runs before the combos are cleared, so optTrack_CheckedChanged still sees the
-            ' previous selections.
-            optTrackNo.Checked = True
             gbExpiryDate.Enabled = False
             gbDimensions.Enabled = True
 
@@ -127,6 +124,9 @@ Partial Public Class frmInvSerialNumberType
             cboBCSelection3.Items.Clear()
             cboBCSelection4.Items.Clear()
             cboBCSelection5.Items.Clear()
+            ' This runs after the combos are cleared, so optTrack_CheckedChanged no longer sees the
+            ' lot selections, such as Expiry Date.
+            optTrackNo.Checked = True
 
             ' Populate the comboboxes
             Dim _Selection As String = ""

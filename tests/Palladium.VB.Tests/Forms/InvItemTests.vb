@@ -1,7 +1,8 @@
 ' 001's item card (frmInvItem, the Inventory panel's Items item): a new item filed from the card
 ' with its location's account set and its REGULAR price, then opened again on that item (the price
 ' shown again), changed and filed, against the sample company (CreateDB + InstallCompany) on the
-' SQL Server stand-in; a second new item under a number already taken is refused.
+' SQL Server stand-in; a second new item under a number already taken is refused. A serial/lot
+' number type (frmInvSerialNumberType) switched from lot to serial drops its lot barcode breakdown.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -125,6 +126,35 @@ Namespace Forms
             End Using
             ' The locations are listed and none is chosen.
             Assert.Equal("MAIN|-1", strShown)
+        End Sub
+
+        <Fact>
+        Public Sub LotTypeWithAnExpiryDateBarcodeSegmentSwitchedToSerialTurnsExpiryTrackingOff()
+            ' A lot type tracking expiry dates, its barcode's first segment mapped to Expiry Date, made serial.
+            Dim lstErrors As New List(Of String)
+            Dim strTrack As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using frm As New frmInvSerialNumberType
+                                    frm.Show()
+                                    frm.optLot.Checked = True
+                                    frm.optTrackYes.Checked = True
+                                    frm.chkBCEnabled.Checked = True
+                                    frm.txtBCFlag.Text = "01"
+                                    frm.chkBCEnable1.Checked = True
+                                    Assert.Equal("Expiry Date", CStr(frm.cboBCSelection1.SelectedItem))
+                                    frm.optSerial.Checked = True
+                                    strTrack = If(frm.optTrackNo.Checked, "No", "Yes")
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If TypeOf dlg IsNot frmErrorDialog Then Return False
+                                lstErrors.Add(DirectCast(dlg, frmErrorDialog).lblErrorMessage.Text)
+                                dlg.DialogResult = DialogResult.Cancel
+                                Return True
+                            End Function)
+            ' The lot breakdown is cleared with the switch, so expiry tracking goes off without an error.
+            Assert.Empty(lstErrors)
+            Assert.Equal("No", strTrack)
         End Sub
 
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
