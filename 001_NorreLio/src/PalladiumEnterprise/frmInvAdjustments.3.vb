@@ -146,8 +146,7 @@ Partial Public Class frmInvAdjustments
     ''' <summary>
     ''' Only internal requisitions are limit-checked; every other type returns False. In line-level
     ''' mode each used row with an employee in column 23 is checked, and the first one over the
-    ''' limit stops the loop. The lookup key is always txtEmpNumber; the grid value only feeds the
-    ''' name in the message.
+    ''' limit stops the loop. Each row is checked against the limit of the employee it names.
     ''' </summary>
     Private Function CheckIREmployeeLimitReached() As Boolean
         Try
@@ -160,7 +159,12 @@ Partial Public Class frmInvAdjustments
                             ' to check.
                             If Not flxAdjustment.Item(i, 23) = "-- None --" _
                                     And Len(CStr(flxAdjustment.Item(i, 23))) > 0 Then
-                                Dim empNumber As String = txtEmpNumber.Text
+                                ' Column 23 holds the line employee's name; the limit is looked up
+                                ' by that employee's number.
+                                Dim cmdEmp As New SqlClient.SqlCommand("SELECT strEmpNumber FROM tblEmployees WHERE strEmpName = @SQEmpName", cn)
+                                cmdEmp.Parameters.AddWithValue("@SQEmpName", CStr(flxAdjustment.Item(i, 23)))
+                                If cn.State <> ConnectionState.Open Then cn.Open()
+                                Dim empNumber As String = CStr(cmdEmp.ExecuteScalar)
                                 Dim empName As String = flxAdjustment.Item(i, 23)
                                 If CheckIREmployeeLimitReached(empNumber, empName) Then
                                     Return True
