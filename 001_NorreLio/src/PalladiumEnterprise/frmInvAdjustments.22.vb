@@ -317,7 +317,15 @@ Partial Public Class frmInvAdjustments
                 cmdLine.Parameters.AddWithValue("@SQdecQty", CDec(flxAdjustment(i, ColAcc.ImpactQty)))
                 cmdLine.Parameters.AddWithValue("@SQdecUnitCost", CDec(flxAdjustment(i, ColAcc.UOMCost)))
                 cmdLine.Parameters.AddWithValue("@SQdecAmount", CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
-                cmdLine.Parameters.AddWithValue("@SQstrEmpNumber", If(String.IsNullOrWhiteSpace(txtEmpNumber.Text), CObj(DBNull.Value), txtEmpNumber.Text))
+                ' With employees at line level each line keeps the employee named in its column 23,
+                ' as LoadDocument shows it; other lines keep the header's.
+                Dim strEmpNumber As String = txtEmpNumber.Text
+                If blnEmpLineLevel AndAlso Len(CStr(flxAdjustment(i, ColAcc.EmployeeName))) > 0 AndAlso CStr(flxAdjustment(i, ColAcc.EmployeeName)) <> "-- None --" Then
+                    Dim cmdEmp As New SqlClient.SqlCommand("SELECT strEmpNumber FROM tblEmployees WHERE strEmpName = @SQEmpName", cn, tran)
+                    cmdEmp.Parameters.AddWithValue("@SQEmpName", CStr(flxAdjustment(i, ColAcc.EmployeeName)))
+                    strEmpNumber = CStr(cmdEmp.ExecuteScalar)
+                End If
+                cmdLine.Parameters.AddWithValue("@SQstrEmpNumber", If(String.IsNullOrWhiteSpace(strEmpNumber), CObj(DBNull.Value), strEmpNumber))
                 Dim decReqQty As Decimal
                 Decimal.TryParse(CStr(flxAdjustment(i, ColAcc.IssuedQty)), decReqQty)
                 cmdLine.Parameters.AddWithValue("@SQdecReqQty", decReqQty)

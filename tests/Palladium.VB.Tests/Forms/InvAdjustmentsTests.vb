@@ -142,6 +142,43 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub ARequisitionLineKeepsItsOwnEmployeeAtLineLevel()
+            ' The company keeps employees at line level; Peter is named on the requisition's line.
+            OpenCompany("UPDATE tblCoOpts SET bitInvEmpLevel = 1",
+                        "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('BR2', 0, 'Branch', 0)",
+                        "INSERT INTO tblEmployees (strEmpNumber, strEmpName, strSurname, bitInactive) VALUES ('E001', 'Anna', 'Jones', 0), ('E002', 'Peter', 'Smith', 0)")
+            Dim lstErrors As New List(Of String)
+            Dim strEmployee As String = ""
+            DialogPlay.Play(Sub()
+                                Dim strDoc As String
+                                Using frm As New frmInvAdjustments
+                                    frm.SetAdjustmentType(mEnums.PL_AdjustmentDocType.ICR)
+                                    frm.Show()
+                                    frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("BR2")
+                                    Edit(frm, 1, 1, "WID-1")
+                                    Edit(frm, 1, 4, "3")
+                                    Edit(frm, 1, 23, "Peter")
+                                    frm.btnRecord.PerformClick()
+                                    strDoc = frm.lblDocNumber.Text
+                                End Using
+                                Using frm As New frmInvAdjustments
+                                    frm.SetAdjustmentType(mEnums.PL_AdjustmentDocType.ICR)
+                                    frm.Show()
+                                    frm.LoadDocument(strDoc)
+                                    strEmployee = CStr(frm.flxAdjustment(1, 23))
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstErrors)
+            Assert.Equal("Peter", strEmployee)
+        End Sub
+
+        <Fact>
         Public Sub AnIssuedRequisitionLineTakesABinThatCoversItsQuantity()
             ' With bins on, issuing a requisition for 5 takes bin B1 (10 available), not A1 (1 available).
             OpenCompany("UPDATE tblInvExtBin SET decAvail = 1, decOnHand = 1 WHERE strPartNumber = 'WID-1'",
