@@ -60,6 +60,18 @@ namespace Palladium.Tests.Reports
         }
 
         [Fact]
+        public void JobTemplateListingDetailPrintsEachPartsDescription()
+        {
+            var report = new arJobTemplateListingDetailReport();
+            var descriptions = Watch(report, "detail", "textBox1");
+            Add(report, ("JobTemplateCode", "T1"), ("PartNumber", "P1"), ("PartDesc", "Oil filter"), ("Qty", 1m));
+
+            report.Run();
+
+            Assert.Equal(new[] { "Oil filter" }, descriptions);
+        }
+
+        [Fact]
         public void ResourceUsageDetailHeadsAndTotalsEachItemAndTheWhole()
         {
             var report = new arResourceUsageDetailReport();

@@ -259,7 +259,7 @@ namespace Palladium.Report.CS.Reports.Workshop
 			// 
 			// textBox1
 			// 
-			this.textBox1.DataField = "PartNumber";
+			this.textBox1.DataField = "PartDesc";
 			this.textBox1.Height = 0.15F;
 			this.textBox1.Left = 1.506F;
 			this.textBox1.Name = "textBox1";
