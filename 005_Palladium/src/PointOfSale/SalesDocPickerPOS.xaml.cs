@@ -56,7 +56,7 @@ namespace Palladium.PointOfSale
 
         /// <summary>
         /// Builds one text summary per group for the strOrdDocID column. Start clears the shared
-        /// accumulator, Calculate appends each row's PriceEaExc, and Finalize publishes the result.
+        /// accumulator, Calculate appends each row's order number, and Finalize publishes the result.
         /// Total summaries are ignored.
         /// </summary>
         private void GridControl_CustomSummary(object sender, CustomSummaryEventArgs e)
@@ -71,7 +71,7 @@ namespace Palladium.PointOfSale
 
             if (e.SummaryProcess == CustomSummaryProcess.Calculate && ((GridSummaryItem)e.Item).FieldName == "strOrdDocID")
             {
-                _documentNumber += (e.Row as OrderDocDTEntity).PriceEaExc;
+                _documentNumber += e.FieldValue;
             }
 
             if (e.SummaryProcess != CustomSummaryProcess.Finalize || ((GridSummaryItem)e.Item).FieldName != "strOrdDocID") return;

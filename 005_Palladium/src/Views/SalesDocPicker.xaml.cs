@@ -76,7 +76,7 @@ namespace Palladium.Views
         }
 
         /// <summary>
-        /// Builds the group summary of "strOrdDocID" by concatenating the PriceEaExc values of the rows
+        /// Builds the group summary of "strOrdDocID" by concatenating the order numbers of the rows
         /// </summary>
         /// <param name="sender"></param>
         /// <param name="e"></param>
@@ -97,7 +97,7 @@ namespace Palladium.Views
                     {
                         // Rows are appended as text with no separator, so values 12 and 5 give
                         // "125".
-                        _documentNumber = (_documentNumber + (e.Row as OrderDocDTEntity).PriceEaExc);
+                        _documentNumber = (_documentNumber + e.FieldValue);
                     }
 
                 }
