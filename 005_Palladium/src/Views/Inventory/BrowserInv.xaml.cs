@@ -12,10 +12,14 @@ namespace Palladium.Views.Inventory
         private BrowserInvViewModel _browserInvViewModel = null;
         private InventoryPicker _inventoryPicker = null;
         /// <summary>
-        /// Running sum for the custom total summaries of both the sales order and stock aging
-        /// grids. Each Start resets it and each Finalize reads it.
+        /// Running sum for the custom total summary of the sales order grid and the TotalValue item
+        /// of the stock aging grid. Each Start resets it and each Finalize reads it.
         /// </summary>
         public decimal TotalAmount;
+        /// <summary>
+        /// Running sums of the other stock aging summary items, one per aging bucket.
+        /// </summary>
+        private decimal _currentAmount, _thirtyOnetoSixtyAmount, _sixtyOnetoNinetyAmount, _ninetyPlusAmount;
         #endregion
 
         #region Constructor
@@ -99,42 +103,46 @@ namespace Palladium.Views.Inventory
                 if (e.SummaryProcess == CustomSummaryProcess.Start)
                 {
                     TotalAmount = 0;
+                    _currentAmount = 0;
+                    _thirtyOnetoSixtyAmount = 0;
+                    _sixtyOnetoNinetyAmount = 0;
+                    _ninetyPlusAmount = 0;
                 }
 
                 if (e.SummaryProcess == CustomSummaryProcess.Calculate)
                 {
                     GridSummaryItem galleryItem = e.Item as GridSummaryItem;
                     InvStockAgeTabCustomEntity entity = e.Row as InvStockAgeTabCustomEntity;
-                    // The item's field name selects which aged-value bucket of the row is added. A
-                    // row of another type adds zero. For example, rows with CurrentValue 10 and 15
+                    // The item's field name selects which aged-value bucket of the row is added to
+                    // that item's own sum. A row of another type adds zero. For example, rows with CurrentValue 10 and 15
                     // give a CurrentValue total of 25.
                     if (galleryItem.FieldName == "TotalValue")
                         TotalAmount = TotalAmount + (entity == null ? 0 : entity.TotalValue);
                     else if(galleryItem.FieldName == "CurrentValue")
-                        TotalAmount = TotalAmount + (entity == null ? 0 : entity.CurrentValue);
+                        _currentAmount = _currentAmount + (entity == null ? 0 : entity.CurrentValue);
                     else if(galleryItem.FieldName == "ThirtyOnetoSixtyValue")
-                        TotalAmount = TotalAmount + (entity == null ? 0 : entity.ThirtyOnetoSixtyValue);
+                        _thirtyOnetoSixtyAmount = _thirtyOnetoSixtyAmount + (entity == null ? 0 : entity.ThirtyOnetoSixtyValue);
                     else if(galleryItem.FieldName == "SixtyOnetoNinetyValue")
-                        TotalAmount = TotalAmount + (entity == null ? 0 : entity.SixtyOnetoNinetyValue);
+                        _sixtyOnetoNinetyAmount = _sixtyOnetoNinetyAmount + (entity == null ? 0 : entity.SixtyOnetoNinetyValue);
                     else if(galleryItem.FieldName == "NinetyPlusValue")
-                        TotalAmount = TotalAmount + (entity == null ? 0 : entity.NinetyPlusValue);
+                        _ninetyPlusAmount = _ninetyPlusAmount + (entity == null ? 0 : entity.NinetyPlusValue);
                 }
 
                 if (e.SummaryProcess == CustomSummaryProcess.Finalize)
                 {
                     GridSummaryItem dataItem = e.Item as GridSummaryItem;
-                    // Each of the five aging summary items receives the accumulated sum as its
+                    // Each of the five aging summary items receives its own accumulated sum as its
                     // displayed total.
                     if (dataItem.FieldName == "TotalValue")
                         e.TotalValue = TotalAmount;
                     else if(dataItem.FieldName == "CurrentValue")
-                        e.TotalValue = TotalAmount;
+                        e.TotalValue = _currentAmount;
                     else if(dataItem.FieldName == "ThirtyOnetoSixtyValue")
-                        e.TotalValue = TotalAmount;
+                        e.TotalValue = _thirtyOnetoSixtyAmount;
                     else if(dataItem.FieldName == "SixtyOnetoNinetyValue")
-                        e.TotalValue = TotalAmount;
+                        e.TotalValue = _sixtyOnetoNinetyAmount;
                     else if(dataItem.FieldName == "NinetyPlusValue")
-                        e.TotalValue = TotalAmount;
+                        e.TotalValue = _ninetyPlusAmount;
 
                 }
             }
