@@ -390,21 +390,21 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 // Excel interop runs on a separate STA thread while the UI thread keeps pumping
                 // messages. Any exception is stored and rethrown on the UI thread.
-                Thread threadProcess = new Thread(async delegate ()
+                Thread threadProcess = new Thread(delegate ()
                 {
                     try
                     {
-                        CompanyEntity companyEntity = await _customerDB.GetCompanyInfo();
+                        CompanyEntity companyEntity = _customerDB.GetCompanyInfo().GetAwaiter().GetResult();
 
                         //// Read all the necessary details      
 
 
                         IEnumerable<CustomerEntity> customerEntities = CustomerOrderFormEntities;
-                        IEnumerable<InvEntity> invEntities = await _customerOrderFormSendDB.GetInventoryInfo();
+                        IEnumerable<InvEntity> invEntities = _customerOrderFormSendDB.GetInventoryInfo().GetAwaiter().GetResult();
 
-                        IEnumerable<TradeDiscountMatrixEntity> tradeDiscountMatrixEntities = await _customerOrderFormSendDB.GetTradeDiscountMatrixInfo();
+                        IEnumerable<TradeDiscountMatrixEntity> tradeDiscountMatrixEntities = _customerOrderFormSendDB.GetTradeDiscountMatrixInfo().GetAwaiter().GetResult();
 
-                        IEnumerable<ValueBasedPricingDTEntity> _valuePriceMatrixEntities = await _customerOrderFormSendDB.GetValueBasedPricingInfo();
+                        IEnumerable<ValueBasedPricingDTEntity> _valuePriceMatrixEntities = _customerOrderFormSendDB.GetValueBasedPricingInfo().GetAwaiter().GetResult();
 
                         IEnumerable<ValueBasedPricingDTEntity> _excludeMatrixEntities = _valuePriceMatrixEntities.Where(x => x.Type == (byte)ValuePricingType.ExcludeProducts);
                         IEnumerable<ValueBasedPricingDTEntity> _growthMatrixEntities = _valuePriceMatrixEntities.Where(x => x.Type == (byte)ValuePricingType.PharmacyGrowth);
@@ -585,7 +585,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // inventory item is listed in category then item order.
                                 if (orderEntity.FormsSetsID != "-1")
                                 {
-                                    FormsSets formsSet = await _customerOrderFormSendDB.getItemsList(orderEntity.FormsSetsID);
+                                    FormsSets formsSet = _customerOrderFormSendDB.getItemsList(orderEntity.FormsSetsID).GetAwaiter().GetResult();
 
                                     seletedField = formsSet
                                         .FormsSetsFieldList
@@ -599,7 +599,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                     seletedField = new List<FormsSetsFields>();
 
-                                    _invEntitiesTemp = (List<InvEntity>) await _customerOrderFormSendDB.GetInventoryInfo();
+                                    _invEntitiesTemp = (List<InvEntity>) _customerOrderFormSendDB.GetInventoryInfo().GetAwaiter().GetResult();
                                     _invEntitiesTemp = _invEntitiesTemp.OrderBy(i => i.Category).ThenBy(i => i.ItemNumber).ToList();
 
                                     for (int fieldIndex = 0; fieldIndex < _invEntitiesTemp.Count; fieldIndex++)
