@@ -2383,7 +2383,7 @@ Public Class RptReportViewer
                     Dim ucRptRecurringInvoiceSetup As ucRptRecurringInvoiceSetup = CType(objUserControl, ucRptRecurringInvoiceSetup)
                     If Not IsNothing(ucRptRecurringInvoiceSetup) Then
                         Dim TempArray() As String = e.HyperLink.Split(";")
-                        Dim newfrmRptGeneralDpt As frmRptGeneralDpt
+                        Dim newfrmRptGeneralDpt As New frmRptGeneralDpt
                         newfrmRptGeneralDpt.Show()
                     End If
                 Case strPODManagement
