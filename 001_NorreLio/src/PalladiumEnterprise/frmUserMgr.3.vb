@@ -638,12 +638,15 @@ Partial Public Class frmUserMgr
             End With
 
             Dim oTran2 As SqlTransaction = Nothing
+            ' True once the view and account rows below are committed.
+            Dim blnSecuritySaved As Boolean = False
 
             Try
                 ' Add User
                 Dim oUsers As New clUsers
                 ' Add runs before the transaction starts, so a later rollback covers only the view
-                ' and account inserts below. It does not cover this step.
+                ' and account inserts below. It does not cover this step; the Catch removes the
+                ' user again instead.
                 oUsers.Add(oUser)
                 RefreshForm()
 
@@ -696,6 +699,7 @@ Partial Public Class frmUserMgr
 
                 ' Result
                 oTran2.Commit()
+                blnSecuritySaved = True
                 ' Other open forms are refreshed only after the rows are committed.
                 mSystemVariables.MainForm.RefreshAllForms()
 
@@ -711,6 +715,19 @@ Partial Public Class frmUserMgr
                 Catch
                     ' Purposely eat the error
                 End Try
+                ' The user and documents rows that Add committed are taken out again, so that the
+                ' next save adds the user afresh and a cancel leaves no user without its security.
+                If oUser.m_IsInDatabase AndAlso Not blnSecuritySaved Then
+                    Try
+                        If cn.State <> ConnectionState.Open Then cn.Open()
+                        Dim oCmdUndo As New SqlCommand("DELETE FROM tblUsersDocs WHERE strUserName = @SQstrUserName; " & _
+                                                       "DELETE FROM tblUsers WHERE strUserName = @SQstrUserName", cn)
+                        oCmdUndo.Parameters.AddWithValue("@SQstrUserName", oUser.UserName)
+                        oCmdUndo.ExecuteNonQuery()
+                        RefreshForm()
+                    Catch
+                    End Try
+                End If
                 mSystemVariables.ErrorDialog.Show(oE, Me, False)
             Finally
                 Try

@@ -859,6 +859,9 @@ CheckID:
 
             End With
             Dim objTrans As SqlTransaction = Nothing
+            ' Add commits the user row on its own. This turns True once the rows below are
+            ' committed as well.
+            Dim blnSecuritySaved As Boolean = False
 
             Try
                 'Write new record to the database
@@ -917,6 +920,7 @@ CheckID:
 
                 'everything is successful so we can commit changes
                 objTrans.Commit()
+                blnSecuritySaved = True
                 'refresh all the forms to make sure that the db change that was made makes its way to the program
                 MainForm.RefreshAllForms()
 
@@ -933,6 +937,19 @@ CheckID:
                     If objTrans IsNot Nothing Then objTrans.Rollback()
                 Catch
                 End Try
+                ' The user and documents rows that Add committed are taken out again, so that the
+                ' retry adds the user afresh and a cancel leaves no user without its security.
+                If objNewUser.m_IsInDatabase AndAlso Not blnSecuritySaved Then
+                    Try
+                        If cn.State <> ConnectionState.Open Then cn.Open()
+                        Dim cmdUndo As New SqlCommand("DELETE FROM tblUsersDocs WHERE strUserName = @SQstrUserName; " & _
+                                                      "DELETE FROM tblUsers WHERE strUserName = @SQstrUserName", cn)
+                        cmdUndo.Parameters.AddWithValue("@SQstrUserName", objNewUser.UserName)
+                        cmdUndo.ExecuteNonQuery()
+                        RefreshForm()
+                    Catch
+                    End Try
+                End If
                 ErrorDialog.Show(ex, Me)
                 ' Jumps back to CheckID, so the same dialog reopens with everything the
                 ' administrator typed still in place and the save can be tried again. Cancel there
