@@ -30,7 +30,7 @@ Partial Public Class ucBankManager
             Dim HwndSourceParent = TryCast(PresentationSource.FromVisual(Me), System.Windows.Interop.HwndSource)
             If HwndSourceParent IsNot Nothing Then
                 Dim childControl = TryCast(System.Windows.Forms.Control.FromChildHandle(HwndSourceParent.Handle), ElementHost)
-                parentForm = TryCast(childControl.Parent, System.Windows.Forms.Form)
+                If childControl IsNot Nothing Then parentForm = TryCast(childControl.Parent, System.Windows.Forms.Form)
             End If
 
             ' The button header must be replaced before the menu header copies it. Otherwise the
