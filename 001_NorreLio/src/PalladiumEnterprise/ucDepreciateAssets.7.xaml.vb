@@ -46,9 +46,9 @@ Partial Public Class ucDepreciateAssets
                 If listObject.Count > 0 Then
 
                     Dim lstTemp As List(Of DepreciationHistory)
-                    ' Only history rows dated on or after the target date count
+                    ' Only history rows dated on or before the target date count
                     ' towards the amount already depreciated.
-                    lstTemp = listObject.FindAll(Function(t As DepreciationHistory) t.dteDepreciationDate >= dteDepreciateTo)
+                    lstTemp = listObject.FindAll(Function(t As DepreciationHistory) t.dteDepreciationDate <= dteDepreciateTo)
 
                     Dim decOtherValueToDepreciate As Decimal = 0
 
