@@ -95,6 +95,8 @@ Partial Public Class ucDisposalMethods
         If dgItems.SelectedItems.Count = 0 Then Exit Sub
         Try
             Dim item = dal.DisposalMethods_Select((TryCast(dgItems.SelectedItem, DAL.DisposalMethod)).strCode)
+            ' A method that assets still name stays, as in the disposal picker.
+            If dal.Assets_Search(New DAL.Asset With {.strDisposalCode = item.strCode}).Count > 0 Then Throw New InvalidUserOperationException(Global.Palladium.Common.Shared.ExceptionMessage.DisposalMethodAlreasyUse)
             dal.DisposalMethods_Delete(item.strCode)
             MainForm.RefreshAllForms()
         Catch ex As Exception
