@@ -326,7 +326,7 @@ Public Class ucGLAccountsUpdateWithNewSegment
 
 
     Private Sub tblNewAccountNumberView_HiddenEditor(sender As Object, e As EditorEventArgs)
-        If e.Column.FieldName = "intGLNumber" AndAlso e.Column.FieldName = "strDesc" Then
+        If e.Column.FieldName = "intGLNumber" OrElse e.Column.FieldName = "strDesc" Then
             dgNewAccountNumbers.View.CommitEditing()
         End If
     End Sub
