@@ -83,11 +83,13 @@ Partial Public Class ucInvDimensions
     Private Sub mnuDelete_Click(sender As Object, e As RoutedEventArgs) Handles mnuDelete.Click
         If Me.dgDimensions.SelectedItems.Count = 0 Then Return
         Try
+            Dim oDims As New RennoLia.tblDimensionProfilesN
+            oDims.DeletetblDimensionProfiles(CType(Me.dgDimensions.SelectedItem, tblDimensionProfiles))
             MainForm.RefreshAllForms()
         Catch ex As Exception
             ErrorDialog.Show(ex, parentForm, False)
         Finally
-            ' Runs in VPN mode even when RefreshAllForms throws; that error is shown first.
+            ' Runs in VPN mode even when the delete or RefreshAllForms throws; that error is shown first.
             If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'after delete, even if there is vpn, we need to refresh data in control
         End Try
     End Sub
