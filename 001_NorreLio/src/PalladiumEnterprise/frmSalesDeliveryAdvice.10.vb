@@ -156,8 +156,8 @@ Partial Public Class frmSalesDeliveryAdvice
 
             Dim objAdjustAdvice As New clInvEntry(sqlTran, clInvEntry.InvEntryType.SalesDeliveryAdvice, Me.dtpDocDate.Value, clInvEntry.eTIMSStockType.Adjustment)
 
-            ' intCount here is the row position after the removals above. It is passed on as the
-            ' line number in the lookups and entries below.
+            ' intCount here is the row position after the removals above. The lookups and entries
+            ' below take the line's stored line number (its RowId, column 60) instead.
             For intCount = 1 To Me.flxSales.Rows.Count - 1
                 Dim decOnHand As Decimal = 0
                 Dim decValue As Decimal = 0
@@ -167,6 +167,7 @@ Partial Public Class frmSalesDeliveryAdvice
                 Dim LastPrice As Decimal = 0
                 Dim AssmTrackID As Long
                 Dim comCOGs As Decimal = 0
+                Dim intLineNo As Integer = CInt(flxSales(intCount, 60))
 
                 Dim command As New SqlClient.SqlCommand("SELECT tblInvExt.decOnHand, tblInvExt.decValue, tblInv.decLastPPUnit, tblInv.decBuyToStock FROM tblInv INNER JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber WHERE (tblInv.strPartNumber = @SQNumber) AND (tblInvExt.strLocName = @SQLocation)", cn, sqlTran)
                 command.Parameters.AddWithValue("@SQNumber", CStr(Me.flxSales.Item(intCount, 1))).SqlDbType = SqlDbType.NVarChar
@@ -249,8 +250,8 @@ Partial Public Class frmSalesDeliveryAdvice
                     absDecValue.Parameters.AddWithValue("@SQNumber", CStr(Me.flxSales.Item(intCount, 1)))
                     absDecValue.Parameters.AddWithValue("@SQLocation", CStr(Me.flxSales.Item(intCount, 3)))
                     absDecValue.Parameters.AddWithValue("@SQInvTrackID", AssmTrackID)
-                    absDecValue.Parameters.AddWithValue("@SQMainLineNo", intCount)
-                    absDecValue.Parameters.AddWithValue("@SQLineNo", intCount)
+                    absDecValue.Parameters.AddWithValue("@SQMainLineNo", intLineNo)
+                    absDecValue.Parameters.AddWithValue("@SQLineNo", intLineNo)
                     Dim AbsCogs As Decimal = CDec(absDecValue.ExecuteScalar)
                     comCOGs = AbsCogs
                     lstInvRevItem.Add(New clInvRevItem() With {
@@ -258,8 +259,8 @@ Partial Public Class frmSalesDeliveryAdvice
                         .Location = CStr(Me.flxSales.Item(intCount, 3)),
                         .StockQty = CDec(Me.flxSales.Item(intCount, 8)),
                         .COGS = AbsCogs * CDec(Me.flxSales.Item(intCount, 8)),
-                        .LineNo = intCount,
-                        .MainLineNo = intCount
+                        .LineNo = intLineNo,
+                        .MainLineNo = intLineNo
                     })
                 End If
                 Dim unitPrice As Decimal = 0
@@ -300,13 +301,13 @@ Partial Public Class frmSalesDeliveryAdvice
                 decTotal += Math.Round(amountsSold, 2)
                 ' Quantity and amounts are negated so that this adjustment reverses the original
                 ' delivery.
-                objAdjustAdvice.Add(CStr(Me.flxSales.Item(intCount, 1)), Me.flxSales.Item(intCount, 3), (CDec(flxSales.Item(intCount, 8)) * -1), intCount, hasClearingCost, ClearingCostAmountLine * -1, 0, amountsSold * -1, CBool(Me.flxSales.Item(intCount, 43)), PartNumberAvgCost, LastPrice, False, 0, blnZeroCost, False, False, lstBOM.Where(Function(x) x.intMainLineNo = flxSales.Rows(intCount).UserData).ToList(), False)
+                objAdjustAdvice.Add(CStr(Me.flxSales.Item(intCount, 1)), Me.flxSales.Item(intCount, 3), (CDec(flxSales.Item(intCount, 8)) * -1), intLineNo, hasClearingCost, ClearingCostAmountLine * -1, 0, amountsSold * -1, CBool(Me.flxSales.Item(intCount, 43)), PartNumberAvgCost, LastPrice, False, 0, blnZeroCost, False, False, lstBOM.Where(Function(x) x.intMainLineNo = flxSales.Rows(intCount).UserData).ToList(), False)
                 Dim binLists As List(Of InvBinExt) = listInvBinExtRowId.Where(Function(x) x.intRowId = flxSales.Rows(intCount).UserData).ToList()
                 If Not binLists Is Nothing Then
                     For Each binList As InvBinExt In binLists
                         ' Bin entries carry the BOM bin rows whose parent line matches this bin's
                         ' grid line.
-                        objAdjustAdvice.AddBinEntries(binList.strPartNumber, binList.strLocName, binList.decIssueQty, intCount, binList.lngBinId, listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId = binList.intRowId).ToList())
+                        objAdjustAdvice.AddBinEntries(binList.strPartNumber, binList.strLocName, binList.decIssueQty, intLineNo, binList.lngBinId, listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId = binList.intRowId).ToList())
                     Next
                 End If
             Next
