@@ -217,8 +217,8 @@ Partial Public Class frmSalesDeliveryAdvice
 
                 ' A BOM component is costed once per MainLineNo and part. Later grid rows pointing
                 ' at the same component do not add it again.
-                If lstBOM.Any(Function(x) x.intMainLineNo = flxSales.Rows(intCount).UserData) Then
-                    For Each bom In lstBOM.Where(Function(x) x.intMainLineNo = flxSales.Rows(intCount).UserData).ToList()
+                If lstBOM.Any(Function(x) x.intMainLineNo = intLineNo) Then
+                    For Each bom In lstBOM.Where(Function(x) x.intMainLineNo = intLineNo).ToList()
                         If Not (lstInvRevItem.Any(Function(x) x.MainLineNo = bom.intMainLineNo AndAlso x.PartNumber = bom.strItemPartNumber)) Then
                             ' Unit cost is taken from the original movement as |value| / |qty|.
                             ' For example, -120 over -4 gives 30, and a used quantity of 2 gives a
@@ -301,8 +301,8 @@ Partial Public Class frmSalesDeliveryAdvice
                 decTotal += Math.Round(amountsSold, 2)
                 ' Quantity and amounts are negated so that this adjustment reverses the original
                 ' delivery.
-                objAdjustAdvice.Add(CStr(Me.flxSales.Item(intCount, 1)), Me.flxSales.Item(intCount, 3), (CDec(flxSales.Item(intCount, 8)) * -1), intLineNo, hasClearingCost, ClearingCostAmountLine * -1, 0, amountsSold * -1, CBool(Me.flxSales.Item(intCount, 43)), PartNumberAvgCost, LastPrice, False, 0, blnZeroCost, False, False, lstBOM.Where(Function(x) x.intMainLineNo = flxSales.Rows(intCount).UserData).ToList(), False)
-                Dim binLists As List(Of InvBinExt) = listInvBinExtRowId.Where(Function(x) x.intRowId = flxSales.Rows(intCount).UserData).ToList()
+                objAdjustAdvice.Add(CStr(Me.flxSales.Item(intCount, 1)), Me.flxSales.Item(intCount, 3), (CDec(flxSales.Item(intCount, 8)) * -1), intLineNo, hasClearingCost, ClearingCostAmountLine * -1, 0, amountsSold * -1, CBool(Me.flxSales.Item(intCount, 43)), PartNumberAvgCost, LastPrice, False, 0, blnZeroCost, False, False, lstBOM.Where(Function(x) x.intMainLineNo = intLineNo).ToList(), False)
+                Dim binLists As List(Of InvBinExt) = listInvBinExtRowId.Where(Function(x) x.intRowId = intLineNo).ToList()
                 If Not binLists Is Nothing Then
                     For Each binList As InvBinExt In binLists
                         ' Bin entries carry the BOM bin rows whose parent line matches this bin's
