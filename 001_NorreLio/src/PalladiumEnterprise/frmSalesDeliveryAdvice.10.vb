@@ -329,11 +329,11 @@ Partial Public Class frmSalesDeliveryAdvice
                 .Source = Me.txtDocNumber.Text
             End With
             For intCount = 0 To objAdjustAdvice.EntriesCount - 1
-                ' Each GL line posts the sum of reversed COGS whose MainLineNo equals this 0-based
-                ' entry index, rounded to 2 places. It does not post the entry's own amount. If no
+                ' Each GL line posts the sum of reversed COGS whose MainLineNo equals this entry's
+                ' MainLineNo, rounded to 2 places. It does not post the entry's own amount. If no
                 ' item matches, the line posts 0.
                 Dim intClearingJournalAmount As Decimal = Aggregate tmpClearing In lstInvRevItem
-                                          Where (tmpClearing.MainLineNo = intCount)
+                                          Where (tmpClearing.MainLineNo = objAdjustAdvice(intCount).MainLineNo)
                                    Into Sum(tmpClearing.COGS)
                 intClearingJournalAmount = Math.Round(intClearingJournalAmount, 2)
                 If objAdjustAdvice(intCount).AmountRevenue Then

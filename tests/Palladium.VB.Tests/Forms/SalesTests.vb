@@ -520,6 +520,55 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub DeliveryAdviceRemovedPutsItsWidgetsBackIntoStockAndTheirBin()
+            ' The advice recorded as above, reloaded and removed (its File ▸ Remove, a reason code
+            ' made on the sales order reason codes list picked).
+            DeliveryAdviceAgainstAnOrderIsRecordedAndReloaded()
+            Dim strCompany As String = mSysVariables.PL_CurrentConnectionString
+            Dim strAdvice As String = Scalar(strCompany, "SELECT strOrdDADocID FROM tblOrderDocDA")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmSalesOrderReasonCodes
+                                        frm.Show()
+                                        frm.btnNew.PerformClick()
+                                    End Using
+                                    Using frm As New frmSalesDeliveryAdvice
+                                        frm.Show()
+                                        frm.LoadDeliveryAdvice(strAdvice)
+                                        frm.btnRemove.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim code As frmSalesOrderReasonCode = TryCast(dlg, frmSalesOrderReasonCode)
+                                    If code IsNot Nothing Then
+                                        code.txtCode.Text = "LATE"
+                                        code.txtDesc.Text = "Late delivery"
+                                        code.OK_Button.PerformClick()
+                                        Return True
+                                    End If
+                                    Dim picker As frmSalesOrderReasonCodePicker = TryCast(dlg, frmSalesOrderReasonCodePicker)
+                                    If picker IsNot Nothing Then
+                                        If picker.lvwSOReason.Items.Count = 0 Then Return False
+                                        picker.lvwSOReason.Items(0).Selected = True
+                                        picker.btnOK.PerformClick()
+                                        Return True
+                                    End If
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?" and
+                                    ' to Remove's "All remaining items on this document ... will be reversed back into stock".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' The advice is cleared with its reason, and its two widgets are back in the store and in bin A1.
+            Assert.Equal("1|LATE", Scalar(strCompany, "SELECT CAST(CAST(bitCleared AS int) AS varchar(1)) + '|' + strSOReasonCode FROM tblOrderDocDA"))
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExtBin WHERE strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
         Public Sub QuoteTransferredOntoAnInvoiceIsPosted()
             ' A freehand quote (the AR panel's Quotes) for three widgets at 20.00, taken onto an invoice by its Transfer AR.
             Dim strCompany As String = StockedCompany(server)
