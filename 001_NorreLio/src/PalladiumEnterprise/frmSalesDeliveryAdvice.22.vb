@@ -253,12 +253,12 @@ Partial Public Class frmSalesDeliveryAdvice
         dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
 
         If IsReset Then
-            If lstBOM.FindIndex(Function(x) x.strDocId = flxSales(row, 61)) >= 0 Then
-                lstBOM.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
+            If lstBOM.FindIndex(Function(x) x.intMainLineNo = CInt(flxSales(row, 60))) >= 0 Then
+                lstBOM.RemoveAll(Function(x) x.intMainLineNo = CInt(flxSales(row, 60)))
             End If
 
-            If listInvBinExtRowIdBOM.FindIndex(Function(x) x.strDocId = flxSales(row, 61)) >= 0 Then
-                listInvBinExtRowIdBOM.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
+            If listInvBinExtRowIdBOM.FindIndex(Function(x) x.intMainRowId = CInt(flxSales(row, 60))) >= 0 Then
+                listInvBinExtRowIdBOM.RemoveAll(Function(x) x.intMainRowId = CInt(flxSales(row, 60)))
             End If
 
             ' New components are fetched only when lstBOM holds no lines at all, including lines
@@ -294,13 +294,13 @@ Partial Public Class frmSalesDeliveryAdvice
                 Next
             End If
         Else
-            If listInvBinExtRowIdBOM.FindIndex(Function(x) x.strDocId = flxSales(row, 61)) >= 0 Then
-                listInvBinExtRowIdBOM.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
+            If listInvBinExtRowIdBOM.FindIndex(Function(x) x.intMainRowId = CInt(flxSales(row, 60))) >= 0 Then
+                listInvBinExtRowIdBOM.RemoveAll(Function(x) x.intMainRowId = CInt(flxSales(row, 60)))
             End If
 
-            If lstBOM.FindIndex(Function(x) x.strDocId = flxSales(row, 61)) >= 0 Then
+            If lstBOM.FindIndex(Function(x) x.intMainLineNo = CInt(flxSales(row, 60))) >= 0 Then
                 Dim listedItemWithBOM = (From lst In lstBOM
-                                        Where lst.strDocId = flxSales(row, 61))
+                                        Where lst.intMainLineNo = CInt(flxSales(row, 60)))
 
                 For Each oBom As InvBOM In listedItemWithBOM
                     ' Components with a zero per-unit quantity keep their stored quantity
