@@ -47,7 +47,7 @@ Partial Public Class frmSalesDeliveryAdvice
             ' Starts at 1, so the grid's first row is never read.
             For i = 1 To flxSales.Rows.Count - 1
                 Dim getDTBin = New List(Of InvDocDTBin)
-                getDTBin = listInvDocDTBin.Where(Function(p) p.intLineNo = i).ToList
+                getDTBin = listInvDocDTBin.Where(Function(p) p.intLineNo = CInt(flxSales(i, 66))).ToList
                 If getDTBin IsNot Nothing Then
                     For Each dtBin In getDTBin
                         If dtBin.strDocId = GRVDocNumber Then
