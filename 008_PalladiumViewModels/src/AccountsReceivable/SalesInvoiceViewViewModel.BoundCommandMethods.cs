@@ -668,8 +668,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     //--> Remove Empty Rows
                     int itemsCount = this.SalesEntities.Count;
                     // Walks backwards so removals do not shift indexes still to be visited. Every
-                    // blank row is removed, including the trailing entry row.
-                    for (int i = itemsCount - 1; i >= 0; i--)
+                    // blank row is removed except the trailing entry row, which the next picked
+                    // item fills.
+                    for (int i = itemsCount - 2; i >= 0; i--)
                     {
                         if (string.IsNullOrEmpty(this.SalesEntities.ElementAt(i).Number))
                         {
