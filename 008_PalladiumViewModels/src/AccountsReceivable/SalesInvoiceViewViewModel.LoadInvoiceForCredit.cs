@@ -260,6 +260,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             IsSerialDimension = temp.IsDimensionExist,
                             TransactionFieldGUID = temp.TransactionFieldGUID,
                         };
+                        SalesEntities.Add(itemSales);
 
                         // A SerializationException leaves only this line without a stored tax
                         // object. An exception carrying the CastInt32ToStringError message sets
