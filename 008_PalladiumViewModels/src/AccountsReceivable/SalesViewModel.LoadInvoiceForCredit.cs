@@ -265,6 +265,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             IsSerialDimension = dr.IsDimensionExist,
                             TransactionFieldGUID = dr.TransactionFieldGUID,
                         };
+                        SalesEntities.Add(sale);
 
                         // After one cast failure that matches CastInt32ToStringError,
                         // deserialization is skipped for all later lines. A SerializationException
@@ -401,9 +402,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     sale.PreviousSalesperson = dr.SalesName;
                                 }
                                 
-                            // Margin is read for the last row already in SalesEntities. This line
-                            // is not added to it in the shown code, and margins are worked out
-                            // again after the sign flip.
+                            // Margin is read for this line, the last row in SalesEntities, and
+                            // worked out again after the sign flip.
                             sale.MarginPercentage = GetLineMarginPercentage(SalesEntities.Count - 1);
                         }
                         #endregion
