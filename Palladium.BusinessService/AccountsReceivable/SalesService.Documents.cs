@@ -85,7 +85,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<InvoiceDocDTEntity> GetInvoiceDocDT(string docNumber, int gpCalcInvLevel, int gpCalcLPP, bool IsInvoiceCredit, string defaultInvLocation)
         {
-            return LinesWithCost<InvoiceDocDTEntity>("SELECT * FROM tblInvoiceDocDT WHERE strInvDocID = @SQDoc ORDER BY intLineNo", new { SQDoc = docNumber }, gpCalcInvLevel, gpCalcLPP, l => l.PartNumber, l => l.Location ?? defaultInvLocation, (l, c) => l.GPCalc = c);
+            return LinesWithCost<InvoiceDocDTEntity>("SELECT * FROM tblInvoiceDocDT WHERE strInvDocID = @SQDoc AND (@SQCredit = 0 OR bitDelCost = 1) ORDER BY intLineNo", new { SQDoc = docNumber, SQCredit = IsInvoiceCredit }, gpCalcInvLevel, gpCalcLPP, l => l.PartNumber, l => l.Location ?? defaultInvLocation, (l, c) => l.GPCalc = c);
         }
 
         /// <summary>The items an invoice's credit notes have already credited, per item.</summary>
