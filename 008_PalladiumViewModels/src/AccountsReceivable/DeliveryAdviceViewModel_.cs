@@ -126,9 +126,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // that was first posted.
                     AdjJournalDate = DocDate;
                     AdjJournalID = await _deliveryAdviceDB.GetJourID(DocNumber);
-                    // Any line data stored for this number blocks the adjustment. Both an empty
-                    // result and a null result let it continue.
-                    var tempOrderDocDADTDataDeleted = new ObservableCollection<OrderDocDADTEntity>(await _deliveryAdviceDB.GetOrderDocDADTData(DocNumber));
+                    // A stored line already partly or fully converted to an invoice (its quantity
+                    // differs from its remaining quantity) blocks the adjustment.
+                    var tempOrderDocDADTDataDeleted = new ObservableCollection<OrderDocDADTEntity>((await _deliveryAdviceDB.GetOrderDocDADTData(DocNumber)).Where(x => x.Qty != x.QtyRemaining || x.StockQty != x.StockQtyRemain));
 
                     if (tempOrderDocDADTDataDeleted != null && tempOrderDocDADTDataDeleted.Count > 0)
                     {
