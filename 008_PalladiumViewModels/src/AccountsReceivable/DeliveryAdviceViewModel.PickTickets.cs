@@ -14,6 +14,7 @@ using GrapeCity.ActiveReports.Document;
 using Palladium.Common;
 using Newtonsoft.Json;
 using System.Net.Http;
+using System.Threading.Tasks;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
@@ -92,10 +93,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 		{
 			try
 			{
-				// PickTickets and CallForPickedItems are async void and are not awaited. The loops
-				// and totals below can run before their data loads have finished.
-				PickTickets(SONumber);
-				CallForPickedItems();
+				// Both loads finish before the loops and totals below run on the updated lines.
+				await PickTickets(SONumber);
+				await CallForPickedItems();
 				_isSNLotCancelled = false;
 
 				if (_isShowWarning)
@@ -145,7 +145,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 		}
 
 		//This fetches the Pick Tickets data
-		private async void PickTickets(string docID)
+		private async Task PickTickets(string docID)
 		{
 			try
 			{
@@ -180,7 +180,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 					_salesPickTicketsViewModel = null;
 				}
 
-				OpenSalesPickTickets(_salesPickTicketsViewModel);
+				await OpenSalesPickTickets(_salesPickTicketsViewModel);
 			}
 			catch (Exception ex)
 			{
@@ -191,7 +191,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 			}
 		}
 
-		private async void OpenSalesPickTickets(SalesPickTicketsViewModel _salesPickTicketsViewModel)
+		private async Task OpenSalesPickTickets(SalesPickTicketsViewModel _salesPickTicketsViewModel)
 		{
 			if (_isShowNotPickedWarning == true)
 			{
@@ -444,7 +444,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 			}
 		}
 
-		private async void CallForPickedItems()
+		private async Task CallForPickedItems()
 		{
 			try
 			{
