@@ -111,6 +111,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 // OrderDocDADTData is the live grid collection. The copy keeps the rows as loaded,
                 // so the loops below read the original values while the live collection is edited.
+                // Delivery-cost rows are dropped from both, so an index names the same line in each.
                 IEnumerable<OrderDocDADTEntity> ordDADT = await _deliveryAdviceDB.GetOrderDocDADTForLoadSO(DocNo);
                 OrderDocDADTData = new ObservableCollection<OrderDocDADTEntity>(ordDADT);
                 ObservableCollection<OrderDocDADTEntity> orderDocDADTDataCopy = new ObservableCollection<OrderDocDADTEntity>(OrderDocDADTData);
@@ -137,7 +138,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     DeliveryCost = orderDocDADTDataCopy[i].PriceEaExcF, TaxCode = orderDocDADTDataCopy[i].TaxCode,
                                     Type = orderDocDADTDataCopy[i].Type, BillingMethod = orderDocDADTDataCopy[i].BillingMethod });
                             }
-                            OrderDocDADTData.RemoveAt(OrderDocDADTData.Count - 1);
+                            OrderDocDADTData.RemoveAt(i);
+                            orderDocDADTDataCopy.RemoveAt(i--);
                         }
                         else
                         {
@@ -357,8 +359,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 if (orderDocDADTDataCopy != null && orderDocDADTDataCopy.Count > 0)
                 {
-                    // Bounded by both counts, because the live collection can be shorter than the
-                    // copy.
+                    // Bounded by both counts, which are equal once the delivery-cost rows are gone.
                     for (int h = 0; h < orderDocDADTDataCopy.Count && h < OrderDocDADTData.Count; h++)
                     {
                         GetAllBinItems(OrderDocDADTData[h].PartNumber, OrderDocDADTData[h].Location, h + 1, DocNumber);
