@@ -250,7 +250,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // quantity has been delivered yet (StockQty equals StockQtyRemain).
                         if (orderDocDADTDataCopy[q].IsInvSerialType && orderDocDADTDataCopy[q].StockQty == orderDocDADTDataCopy[q].StockQtyRemain)
                         {
-                            ObservableCollection<OrderDocDTSerialEntity> orderDocDTSerialEntities = new ObservableCollection<OrderDocDTSerialEntity>(await _salesDB.GetOrderDocDTSerialDataForLoadDocConversion(DocNo, q));
+                            ObservableCollection<OrderDocDTSerialEntity> orderDocDTSerialEntities = new ObservableCollection<OrderDocDTSerialEntity>(await _salesDB.GetOrderDocDTSerialDataForLoadDocConversion(DocNo, orderDocDADTDataCopy[q].LineNo));
 
                             // Rebuilt for every qualifying line, so each line's UserData holds
                             // only its own serials.
