@@ -94,9 +94,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 		{
 			try
 			{
-				// Process.Start hands EmailText to the shell, which opens whatever program is
-				// registered for that text.
-				System.Diagnostics.Process.Start(EmailText);
+				// Process.Start hands the web site address to the shell, which opens it with the
+				// default browser.
+				System.Diagnostics.Process.Start(WebSiteText);
 			}
 			catch (Exception e)
 			{
