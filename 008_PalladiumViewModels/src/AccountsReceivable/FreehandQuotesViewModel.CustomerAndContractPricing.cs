@@ -386,7 +386,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             FetchDeliveryCosts();
             CalcContractPricing();
-            CalcTotals(true);
+            await CalcTotals(true);
             // Passing true reloads customer pricing, exemptions and discount tables without
             // overwriting the terms, department or discount already on the quote.
             RetrieveCustomerSettings(true);

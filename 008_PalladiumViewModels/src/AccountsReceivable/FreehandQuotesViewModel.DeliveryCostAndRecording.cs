@@ -201,7 +201,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
 
                 }
-                CalcTotals(false);
+                await CalcTotals(false);
             }
         }
 
@@ -409,7 +409,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 GridAfterEdit(FreehandFieldName.Qty.GetDescriptionAttribute(), i, true);
             }
-            CalcTotals();
+            await CalcTotals();
             // The save stops quietly when the tag was cleared while totals were being calculated.
             if (_recordTag == string.Empty)
             {

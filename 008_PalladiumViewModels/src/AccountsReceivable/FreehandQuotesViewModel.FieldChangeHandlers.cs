@@ -307,7 +307,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // A delivery method code that is not in DeliveryMethodList clears the
                     // selection instead of setting a value the list cannot show.
                     SelectedDeliveryMethod = DeliveryMethodList.Contains(deliveryMethod) ? deliveryMethod : null;
-                    CalcTotals(false);
+                    await CalcTotals(false);
                 }
                 catch (Exception ex)
                 {
@@ -670,7 +670,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     IEnumerable<TradeDiscountsEntity> listTradeDiscount = await _commonAccessDB.GetTradeDiscounts(_matrixType, DocumentDate);
                     _tradeDiscountList = new List<TradeDiscountsEntity>(listTradeDiscount);
-                    CalcTotals(false);
+                    await CalcTotals(false);
                 }
             }
             catch (Exception)

@@ -55,7 +55,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         DiscountPercent = decimal.Zero;
                         Discount = decimal.Zero;
-                        CalcTotals(false);
+                        await CalcTotals(false);
                         return null;
                     }
                     if (EventOpenInvJournalCodes != null)

@@ -27,7 +27,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// Recalculates subtotal, discount, tax, delivery, weight and markup from the grid lines.
         /// Set isBypassMatrixType to skip the trade discount matrix.
         /// </summary>
-        private void CalcTotals(bool isBypassMatrixType = false)
+        private async Task CalcTotals(bool isBypassMatrixType = false)
         {
             decimal subTotal;
             decimal taxTotal;
@@ -222,7 +222,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // Both delivery values are zeroed before the lookup. If no method applies, Total
                 // then includes no delivery charge.
                 this.DelCostVal = this.DelCostVAT = decimal.Zero;
-                CalcDeliveryCost(this.DelCostVal, this.DelCostVAT);
+                await CalcDeliveryCost(this.DelCostVal, this.DelCostVAT);
                 this.DeliveryCost = this.DelCostVal;
                 // Delivery VAT is added into the total tax, so VAT and Total both include it.
                 taxTotal += this.DelCostVAT;
@@ -321,7 +321,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// location, weight and volumetric weight. The result is written to DelCostVal and
         /// DelCostVAT.
         /// </summary>
-        private async void CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
+        private async Task CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
         {
             deliveryVATTotal = deliveryCostTotal = decimal.Zero;
 
