@@ -540,8 +540,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         /// <summary>
         /// IsApprovalMenuVisible and IsApproveVisible share the _isApproveVisible backing field.
-        /// Setting either one changes what both getters return; IsApprovalMenuVisible notifies
-        /// both names, while IsApproveVisible notifies only its own.
+        /// Setting either one changes what both getters return, so each setter notifies both
+        /// names.
         /// </summary>
         public bool IsApprovalMenuVisible
         {
@@ -561,6 +561,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 _isApproveVisible = value;
                 RaisePropertyChanged(() => IsApproveVisible);
+                RaisePropertyChanged(() => IsApprovalMenuVisible);
             }
         }
 

@@ -1,8 +1,10 @@
 // A free-hand quote filled in on the screen without its window and recorded with the screen's own
 // save (FreehandQuotesViewModel.ProcessDocument through 012's FreehandQuotesDB) reaches tblOrderDocQ
 // and tblOrderDocQDT on the stand-in, numbered from the user's quote prefix and the next system number;
-// a delivery charge that the Web API answers after a pause is folded into the quote's totals.
+// a delivery charge that the Web API answers after a pause is folded into the quote's totals, and
+// clearing the form hides the approval menu on screen.
 using System;
+using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data.SqlClient;
 using System.Net;
@@ -114,6 +116,21 @@ namespace Palladium.Tests.ViewModels.AccountsReceivable
                 SharedConstants.APIBaseAddress = savedBase;
                 listener.Stop();
             }
+        }
+
+        [Fact]
+        public async Task ClearingTheFormHidesTheApprovalMenuOnScreen()
+        {
+            var vm = new FreehandQuotesViewModel();
+            await Until(() => vm.OpenCRMCommand != null && !string.IsNullOrEmpty(vm.DocNumber));
+            vm.IsApprovalMenuVisible = true;
+            var changed = new List<string>();
+            vm.PropertyChanged += (s, e) => changed.Add(e.PropertyName);
+
+            await vm.ClearForm(true);
+
+            Assert.False(vm.IsApprovalMenuVisible);
+            Assert.Contains("IsApprovalMenuVisible", changed);
         }
     }
 }
